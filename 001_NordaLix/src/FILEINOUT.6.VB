@@ -1,0 +1,65 @@
+Imports System.IO
+Imports System.Text
+
+Module fileinout
+    Private fj As Boolean
+    Private fk As Boolean
+    Public Sub subSaveAuto()
+        Dim strPath As String
+        If gintDAME > 0 Then Exit Sub
+        strPath = GetSetting("nordaLixT", "OPTION", "SAVEPATH", System.Environment.GetFolderPath(System.Environment.SpecialFolder.Desktop) & "\自動バックアップ.ide")
+        If fj = True Then Exit Sub
+        fj = True
+        If Directory.Exists(Path.GetDirectoryName(strPath)) = False Then
+            MsgBox("自動バックアップ先のフォルダを参照できません。自動バックアップ先を指定しなおしてください。")
+            fj = False
+            Exit Sub
+        End If
+        mdi2019.menuFile.Text = "自動バックアップ中"
+        DefinitionOfL.funPutIdeFile(strPath)
+        fj = False
+        mdi2019.menuFile.Text = "ファイル(&F)"
+
+    End Sub
+    Public Function FunTempWrite() As String
+        Dim Body As String
+        If fk = True Then
+            Return ""
+        End If
+        fk = True
+        Try
+            GBolTextFile = False
+            gintPrinter = True
+            Call CDLinsatu()
+            GBolTextFile = True
+            GObjTextReader = New StreamReader(TempFileN, Encoding.GetEncoding("shift-jis"), False)
+            Body = GObjTextReader.ReadToEnd()
+            GObjTextReader.Close()
+            fk = False
+            FunTempWrite = Body
+        Catch ex As Exception
+            If GObjTextReader Is Nothing = False Then GObjTextReader.Close()
+            fk = False
+            FunTempWrite = ""
+        End Try
+    End Function
+    Public Function TryNETDrive(Filename As String) As Boolean
+        Dim p As ProcessStartInfo
+        Dim proc As Process
+        Try
+            '起動オプション作成
+            p = New ProcessStartInfo()
+            p.FileName = "EXPLORER.EXE"
+            'プロセス起動時に画面を表示しないようにする
+            p.WindowStyle = ProcessWindowStyle.Hidden
+            p.Arguments = Path.GetPathRoot(Filename)
+            'プロセス起動
+            proc = Process.Start(p)
+            proc.Close()
+            TryNETDrive = True
+        Catch ex As Exception
+            MsgBox("ディスクにアクセスできませんでした。" & vbCrLf & "ディスクの接続を確認してください。", , "ファイルアクセスエラー")
+            TryNETDrive = False
+        End Try
+    End Function
+End Module

@@ -1,0 +1,28 @@
+Imports System 
+Imports System.Collections 
+Imports System.Drawing 
+Imports System.Drawing.Printing 
+
+Public Class NPreviewPrintController : Inherits PreviewPrintController
+    Private list As IList = New ArrayList() 
+    Private graphics As Graphics
+    Private dc As IntPtr 
+    Private antiAliace As Boolean 
+
+    ''' <summary>
+    ''' Without Overrides this shadows the base method, so it runs only when called through an
+    ''' NPreviewPrintController reference.
+    ''' </summary>
+    Public Sub OnStartPrint(ByVal document As PrintDocument, ByVal e As PrintEventArgs) 
+        MyBase.OnStartPrint(document, e) 
+
+        Try
+            ' Invalid printer settings throw InvalidPrinterException after the base has started.
+            If Not document.PrinterSettings.IsValid Then 
+                Throw New InvalidPrinterException(document.PrinterSettings) 
+            End If 
+        Finally 
+            System.Security.CodeAccessPermission.RevertAssert() 
+        End Try 
+    End Sub 
+End Class

@@ -1,0 +1,292 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmLessonA
+#Region "Windows フォーム デザイナー生成コード "
+	<System.Diagnostics.DebuggerNonUserCode()> Public Sub New()
+		MyBase.New()
+		'この呼び出しは、Windows フォーム デザイナで必要です。
+		InitializeComponent()
+		Me.MdiParent = mdi2019
+		mdi2019.Show
+	End Sub
+	'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+	<System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
+		If Disposing Then
+			If Not components Is Nothing Then
+				components.Dispose()
+			End If
+		End If
+		MyBase.Dispose(Disposing)
+	End Sub
+	'Windows フォーム デザイナで必要です。
+	Private components As System.ComponentModel.IContainer
+	Public ToolTip1 As System.Windows.Forms.ToolTip
+	Public WithEvents Command6 As System.Windows.Forms.Button
+	Public WithEvents CheckR As System.Windows.Forms.CheckBox
+	Public WithEvents Command5 As System.Windows.Forms.Button
+	Public WithEvents Command4 As System.Windows.Forms.Button
+	Public WithEvents Check2 As System.Windows.Forms.CheckBox
+	Public WithEvents Check1 As System.Windows.Forms.CheckBox
+	Public WithEvents _Command3_3 As System.Windows.Forms.Button
+	Public WithEvents _Command3_2 As System.Windows.Forms.Button
+	Public WithEvents _Command3_1 As System.Windows.Forms.Button
+	Public WithEvents _Command3_0 As System.Windows.Forms.Button
+	Public WithEvents Command2 As System.Windows.Forms.Button
+	Public WithEvents Command1 As System.Windows.Forms.Button
+	'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
+	'Windows フォーム デザイナを使用して変更できます。
+	'コード エディタを使って変更しないでください。
+	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+		Me.components = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmLessonA))
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.Command6 = New System.Windows.Forms.Button
+        Me.CheckR = New System.Windows.Forms.CheckBox
+        Me.Command5 = New System.Windows.Forms.Button
+        Me.Command4 = New System.Windows.Forms.Button
+        Me.Check2 = New System.Windows.Forms.CheckBox
+        Me.Check1 = New System.Windows.Forms.CheckBox
+        Me.Command2 = New System.Windows.Forms.Button
+        Me.Command7 = New System.Windows.Forms.Button
+        Me._Command3_3 = New System.Windows.Forms.Button
+        Me._Command3_2 = New System.Windows.Forms.Button
+        Me._Command3_1 = New System.Windows.Forms.Button
+        Me._Command3_0 = New System.Windows.Forms.Button
+        Me.Command1 = New System.Windows.Forms.Button
+        Me.SuspendLayout()
+        '
+        'Command6
+        '
+        Me.Command6.BackColor = System.Drawing.SystemColors.Control
+        Me.Command6.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Command6.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.Command6.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Command6.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Command6.Location = New System.Drawing.Point(4, 26)
+        Me.Command6.Name = "Command6"
+        Me.Command6.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.Command6.Size = New System.Drawing.Size(50, 20)
+        Me.Command6.TabIndex = 12
+        Me.Command6.Text = "検 索"
+        Me.ToolTip1.SetToolTip(Me.Command6, "科目名称を検索し検索文字列が含まれている科目の詳細設定ウインドウを開きます")
+        Me.Command6.UseVisualStyleBackColor = False
+        '
+        'CheckR
+        '
+        Me.CheckR.BackColor = System.Drawing.SystemColors.Control
+        Me.CheckR.Cursor = System.Windows.Forms.Cursors.Default
+        Me.CheckR.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CheckR.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.CheckR.Location = New System.Drawing.Point(367, 32)
+        Me.CheckR.Name = "CheckR"
+        Me.CheckR.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CheckR.Size = New System.Drawing.Size(113, 14)
+        Me.CheckR.TabIndex = 11
+        Me.CheckR.Text = "ｸﾗｽ略称2の表示"
+        Me.ToolTip1.SetToolTip(Me.CheckR, "配置済みの授業のｸﾗｽ略称2の先頭文字を表示します")
+        Me.CheckR.UseVisualStyleBackColor = False
+        '
+        'Command5
+        '
+        Me.Command5.BackColor = System.Drawing.SystemColors.Control
+        Me.Command5.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Command5.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.Command5.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Command5.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Command5.Location = New System.Drawing.Point(56, 26)
+        Me.Command5.Name = "Command5"
+        Me.Command5.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.Command5.Size = New System.Drawing.Size(116, 20)
+        Me.Command5.TabIndex = 10
+        Me.Command5.Text = "ﾌｧｲﾙから追加取込"
+        Me.ToolTip1.SetToolTip(Me.Command5, "テキストファイルから名称などを読み込み末尾に追加します")
+        Me.Command5.UseVisualStyleBackColor = False
+        '
+        'Command4
+        '
+        Me.Command4.BackColor = System.Drawing.SystemColors.Control
+        Me.Command4.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Command4.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.Command4.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Command4.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Command4.Location = New System.Drawing.Point(115, 4)
+        Me.Command4.Name = "Command4"
+        Me.Command4.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.Command4.Size = New System.Drawing.Size(58, 20)
+        Me.Command4.TabIndex = 9
+        Me.Command4.Text = "並べ替え"
+        Me.ToolTip1.SetToolTip(Me.Command4, "科目の順番を並べ替えます")
+        Me.Command4.UseVisualStyleBackColor = False
+        '
+        'Check2
+        '
+        Me.Check2.BackColor = System.Drawing.SystemColors.Control
+        Me.Check2.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Check2.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Check2.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Check2.Location = New System.Drawing.Point(367, 2)
+        Me.Check2.Name = "Check2"
+        Me.Check2.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.Check2.Size = New System.Drawing.Size(122, 14)
+        Me.Check2.TabIndex = 8
+        Me.Check2.Text = "名称にカラーを使用"
+        Me.ToolTip1.SetToolTip(Me.Check2, "科目の名称や略称を指定した色（カラー）文字で表示します")
+        Me.Check2.UseVisualStyleBackColor = False
+        '
+        'Check1
+        '
+        Me.Check1.BackColor = System.Drawing.SystemColors.Control
+        Me.Check1.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Check1.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Check1.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Check1.Location = New System.Drawing.Point(367, 17)
+        Me.Check1.Name = "Check1"
+        Me.Check1.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.Check1.Size = New System.Drawing.Size(81, 14)
+        Me.Check1.TabIndex = 7
+        Me.Check1.Text = "属性表示"
+        Me.ToolTip1.SetToolTip(Me.Check1, "略称や属性、登録授業時数などを文字で表示します")
+        Me.Check1.UseVisualStyleBackColor = False
+        '
+        'Command2
+        '
+        Me.Command2.BackColor = System.Drawing.SystemColors.Control
+        Me.Command2.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Command2.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.Command2.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Command2.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Command2.Location = New System.Drawing.Point(56, 4)
+        Me.Command2.Name = "Command2"
+        Me.Command2.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.Command2.Size = New System.Drawing.Size(56, 20)
+        Me.Command2.TabIndex = 1
+        Me.Command2.Text = "追 加"
+        Me.ToolTip1.SetToolTip(Me.Command2, "末尾に「新規」の科目を一つ追加します")
+        Me.Command2.UseVisualStyleBackColor = False
+        '
+        'Command7
+        '
+        Me.Command7.BackColor = System.Drawing.SystemColors.Control
+        Me.Command7.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Command7.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.Command7.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Command7.Location = New System.Drawing.Point(277, 4)
+        Me.Command7.Name = "Command7"
+        Me.Command7.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.Command7.Size = New System.Drawing.Size(75, 42)
+        Me.Command7.TabIndex = 17
+        Me.Command7.Tag = "4"
+        Me.Command7.Text = "個別オプションの一括変更"
+        Me.ToolTip1.SetToolTip(Me.Command7, "先生の禁制時間をまとめて設定／解除します")
+        Me.Command7.UseVisualStyleBackColor = False
+        '
+        '_Command3_3
+        '
+        Me._Command3_3.BackColor = System.Drawing.SystemColors.Control
+        Me._Command3_3.Cursor = System.Windows.Forms.Cursors.Default
+        Me._Command3_3.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me._Command3_3.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me._Command3_3.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._Command3_3.Location = New System.Drawing.Point(226, 26)
+        Me._Command3_3.Name = "_Command3_3"
+        Me._Command3_3.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me._Command3_3.Size = New System.Drawing.Size(48, 20)
+        Me._Command3_3.TabIndex = 5
+        Me._Command3_3.Tag = "3"
+        Me._Command3_3.Text = "縮 小"
+        Me._Command3_3.UseVisualStyleBackColor = False
+        '
+        '_Command3_2
+        '
+        Me._Command3_2.BackColor = System.Drawing.SystemColors.Control
+        Me._Command3_2.Cursor = System.Windows.Forms.Cursors.Default
+        Me._Command3_2.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me._Command3_2.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me._Command3_2.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._Command3_2.Location = New System.Drawing.Point(226, 4)
+        Me._Command3_2.Name = "_Command3_2"
+        Me._Command3_2.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me._Command3_2.Size = New System.Drawing.Size(48, 20)
+        Me._Command3_2.TabIndex = 4
+        Me._Command3_2.Tag = "2"
+        Me._Command3_2.Text = "拡 大"
+        Me._Command3_2.UseVisualStyleBackColor = False
+        '
+        '_Command3_1
+        '
+        Me._Command3_1.BackColor = System.Drawing.SystemColors.Control
+        Me._Command3_1.Cursor = System.Windows.Forms.Cursors.Default
+        Me._Command3_1.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me._Command3_1.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me._Command3_1.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._Command3_1.Location = New System.Drawing.Point(175, 26)
+        Me._Command3_1.Name = "_Command3_1"
+        Me._Command3_1.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me._Command3_1.Size = New System.Drawing.Size(48, 20)
+        Me._Command3_1.TabIndex = 3
+        Me._Command3_1.Tag = "1"
+        Me._Command3_1.Text = "前 頁"
+        Me._Command3_1.UseVisualStyleBackColor = False
+        '
+        '_Command3_0
+        '
+        Me._Command3_0.BackColor = System.Drawing.SystemColors.Control
+        Me._Command3_0.Cursor = System.Windows.Forms.Cursors.Default
+        Me._Command3_0.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me._Command3_0.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 7.8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me._Command3_0.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._Command3_0.Location = New System.Drawing.Point(176, 4)
+        Me._Command3_0.Name = "_Command3_0"
+        Me._Command3_0.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me._Command3_0.Size = New System.Drawing.Size(48, 20)
+        Me._Command3_0.TabIndex = 2
+        Me._Command3_0.Tag = "0"
+        Me._Command3_0.Text = "次 頁"
+        Me._Command3_0.UseVisualStyleBackColor = False
+        '
+        'Command1
+        '
+        Me.Command1.BackColor = System.Drawing.SystemColors.Control
+        Me.Command1.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Command1.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.Command1.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.Command1.Location = New System.Drawing.Point(4, 3)
+        Me.Command1.Name = "Command1"
+        Me.Command1.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.Command1.Size = New System.Drawing.Size(50, 22)
+        Me.Command1.TabIndex = 0
+        Me.Command1.Text = "閉じる"
+        Me.Command1.UseVisualStyleBackColor = False
+        '
+        'frmLessonA
+        '
+        Me.AcceptButton = Me._Command3_0
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
+        Me.BackColor = System.Drawing.SystemColors.Control
+        Me.ClientSize = New System.Drawing.Size(492, 246)
+        Me.Controls.Add(Me.Command7)
+        Me.Controls.Add(Me.Command6)
+        Me.Controls.Add(Me.CheckR)
+        Me.Controls.Add(Me.Command5)
+        Me.Controls.Add(Me.Command4)
+        Me.Controls.Add(Me.Check2)
+        Me.Controls.Add(Me.Check1)
+        Me.Controls.Add(Me._Command3_3)
+        Me.Controls.Add(Me._Command3_2)
+        Me.Controls.Add(Me._Command3_1)
+        Me.Controls.Add(Me._Command3_0)
+        Me.Controls.Add(Me.Command2)
+        Me.Controls.Add(Me.Command1)
+        Me.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Location = New System.Drawing.Point(4, 25)
+        Me.Name = "frmLessonA"
+        Me.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.WindowsDefaultBounds
+        Me.Text = "科目"
+        Me.ResumeLayout(False)
+
+    End Sub
+    Public WithEvents Command7 As System.Windows.Forms.Button
+#End Region
+End Class

@@ -1,0 +1,55 @@
+Partial Class mdi2019
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents menuJugyoDelS As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuJugyoDelJ As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuJugyoDelete As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuJugyoJisuJ As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuJugyoJisuS As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuJugyoJisu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuJugyoTTDel As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuBar As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents menuOption1 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuOptionV As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuOptionSP As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuOption As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuColor As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuBar2 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents menuView As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuMKHelp As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuSettei As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuItteModosi As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents MenuitteLine As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents menuItteModosiUndo As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuItteLineU As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents menuIttecls As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuIttebar2 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents menuItteLittle As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuItteNot As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuIttebar3 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents menuItteViewAll As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuItteView As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuItte As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuITIRAN0 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuSMake As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuDMake2 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _menuSMake2_1 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _menuSMake2_2 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _menuSMake2_3 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuSaku1 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents menuDMake As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuSMake3 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuSMake4 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuSHITEI6 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuSHITEIs6 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuMakes As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuKoma2 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents menuHAZUSHIZ As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuHAZUSHIT As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuSHITEI5 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuSHITEIs5 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuHAZUSHIDH As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuKomaHazushi As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuKoma As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents menuSHITEIA As System.Windows.Forms.ToolStripMenuItem
+End Class

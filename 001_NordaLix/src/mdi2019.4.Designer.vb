@@ -1,0 +1,51 @@
+Partial Class mdi2019
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents popLbar As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents popLOPEN As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popupLesson As System.Windows.Forms.ContextMenuStrip
+    Public WithEvents popTINS As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popTCUT As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popTCOPY As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popTPASTE As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popTDEL As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popTbar As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents popTOPEN As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popupTeach As System.Windows.Forms.ContextMenuStrip
+    Public WithEvents popJNINS As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popJCINS As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popJCUT As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popJCOPY As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popJPASTE As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popJDEL As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popJEDIT As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popupJyugyo As System.Windows.Forms.ContextMenuStrip
+    Public WithEvents popSJNINS As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popSJCINS As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popSJCUT As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popSJCOPY As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popSJPASTE As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popSJDEL As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popSJEDIT As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popupSJyugyo As System.Windows.Forms.ContextMenuStrip
+    Public WithEvents _menuClassJM_1 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _menuClassJM_2 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _menuClassJM_3 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _menuClassJM_4 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _menuClassJM_5 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _menuClassJM_6 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _menuClassJM_7 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _menuClassJM_8 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _menuClassJM_9 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _menuClassJM_10 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popupClassJ As System.Windows.Forms.ContextMenuStrip
+    Public WithEvents popKNINS As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popKCINS As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popKCUT As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popKCOPY As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popKPASTE As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popKDEL As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popkbun As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents popupKmenu As System.Windows.Forms.ContextMenuStrip
+    Public WithEvents pop1Kanren As System.Windows.Forms.ToolStripMenuItem
+End Class

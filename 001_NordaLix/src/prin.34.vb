@@ -41,14 +41,11 @@ Module prin
     Public gintPageTeaSu As Integer            '一ページあたりの教師数
     Private rl As Integer
     Private rm As Integer
-    Public gintTPflg() As Integer              '印刷項目選択フラグ 「科目」「クラス」「先生」「教室」「学年」
     Public PMRacio As Single                   'ファイルからの文字大きさと印刷倍率との比率
 
 #End Region
 
 #Region "全学年全クラス印刷"
-    Public kaishiSNG As SizeF       'プリンタ縁無し設定量
-    Public PFont As Font            'フォントスタイル
 
     Public Sub prnTeaKekaRanT(ByRef PPEV As System.Drawing.Printing.PrintPageEventArgs, ByRef ViewPage As Integer)
         Dim i As Graphics = PPEV.Graphics

@@ -5,8 +5,6 @@ Imports VB = Microsoft.VisualBasic
 Partial Friend Class frmTenall2
     Inherits System.Windows.Forms.Form
 
-    Private Property BSFLG As Boolean
-
     Private Sub Check1_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Check1_0.CheckStateChanged, _Check1_1.CheckStateChanged, _Check1_2.CheckStateChanged, _Check1_3.CheckStateChanged
         ' Until sFin is True, changes are neither saved nor redrawn.
         If Not sFin Then Exit Sub

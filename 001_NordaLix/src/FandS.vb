@@ -15,6 +15,12 @@ Public Module FandS
         Return br
 
     End Function
+    ''' <summary>
+    ''' The name CntMake uses for ClsP: a blank image the size of the box, False for a collapsed box.
+    ''' </summary>
+    Public Function ResetPictureBoxImage(ByVal PicBox As PictureBox) As Boolean
+        Return ClsP(PicBox)
+    End Function
     Public Function SentakuStrings(ByVal Sno As Integer) As String
 
         ' Index 0 is excluded. An out-of-range Sno falls through and returns Nothing.
@@ -34,22 +40,22 @@ Public Module FandS
         ' This icon is cloned before the arrows are drawn, so PictIcnDrg shows the plain image and
         ' PictIcnDrg2 shows it with the arrows. The clone rectangle is the cursor size, so DIcn
         ' must be at least that big.
-        NIcn = Icon.FromHandle(DIcn.Clone(New Rectangle(0, 0, Frm.Cursor.Size.Width, Frm.Cursor.Size.Height), Imaging.PixelFormat.DontCare).GetHicon)
+        NIcn = Icon.FromHandle(DIcn.Clone(New Rectangle(0, 0, SystemInformation.CursorSize.Width, SystemInformation.CursorSize.Height), Imaging.PixelFormat.DontCare).GetHicon)
 
         Dim g As Graphics
         g = Graphics.FromImage(CType(DIcn, Image))
         ' CInt(True) is -1 in VB, so Abs(...) * 2 adds 2 only when a tenth of the cursor width is
         ' zero or less. A 32-pixel cursor gives a 3.2 pen with nothing added.
-        Dim p As Pen = New Pen(Brushes.Red, Frm.Cursor.Size.Width / 10 + Math.Abs(CInt(Frm.Cursor.Size.Width / 10 <= 0)) * 2)
+        Dim p As Pen = New Pen(Brushes.Red, SystemInformation.CursorSize.Width / 10 + Math.Abs(CInt(SystemInformation.CursorSize.Width / 10 <= 0)) * 2)
 
         p.SetLineCap(Drawing2D.LineCap.NoAnchor, Drawing2D.LineCap.ArrowAnchor, Drawing2D.DashCap.Round)
-        IcnW = Frm.Cursor.Size.Width / 20 : IcnH = Frm.Cursor.Size.Height / 20
+        IcnW = SystemInformation.CursorSize.Width / 20 : IcnH = SystemInformation.CursorSize.Height / 20
         Dim LineP1() As PointF = {New PointF(4 * IcnW, IcnH * 16), New PointF(3 * IcnW, IcnH * 10), New PointF(4 * IcnW, IcnH * 4)}
         g.DrawCurve(p, LineP1)
         Dim LineP2() As PointF = {New PointF(16 * IcnW, IcnH * 4), New PointF(IcnW * 17, IcnH * 10), New PointF(IcnW * 16, IcnH * 16)}
         g.DrawCurve(p, LineP2)
         Dim DIcn2 As Icon
-        DIcn2 = Icon.FromHandle(DIcn.Clone(New Rectangle(0, 0, Frm.Cursor.Size.Width, Frm.Cursor.Size.Height), Imaging.PixelFormat.DontCare).GetHicon)
+        DIcn2 = Icon.FromHandle(DIcn.Clone(New Rectangle(0, 0, SystemInformation.CursorSize.Width, SystemInformation.CursorSize.Height), Imaging.PixelFormat.DontCare).GetHicon)
         PictIcnDrg2 = New Cursor(DIcn2.Handle)
 
         PictIcnDrg = New Cursor(NIcn.Handle)
@@ -634,6 +640,14 @@ Public Module FandS
         ' The size is scaled by GSngSysFntHRatio. Abs keeps a negative size from reaching Font,
         ' but a zero size still throws.
         Return New Font(fnt.FontFamily, Math.Abs(FSize * GSngSysFntHRatio))
+    End Function
+    ''' <summary>
+    ''' With ConsiderRatio the size is scaled by GSngSysFntHRatio as in the two-argument form;
+    ''' without it the size is used as given, with NFontSize's floor of 0.1.
+    ''' </summary>
+    Public Function CFontSize(ByVal fnt As Font, ByVal FSize As Single, ByVal ConsiderRatio As Boolean) As Font
+        If ConsiderRatio Then Return CFontSize(fnt, FSize)
+        Return NFontSize(fnt, FSize)
     End Function
     Public Function NFontSize(ByVal fnt As Font, ByVal FSize As Single) As Font
         ' Font rejects a size of zero or less, so such sizes are replaced by 0.1.

@@ -130,8 +130,8 @@ fJSplit2:
         Dim jtable1, jtable2 As String
         Dim JS, JC As Integer
 
-        Call sItteJ()
-        Call sItteS()
+        Call sItteJ(0)
+        Call sItteS(0)
         k = 定義.gintJyugyo
 
         For j = 1 To k

@@ -16,13 +16,12 @@ Partial Module MainAndSub
 		' its earlier value.
 		On Error Resume Next
 		
-		' The upper bounds come from index globals that must hold their values before this call.
-		' ReDim discards earlier contents.
-		ReDim gintKihon(gintKihon_Idx)
-		ReDim gintMASK(gintMaskIndex)
-		ReDim TenaWK1(Tena1_idx)
-		ReDim Tenawk2(tena2_idx)
-		ReDim TenaARI(100)
+		' Each table is a 13 x 17 grid (tbl1416); ReDim gives it a fresh empty grid.
+		ReDim gintKihon.iNM(12, 16)
+		ReDim gintMASK.iNM(12, 16)
+		ReDim TenaWK1.iNM(12, 16)
+		ReDim Tenawk2.iNM(12, 16)
+		ReDim TenaARI.iNM(12, 16)
 		
 		
 		PBrush = System.Drawing.Brushes.Black

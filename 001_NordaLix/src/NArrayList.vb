@@ -19,7 +19,7 @@ Public Class NArrayList
         ' Runs after the Add and removes only the first equal item.
         Me.Remove(RemoveObj)
     End Sub
-    Public Function ContainsOthers(obj() As Object) As Boolean
+    Public Function ContainsOthers(ParamArray obj() As Object) As Boolean
         For Each sob In Me
             If Not Array.Exists(obj, Function(sobj) sobj = sob) Then Return True
         Next

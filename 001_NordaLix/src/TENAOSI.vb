@@ -858,6 +858,68 @@ Module TENAOSI
     End Function
 
     ''' <summary>
+    ''' Starts a fresh proposal search for the piece in Tteian over every period. anAri receives the
+    ''' piece's check table, one code per period as fChkJ or fChkS give it. TeNA is rebuilt: a free
+    ''' period (code 0) becomes a level-1 proposal there, and a period held by one single-period
+    ''' occupant of the class or teacher (codes 20, 22) goes through sMakeGO, whose proposal stays
+    ''' only when the displaced occupant finds a place. ANN returns 1 when a free period gave a
+    ''' proposal and ANN2 1 when a displacement did. A masked source period gives no proposal.
+    ''' </summary>
+    Sub sTeianGO(ByRef Tteian As tblTEIAN, ByRef anAri As tbl1416, ByRef ANN As Integer, ByRef ANN2 As Integer)
+        Dim TeDD As tblTEIAN = Tteian.Clones()
+        Dim tblINDH As New tbl1416(True)
+        Dim Kept As New List(Of tblTEIAN)
+        Dim wkTeian As tblTEIAN
+        Dim M As Integer, N As Integer, i As Integer, AnnCnt As Integer, A As Integer, A2 As Integer
+
+        ANN = 0 : ANN2 = 0
+        If TeDD.intSJ = 1 Then
+            If gintCores > 2 Then AINext.fChkJ2(TeDD, tblINDH) Else AIgogo.fChkJ(TeDD, tblINDH)
+        Else
+            If gintCores > 2 Then AINext.fChkS2(TeDD, tblINDH) Else AIgogo.fChkS(TeDD, tblINDH)
+        End If
+        anAri.iNM = CType(tblINDH.iNM.Clone(), Integer(,))
+
+        TeNAMAX = 0 : TeAnnMAX = 0 : TeAnnEDA = 0 : iSTKCNT = 0 : TenaLEVEL = 1
+        If gintMASK.iNM(0, 0) > 0 AndAlso TeDD.intSDD > 0 AndAlso TeDD.intSHH > 0 AndAlso gintMASK.iNM(TeDD.intSDD, TeDD.intSHH) > 0 Then Exit Sub
+
+        For M = 1 To gintDay
+            For N = 1 To gintHour
+                Select Case tblINDH.iNM(M, N)
+                    Case 0
+                        AnnCnt += 1
+                        wkTeian = TeDD.Clones()
+                        wkTeian.intDDD = M : wkTeian.intDHH = N
+                        wkTeian.intTEIAN = AnnCnt : wkTeian.intEDABAN = 0 : wkTeian.intLeveL = 1
+                        Kept.Add(wkTeian)
+                        ANN = 1
+                    Case 20, 22
+                        ' sMakeGO starts its own list, so what it found is renumbered after the
+                        ' proposals kept so far.
+                        Call sMakeGO(TeDD, A, A2, M, N)
+                        For i = 1 To TeNAMAX
+                            wkTeian = TeNA(i).Clones()
+                            wkTeian.intTEIAN += AnnCnt
+                            Kept.Add(wkTeian)
+                        Next
+                        AnnCnt += TeAnnMAX
+                        If A > 0 Then ANN = 1
+                        If A2 > 0 Then ANN2 = 1
+                End Select
+            Next
+        Next
+
+        TeNAMAX = Kept.Count : TeAnnMAX = AnnCnt : TenaLEVEL = 1
+        If TeNaDIM <= TeNAMAX Then
+            TeNaDIM = TeNAMAX + 200
+            ReDim Preserve TeNA(TeNaDIM + 1)
+        End If
+        For i = 1 To TeNAMAX
+            TeNA(i) = Kept(i - 1)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Tries every period of every day except WithOutDD for the piece in Tteian. A free period
     ''' (code 0) is kept as a proposal. A period blocked by a single-period occupant (codes 20, 27,
     ''' 22, 24) may displace that occupant and recurse with it to find the occupant a new place.

@@ -625,6 +625,7 @@ Module 定義
         Dim strName As String
         Dim strName1 As String      'n科目名又は教師名
         Dim strName2 As String         'n科目名又は教師名
+        Dim strZoku1 As String      '備考1
         Dim iLock As Integer        'ロックフラグ
         Dim iOPT As tbl1416         'オプション
         Dim CRLT As tblCRLT

@@ -23,6 +23,14 @@ comColorSetlerrout:
 	End Sub
 	
 	''' <summary>
+	''' The form the class window (frmClassS) calls, without the piece number KN, which the drawing
+	''' does not use.
+	''' </summary>
+	Public Sub picPrnSentakuT(ByRef picP As Object, ByRef SS As Integer, ByRef Jn As Integer, ByRef CRLflg As Integer, ByRef iCRLNo As Integer, ByVal locX As Single, ByVal locY As Single, ByVal kmGRP As System.Drawing.Graphics)
+		picPrnSentakuT(picP, SS, Jn, CRLflg, iCRLNo, 0, locX, locY, kmGRP)
+	End Sub
+	
+	''' <summary>
 	''' Draws the names for one timetable slot through PSTRMaker onto kmGRP. CRLflg chooses which
 	''' CRLT field is compared with iCRLNo. Cases 1-3 draw teacher names and case 4 draws class
 	''' names. Any other CRLflg draws nothing. locX is ByVal, so the caller's position is unchanged.

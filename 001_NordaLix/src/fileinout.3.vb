@@ -2,6 +2,8 @@ Option Strict Off
 Option Explicit On
 
 Partial Module fileinout
+    ' The VB6 colour constant for white, as an OLE colour.
+    Private Const vbWhite As Integer = &HFFFFFF
     Sub subKamPut(ByVal sFilename As String)
 
         Dim sPathName As String
@@ -462,5 +464,20 @@ ExitHandler:
         ChDir(sCurDir)
 
     End Sub
+
+    ''' <summary>
+    ''' One line of a room file being split by subRoomGetPP: aaarray holds its fields, UBound the
+    ''' last field index, and bReplaceTopComma the name the room is registered under.
+    ''' </summary>
+    Class banChar
+        Public aaarray() As String
+        Public UBound As Integer
+        Public bReplaceTopComma As String
+
+        ''' <summary>True for a room already registered under this line's name.</summary>
+        Public Function findRoom(ByVal t As tblClass) As Boolean
+            Return Trim(t.strName) = Trim(bReplaceTopComma)
+        End Function
+    End Class
 
 End Module

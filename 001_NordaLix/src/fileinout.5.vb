@@ -227,6 +227,7 @@ Partial Module fileinout
                         gintClass = gintClass + 1
                         gintRoom = gintRoom + 1
                         ReDim Preserve Room(gintRoom)
+                        ReDim Preserve Class_Renamed(gintClass)
                         Input(intFileNo, Class_Renamed(Ｆ).strName)
                         Input(intFileNo, strT2)
                         Input(intFileNo, Class_Renamed(Ｆ).intNum)
@@ -560,6 +561,9 @@ Partial Module fileinout
             ReDim Preserve InRoom2(gintRoom + 1)
             ReDim Preserve InLesson2(gintLesson + 1)
             ReDim Preserve InTeach2(gintTeach + 1)
+            ' The entries added above get their grids; entries already there keep theirs.
+            InitTbINand2(InClass, InClass2) : InitTbINand2(InRoom, InRoom2)
+            InitTbINand2(InLesson, InLesson2) : InitTbINand2(InTeach, InTeach2)
 
             intFJU = 0
             intFC = 0

@@ -1,4 +1,6 @@
 Partial Module fileinout
+    ' Set while funGetIdeFile reads, so a second call meanwhile returns 1 at once.
+    Private flgIO As Boolean
     Public Function funGetIdeFile(ByRef FileName As String) As Integer
         Const myMAXLEN As Integer = 48
         Dim gmyLoadData As String

@@ -959,4 +959,27 @@ fHndErrorHandler:
         fm = False
         Exit Function
     End Function
+
+    ''' <summary>
+    ''' Gives a lesson read by funGetIdeFile3 the shape funGetIdeFile gives it: jFlg holds exactly 33
+    ''' marks, a shorter read is padded with blanks and null characters become blanks.
+    ''' </summary>
+    Function FnJyugyosZero(ByVal Jyu As tblJYUGYO) As tblJYUGYO
+        Dim s As String = If(Jyu.CRLT.jFlg Is Nothing, "", New String(Jyu.CRLT.jFlg))
+        Jyu.CRLT.jFlg = s.PadRight(33).Replace(ControlChars.NullChar, " "c).ToCharArray()
+        ReDim Preserve Jyu.CRLT.jFlg(32)
+        Return Jyu
+    End Function
+
+    ''' <summary>
+    ''' Gives the Hn (as loaded) tables of the teacher of lesson Jyu a copy of that teacher's current
+    ''' grids. A lesson whose teacher reference equals the placeholder JyuZero's (no teacher) or lies
+    ''' outside the teachers is skipped.
+    ''' </summary>
+    Sub subTeachHnClone(ByRef JyuZero As tblJYUGYO, ByVal Jyu As tblJYUGYO)
+        Dim t As Integer = Jyu.CRLT.intT
+        If t = JyuZero.CRLT.intT OrElse t < 0 OrElse t > gintTeach Then Exit Sub
+        HnTeach(t) = tINClones(InTeach(t))
+        HnTeach2(t) = tIN2Clones(InTeach2(t))
+    End Sub
 End Module

@@ -132,8 +132,8 @@ Friend Class frmColor
                 ' wraps from 32 back to 1.
                 For i = 1 To gintClass
                     If Class_Renamed(i).lngColor = 0 Then
-                        If Left(Class_Renamed(i).strName, 1) <> Temp Then
-                            Temp = Left(Class_Renamed(i).strName, 1)
+                        If Strings.Left(Class_Renamed(i).strName, 1) <> Temp Then
+                            Temp = Strings.Left(Class_Renamed(i).strName, 1)
                             j = j + 1
                             If j > 32 Then j = 1
                         End If
@@ -199,8 +199,8 @@ Friend Class frmColor
                 j = 0
                 For i = 1 To gintRoom
                     If Room(i).lngColor = 0 Then
-                        If Left(Room(i).strName, 1) <> Temp Then
-                            Temp = Left(Room(i).strName, 1)
+                        If Strings.Left(Room(i).strName, 1) <> Temp Then
+                            Temp = Strings.Left(Room(i).strName, 1)
                             j = j + 1
                             If j > 32 Then j = 1
                         End If
@@ -279,8 +279,8 @@ Friend Class frmColor
                 j = k
                 For i = 1 To gintLesson
                     If Lesson(i).lngColor = 0 Then
-                        If Left(Lesson(i).strName, 1) <> Temp Then
-                            Temp = Left(Lesson(i).strName, 1)
+                        If Strings.Left(Lesson(i).strName, 1) <> Temp Then
+                            Temp = Strings.Left(Lesson(i).strName, 1)
                             j = j + 1
                             If j > 32 Then j = 1
                         End If
@@ -356,8 +356,8 @@ Friend Class frmColor
                 j = k
                 For i = 1 To gintTeach
                     If Teach(i).lngColor = 0 Then
-                        If Left(Teach(i).strName, 1) <> Temp Then
-                            Temp = Left(Teach(i).strName, 1)
+                        If Strings.Left(Teach(i).strName, 1) <> Temp Then
+                            Temp = Strings.Left(Teach(i).strName, 1)
                             j = j + 1
                             If j > 32 Then j = 1
                         End If
@@ -435,8 +435,8 @@ Friend Class frmColor
                     If Sentaku(i).lngColor = 0 Then
                         ' The key is the first three characters, padded with spaces. For example,
                         ' "AB" becomes "AB " and "ABCD" becomes "ABC".
-                        If Left(Sentaku(i).strName & "   ", 3) <> Temp Then
-                            Temp = Left(Sentaku(i).strName & "   ", 3)
+                        If Strings.Left(Sentaku(i).strName & "   ", 3) <> Temp Then
+                            Temp = Strings.Left(Sentaku(i).strName & "   ", 3)
                             j = j + 1
                             If j > 32 Then j = 1
                             ' A new key still advances j even when the search below reuses an
@@ -449,7 +449,7 @@ Friend Class frmColor
                                 ' This searches backwards for an earlier item with the same key,
                                 ' so non-adjacent repeats share one colour, not only runs.
                                 For s = i - 1 To 1 Step -1
-                                    If Left(Sentaku(s).strName & "   ", 3) = Temp Then
+                                    If Strings.Left(Sentaku(s).strName & "   ", 3) = Temp Then
                                         Sentaku(i).lngColor = Sentaku(s).lngColor
                                         s = 0
                                         Exit For

@@ -36,7 +36,7 @@ Partial Friend Class frmJID
 
         FandS.DGVHead(grdAtoB)
         ' The height is divided by the ratio. At a ratio of 1.25 the height is 12.8.
-        FandS.DGVRowH(grdAtoB, 16 / GSngSysFntHRatio)
+        FandS.DGVRowH(grdAtoB, CInt(16 / GSngSysFntHRatio))
         FandS.DGVWrap(grdAtoB)
 
         System.Windows.Forms.Application.DoEvents()

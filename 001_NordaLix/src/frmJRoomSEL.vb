@@ -23,6 +23,17 @@ Friend Class frmJRoomSEL
 	Dim PagePer As Integer
 	Dim teaRes As Integer
 	Dim intTjunMax As Integer
+	''' <summary>
+	''' The widest list, in percent of the 13500-twip (900-pixel) standard list width. A form that
+	''' would be wider is cut back to 7120 twips and its rooms go onto further pages.
+	''' </summary>
+	Const FormWidth As Integer = 100
+	''' <summary>
+	''' CHAR_WIDTH is the number of twips in one pixel, so 1 / CHAR_WIDTH turns twips into pixels.
+	''' </summary>
+	Private NotInheritable Class AI_SYSTEM_DEFINITION
+		Public Const CHAR_WIDTH As Integer = 15
+	End Class
 
 	''' <summary>
 	''' Moves room iTD to the order typed in its box and shifts the ticked rooms in between.

@@ -293,4 +293,56 @@ Err_Renamed:
         Next i
         frmJyugyo_Paint(Me, True)
     End Sub
+    '   貼り付けが終わったときの処理
+    ''' <summary>
+    ''' Takes each pasted cell of a lesson row into that lesson through the editor a double-click
+    ''' on it opens: name, teacher, subject, class, room and count. A name the list does not hold
+    ''' changes nothing. The grid is then refilled from the lessons, as after a delete.
+    ''' </summary>
+    Private Sub grdJyu_Pasted() Handles grdJyu.Pasted
+        Dim i As Integer
+        Dim s As String
+        ' GrdFlg = 1 keeps each editor from opening the next one or taking the focus.
+        GrdFlg = 1
+        For Each cel As DataGridViewCell In grdJyu.SelectedCells.Cast(Of DataGridViewCell)().ToArray()
+            If cel.RowIndex < 1 Or cel.RowIndex > gintJyugyo Then Continue For
+            JNO = cel.RowIndex
+            s = Trim(CStr(cel.Value))
+            Select Case cel.ColumnIndex
+                Case 1
+                    TextName.Text = s
+                    TextName_Leave(TextName, New System.EventArgs())
+                Case 2
+                    TCHGFlg0 = -1 : TeachCHG(comboT, TCHGFlg0)
+                    comboT.SelectedIndex = comboT.FindStringExact(s)
+                    If comboT.SelectedIndex >= 0 Then comboT_Leave(comboT, New System.EventArgs())
+                Case 3
+                    LCHGFlg0 = -1 : LessonCHG(comboL, LCHGFlg0)
+                    comboL.SelectedIndex = comboL.FindStringExact(s)
+                    If comboL.SelectedIndex >= 0 Then ComboL_Leave(comboL, New System.EventArgs())
+                Case 4
+                    CCHGFlg0 = -1 : ClassCHG(comboC, CCHGFlg0)
+                    comboC.SelectedIndex = comboC.FindStringExact(s)
+                    If comboC.SelectedIndex >= 0 Then comboC_Leave(comboC, New System.EventArgs())
+                Case 5
+                    RCHGFlg0 = -1 : RoomCHG(comboR, RCHGFlg0)
+                    comboR.SelectedIndex = comboR.FindStringExact(s)
+                    If comboR.SelectedIndex >= 0 Then comboR_Leave(comboR, New System.EventArgs())
+                Case 6
+                    ' Item n of ComboN is the count n; full-width digits are read as well.
+                    i = Val(StrConv(s, VbStrConv.Narrow))
+                    If i > 0 And i < ComboN.Items.Count Then
+                        ComboN.SelectedIndex = i
+                        ComboN_Leave(ComboN, New System.EventArgs())
+                    End If
+            End Select
+        Next
+        GrdFlg = 0
+        ' The paste is over, so the repaint that Pasting holds back may run.
+        grdJyu.Pasting = False
+        For i = 1 To grdJyu.RowCount - 1
+            grdJyu.Item(0, i).Value = ""
+        Next i
+        frmJyugyo_Paint(Me, True)
+    End Sub
 End Class

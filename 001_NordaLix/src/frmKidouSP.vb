@@ -11,7 +11,7 @@ Friend Class frmKidouSP
 			gstrDataPathName = System.IO.Path.GetDirectoryName(gstrLastFile) & "\"
 			gstrDataFileName = System.IO.Path.GetFileName(gstrLastFile)
 			gstrDESTPATH = Trim(gstrLastFile)
-			If LCase(Right(Trim(gstrDataFileName), 3)) = "ide" Then 
+			If LCase(Strings.Right(Trim(gstrDataFileName), 3)) = "ide" Then 
 				If funGetIdeFile( gstrDESTPATH) = 0 Then 
                     mdi2019.Text = "イデアのＡＩ時間割 2019 Pro 体験版" & ChrW(&H3000) & gstrDataFileName
 					subPutRecentFiles(gstrDataPathName & gstrDataFileName) 

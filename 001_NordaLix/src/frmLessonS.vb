@@ -128,7 +128,7 @@ Friend Class frmLessonS
 		
 		wLESSON = lNO
 		
-		If gLessonAFLG = 1 Then frmLessonA.Picture1_Paint(frmLessonA.Picture1.Item(lNO))
+		If gLessonAFLG = 1 Then frmLessonA.Picture1_Paint(frmLessonA.Picture1(lNO))
 		
 		If gintJyugyo + gintSJyugyo > 0 Then
 			If MsgBoxResult.Yes = MsgBox("既に登録済みの授業も使用教室を変更しますか？", MsgBoxStyle.YesNo, "使用教室の変更") Then
@@ -298,7 +298,7 @@ Friend Class frmLessonS
                     wLESSON = lNO
 
                     If gLessonAFLG = 1 Then
-                        Call frmLessonA.Picture1_Paint(frmLessonA.Picture1.Item(lNO))
+                        Call frmLessonA.Picture1_Paint(frmLessonA.Picture1(lNO))
                     End If
 					
 				End If
@@ -320,7 +320,7 @@ Friend Class frmLessonS
 				
 				wLESSON = lNO
 				
-				If gLessonAFLG = 1 Then Call frmLessonA.Picture1_Paint(frmLessonA.Picture1.Item(lNO))
+				If gLessonAFLG = 1 Then Call frmLessonA.Picture1_Paint(frmLessonA.Picture1(lNO))
 				
 			Case 3
 				TesuCNT = TesuCNT + 1
@@ -337,7 +337,7 @@ Friend Class frmLessonS
 				
 				wLESSON = lNO
 				
-				If gLessonAFLG = 1 Then Call frmLessonA.Picture1_Paint(frmLessonA.Picture1.Item(lNO))
+				If gLessonAFLG = 1 Then Call frmLessonA.Picture1_Paint(frmLessonA.Picture1(lNO))
 			Case 4
 				TesuCNT = TesuCNT + 1
 				ItteCount = ItteCount + 1
@@ -354,7 +354,7 @@ Friend Class frmLessonS
 				
 				wLESSON = lNO
 				
-				If gLessonAFLG = 1 Then Call frmLessonA.Picture1_Paint(frmLessonA.Picture1.Item(lNO))
+				If gLessonAFLG = 1 Then Call frmLessonA.Picture1_Paint(frmLessonA.Picture1(lNO))
 		End Select
 		
 		Call frmLessonS_Paint(Me)
@@ -489,7 +489,7 @@ Friend Class frmLessonS
 		
 		J = lNO
 		
-		If gLessonAFLG = 1 Then Call frmLessonA.Picture1_Paint(frmLessonA.Picture1.Item(lNO))
+		If gLessonAFLG = 1 Then Call frmLessonA.Picture1_Paint(frmLessonA.Picture1(lNO))
 		
 		System.Windows.Forms.Application.DoEvents()
 	End Sub
@@ -1788,7 +1788,7 @@ Friend Class frmLessonS
         If MojFLGL = 1 Then
             Dim W As Integer
             W = lNO
-            If gLessonAFLG = 1 Then Call frmLessonA.Picture1_Paint(frmLessonA.Picture1.Item(lNO))
+            If gLessonAFLG = 1 Then Call frmLessonA.Picture1_Paint(frmLessonA.Picture1(lNO))
         End If
 
     End Sub
@@ -1883,7 +1883,7 @@ Friend Class frmLessonS
 
         End Select
         I = lNO
-        If gLessonAFLG = 1 Then Call frmLessonA.Picture1_Paint(frmLessonA.Picture1.Item(lNO))
+        If gLessonAFLG = 1 Then Call frmLessonA.Picture1_Paint(frmLessonA.Picture1(lNO))
     End Sub
 	
     Private Sub PicJ_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles PicJ.MouseUp

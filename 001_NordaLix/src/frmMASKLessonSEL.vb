@@ -138,6 +138,26 @@ Friend Class frmMASKLessonSEL
         Application.DoEvents()
 
     End Sub
+    ''' <summary>
+    ''' Starts the list named strForm afresh before its boxes are built: a close without 閉じる
+    ''' counts as a cancel, the first page is shown and no subject is counted yet. strMode "NO"
+    ''' means the boxes carry no order numbers, unlike the numbered selection lists.
+    ''' </summary>
+    Private Sub subformat(ByVal strForm As String, ByVal strMode As String)
+        If strForm <> Me.Name Then Exit Sub
+        closetype = 2
+        PageNow = 1
+        teaRes = 0
+        If strMode = "NO" Then intTjunMax = 0
+    End Sub
+
+    ''' <summary>
+    ''' Counts in teaRes the subjects that get a box with a name.
+    ''' </summary>
+    Private Sub subControlSet(ByVal strName As String)
+        If Trim(strName) <> "" Then teaRes = teaRes + 1
+    End Sub
+
     Private Sub frmMASKLessonSEL_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim j, i As Integer
         Dim intCount, intCountI, intCountR As Integer

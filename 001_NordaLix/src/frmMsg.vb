@@ -100,6 +100,20 @@ Friend Class frmMsg
 	End Sub
 	
 	Private Delegate Sub INV2()
+
+	''' <summary>
+	''' Draws the progress meter in picBox: the filled share is the part of the gintKOMA pieces
+	''' already placed, and the text gives the pieces still left (gintNOKORI).
+	''' </summary>
+	Private Sub T1sub()
+		If picBox.Image Is Nothing Then Exit Sub
+		Dim g As Graphics = Graphics.FromImage(picBox.Image)
+		g.Clear(picBox.BackColor)
+		If gintKOMA > 0 Then PRFLMaker(g, 0, 0, picBox.Width * (1.0# - gintNOKORI / gintKOMA), picBox.Height, QBColor(2))
+		PSTRMaker(2, 2, picBox.Font, Color.Black, g, "残り " & Str(gintNOKORI) & " 駒")
+		g.Dispose()
+		picBox.Refresh()
+	End Sub
 	
 	Private Sub Timer2_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer2.Tick
 		
@@ -133,6 +147,18 @@ Friend Class frmMsg
 	End Sub
 
     Private Delegate Sub INVPict1()
+
+	''' <summary>
+	''' Steps the waiting picture to the next of the frames in SinG/SinK.
+	''' </summary>
+	Private Sub T3Sub()
+		sintNum = (sintNum + 1) Mod SinG.Length
+		If Me.InvokeRequired Then
+			Me.BeginInvoke(New INVPict1(AddressOf Pict1PictC))
+		Else
+			Call Pict1PictC()
+		End If
+	End Sub
 	
 	Private Sub Timer4_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer4.Tick
 		

@@ -80,8 +80,8 @@ Friend Class frmRoomA
                         j = 0
                         For i = 1 To gintRoom
                             If Room(i).lngColor = 0 Then
-                                If Left(Room(i).strName, 1) <> A1 Then
-                                    A1 = Left(Room(i).strName, 1)
+                                If Strings.Left(Room(i).strName, 1) <> A1 Then
+                                    A1 = Strings.Left(Room(i).strName, 1)
                                     j = j + 1
                                     If j > 32 Then j = 1
                                 End If
@@ -562,7 +562,7 @@ L0:
                                 Picture1(Index).Font = CFontSize(Picture1(Index).Font, fonSZ * 0.8)
                                 gX = tX - (pXX * 0.12F)
                                 gY = tY - (pYY * 0.01)
-                                PSTRMaker(gX, gY, Picture1(Index).Font, Picture1(Index).ForeColor, G, Left(Trim(Lesson(iCnt).strName2), 1))
+                                PSTRMaker(gX, gY, Picture1(Index).Font, Picture1(Index).ForeColor, G, Strings.Left(Trim(Lesson(iCnt).strName2), 1))
                             End If
                         End If
                     Next j

@@ -3,6 +3,8 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Friend Class frmRoomJA
     Inherits System.Windows.Forms.Form
+    ' The VB6 colour constant for black, as an OLE colour.
+    Private Const vbBlack As Integer = 0
 
     Dim XX As Integer
     Dim Pcount As Integer
@@ -271,7 +273,7 @@ PictureBox1_ERR:
         kb = True
 
         Err.Clear()
-        gintCNO = Index
+        gintRNO = Index
 
         Me.WindowState = FormWindowState.Normal
 
@@ -307,6 +309,7 @@ PictureBox1_ERR:
         Dim Ind As Integer = eventSender.Tag
         If Button = 2 Then
             popupDEF1.popCINDEX = Ind : popupDEF1.gcurPoint = CurPoint
+            gintRNO = Ind
             mdi2019.menuClassJM(1).Visible = False
             mdi2019.menuClassJM(2).Visible = True
             mdi2019.menuClassJM(3).Visible = False

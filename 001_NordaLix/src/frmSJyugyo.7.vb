@@ -153,7 +153,7 @@ Partial Friend Class frmSJyugyo
                                                         Else
                                                             ' Only the first clash is named. Any further clashes
                                                             ' add "など" once.
-                                                            If Right(strCRLT2, 2) <> "など" Then
+                                                            If Strings.Right(strCRLT2, 2) <> "など" Then
                                                                 strCRLT2 = strCRLT2 & "など"
                                                             End If
                                                         End If
@@ -171,7 +171,7 @@ Partial Friend Class frmSJyugyo
                                                         If strCRLT2 = "" Then
                                                             strCRLT2 = Trim(Class_Renamed(Sentaku(SNo).CRLT(jj2).intC).strName) & "クラスに" & Trim(Teach(Sentaku(JJ3).CRLT(ii).intT).strName) & "先生の" & Trim(Lesson(Sentaku(JJ3).CRLT(ii).intL).strName) & "の確定の選択授業"
                                                         Else
-                                                            If Right(strCRLT2, 2) <> "など" Then
+                                                            If Strings.Right(strCRLT2, 2) <> "など" Then
                                                                 strCRLT2 = strCRLT2 & "など"
                                                             End If
                                                         End If
@@ -187,7 +187,7 @@ Partial Friend Class frmSJyugyo
                                                         If strCRLT = "" Then
                                                             strCRLT = Trim(Teach(Sentaku(SNo).CRLT(jj2).intT).strName) & "先生に" & Trim(Class_Renamed(JUGYO(JJ3).CRLT.intC).strName) & "クラスの" & Trim(Lesson(JUGYO(JJ3).CRLT.intL).strName) & "の確定授業"
                                                         Else
-                                                            If Right(strCRLT, 2) <> "など" Then
+                                                            If Strings.Right(strCRLT, 2) <> "など" Then
                                                                 strCRLT = strCRLT & "など"
                                                             End If
                                                         End If
@@ -202,7 +202,7 @@ Partial Friend Class frmSJyugyo
                                                         If strCRLT = "" Then
                                                             strCRLT = Trim(Teach(Sentaku(SNo).CRLT(jj2).intT).strName) & "先生に" & Trim(Class_Renamed(Sentaku(JJ3).CRLT(ii).intC).strName) & "クラスの" & Trim(Lesson(Sentaku(JJ3).CRLT(ii).intL).strName) & "の確定の選択授業"
                                                         Else
-                                                            If Right(strCRLT, 2) <> "など" Then
+                                                            If Strings.Right(strCRLT, 2) <> "など" Then
                                                                 strCRLT = strCRLT & "など"
                                                             End If
                                                         End If

@@ -187,7 +187,7 @@ SKIP_SERCH:
 		intSelect = frmSJyugyo.ComboS.SelectedIndex
 		
 		For intHour = 1 To gintSJyugyo
-			Call prnSColorSet(chkSenPrn3(intHour), intHour)
+			Call prnSColorSet(chkSenPrn3(intHour), CInt(intHour))
 			' Base colour first; any failed check below overwrites it.
 			chkSenPrn3(intHour).BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
 			' Pink marks a lesson whose intCRLTMAX or JYU.numMAX is not positive, or any entry

@@ -13,6 +13,7 @@ Friend Class frmTTeachSEL
 	Private PageNow As Integer
 	Private LowPer As Integer
 	Private teaRes As Integer
+	Private teaSelLoad As Integer
 	''' <summary>
 	''' The highest order number in use. New checks are numbered after it.
 	''' </summary>

@@ -103,8 +103,8 @@ Friend Class frmTeachA
                         jj = CC
                         For i = 1 To gintTeach
                             If Teach(i).lngColor = 0 Then
-                                If Left(Teach(i).strName, 1) <> Last Then
-                                    Last = Left(Teach(i).strName, 1)
+                                If Strings.Left(Teach(i).strName, 1) <> Last Then
+                                    Last = Strings.Left(Teach(i).strName, 1)
                                     jj = jj + 1
                                     If jj > 32 Then jj = 1
                                 End If

@@ -97,6 +97,7 @@ Partial Friend Class frmTeachS
         Next
         tNOKORI(0).intNum = jj
     End Sub
+    Private mu As Boolean
     Private Sub grdNOKORISET()
         ' This returns at once while mu is True. The fill below sets mu to True until the widths
         ' are restored.

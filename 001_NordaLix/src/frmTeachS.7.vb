@@ -160,7 +160,7 @@ Partial Friend Class frmTeachS
 					If _txtName_1.Text = "" Or _txtName_1.Text = "新規" Or _txtName_1.Text = strMAE Then
 						' Padding with four spaces, taking four characters and trimming gives
 						' "Yama" from "Yamada" and leaves "Li" as "Li".
-						_txtName_1.Text = Trim(Left(fsMTrim((_txtName_0.Text)) & "    ", 4)) '２人選択A用
+						_txtName_1.Text = Trim(Strings.Left(fsMTrim((_txtName_0.Text)) & "    ", 4)) '２人選択A用
 						Teach(tNO).strName1 = Trim(_txtName_1.Text) '２人選択A用
 						If _txtName_2.Text = "" Or _txtName_2.Text = "新規" Or _txtName_2.Text = StrConv(strMAE, VbStrConv.Narrow) Then
 							_txtName_2.Text = StrConv(_txtName_1.Text, VbStrConv.Narrow) '２人選択B用

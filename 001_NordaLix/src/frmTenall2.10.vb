@@ -120,7 +120,7 @@ Partial Friend Class frmTenall2
 			End If
 			TeBlue = TenaDDSClones(TeDDS)
 			
-			DispIcn = New System.Drawing.Bitmap(Cursor.Size.Width, Cursor.Size.Height)
+			DispIcn = New System.Drawing.Bitmap(SystemInformation.CursorSize.Width, SystemInformation.CursorSize.Height)
 			GRPICN = System.Drawing.Graphics.FromImage(DispIcn)
 			
 			GRPICN.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
@@ -168,7 +168,7 @@ Partial Friend Class frmTenall2
 				iLL = NOKORI(i).intL
 				iTT = NOKORI(i).intT
 				Call GnumSort(SJFlg)
-				If SJFlg <> 0 Then PRcaMaker(ClsO(SJFlg), GRPICN, 0, 0, Cursor.Size.Width, Cursor.Size.Height)
+				If SJFlg <> 0 Then PRcaMaker(ClsO(SJFlg), GRPICN, 0, 0, SystemInformation.CursorSize.Width, SystemInformation.CursorSize.Height)
 				
 				
 				If gintTColorFlg = 0 Then
@@ -179,7 +179,7 @@ Partial Friend Class frmTenall2
 				
 				' Base size is cursor height / 58 * gintFontRatio. For example, height 32 with
 				' ratio 10 gives about 5.5.
-				DclsFont = CFontSize(DclsFont, Cursor.Size.Height / 58 * gintFontRatio)
+				DclsFont = CFontSize(DclsFont, SystemInformation.CursorSize.Height / 58 * gintFontRatio)
 				If Teach(iTT).strName.Length < 4 Then
 				Else
 					' Names of 4 or more characters scale by 3 / length, so a 6-character name is
@@ -189,7 +189,7 @@ Partial Friend Class frmTenall2
 				
 				Call PSTRMaker(1, 1, DclsFont, ForeColor, GRPICN, Trim(Teach(iTT).strName))
 				
-				DclsFont = CFontSize(DclsFont, Cursor.Size.Height / 58 * gintFontRatio)
+				DclsFont = CFontSize(DclsFont, SystemInformation.CursorSize.Height / 58 * gintFontRatio)
 				If iSJ = 2 Then
 					If gintSColorFlg = 0 Then
 						ForeColor = System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0))
@@ -200,11 +200,11 @@ Partial Friend Class frmTenall2
 					str2 = fstrSSName(NOKORI(i).intNum, NOKORI(i).intJnum, NOKORI(i).intT, 0, 0)
 					If str2.Length < 5 Then
 					Else
-						DclsFont = CFontSize(DclsFont, (Cursor.Size.Width) / (str2.Length))
+						DclsFont = CFontSize(DclsFont, (SystemInformation.CursorSize.Width) / (str2.Length))
 					End If
 					' The three text rows start at 1, height/3 and 2*height/3: teacher, subject,
 					' class.
-					Call PSTRMaker(1, Cursor.Size.Height / 3, DclsFont, ForeColor, GRPICN, str2)
+					Call PSTRMaker(1, SystemInformation.CursorSize.Height / 3, DclsFont, ForeColor, GRPICN, str2)
 				Else
 					If gintLColorFlg = 0 Then
 						ForeColor = System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0))
@@ -213,12 +213,12 @@ Partial Friend Class frmTenall2
 					End If
 					If Lesson(iLL).strName.Length < 5 Then
 					Else
-						DclsFont = CFontSize(DclsFont, (Cursor.Size.Width) / (Lesson(iLL).strName.Length))
+						DclsFont = CFontSize(DclsFont, (SystemInformation.CursorSize.Width) / (Lesson(iLL).strName.Length))
 					End If
 					
-					Call PSTRMaker(1, Cursor.Size.Height / 3, DclsFont, ForeColor, GRPICN, Trim(Lesson(iLL).strName))
+					Call PSTRMaker(1, SystemInformation.CursorSize.Height / 3, DclsFont, ForeColor, GRPICN, Trim(Lesson(iLL).strName))
 				End If
-				DclsFont = CFontSize(DclsFont, Cursor.Size.Height / 58 * gintFontRatio)
+				DclsFont = CFontSize(DclsFont, SystemInformation.CursorSize.Height / 58 * gintFontRatio)
 				If gintCColorFlg = 0 Then
 					ForeColor = System.Drawing.ColorTranslator.FromOle(RGB(0, 0, 0))
 				Else
@@ -227,18 +227,18 @@ Partial Friend Class frmTenall2
 				If Len(Trim(Class_Renamed(iCC).strName)) > 4 Then
 					' This equals (width - 1) * gintFontRatio / (18 * length). Width 32, ratio 10
 					' and length 5 give about 3.4.
-					DclsFont = CFontSize(DclsFont, (Cursor.Size.Width - 1) / 18 / 3 * gintFontRatio * 3 / Len(Trim(Class_Renamed(iCC).strName)))
+					DclsFont = CFontSize(DclsFont, (SystemInformation.CursorSize.Width - 1) / 18 / 3 * gintFontRatio * 3 / Len(Trim(Class_Renamed(iCC).strName)))
 				End If
 				
 				
-				Call PSTRMaker(1, Cursor.Size.Height / 3 * 2, DclsFont, ForeColor, GRPICN, Trim(Class_Renamed(iCC).strName))
+				Call PSTRMaker(1, SystemInformation.CursorSize.Height / 3 * 2, DclsFont, ForeColor, GRPICN, Trim(Class_Renamed(iCC).strName))
 				
 				
-				DclsFont = CFontSize(DclsFont, Cursor.Size.Height / 58 * gintFontRatio)
+				DclsFont = CFontSize(DclsFont, SystemInformation.CursorSize.Height / 58 * gintFontRatio)
 			End If
 			
 			
-			Call PRLNMaker(GRPICN, 0, 0, Cursor.Size.Width, Cursor.Size.Width, RGB(0, 0, 255), 2)
+			Call PRLNMaker(GRPICN, 0, 0, SystemInformation.CursorSize.Width, SystemInformation.CursorSize.Width, RGB(0, 0, 255), 2)
 			
 			Call IcnMakeT2(NewIcn, DispIcn, Me)
 			DobClick = False

@@ -261,6 +261,7 @@ Partial Friend Class frmTenall2
     End Sub
     '一覧表示
 
+    Private Delegate Sub Settext()
     Public Sub Timer1sub()
         Try
             VokFlg = False

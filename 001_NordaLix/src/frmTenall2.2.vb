@@ -468,4 +468,118 @@ Partial Friend Class frmTenall2
     Private Sub Command11_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command11.Click
         frmTenav2.Show()
     End Sub
+
+    ''' <summary>
+    ''' Draws cell (i, j) of the grid on GRP. Column i is slot i + Xstart - 1 of the day and period
+    ''' list (0 the name column); row j is teacher, class or room j + Ystart - 1 as Option1 chooses
+    ''' (0 the header row). rmgNum is a guide mark from fRGuide. With SplitFlg set the cell is drawn
+    ''' at the origin, for the drag cursor.
+    ''' </summary>
+    Public Sub Disp1(ByVal i As Integer, ByVal j As Integer, ByVal rmgNum As Integer, ByVal GRP As Graphics)
+        Dim iW, k, crlt, id, slot As Integer
+        Dim x As Single = i * Xdiff, y As Single = j * Ydiff
+        ' A drawing error leaves the cell partly drawn rather than stopping the repaint.
+        On Error Resume Next
+        If GRP Is Nothing Then Exit Sub
+        If SplitFlg Then x = 0 : y = 0
+        If P1FS > 0.1 AndAlso Math.Abs(Pic1.Font.SizeInPoints - P1FS * GSngSysFntHRatio) > 0.05 Then Pic1.Font = CFontSize(Pic1.Font, P1FS)
+        ' A true comparison is -1, so column or row 0 gives 0 and n gives n + start - 1.
+        iW = (1 - i - Xstart) * (i <> 0)
+        k = (1 - j - Ystart) * (j <> 0)
+        slot = 1
+        If j = 0 Then
+            crlt = 0
+        ElseIf _Option1_0.Checked Then
+            crlt = 4
+            If k <= gintTeach Then id = k
+        ElseIf _Option1_1.Checked Then
+            crlt = 1
+            If k <= gintClass Then id = k
+        ElseIf k <= vRoomNo(0, 0) Then
+            crlt = 2 : id = vRoomNo(1, k) : slot = vRoomNo(2, k)
+        End If
+        ' Cells past the last row or column are left blank.
+        If iW < 0 Or iW > Narabi Or (j > 0 And id < 1) Then
+            PRFLMaker(GRP, x, y, x + Xdiff, y + Ydiff, QBColor(15))
+            Exit Sub
+        End If
+        sTenaCell(GRP, x, y, Xdiff, Ydiff, aida, Pic1.Font, crlt, id, slot, iW, i, New CheckBox() {_Check1_0, _Check1_1, _Check1_2, _Check1_3}, rmgNum, IntDateOfGstrDay)
+    End Sub
+
+    ''' <summary>
+    ''' Draws column i of the strip Pic2 after putting j at the front of the recent list iCTN: one
+    ''' row per recent teacher (class and room view) or class (teacher view), newest first, four
+    ''' rows with the four-row display (gintDisp2) on, else one. j = 0 clears the strip.
+    ''' </summary>
+    Sub Disp2(ByVal i As Integer, ByVal j As Integer, ByVal GRP As Graphics)
+        Dim n, crlt, iW, id, dayMark As Integer
+        On Error Resume Next
+        If j = 0 Then
+            Call ClsP(Pic2)
+            Exit Sub
+        End If
+        Call subiCTNINC(j)
+        crlt = If(_Option1_0.Checked, 1, 4)
+        iW = (1 - i - Xstart) * (i <> 0)
+        For n = 1 To 1 + 3 * gintDisp2
+            id = iCTN(n)
+            If iW < 0 Or iW > Narabi Or id < 1 Or id > If(crlt = 4, gintTeach, gintClass) Then
+                PRFLMaker(GRP, i * Xdiff, Ydiff * (n - 1), (i + 1) * Xdiff, Ydiff * n, QBColor(15))
+            Else
+                sTenaCell(GRP, i * Xdiff, Ydiff * (n - 1), Xdiff, Ydiff, aida, Pic2.Font, crlt, id, 1, iW, i, New CheckBox() {_Check1_0, _Check1_1, _Check1_2, _Check1_3}, 0, dayMark)
+            End If
+        Next n
+        Pic2.Invalidate()
+    End Sub
+
+    ''' <summary>
+    ''' Draws the pieces still to place (NOKORI) in Pic3: iNokoriDisp cells side by side, the first
+    ''' being piece Nstart. A start above 0 (the Hbar2 value) moves Nstart there first; 0 keeps it.
+    ''' Each cell shows the piece's mark with its teacher, subject and class as the drag cursor of
+    ''' Pic3_MouseDown does, and the piece last picked up is framed blue.
+    ''' </summary>
+    Sub Disp0(ByVal newStart As Integer)
+        Dim i, k, SJFlg As Integer
+        Dim cw, ch, x As Single
+        Dim fnt As Font
+        Dim s As String
+        Dim g As Graphics
+        If newStart > 0 Then Nstart = newStart
+        If Nstart < 1 Then Nstart = 1
+        If iNokoriDisp < 1 Or NOKORI Is Nothing Then Exit Sub
+        If Not ClsP(Pic3) Then Exit Sub
+        g = Graphics.FromImage(Pic3.Image)
+        g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
+        cw = Pic3.Width / iNokoriDisp
+        ch = Pic3.Height
+        For i = 0 To iNokoriDisp - 1
+            k = Nstart + i
+            x = i * cw
+            If k <= NOKORI(0).intNum Then
+                With NOKORI(k)
+                    SJFlg = If(.Ktype = 0, 10, 30) + If(.intLEN > 1, 2, 0)
+                    Call GnumSort(SJFlg)
+                    PRcaMaker(ClsO(SJFlg), g, x, 0, cw, ch)
+                    ' Teacher, subject (or elective) and class on three lines; long names are
+                    ' drawn smaller so that they fit the cell.
+                    fnt = CFontSize(Pic3.Font, ch / 58 * gintFontRatio)
+                    s = Trim(Teach(.intT).strName)
+                    If s.Length >= 4 Then fnt = NFontSize(fnt, fnt.SizeInPoints / s.Length * 3)
+                    PSTRMaker(x + 1, 1, fnt, If(gintTColorFlg = 0, Color.Black, ColorTranslator.FromOle(Teach(.intT).lngColor)), g, s)
+                    fnt = CFontSize(Pic3.Font, ch / 58 * gintFontRatio)
+                    s = If(.Ktype = 0, Trim(Lesson(.intL).strName), fstrSSName(.intNum, .intJnum, .intT, 0, 0))
+                    If s.Length >= 5 Then fnt = CFontSize(fnt, cw / s.Length)
+                    PSTRMaker(x + 1, ch / 3, fnt, If(.Ktype = 0, If(gintLColorFlg = 0, Color.Black, ColorTranslator.FromOle(Lesson(.intL).lngColor)), If(gintSColorFlg = 0, Color.Black, ColorTranslator.FromOle(Sentaku(.intNum).lngColor))), g, s)
+                    fnt = CFontSize(Pic3.Font, ch / 58 * gintFontRatio)
+                    s = Trim(Class_Renamed(.intC).strName)
+                    If s.Length > 4 Then fnt = CFontSize(fnt, (cw - 1) / 18 * gintFontRatio / s.Length)
+                    PSTRMaker(x + 1, ch / 3 * 2, fnt, If(gintCColorFlg = 0, Color.Black, ColorTranslator.FromOle(Class_Renamed(.intC).lngColor)), g, s)
+                    If TeBlue.sJJ <> 0 And TeBlue.sJJ = .intNum And TeBlue.sjNUM = .intJnum And TeBlue.sSJ = .Ktype + 1 Then PRLNMaker(g, x + 1, 1, x + cw - 2, ch - 2, RGB(0, 0, 255), 2)
+                End With
+            End If
+            PRLNMaker(g, x, 0, x + cw, ch - 1, QBColor(8), 1)
+        Next i
+        g.Dispose()
+        Pic3.Invalidate()
+    End Sub
 End Class

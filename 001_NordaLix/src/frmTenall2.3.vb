@@ -3,6 +3,8 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Partial Friend Class frmTenall2
     Inherits System.Windows.Forms.Form
+    ' Blocks a nested frmTenall2_Paint while one is drawing.
+    Private od As Boolean
 
     Private Sub frmTenall2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Array.Resize(Option1, 3)

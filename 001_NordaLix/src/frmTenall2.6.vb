@@ -52,7 +52,7 @@ Partial Friend Class frmTenall2
 
         curOptLesyMS = VB.Int(Y / Ydiff)
 
-        DispIcn = New Bitmap(Cursor.Size.Width, Cursor.Size.Height)
+        DispIcn = New Bitmap(SystemInformation.CursorSize.Width, SystemInformation.CursorSize.Height)
         GRPICN = System.Drawing.Graphics.FromImage(DispIcn)
         ' SplitFlg stays True only while Disp1 draws into the icon bitmap.
         SplitFlg = True
@@ -62,8 +62,8 @@ Partial Friend Class frmTenall2
         Dim Xd1 As Single = Xdiff
         Dim Yd1 As Single = Ydiff
         Dim Xf1 As Single = P1FS
-        Xdiff = Me.Cursor.Size.Width
-        Ydiff = Me.Cursor.Size.Height
+        Xdiff = SystemInformation.CursorSize.Width
+        Ydiff = SystemInformation.CursorSize.Height
         ' The font is scaled by the height ratio, e.g. a 20-pixel row and a 32-pixel cursor give
         ' P1FS * 1.6.
         P1FS = P1FS * Ydiff / Yd1

@@ -3,6 +3,26 @@ Partial Friend Class frmTenall2
     Inherits System.Windows.Forms.Form
 
     Private [of] As Boolean
+    ' True while a MouseMoveContext handles a move; HandleMouseMove clears it on every path.
+    Friend IsMoving As Boolean
+
+    ''' <summary>
+    ''' Runs on MThread for one move over Pic1: the move is handled by a MouseMoveContext on the
+    ''' form's own thread, which owns the grid, scroll bars and tooltip, and [of] is then cleared so
+    ''' that the next move is taken.
+    ''' </summary>
+    Private Sub NnormalPix1(ByVal e As System.Windows.Forms.MouseEventArgs)
+        Dim ctx As New MouseMoveContext With {.Args = e, .Frm = Me}
+        Try
+            IsMoving = True
+            If Me.IsHandleCreated AndAlso Not Me.IsDisposed Then Me.Invoke(New MethodInvoker(AddressOf ctx.HandleMouseMove))
+        Catch ex As Exception
+            ' The form was closed while the move waited.
+            IsMoving = False
+        Finally
+            [of] = False
+        End Try
+    End Sub
 
     Private Sub Pic1_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Pic1.MouseMove
         ' Any earlier move that set [of] blocks every later move until it is cleared.

@@ -267,6 +267,20 @@ Partial Friend Class frmTenav2
         Option2_DblClick(Index)
     End Sub
 
+    Private lastDblClick As Date
+
+    ''' <summary>
+    ''' A double-click on a lesson opens its teacher's detail window (and, with linked display, the
+    ''' class's and room's); _Pic1_0_MouseDown has just put the lesson in TeMigi. One double-click
+    ''' raises both DoubleClick and MouseDoubleClick, so the second of the pair is passed over.
+    ''' </summary>
+    Private Sub Pic1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Pic1.DoubleClick, Pic1.MouseDoubleClick
+        If gintDAME > 0 Then Exit Sub
+        If (Date.Now - lastDblClick).TotalMilliseconds < SystemInformation.DoubleClickTime Then Exit Sub
+        lastDblClick = Date.Now
+        sTenaDetailShow(TeMigi.sTT, TeMigi.sCC, TeMigi.sRR)
+    End Sub
+
     Private Sub Pic1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Pic1.MouseLeave
         Me.Pic1.Capture = False
     End Sub

@@ -263,6 +263,43 @@ Partial Friend Class frmTenav2
     Private Sub subSDisp(ByRef j As Integer)
     End Sub
 
+    ''' <summary>
+    ''' Draws cell (i, j) of the grid on GRP. Column i is slot i + Xstart - 1 of the day and period
+    ''' list (0 the name column); row j is teacher, class or room j + Ystart - 1 as Option1 chooses
+    ''' (0 the header row). rmgNum is a guide mark from fRGuide. With SplitFlg set the cell is drawn
+    ''' at the origin, for the drag cursor.
+    ''' </summary>
+    Public Sub Disp1(ByVal i As Integer, ByVal j As Integer, ByVal rmgNum As Integer, ByVal GRP As Graphics)
+        Dim iW, k, crlt, id, slot As Integer
+        Dim x As Single = i * Xdiff, y As Single = j * Ydiff
+        ' A drawing error leaves the cell partly drawn rather than stopping the repaint.
+        On Error Resume Next
+        If GRP Is Nothing Then Exit Sub
+        If SplitFlg Then x = 0 : y = 0
+        If P1FS > 0.1 AndAlso Math.Abs(Pic1.Font.SizeInPoints - P1FS * GSngSysFntHRatio) > 0.05 Then Pic1.Font = CFontSize(Pic1.Font, P1FS)
+        ' A true comparison is -1, so column or row 0 gives 0 and n gives n + start - 1.
+        iW = (1 - i - Xstart) * (i <> 0)
+        k = (1 - j - Ystart) * (j <> 0)
+        slot = 1
+        If j = 0 Then
+            crlt = 0
+        ElseIf _Option1_0.Checked Then
+            crlt = 4
+            If k <= gintTeach Then id = k
+        ElseIf _Option1_1.Checked Then
+            crlt = 1
+            If k <= gintClass Then id = k
+        ElseIf k <= vRoomNo(0, 0) Then
+            crlt = 2 : id = vRoomNo(1, k) : slot = vRoomNo(2, k)
+        End If
+        ' Cells past the last row or column are left blank.
+        If iW < 0 Or iW > Narabi Or (j > 0 And id < 1) Then
+            PRFLMaker(GRP, x, y, x + Xdiff, y + Ydiff, QBColor(15))
+            Exit Sub
+        End If
+        sTenaCell(GRP, x, y, Xdiff, Ydiff, aida, Pic1.Font, crlt, id, slot, iW, i, New CheckBox() {_Check1_0, _Check1_1, _Check1_2, _Check1_3}, rmgNum, IntDateOfGstrDay)
+    End Sub
+
     Private Sub subXDisp()
         Dim i, j As Integer
         Dim P1 As Graphics

@@ -9,6 +9,7 @@ Imports System.Drawing.Imaging
 
 Partial Friend Class frmTenav2
     Inherits System.Windows.Forms.Form
+    Private pa, pc As Boolean
 #Disable Warning BC42105 ' 関数はすべてのパスで値を返すとは限りません
 #Disable Warning BC42105 ' 関数はすべてのパスで値を返すとは限りません
 #Disable Warning BC42105 ' 関数はすべてのパスで値を返すとは限りません
@@ -19,6 +20,10 @@ Partial Friend Class frmTenav2
     ''' restores this size slot's settings and lays out the grid.
     ''' </summary>
     Private Sub frmTenav2_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Shown
+        ' Runs once: Mono raises Shown again when Visible is set back to True below.
+        Static bShown As Boolean
+        If bShown Then Exit Sub
+        bShown = True
 
         ' Unused slots hold Nothing so each array index matches a setting value: Option2(1..4) are
         ' size slots, and Option4(7/10/12) are font ratios.

@@ -1,5 +1,6 @@
 Partial Friend Class frmTenav2
     Inherits System.Windows.Forms.Form
+    Private pe As Boolean
 
     ''' <summary>
     ''' Drop handler for the timetable grid. pe is a re-entry guard: it is set before any work, and

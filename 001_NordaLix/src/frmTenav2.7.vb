@@ -474,7 +474,7 @@ Partial Friend Class frmTenav2
             End If
 
             ' The drag image is exactly one cursor in size.
-            DispIcn = New Bitmap(Cursor.Size.Width, Cursor.Size.Height)
+            DispIcn = New Bitmap(SystemInformation.CursorSize.Width, SystemInformation.CursorSize.Height)
 
             '新しいずの作成
             GRPICN = Graphics.FromImage(DispIcn)
@@ -485,8 +485,8 @@ Partial Friend Class frmTenav2
             Dim ooo As Single = Xdiff
             Dim uuu As Single = Ydiff
             Dim ooj As Single = P1FS
-            Xdiff = Cursor.Size.Width
-            Ydiff = Cursor.Size.Height
+            Xdiff = SystemInformation.CursorSize.Width
+            Ydiff = SystemInformation.CursorSize.Height
             ' The font is scaled by the same ratio as the cell height. Example: P1FS 10 with Ydiff
             ' 40 and a 32-pixel cursor gives 8.
             P1FS = P1FS * Ydiff / uuu

@@ -55,6 +55,8 @@ Partial Friend Class frmTenav2
 	Public Hiritu As Integer
 	'在庫数モード 1:残数 2:在庫 3:貸出 4:予約 5:使用済み 6:見込み残数
 	Public iNokoriDisp As Integer
+	' Set back to 0 when another display preset is chosen.
+	Public gintNokoriDisp As Integer
 	Private IntDRAGMOVE As Short = 0
 	''' <summary>
 	''' A VB upper bound of 8 gives nine elements, indexes 0 through 8.

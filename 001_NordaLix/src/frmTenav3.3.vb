@@ -3,6 +3,7 @@ Option Explicit On
 
 Partial Friend Class frmTenav3
     Inherits System.Windows.Forms.Form
+    Private po, pp, pq, pr, ps, pt, pu As Boolean
 
     Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Command2_1.Click, _Command2_0.Click
         Dim Index As Integer = CInt(eventSender.Tag)

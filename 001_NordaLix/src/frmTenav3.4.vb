@@ -2,6 +2,7 @@ Option Strict Off
 Option Explicit On
 Partial Friend Class frmTenav3
     Inherits System.Windows.Forms.Form
+    Private pv As Boolean
 
     Private Sub Pic1_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Pic1.DoubleClick
         Dim KK1 As Integer

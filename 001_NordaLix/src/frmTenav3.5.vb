@@ -4,6 +4,7 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Partial Friend Class frmTenav3
     Inherits System.Windows.Forms.Form
+    Private pw As Boolean
 #Region "Form Events"
 
 #Region "Class Methods"

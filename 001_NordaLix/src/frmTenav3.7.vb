@@ -66,7 +66,7 @@ Partial Friend Class frmTenav3
         End If
 
 
-        DispIcn = New Bitmap(Me.Cursor.Size.Width, Me.Cursor.Size.Height)
+        DispIcn = New Bitmap(SystemInformation.CursorSize.Width, SystemInformation.CursorSize.Height)
         Dim objGrp As Graphics = Graphics.FromImage(DispIcn)
         SplitFlg = True
         objGrp.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
@@ -80,8 +80,8 @@ Partial Friend Class frmTenav3
         ' Disp1 draws at the current cell size, so the cell width, height and font size are
         ' swapped for the cursor's for this one draw. For example, Xdiff 60 with a 32-pixel cursor
         ' scales P1FS by 32/60.
-        Xdiff = Me.Cursor.Size.Width
-        Ydiff = Me.Cursor.Size.Height
+        Xdiff = SystemInformation.CursorSize.Width
+        Ydiff = SystemInformation.CursorSize.Height
         P1FS = P1FS * Xdiff / Ohako
 
         Call Disp1(curOptLesxMS, curOptLesyMS, CInt(0), objGrp)

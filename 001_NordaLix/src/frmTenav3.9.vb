@@ -1,5 +1,6 @@
 Partial Friend Class frmTenav3
 	Inherits System.Windows.Forms.Form
+	Private pz As Boolean
     Private Sub Pic1_MouseUp(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Pic1.MouseUp
         ' MouseButtons stores each button as a high bit, so the division turns Left (&H100000)
         ' into 1, Right (&H200000) into 2 and Middle (&H400000) into 4. The right-click test below

@@ -1,6 +1,10 @@
 Imports VB = Microsoft.VisualBasic
 Partial Friend Class frmTestV
 	Inherits System.Windows.Forms.Form
+	' The VB6 QBColor constant for black, as an OLE colour.
+	Private Enum qbColorConstants
+		qbBlack = 0
+	End Enum
 	Dim XX, Pcount As Integer '測定値
 	Dim yy As Integer
 	Dim CurPoint As Integer
@@ -287,7 +291,6 @@ Partial Friend Class frmTestV
         Dim resultCode As Integer
         Dim Buff As String
         Dim Buffer1 As String
-        Dim InvP As proni
         Dim Buff2 As String
         Dim statusCode As Integer
         Dim Buff4 As String

@@ -124,7 +124,7 @@ Partial Class mdi2019
     End Sub
 	
 	Sub popROPEN_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles popROPEN.Click
-        frmRoomA.Picture1_DoubleClick(frmRoomA.Picture1.Item(gintRNO), New System.EventArgs())
+        frmRoomA.Picture1_DoubleClick(frmRoomA.Picture1(gintRNO), New System.EventArgs())
     End Sub
 	
 	Sub popRPASTE_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles popRPASTE.Click
@@ -301,7 +301,7 @@ Partial Class mdi2019
 		If Not (popupDEF1.popSAINDEX >= gintSJyugyo) Then 
 			' The picture for the last slot is removed in both branches, because the count falls
 			' by one whichever entry is cut.
-			frmSentakuA.Controls.Remove(frmSentakuA.Picture1.Item(gintSJyugyo))
+			frmSentakuA.Controls.Remove(frmSentakuA.Picture1(gintSJyugyo))
 			For i = popupDEF1.popSAINDEX + 1 To gintSJyugyo
 				sItteS(i - 1)
                 Sentaku(i - 1) = Sentaku(i).Clones
@@ -309,7 +309,7 @@ Partial Class mdi2019
             sItteS(gintSJyugyo)
             gintSJyugyo = gintSJyugyo - 1
 		Else
-			frmSentakuA.Controls.Remove(frmSentakuA.Picture1.Item(gintSJyugyo))
+			frmSentakuA.Controls.Remove(frmSentakuA.Picture1(gintSJyugyo))
 			sItteS(gintSJyugyo)
 			gintSJyugyo = gintSJyugyo - 1
 		End If
@@ -324,7 +324,7 @@ Partial Class mdi2019
 		TesuCNT = TesuCNT + 1 : ItteCount = ItteCount + 1 : gintUpdateFlg = 1
 		On Error Resume Next 
 		If Not (popupDEF1.popSAINDEX >= gintSJyugyo) Then 
-			frmSentakuA.Controls.Remove(frmSentakuA.Picture1.Item(gintSJyugyo))
+			frmSentakuA.Controls.Remove(frmSentakuA.Picture1(gintSJyugyo))
 			For i = popupDEF1.popSAINDEX + 1 To gintSJyugyo
 				sItteS(i - 1)
                 Sentaku(i - 1) = Sentaku(i).Clones
@@ -332,7 +332,7 @@ Partial Class mdi2019
             sItteS(gintSJyugyo)
             gintSJyugyo = gintSJyugyo - 1
 		Else
-			frmSentakuA.Controls.Remove(frmSentakuA.Picture1.Item(gintSJyugyo))
+			frmSentakuA.Controls.Remove(frmSentakuA.Picture1(gintSJyugyo))
 			sItteS(gintSJyugyo)
 			gintSJyugyo = gintSJyugyo - 1
 		End If

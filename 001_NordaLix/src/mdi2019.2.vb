@@ -250,6 +250,36 @@ Partial Friend Class mdi2019
         End Select
 
     End Sub
+
+    ''' <summary>
+    ''' Open the detail window of item sNo, as a double-click on its tile does: ClsShow to TeaShow
+    ''' from the tile windows, ClsJsShow to TeaJsShow from the lesson-check windows. Numbers outside
+    ''' the list are ignored.
+    ''' </summary>
+    Private Sub ClsShow(ByVal sNo As String)
+        If Val(sNo) >= 1 And Val(sNo) <= gintClass Then frmClassA.P1DblClick(CInt(Val(sNo)))
+    End Sub
+    Private Sub RomShow(ByVal sNo As String)
+        If Val(sNo) >= 1 And Val(sNo) <= gintRoom Then frmRoomA.Picture1_DoubleClick(frmRoomA.Picture1(CInt(Val(sNo))), New System.EventArgs())
+    End Sub
+    Private Sub LsnShow(ByVal sNo As String)
+        If Val(sNo) >= 1 And Val(sNo) <= gintLesson Then frmLessonA.Picture1_DoubleClick(frmLessonA.Picture1(CInt(Val(sNo))), New System.EventArgs())
+    End Sub
+    Private Sub TeaShow(ByVal sNo As String)
+        If Val(sNo) >= 1 And Val(sNo) <= gintTeach Then frmTeachA.Picture1_DoubleClick(frmTeachA.Picture1(CInt(Val(sNo))), New System.EventArgs())
+    End Sub
+    Private Sub ClsJsShow(ByVal sNo As String)
+        If Val(sNo) >= 1 And Val(sNo) <= gintClass Then frmClassJA.Picture1_DoubleClick(frmClassJA.Picture1(CInt(Val(sNo))), New System.EventArgs())
+    End Sub
+    Private Sub RomJsShow(ByVal sNo As String)
+        If Val(sNo) >= 1 And Val(sNo) <= gintRoom Then frmRoomJA.Picture1_DoubleClick(frmRoomJA.Picture1(CInt(Val(sNo))), New System.EventArgs())
+    End Sub
+    Private Sub LsnJsShow(ByVal sNo As String)
+        If Val(sNo) >= 1 And Val(sNo) <= gintLesson Then frmLessonJA.Picture1_DoubleClick(frmLessonJA.Picture1(CInt(Val(sNo))), New System.EventArgs())
+    End Sub
+    Private Sub TeaJsShow(ByVal sNo As String)
+        If Val(sNo) >= 1 And Val(sNo) <= gintTeach Then frmTeachJA.Picture1_DoubleClick(frmTeachJA.Picture1(CInt(Val(sNo))), New System.EventArgs())
+    End Sub
     'メニュークリックメソッド　色の設定
     Public Sub menuColor_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menuColor.Click
         On Error Resume Next

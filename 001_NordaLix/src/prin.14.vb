@@ -4,6 +4,8 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports System.Drawing.Printing
 Partial Module prin
+    ' The chosen printer's name in upper case.
+    Private rj As String
 
     ''' <summary>
     ''' Loads the export and print settings from the registry, then picks a printer and applies the

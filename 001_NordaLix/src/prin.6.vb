@@ -30,19 +30,19 @@ Partial Module prin
 		intCLSPrv = 0
 		intCLSCHK = 0
 
-        ' Item(0) holds the entry count and entries start at 1. A count of 0 returns "".
-        For i = 1 To InNK.intNum.Item(0)
+        ' intNum(0) holds the entry count and entries start at 1. A count of 0 returns "".
+        For i = 1 To InNK.intNum(0)
             If i > 1 Then
                 ' Trim removes the leading space left by the first append, then one space is added
                 ' before this entry's names.
                 fstrJSC = VB.Trim(fstrJSC) & " "
             End If
-            i1 = InNK.intNum.Item(i)
-            Shikaku = InNK2.intHOPT.Item(i)
-            jcnt = InNK2.intJnum.Item(i)
+            i1 = InNK.intNum(i)
+            Shikaku = InNK2.intHOPT(i)
+            jcnt = InNK2.intJnum(i)
             ' i2 is a 1-based character position in each CRLT jFlg. Mid returns "" past the end,
             ' so the check fails there, and Mid throws for a position below 1.
-            i2 = InNK.intKnum.Item(i)
+            i2 = InNK.intKnum(i)
 
             ' HOPT above 29 means i1 indexes Sentaku; otherwise i1 indexes JUGYO.
             If Shikaku > 29 Then
@@ -227,19 +227,19 @@ Partial Module prin
                     Case 0  '標準
                         ' The name is added again right after an elective entry (intCLSCHK = 1),
                         ' even if it equals the last name.
-                        If VB.Trim(定義.Class_Renamed(定義.JUGYO(InNK.intNum.Item(i)).CRLT.intC).strName) <> STR2 Or intCLSCHK = 1 Then
-                            fstrJSC = fstrJSC & " " & fstrMoji(定義.Class_Renamed(定義.JUGYO(InNK.intNum.Item(i)).CRLT.intC).strName, intLetters, 1)
-                            STR2 = VB.Trim(定義.Class_Renamed(定義.JUGYO(InNK.intNum.Item(i)).CRLT.intC).strName)
+                        If VB.Trim(定義.Class_Renamed(定義.JUGYO(InNK.intNum(i)).CRLT.intC).strName) <> STR2 Or intCLSCHK = 1 Then
+                            fstrJSC = fstrJSC & " " & fstrMoji(定義.Class_Renamed(定義.JUGYO(InNK.intNum(i)).CRLT.intC).strName, intLetters, 1)
+                            STR2 = VB.Trim(定義.Class_Renamed(定義.JUGYO(InNK.intNum(i)).CRLT.intC).strName)
                         End If
                     Case 1  '独自略称１
-                        If VB.Trim(定義.Class_Renamed(定義.JUGYO(InNK.intNum.Item(i)).CRLT.intC).strName1) <> STR2 Or intCLSCHK = 1 Then
-                            fstrJSC = fstrJSC & " " & fstrMoji(定義.Class_Renamed(定義.JUGYO(InNK.intNum.Item(i)).CRLT.intC).strName1, intLetters, 1)
-                            STR2 = VB.Trim(定義.Class_Renamed(定義.JUGYO(InNK.intNum.Item(i)).CRLT.intC).strName1)
+                        If VB.Trim(定義.Class_Renamed(定義.JUGYO(InNK.intNum(i)).CRLT.intC).strName1) <> STR2 Or intCLSCHK = 1 Then
+                            fstrJSC = fstrJSC & " " & fstrMoji(定義.Class_Renamed(定義.JUGYO(InNK.intNum(i)).CRLT.intC).strName1, intLetters, 1)
+                            STR2 = VB.Trim(定義.Class_Renamed(定義.JUGYO(InNK.intNum(i)).CRLT.intC).strName1)
                         End If
                     Case 2  '独自略称２
-                        If VB.Trim(定義.Class_Renamed(定義.JUGYO(InNK.intNum.Item(i)).CRLT.intC).strName2) <> STR2 Or intCLSCHK = 1 Then
-                            fstrJSC = fstrJSC & " " & fstrMoji(定義.Class_Renamed(定義.JUGYO(InNK.intNum.Item(i)).CRLT.intC).strName2, intLetters, 1)
-                            STR2 = VB.Trim(定義.Class_Renamed(定義.JUGYO(InNK.intNum.Item(i)).CRLT.intC).strName2)
+                        If VB.Trim(定義.Class_Renamed(定義.JUGYO(InNK.intNum(i)).CRLT.intC).strName2) <> STR2 Or intCLSCHK = 1 Then
+                            fstrJSC = fstrJSC & " " & fstrMoji(定義.Class_Renamed(定義.JUGYO(InNK.intNum(i)).CRLT.intC).strName2, intLetters, 1)
+                            STR2 = VB.Trim(定義.Class_Renamed(定義.JUGYO(InNK.intNum(i)).CRLT.intC).strName2)
                         End If
                 End Select
                 ' Set even when nothing was appended, so the next elective name is always added.
@@ -251,13 +251,13 @@ Partial Module prin
 
 	
 	''' <summary>
-	''' Reads only the first entry of InNK, so intNum.Item(1) and intKnum.Item(1) must exist.
+	''' Reads only the first entry of InNK, so intNum(1) and intKnum(1) must exist.
 	''' </summary>
 	Public Function fstrSR(ByRef InNK As 定義.tblINDH, ByRef cntT As Integer, ByRef cntFLG As Integer) As String
         Dim gintCLS, gintJ As Integer
         '
-        gintCLS = InNK.intNum.Item(1)
-        gintJ = InNK.intKnum.Item(1)
+        gintCLS = InNK.intNum(1)
+        gintJ = InNK.intKnum(1)
 		'
         fstrSR = sPH
         '２クラス合同の場合ここを通る

@@ -4,6 +4,9 @@ Imports System.Drawing
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Printing
 Partial Module prin
+    ' File-name mode and default file name handed to fstrGetPathName by the list exports.
+    Public CSVMODE As Integer
+    Public strFilePAth As String = "教室一覧.txt"
     Public gintPrnDmax As Integer
     Public gintPrnHmax As Integer
     Public gstrNDestName As String

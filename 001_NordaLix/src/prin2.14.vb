@@ -294,7 +294,7 @@ NewPrnProcess:
                                 End If
                             Next
 
-                            PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, FontStyle.Regular Or (gstrRFontBold And FontStyle.Bold) Or (gstrRFontItalic And FontStyle.Italic))
+                            PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, CType(FontStyle.Regular Or (gstrRFontBold And FontStyle.Bold) Or (gstrRFontItalic And FontStyle.Italic), FontStyle))
 
                             If gintPrintNaname = 0 Then
                                 ' When gintPrintNaname is 0, a cell whose iNM value is 0 or above
@@ -497,7 +497,7 @@ NewPrnProcess2:
 
                             Next
 
-                            PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, FontStyle.Regular Or (gstrRFontBold And FontStyle.Bold) Or (gstrRFontItalic And FontStyle.Italic))
+                            PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, CType(FontStyle.Regular Or (gstrRFontBold And FontStyle.Bold) Or (gstrRFontItalic And FontStyle.Italic), FontStyle))
                             If gintPrintNaname = 0 Then
                                 If (Teach(bangou_T).iOPT.iNM(intRAI, intL) = 0) Or (Teach(bangou_T).iOPT.iNM(intRAI, intL) > 89) Then
                                     g.DrawLine(PPen, (i2 - 1) * (gintzahyoX * gintLetters + 2) * gintPrnHmax + (gintzahyoX * gintLetters + 2) * intL + kaishiSNG.Width, cK_S_N * (gintzahyoY * chk_All + 2) + gintzahyoY * 2 + kaishiSNG.Height, (i2 - 1) * (gintzahyoX * gintLetters + 2) * gintPrnHmax + (gintzahyoX * gintLetters + 2) * (intL + 1) + kaishiSNG.Width, (cK_S_N + 1) * (gintzahyoY * chk_All + 2) + gintzahyoY * 2 + kaishiSNG.Height)

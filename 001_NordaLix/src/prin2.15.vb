@@ -64,7 +64,7 @@ Partial Module prin2
 		' Shrinks the font by 20% per pass until the estimated title width fits within 80% of the
 		' page width.
 		Do While (PFont.Size * (Len(gstrTitles) + 12)) * 1 > PPEV.PageBounds.Width * 0.8
-			PFont = New Font(PFont.FontFamily, PFont.Size * 0.8, PFont.Style)
+			PFont = New Font(PFont.FontFamily, CSng(PFont.Size * 0.8), PFont.Style)
 		Loop
 		gHEADFontSize = PFont.Size
 		If gintNNoPage = 0 Then

@@ -1,6 +1,9 @@
 Imports System.Drawing.Printing
 
 Partial Module prin2
+    ' ro: the too-small-font warning was shown; rp: the undo mark that FontBI styles the cell by.
+    Private ro As Integer
+    Private rp As Integer
     ''' <summary>
     ''' Prints the timetable grid. For each block of days it draws one column per selected class,
     ''' then one column per selected teacher. Each cell shows up to four items on the rows set in
@@ -184,9 +187,9 @@ Partial Module prin2
                     FontSizeSave = PFont.Size
                     'jname
                     Select Case gintprnRYAKUM
-                        Case 0 : mName = Trim(定義.Class(i).strName)
-                        Case 1 : mName = Trim(定義.Class(i).strName1)
-                        Case 2 : mName = Trim(定義.Class(i).strName2)
+                        Case 0 : mName = Trim(定義.Class_Renamed(i).strName)
+                        Case 1 : mName = Trim(定義.Class_Renamed(i).strName1)
+                        Case 2 : mName = Trim(定義.Class_Renamed(i).strName2)
                     End Select
 
                     ' A name longer than gintLetters shrinks the font in proportion; e.g. 10 pt
@@ -217,10 +220,10 @@ Partial Module prin2
                         PrintXY.Y = gintzahyoY * (3 - CInt(maxTNum > 2)) + 2 - (PFont.Size - FontSizeSave) * 1
                         PrintXY += kaishiSNG
 
-                        If gintLetters < Len(Trim(定義.Class(i).strZoku3)) Then
-                            PFont = New Font(PFont.FontFamily, FontSizeSave * gintLetters / Len(Trim(定義.Class(i).strZoku3)), PFont.Style)
+                        If gintLetters < Len(Trim(定義.Class_Renamed(i).strZoku3)) Then
+                            PFont = New Font(PFont.FontFamily, FontSizeSave * gintLetters / Len(Trim(定義.Class_Renamed(i).strZoku3)), PFont.Style)
                         End If
-                        JG.DrawString(Trim(定義.Class(i).strZoku3), PFont, PBrush, PrintXY.X, PrintXY.Y)
+                        JG.DrawString(Trim(定義.Class_Renamed(i).strZoku3), PFont, PBrush, PrintXY.X, PrintXY.Y)
                     End If
                     PFont = New Font(PFont.FontFamily, FontSizeSave, PFont.Style)
 
@@ -403,7 +406,7 @@ Partial Module prin2
                             ' gets a line from the cell's top-left corner to its bottom-right
                             ' corner.
                             If gintPrintNaname = 0 Then
-                                If 定義.Class(i).iOPT.iNM(yy, k) = 0 Or 定義.Class(i).iOPT.iNM(yy, k) >= 90 Then
+                                If 定義.Class_Renamed(i).iOPT.iNM(yy, k) = 0 Or 定義.Class_Renamed(i).iOPT.iNM(yy, k) >= 90 Then
                                     JG.DrawLine(PPen, (gintzahyoX * (gintLetters) + 2) * jnum + kaishiSNG.Width, (p - 1) * (gintzahyoY * maxTNum + 2) * 定義.gintHour + (gintzahyoY * maxTNum + 2) * (k) + gintzahyoY * 2 + kaishiSNG.Height, (gintzahyoX * (gintLetters) + 2) * (jnum + 1) + kaishiSNG.Width, (p - 1) * (gintzahyoY * maxTNum + 2) * 定義.gintHour + (gintzahyoY * maxTNum + 2) * (k + 1) + gintzahyoY * 2 + kaishiSNG.Height)
                                 End If
                             End If
@@ -599,9 +602,9 @@ Partial Module prin2
                                                 'クラス
                                                 prnCColorSet(JG, 定義.Sentaku(cFlg).CRLT(j).intC)
                                                 Select Case prin.gintprnRYAKU
-                                                    Case 0 : JG.DrawString(fstrMoji(定義.Class(Sentaku(cFlg).CRLT(j).intC).strName, gintLetters, 1), PFont, PBrush, PrintXY.X, PrintXY.Y)
-                                                    Case 1 : JG.DrawString(fstrMoji(定義.Class(Sentaku(cFlg).CRLT(j).intC).strName1, gintLetters, 1), PFont, PBrush, PrintXY.X, PrintXY.Y)
-                                                    Case 2 : JG.DrawString(fstrMoji(定義.Class(Sentaku(cFlg).CRLT(j).intC).strName2, gintLetters, 1), PFont, PBrush, PrintXY.X, PrintXY.Y)
+                                                    Case 0 : JG.DrawString(fstrMoji(定義.Class_Renamed(Sentaku(cFlg).CRLT(j).intC).strName, gintLetters, 1), PFont, PBrush, PrintXY.X, PrintXY.Y)
+                                                    Case 1 : JG.DrawString(fstrMoji(定義.Class_Renamed(Sentaku(cFlg).CRLT(j).intC).strName1, gintLetters, 1), PFont, PBrush, PrintXY.X, PrintXY.Y)
+                                                    Case 2 : JG.DrawString(fstrMoji(定義.Class_Renamed(Sentaku(cFlg).CRLT(j).intC).strName2, gintLetters, 1), PFont, PBrush, PrintXY.X, PrintXY.Y)
                                                 End Select
                                                 Exit For
                                             End If
@@ -609,9 +612,9 @@ Partial Module prin2
                                     Else
                                         prnCColorSet(JG, 定義.JUGYO(cFlg).CRLT.intC)
                                         Select Case gintprnRYAKU
-                                            Case 0 : JG.DrawString(fstrMoji(定義.Class(定義.JUGYO(cFlg).CRLT.intC).strName, gintLetters, 1), PFont, PBrush, PrintXY.X, PrintXY.Y)
-                                            Case 1 : JG.DrawString(fstrMoji(定義.Class(定義.JUGYO(cFlg).CRLT.intC).strName1, gintLetters, 1), PFont, PBrush, PrintXY.X, PrintXY.Y)
-                                            Case 2 : JG.DrawString(fstrMoji(定義.Class(定義.JUGYO(cFlg).CRLT.intC).strName2, gintLetters, 1), PFont, PBrush, PrintXY.X, PrintXY.Y)
+                                            Case 0 : JG.DrawString(fstrMoji(定義.Class_Renamed(定義.JUGYO(cFlg).CRLT.intC).strName, gintLetters, 1), PFont, PBrush, PrintXY.X, PrintXY.Y)
+                                            Case 1 : JG.DrawString(fstrMoji(定義.Class_Renamed(定義.JUGYO(cFlg).CRLT.intC).strName1, gintLetters, 1), PFont, PBrush, PrintXY.X, PrintXY.Y)
+                                            Case 2 : JG.DrawString(fstrMoji(定義.Class_Renamed(定義.JUGYO(cFlg).CRLT.intC).strName2, gintLetters, 1), PFont, PBrush, PrintXY.X, PrintXY.Y)
                                         End Select
                                     End If
                                 End If

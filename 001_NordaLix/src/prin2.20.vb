@@ -140,7 +140,7 @@ L1000:
                     ' an 850 page: 900, then 720, then 576, which is at most 680, so it stops at
                     ' 19.2. An empty title skips the loop.
                     Do While prin.PFont.Size * Len(gstrTitles) * 1 > PPEV.PageBounds.Width * 0.8  '２頁１行目の場合
-                        prin.PFont = New Drawing.Font(prin.PFont.FontFamily, (prin.PFont.Size * 0.8), prin.PFont.Style)
+                        prin.PFont = New Drawing.Font(prin.PFont.FontFamily, CSng(prin.PFont.Size * 0.8), prin.PFont.Style)
                     Loop
                     ' Saved so the totals line can be printed at the same size as the title.
                     gHEADFontSize = prin.PFont.Size
@@ -153,7 +153,7 @@ L1000:
                     End If
                     ' The page number uses half the body size, placed four fifths of the way
                     ' across the printable width.
-                    prin.PFont = New Drawing.Font(prin.PFont.FontFamily, (gintIFontSize * prin.PMRacio * 0.5), prin.PFont.Style)
+                    prin.PFont = New Drawing.Font(prin.PFont.FontFamily, CSng(gintIFontSize * prin.PMRacio * 0.5), prin.PFont.Style)
                     prin.PrintXY.X = (PPEV.PageBounds.Width - PPEV.PageSettings.Margins.Left) / 5 * 4 + PPEV.PageSettings.Margins.Left     '2行目
                     prin.PrintXY.Y = 0         '2行目
                     prin.PrintXY = prin.PrintXY + kaishiSNG

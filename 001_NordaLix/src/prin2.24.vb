@@ -340,9 +340,9 @@ ErrFileCsvStep:
         If gintIttePrintFLG > 0 And ItteVFLG > 0 Then
             ' In FontStyle, 1 is Bold and 2 is Italic; with bold set and italic not, this gives 2
             ' where the normal branch gives 1.
-            PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, Math.Abs(1 And CInt(Not gstrRFontBold)) Or Math.Abs(2 And CInt(Not gstrRFontItalic)))
+            PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, CType(Math.Abs(1 And CInt(Not gstrRFontBold)) Or Math.Abs(2 And CInt(Not gstrRFontItalic)), FontStyle))
         Else
-            PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, Math.Abs(1 And CInt(gstrRFontBold)) Or Math.Abs(2 And CInt(gstrRFontItalic)))
+            PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, CType(Math.Abs(1 And CInt(gstrRFontBold)) Or Math.Abs(2 And CInt(gstrRFontItalic)), FontStyle))
         End If
     End Sub
 End Module

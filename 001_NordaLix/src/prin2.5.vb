@@ -244,7 +244,7 @@ Partial Module prin2
                         ' A True comparison is -1, so "FontStyle.Bold And True" keeps Bold and
                         ' False gives 0. With both flags set the style is 1 Or 2 = 3. This clears
                         ' whatever FontBI set for the period just drawn.
-                        prin.PFont = New Font(prin.PFont.FontFamily, prin.PFont.SizeInPoints, Math.Abs(FontStyle.Bold And (prin.gstrRFontBold = True)) Or Math.Abs(FontStyle.Italic And (prin.gstrRFontItalic = True)))
+                        prin.PFont = New Font(prin.PFont.FontFamily, prin.PFont.SizeInPoints, CType(Math.Abs(FontStyle.Bold And (prin.gstrRFontBold = True)) Or Math.Abs(FontStyle.Italic And (prin.gstrRFontItalic = True)), FontStyle))
                     Next KeyViewCNT
 
 				Next KeyPage

@@ -299,7 +299,7 @@ Partial Module prin2
                                 Next c
                                 ' Rebuilds the font with only the configured bold and italic
                                 ' before the next cell.
-                                PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, Math.Abs(FontStyle.Bold And gstrRFontBold) Or Math.Abs(FontStyle.Italic And gstrRFontItalic))
+                                PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, CType(Math.Abs(FontStyle.Bold And gstrRFontBold) Or Math.Abs(FontStyle.Italic And gstrRFontItalic), FontStyle))
                                 If gintPrintNaname = False Then
 
                                     ' The diagonal across the cell is drawn only when iNM is False

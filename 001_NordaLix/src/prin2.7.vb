@@ -372,7 +372,7 @@ Partial Module prin2
                             ' Resets the style after each period to the configured bold and
                             ' italic, so FontBI's change does not carry into the next cell.
                             PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, _
-                                    Math.Abs(FontStyle.Bold And gstrRFontBold) Or Math.Abs(FontStyle.Italic And gstrRFontItalic))
+                                    CType(Math.Abs(FontStyle.Bold And gstrRFontBold) Or Math.Abs(FontStyle.Italic And gstrRFontItalic), FontStyle))
 
                         Next
 

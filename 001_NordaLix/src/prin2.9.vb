@@ -331,7 +331,7 @@ Partial Module prin2
                                 Next
                                 ' Restores the configured bold/italic after FontBI changed the
                                 ' style for this slot. The size is kept.
-                                PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, Math.Abs(FontStyle.Bold And CInt(gstrRFontBold)) Or Math.Abs(FontStyle.Italic And CInt(gstrRFontItalic)))
+                                PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, CType(Math.Abs(FontStyle.Bold And CInt(gstrRFontBold)) Or Math.Abs(FontStyle.Italic And CInt(gstrRFontItalic)), FontStyle))
 
                             Next   ' Next M_JIG
                         Next    'Next D_DH

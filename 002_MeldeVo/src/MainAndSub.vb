@@ -47,7 +47,15 @@ Partial Module MainAndSub
             MsgBox("ユーザー登録が正しく行われていません。再度ｾｯﾄｱｯﾌﾟを行ってください。", MsgBoxStyle.Critical, "イデアのＡＩ時間割 帯スライドツール　エラーメッセージ")
             End
         End If
+        subMainStart(Command())
+        System.Windows.Forms.Application.Run(mdi2010)
+    End Sub
 
+    ''' <summary>
+    ''' The start behind the registration check: resources, tables, then the timetable named on
+    ''' the command line (strCommand) when there is one.
+    ''' </summary>
+    Public Sub subMainStart(ByVal strCommand As String)
         SetMousePtr(gintMOUSE_HOURGLASS)
         Dim strFileName As String
         'ｱﾌﾟﾘｹｰｼｮﾝのパス取得
@@ -80,8 +88,8 @@ Partial Module MainAndSub
 
         'コマンドパラメータを見てファイルの指名がなければ
         'メインフォームを表示する
-        If Trim(Command()) <> "" Then
-            strFileName = Trim(Command())
+        If Trim(strCommand) <> "" Then
+            strFileName = Trim(strCommand)
             '一旦”がついていれば取る
             If VB.Left(strFileName, 1) = Chr(34) Then Mid(strFileName, 1, 1) = " "
             If VB.Right(strFileName, 1) = Chr(34) Then strFileName = VB.Left(strFileName, Len(strFileName) - 1)
@@ -125,7 +133,7 @@ Partial Module MainAndSub
             End If
         End If
 
-        If Trim(Command()) = "" Then
+        If Trim(strCommand) = "" Then
         End If
         ' Registry options are read whether or not a file was opened.
         subGetReg(0)

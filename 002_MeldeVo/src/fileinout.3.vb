@@ -130,6 +130,8 @@ TC001: Input(FileNo, ob)
                         ' Every class also creates a room with the same data. Class and room
                         ' counts rise together.
                         gintClass = gintClass + 1
+                        ReDim Preserve Class_Renamed(gintClass)
+                        Class_Renamed(gintClass).Initialize()
                         gintRoom = gintRoom + 1
                         ReDim Preserve Room(gintRoom)
                         Room(gintRoom).Initialize()
@@ -893,6 +895,9 @@ TC001: Input(FileNo, ob)
             End If
         End If
 
+        ' Entry 0 of each table is not in the file; it gets the blank grids funGetIdeFile gives it,
+        ' which funPutIdeFile writes.
+        FixClass(Room) : FixLesson(Lesson) : FixTeach(Teach) : JUGYO(0).Initialize() : Sentaku(0).Initialize()
         FileClose(FileNo)
     End Function
 

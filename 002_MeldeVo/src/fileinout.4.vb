@@ -38,6 +38,8 @@ Partial Module fileinout
         i1 = FreeFile()
         ' False replaces any existing file rather than appending to it.
         Dim fwriter As StreamWriter = New StreamWriter(FileName, False, System.Text.Encoding.GetEncoding("shift_jis"))
+        ' The format's lines end in CR LF, which funGetIdeFile splits on, on every platform.
+        fwriter.NewLine = vbCrLf
         fwriter.WriteLine("2000,0,0,""" & Format(Today, "yyyy/MM/dd") & """,""" & Format(TimeOfDay, "hh:mm:ss") & """," & 0)
         ' Set as soon as the header line is written, so they change even when a later write fails.
         gSavedDate = Today

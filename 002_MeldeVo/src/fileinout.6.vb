@@ -2,6 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Partial Module fileinout
+	Private g_isInFunction As Boolean
 
 	''' <summary>
 	''' Returns 0 when the whole file has loaded. Returns 55 when the folder or file cannot be read

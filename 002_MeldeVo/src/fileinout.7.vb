@@ -4,6 +4,9 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.Win32
 Partial Module fileinout
+	Private ah As Boolean
+	Private Const SUCCESS As Short = 0
+	Private gintBackVersion As Integer
 	
 	''' <summary>
 	''' Reads a saved timetable file into the shared tables. Returns SUCCESS, or the runtime error

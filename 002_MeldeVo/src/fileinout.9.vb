@@ -4,6 +4,7 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.FileSystem
 Partial Module fileinout
+    Private fileinoutProc As Boolean
 
     ''' <summary>
     ''' A record count larger than the file's byte length raises 1099 here, before the count can

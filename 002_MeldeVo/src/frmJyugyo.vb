@@ -1,6 +1,8 @@
 Imports VB = Microsoft.VisualBasic
 Friend Class frmJyugyo
     Inherits System.Windows.Forms.Form
+    Private Const vbRed As Integer = &HFF
+    Private Const vbButtonText As Integer = &H80000012
 
 #Region "変数"
     Dim iJYUCount As Integer

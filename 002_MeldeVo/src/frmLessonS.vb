@@ -3,6 +3,7 @@ Option Explicit On
 
 Partial Friend Class frmLessonS
     Inherits System.Windows.Forms.Form
+    Private Const vbBlack As Integer = 0
     Private lNO As Integer
     Private iMBDown As Integer
     Private fonSZ As Single

@@ -125,7 +125,7 @@ Friend Class frmRoomA
                                 ' Any other room gets the next table colour whenever the first
                                 ' character of the name changes, wrapping after 32. For example,
                                 ' "A1", "A2", "B1" get entries 1, 1 and 2.
-                                If Left(Room(n).strName, 1) <> b2 Then b2 = Left(Room(n).strName, 1) : h = h + 1
+                                If VB.Left(Room(n).strName, 1) <> b2 Then b2 = VB.Left(Room(n).strName, 1) : h = h + 1
                                 If h > 32 Then h = 1
                                 Room(n).lngColor = glngColorTBL(h)
                             End If

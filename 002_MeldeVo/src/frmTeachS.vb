@@ -928,7 +928,7 @@ Friend Class frmTeachS
 
     ' The row height is 1.5 lines of the grid font converted to pixels. For example, 9 pt gives 9
     ' × 1.333 × 1.5 = 18 px at a ratio of 1.
-    FandS.DGVRowH(grdNokori, grdNokori.Font.SizeInPoints * 1.333F * 1.5F / GSngSysFntHRatio)
+    FandS.DGVRowH(grdNokori, CInt(grdNokori.Font.SizeInPoints * 1.333F * 1.5F / GSngSysFntHRatio))
 
     If tNOKORI(0).intNum = 0 Then
       ' Row 0 is the header row, because column headers are hidden. One row therefore means an

@@ -1,5 +1,6 @@
 Partial Class frmTenall2
     Inherits System.Windows.Forms.Form
+    Private bp As Boolean
 #Region "Windows Form デザイナで生成されたコード "
     Private Sub frmTenall2_Load(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Load
         ReDim Preserve Option1(2)

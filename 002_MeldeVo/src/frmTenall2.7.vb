@@ -603,4 +603,154 @@ Err_Renamed:
 
     End Sub
 
+    ''' <summary>
+    ''' Draws cell i, j of Pic1. Row 0 holds each column's day and period, column 0 the name of
+    ''' each row's teacher (Option1_0), class (Option1_1) or room entry (Option1_2); the other
+    ''' cells hold that row's lesson in the column's slot, with the lines ticked in Check1.
+    ''' </summary>
+    Sub Disp1(ByVal i As Short, ByVal j As Short, ByVal GRP As Graphics)
+        Dim dK, dxGyo, dxRetu, L, ip, nMax, DayK_Renamed, ii As Integer
+        Dim inI As 定義.tblINDH
+        Dim in2 As 定義.tblINDH2
+        Dim x As Single = i * Xdiff
+        Dim y As Single = j * Ydiff
+        Dim dx As Single
+
+        ' Column i shows slot i + Xstart - 1 and row j item j + Ystart - 1, as Pic1_MouseMove reads them.
+        dK = (1 - i - Xstart) * (i <> 0)
+        L = (1 - j - Ystart) * (j <> 0)
+        ip = 1
+        If _Option1_0.Checked = True Then
+            nMax = 定義.gintTeach
+        ElseIf _Option1_1.Checked = True Then
+            nMax = 定義.gintClass
+        Else
+            nMax = vRoomNo(0, 0)
+        End If
+        If dK > Narabi Or L > nMax Then
+            PRFLMaker(GRP, x, y, x + Xdiff, y + Ydiff, QBColor(15))
+            Exit Sub
+        End If
+        If _Option1_2.Checked = True And L > 0 Then ip = vRoomNo(2, L) : L = vRoomNo(1, L)
+        dxGyo = intNarabiD(dK)
+        dxRetu = intNarabiH(dK)
+
+        If i = 0 Or j = 0 Then
+            PRFLMaker(GRP, x, y, x + Xdiff - aida, y + Ydiff - aida, RGB(240, 240, 240))
+            PRLNMaker(GRP, x, y, x + Xdiff - aida, y + Ydiff - aida, QBColor(8), 2)
+            If j = 0 And i > 0 Then
+                PSTRMaker(x + aida, y + aida, Pic1.Font, Color.Black, GRP, VB.Trim(定義.gstrDay(dxGyo)))
+                PSTRMaker(x + aida, y + Ydiff / 2, Pic1.Font, Color.Black, GRP, VB.Trim(定義.gstrHour(dxRetu)))
+            ElseIf i = 0 And j > 0 Then
+                If _Option1_0.Checked = True Then
+                    PSTRMaker(x + aida, y + aida, Pic1.Font, Color.Black, GRP, VB.Trim(定義.Teach(L).strName))
+                ElseIf _Option1_1.Checked = True Then
+                    PSTRMaker(x + aida, y + aida, Pic1.Font, Color.Black, GRP, VB.Trim(定義.Class_Renamed(L).strName))
+                Else
+                    PSTRMaker(x + aida, y + aida, Pic1.Font, Color.Black, GRP, VB.Trim(定義.Room(L).strName))
+                End If
+            End If
+            Exit Sub
+        End If
+
+        If _Option1_0.Checked = True Then
+            DayK_Renamed = 定義.Teach(L).iOPT.iNM(dxGyo, dxRetu)
+            inI = 定義.InTeach(L).DDHH(dxGyo, dxRetu) : in2 = 定義.InTeach2(L).DDHH(dxGyo, dxRetu)
+        ElseIf _Option1_1.Checked = True Then
+            DayK_Renamed = 定義.Class_Renamed(L).iOPT.iNM(dxGyo, dxRetu)
+            inI = 定義.InClass(L).DDHH(dxGyo, dxRetu) : in2 = 定義.InClass2(L).DDHH(dxGyo, dxRetu)
+        Else
+            DayK_Renamed = 定義.Room(L).iOPT.iNM(dxGyo, dxRetu)
+            inI = 定義.InRoom(L).DDHH(dxGyo, dxRetu) : in2 = 定義.InRoom2(L).DDHH(dxGyo, dxRetu)
+        End If
+
+        Call siCRLTJSClear()
+        ' As in Disp2, codes 1, 9 and 57 take the lesson code of the slot's entry ip when it holds one.
+        Select Case DayK_Renamed
+            Case 1, 9, 57
+                If in2.intHOPT(ip) > 0 Then
+                    DayK_Renamed = in2.intHOPT(ip)
+                    Select Case DayK_Renamed
+                        Case 10, 11, 12, 13, 20, 21, 22, 23
+                            iSJ = 1
+                            iJJ = inI.intNum(ip)
+                            iCC = 定義.JUGYO(iJJ).CRLT.intC
+                            iRR_Renamed = 定義.JUGYO(iJJ).CRLT.intR
+                            iLL = 定義.JUGYO(iJJ).CRLT.intL
+                            iTT = 定義.JUGYO(iJJ).CRLT.intT
+                        Case 30, 31, 32, 33, 40, 41, 42, 43
+                            iSJ = 2
+                            iSS = inI.intNum(ip)
+                            ' The elective's entry for this row: its teacher, class or room, marked "○"
+                            ' at the lesson's position; with none, the first entry.
+                            For ii = 定義.Sentaku(iSS).intCRLTMAX To 1 Step -1
+                                If Mid(定義.Sentaku(iSS).CRLT(ii).jFlg, inI.intKnum(ip), 1) = "○" Then
+                                    If (_Option1_0.Checked And 定義.Sentaku(iSS).CRLT(ii).intT = L) Or (_Option1_1.Checked And 定義.Sentaku(iSS).CRLT(ii).intC = L) Or (_Option1_2.Checked And 定義.Sentaku(iSS).CRLT(ii).intR = L) Then Exit For
+                                End If
+                            Next ii
+                            If ii < 1 Then ii = 1
+                            iCC = 定義.Sentaku(iSS).CRLT(ii).intC
+                            iRR_Renamed = 定義.Sentaku(iSS).CRLT(ii).intR
+                            iLL = 定義.Sentaku(iSS).CRLT(ii).intL
+                            iTT = 定義.Sentaku(iSS).CRLT(ii).intT
+                    End Select
+                End If
+        End Select
+        If DayK_Renamed >= 10 Then Call GnumSort(DayK_Renamed)
+
+        PRcaMaker(定義.ClsO(DayK_Renamed), GRP, x, y, Xdiff + (aida * 0.85), Ydiff)
+        If dxRetu = 1 And dxGyo > 1 Then
+            PRLNMaker(GRP, x - 2, y, x + 2, y + Ydiff, RGB(0, 0, 0), 2)
+        End If
+        PRLNMaker(GRP, x, y, x + Xdiff, y + Ydiff, RGB(240, 240, 240), 2)
+        If iSJ = 0 Then Exit Sub
+
+        ' One text line per ticked box, teacher, subject (or elective), lesson ID and room, each
+        ' Ydiff / iLcnt below the last.
+        dx = aida / 2
+        If _Check1_0.CheckState = System.Windows.Forms.CheckState.Checked Then
+            PSTRMaker(x + (aida / 2), y + dx, Pic1.Font, Color.Black, GRP, VB.Trim(定義.Teach(iTT).strName))
+            dx = dx + (Ydiff / iLcnt)
+        End If
+        If _Check1_1.CheckState = System.Windows.Forms.CheckState.Checked Then
+            PSTRMaker(x + (aida / 2), y + dx, Pic1.Font, Color.Black, GRP, VB.Trim(If(iSJ = 2, 定義.Sentaku(iSS).strName, 定義.Lesson(iLL).strName)))
+            dx = dx + (Ydiff / iLcnt)
+        End If
+        If _Check1_2.CheckState = System.Windows.Forms.CheckState.Checked Then
+            PSTRMaker(x + (aida / 2), y + dx, Pic1.Font, Color.Black, GRP, VB.Trim(If(iSJ = 2, 定義.Sentaku(iSS).JName(ii), 定義.JUGYO(iJJ).strName)))
+            dx = dx + (Ydiff / iLcnt)
+        End If
+        If _Check1_3.CheckState = System.Windows.Forms.CheckState.Checked Then
+            PSTRMaker(x + (aida / 2), y + dx, Pic1.Font, Color.Black, GRP, VB.Trim(定義.Room(iRR_Renamed).strName))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Draws the remaining lessons (NOKORI) in Pic3, iNokoriDisp to a strip from entry Nstart,
+    ''' as Pic3_MouseDown reads them: n above 0 moves the strip to entry n, 0 redraws it in place.
+    ''' </summary>
+    Sub Disp0(ByVal n As Integer)
+        Dim k, s, code As Integer
+        Dim w As Single
+        Dim GRP As Graphics
+
+        If n > 0 Then Nstart = n
+        If Not ClsP(Pic3) Then Exit Sub
+        GRP = Graphics.FromImage(Pic3.Image)
+        w = Pic3.Width / iNokoriDisp
+        For k = 0 To iNokoriDisp - 1
+            s = Nstart + k
+            If s > NOKORI(0).intNum Then Exit For
+            code = If(NOKORI(s).Ktype = 0, 10, 30) + If(NOKORI(s).intLEN > 1, 2, 0)
+            Call GnumSort(code)
+            PRcaMaker(定義.ClsO(code), GRP, k * w, 0, w, Pic3.Height)
+            PRLNMaker(GRP, k * w, 0, (k + 1) * w, Pic3.Height, QBColor(8), 2)
+            PSTRMaker(k * w + aida, aida, Pic3.Font, Color.Black, GRP, VB.Trim(定義.Class_Renamed(NOKORI(s).intC).strName))
+            PSTRMaker(k * w + aida, Pic3.Height / 3, Pic3.Font, Color.Black, GRP, VB.Trim(If(NOKORI(s).Ktype = 0, 定義.Lesson(NOKORI(s).intL).strName, 定義.Sentaku(NOKORI(s).intNum).strName)))
+            PSTRMaker(k * w + aida, Pic3.Height * 2 / 3, Pic3.Font, Color.Black, GRP, VB.Trim(定義.Teach(NOKORI(s).intT).strName))
+        Next
+        GRP.Dispose()
+        Pic3.Refresh()
+    End Sub
+
 End Class

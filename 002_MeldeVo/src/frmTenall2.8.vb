@@ -126,6 +126,42 @@ Partial Friend Class frmTenall2
                 Pic3.Enabled = True
         End Select
     End Sub
+    ''' <summary>
+    ''' Opens the timetable of the double-clicked row's teacher (frmTeachS), class (frmClassS) or
+    ''' room (frmRoomS), or brings forward a window already showing it.
+    ''' </summary>
+    Private Sub Pic1_MouseDoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Pic1.MouseDoubleClick
+        Dim f As Object
+        Dim L As Integer = Int(eventArgs.Y / Ydiff)
+        If L = 0 Then Exit Sub
+        L = L + Ystart - 1
+        If _Option1_0.Checked = True Then
+            If L > gintTeach Then Exit Sub
+            For Each f In mdi2010.MdiChildren
+                If f.Name = "frmTeachS" AndAlso VB.Val(f.LblTeach.Text) = L Then f.BringToFront() : Exit Sub
+            Next f
+            gintTNO = L : 定義.Teach(L).iLock = 1
+            Dim objTeach As New frmTeachS
+            objTeach.Show()
+        ElseIf _Option1_1.Checked = True Then
+            If L > gintClass Then Exit Sub
+            For Each f In mdi2010.MdiChildren
+                If f.Name = "frmClassS" AndAlso VB.Val(f.lblClass.Text) = L Then f.BringToFront() : Exit Sub
+            Next f
+            gintCNO = L : 定義.Class_Renamed(L).iLock = 11
+            Dim objclass As New frmClassS
+            objclass.Show()
+        Else
+            If L > vRoomNo(0, 0) Then Exit Sub
+            L = vRoomNo(1, L)
+            For Each f In mdi2010.MdiChildren
+                If f.Name = "frmRoomS" AndAlso VB.Val(f.lblRoom.Text) = L Then f.BringToFront() : Exit Sub
+            Next f
+            gintRNO = L
+            Dim objroom As New frmRoomS
+            objroom.Show()
+        End If
+    End Sub
     Private Sub Pic3_MouseMove(ByVal eventSender As System.Object, _
                                ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Pic3.MouseMove
         Dim CNT As Integer

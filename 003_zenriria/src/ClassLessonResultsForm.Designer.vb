@@ -101,6 +101,7 @@ Partial Class ClassLessonResultsForm
         Me.ResultsGrid.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
         Me.ResultsGrid.Location = New System.Drawing.Point(0, 0)
         Me.ResultsGrid.Name = "ResultsGrid"
+        Me.ResultsGrid.AllowUserToAddRows = False
         Me.ResultsGrid.RowHeadersVisible = False
         Me.ResultsGrid.RowTemplate.Height = 21
         Me.ResultsGrid.Size = New System.Drawing.Size(801, 440)

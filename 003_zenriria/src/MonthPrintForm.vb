@@ -143,7 +143,7 @@ Friend Class MonthPrintForm
         ' Only closetype 1, set by Print, prints; Cancel or the window close box returns to the
         ' previous screen.
         If closetype = 0 Then
-            frmSenPrn1.Show()
+            PrintTargetSelectForm.Show()
         Else
             'ここから印刷処理に入る
             'まずは文字の大きさを定義

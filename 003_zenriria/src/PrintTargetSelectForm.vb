@@ -17,7 +17,7 @@ Friend Class PrintTargetSelectForm
                 gstrPrnCapName = "カレンダ印刷"
                 gstrPrnCapSTR = "印刷"
 				Me.Hide()
-                zenriria.fmdcPrnFrm1.Show()
+                zenriria.MonthPrintForm.Show()
             Case 1 ' ｸﾗｽの生徒
                 gintPrnBANGO = 2
                 gstrPrnCapName = "クラスの授業実績印刷"

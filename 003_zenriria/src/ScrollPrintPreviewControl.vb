@@ -18,6 +18,8 @@ Public Class ScrollPrintPreviewControl
     Private FInf As Reflection.FieldInfo
     Private MInf As Reflection.MethodInfo
     Public Sub New()
+        ' Mono's PrintPreviewControl starts at size 0, which no Bitmap takes; .NET's starts at 100 x 100.
+        Size = New Size(100, 100)
         DoubleBuffered = True
         BackgroundImage = New Bitmap(ClientRectangle.Width, ClientRectangle.Height)
     End Sub

@@ -116,9 +116,9 @@ Partial Module basFileN
 
         menuMdi(2) = CShort(frmReport.Visible)
 
-        menuMdi(3) = CShort(fmdiNenkan.jjisseki.Enabled)
+        menuMdi(3) = CShort(fmdiNenkan.ResultsMenu.Enabled)
 
-        menuMdi(4) = CShort(fmdiNenkan.fmdiNen.Enabled)
+        menuMdi(4) = CShort(fmdiNenkan.SummaryMenu.Enabled)
     End Sub
     ''' <summary>
     ''' Restores only what hyojiSAVE stored, so hyojiSAVE must run first.
@@ -127,16 +127,16 @@ Partial Module basFileN
         'アイコンメニュー
         fmdiNenkan.fmdiFile.Enabled = menuMdi(1)
         frmReport.Visible = menuMdi(2)
-        fmdiNenkan.jjisseki.Enabled = menuMdi(3)
-        fmdiNenkan.fmdiNen.Enabled = menuMdi(4)
+        fmdiNenkan.ResultsMenu.Enabled = menuMdi(3)
+        fmdiNenkan.SummaryMenu.Enabled = menuMdi(4)
     End Sub
     Public Sub hihyojiALL()
 
         'アイコンメニュー
         fmdiNenkan.fmdiFile.Enabled = True
         frmReport.Visible = False
-        fmdiNenkan.jjisseki.Enabled = False
-        fmdiNenkan.fmdiNen.Enabled = False
+        fmdiNenkan.ResultsMenu.Enabled = False
+        fmdiNenkan.SummaryMenu.Enabled = False
 
     End Sub
     Public Sub menuGoOk()
@@ -144,16 +144,16 @@ Partial Module basFileN
         fmdiNenkan.ToolStripButton3.Enabled = True
         fmdiNenkan.ToolStripButton4.Enabled = True
         frmReport.Visible = True
-        fmdiNenkan.jjisseki.Enabled = True
-        fmdiNenkan.fmdiNen.Enabled = True
+        fmdiNenkan.ResultsMenu.Enabled = True
+        fmdiNenkan.SummaryMenu.Enabled = True
 
         'メニューバーの窓メニュー表示許可
         fmdiNenkan.ToolStripMenuItem4.Enabled = True '窓一覧
         fmdiNenkan.ToolStripMenuItem5.Enabled = True '窓小
         fmdiNenkan.ToolStripMenuItem6.Enabled = True '窓縦
         fmdiNenkan.ToolStripMenuItem7.Enabled = True '窓横
-        fmdiNenkan.jjisseki.Enabled = True
-        fmdiNenkan.fmdiNen.Enabled = True
+        fmdiNenkan.ResultsMenu.Enabled = True
+        fmdiNenkan.SummaryMenu.Enabled = True
         fmdiNenkan.window.Enabled = True
 
         fmdiNenkan.window.Enabled = True

@@ -173,8 +173,8 @@ Partial Module basFileN
 		
 		' Stays False if no path is given or the open fails.
 		prnCALALLCLSF = False             ' エラーチェック用に初期化
-        fmdiSt.cdlgMdiOpen.FileName = "時数集計一覧表.txt"  '初期ファイル名
-        fmdiSt.cdlgMdiSave.FileName = "時数集計一覧表.txt"  '初期ファイル名
+        MdiStartForm.cdlgMdiOpen.FileName = "時数集計一覧表.txt"  '初期ファイル名
+        MdiStartForm.cdlgMdiSave.FileName = "時数集計一覧表.txt"  '初期ファイル名
 		' ファイル出力先の指定と印刷実行
         strFileName = fstrGetPathName(19) 'CSVへの出力
 		If strFileName = "" Then Exit Function

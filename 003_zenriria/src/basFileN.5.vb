@@ -17,8 +17,8 @@ Partial Module basFileN
         Dim i2, j2, j4, j5, j6, gcc, l2 As Short
         Dim CSVFILE, CSVPATH, gstrctmp, gstrctmp2 As String
 
-        fmdiSt.cdlgMdiOpen.FileName = "時数集計一覧表(偏差).txt"
-        fmdiSt.cdlgMdiSave.FileName = "時数集計一覧表(偏差).txt"
+        MdiStartForm.cdlgMdiOpen.FileName = "時数集計一覧表(偏差).txt"
+        MdiStartForm.cdlgMdiSave.FileName = "時数集計一覧表(偏差).txt"
 
         ' An empty path means no file was chosen, and nothing is written.
         CSVPATH = fstrGetPathName(19)
@@ -196,8 +196,8 @@ Err_prnCALALLCLSF_Open:
         Dim i3 As Object
         Dim sTotal As Double
 
-        fmdiSt.cdlgMdiOpen.FileName = "クラスの時数.txt"
-        fmdiSt.cdlgMdiSave.FileName = "クラスの時数.txt"
+        MdiStartForm.cdlgMdiOpen.FileName = "クラスの時数.txt"
+        MdiStartForm.cdlgMdiSave.FileName = "クラスの時数.txt"
 
         CSVPATH = fstrGetPathName(19)
 
@@ -310,8 +310,8 @@ Err_prnCALFILE_Open:
         Dim i3 As Object
         Dim sTotal As Double
 
-        fmdiSt.cdlgMdiOpen.FileName = "先生の時数.txt"
-        fmdiSt.cdlgMdiSave.FileName = "先生の時数.txt"
+        MdiStartForm.cdlgMdiOpen.FileName = "先生の時数.txt"
+        MdiStartForm.cdlgMdiSave.FileName = "先生の時数.txt"
 
         CSVPATH = fstrGetPathName(19)
 

@@ -297,7 +297,7 @@ Partial Module basFileN
     End Function
     Sub prnInit()
         'プリンターを各パラメーターの値で初期化
-        PRNfont = fmdiSt.cdlgMdiFont.Font
+        PRNfont = MdiStartForm.cdlgMdiFont.Font
         PRNfont = CFontSize(PRNfont, gintRFontSize)
         CurrentX = 0 : CurrentY = 0
         ' CInt(True) is -1, so each And keeps the style flag when the setting is True and gives 0

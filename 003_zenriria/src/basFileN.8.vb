@@ -558,7 +558,7 @@ ERR_RTN:
         Else
             fSenCName = Trim(定義.Sentaku(ss).strName) & "("
             For wk = 1 To 定義.Sentaku(ss).intCRLTMAX
-                fSenCName = fSenCName & Trim(定義.Class_Renamed(定義.Sentaku(ss).CRLT(wk).intC).strName)
+                fSenCName = fSenCName & Trim(定義.Class_Renamed(定義.Sentaku(ss).CellFlags(wk).Column).strName)
                 If wk < 定義.Sentaku(ss).intCRLTMAX Then fSenCName = fSenCName & "、"
             Next wk
             fSenCName = fSenCName & ")"
@@ -582,7 +582,7 @@ ERR_RTN:
         Else
             fSenLName = Trim(定義.Sentaku(ss).strName) & "("
             For wk = 1 To 定義.Sentaku(ss).intCRLTMAX
-                fSenLName = fSenLName & Trim(定義.Lesson(定義.Sentaku(ss).CRLT(wk).intL).strName)
+                fSenLName = fSenLName & Trim(定義.Lesson(定義.Sentaku(ss).CellFlags(wk).Left).strName)
                 If wk < 定義.Sentaku(ss).intCRLTMAX Then fSenLName = fSenLName & "、"
             Next wk
             fSenLName = fSenLName & ")"

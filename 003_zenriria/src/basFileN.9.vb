@@ -23,7 +23,7 @@ Partial Module basFileN
         Else
             strTNM = "("
             For ctr = 1 To Sentaku(ss).intCRLTMAX
-                strTNM = strTNM & Trim(Teach(Sentaku(ss).CRLT(ctr).intT).strName)
+                strTNM = strTNM & Trim(Teach(Sentaku(ss).CellFlags(ctr).Top).strName)
                 If ctr < Sentaku(ss).intCRLTMAX Then
                     strTNM = strTNM & "、"
                 End If
@@ -145,6 +145,7 @@ Partial Module basFileN
             strDest = gstrDESTPATH
 
             Dim objStreamWriter As New System.IO.StreamWriter(strDest, False, System.Text.Encoding.GetEncoding("shift_jis"))
+            objStreamWriter.NewLine = vbCrLf '読み込み側は CRLF で行を分ける
 
             Novrt = PeriodStart
             If PeriodStartDay <> "" Then Novrt = Novrt & "/" & PeriodStartDay
@@ -681,12 +682,12 @@ Partial Module basFileN
         fmdiNenkan.ToolStripMenuItem6.Enabled = True '実績データメニュージャンプ項目
 
         fmdiNenkan.ToolStripMenuItem7.Enabled = True '実績集計メニュージャンプ項目
-        fmdiNenkan.jjisseki.Enabled = True
-        fmdiNenkan.fmdiNen.Enabled = True
+        fmdiNenkan.ResultsMenu.Enabled = True
+        fmdiNenkan.SummaryMenu.Enabled = True
         fmdiNenkan.window.Enabled = True
 
-        fmdiNenkan.jjisseki.Enabled = True
-        fmdiNenkan.fmdiNen.Enabled = True
+        fmdiNenkan.ResultsMenu.Enabled = True
+        fmdiNenkan.SummaryMenu.Enabled = True
         fmdiNenkan.window.Enabled = True
 
         fmdiNenkan.ToolStripButton3.Enabled = True

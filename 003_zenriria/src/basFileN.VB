@@ -376,7 +376,7 @@ ErrorHandler:
         GoTo errint2
 errint:
         On Error GoTo 0
-        frmSenPrn1.Show()
+        PrintTargetSelectForm.Show()
         Exit Function
 errint2:
         On Error GoTo 0
@@ -425,7 +425,7 @@ errint2:
         frmMsg.Hide()
         If Not CDLinsatuN Then Exit Function
         Application.DoEvents()
-        frmSenPrn1.Show()
+        PrintTargetSelectForm.Show()
     End Function
     Public Sub SAVEREG()
         If gstrRDevName <> "" Then

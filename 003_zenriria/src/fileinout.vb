@@ -298,20 +298,20 @@ Module fileinout
             ' Members run from 0 to intCRLTMAX inclusive, while placements below run from 1 to
             ' numMAX. Index 0 of the Counts arrays is never read.
             For nn = 0 To Sentaku(i).intCRLTMAX
-                Input(wFile, Sentaku(i).CellFlags(nn).intC)  'クラスコード　
-                Input(wFile, Sentaku(i).CellFlags(nn).intL)  '授業コード　
-                Input(wFile, Sentaku(i).CellFlags(nn).intR)  '教室コード　
-                Input(wFile, Sentaku(i).CellFlags(nn).intT)  '先生コード　
-                Input(wFile, Sentaku(i).CellFlags(nn).jFlg)  '授業選択フラグ
+                Input(wFile, Sentaku(i).CellFlags(nn).Column)  'クラスコード　
+                Input(wFile, Sentaku(i).CellFlags(nn).Left)  '授業コード　
+                Input(wFile, Sentaku(i).CellFlags(nn).Row)  '教室コード　
+                Input(wFile, Sentaku(i).CellFlags(nn).Top)  '先生コード　
+                Input(wFile, Sentaku(i).CellFlags(nn).FlagChars)  '授業選択フラグ
                 Input(wFile, Sentaku(i).JName(nn))  '特殊な授業名
             Next
             Input(wFile, Sentaku(i).Counts.numMAX)
             For nn = 1 To Sentaku(i).Counts.numMAX
-                Input(wFile, Sentaku(i).Counts.intDnum(nn))    '日
-                Input(wFile, Sentaku(i).Counts.intHnum(nn))    '時
+                Input(wFile, Sentaku(i).Counts.DayNumbers(nn))    '日
+                Input(wFile, Sentaku(i).Counts.HourNumbers(nn))    '時
                 Input(wFile, Sentaku(i).Counts.intHOPT(nn))    'ｵﾌﾟｼｮﾝ
-                Input(wFile, Sentaku(i).Counts.intJnum(nn))    '同時専科のときの番号
-                Input(wFile, Sentaku(i).Counts.intKnum(nn))    '同時専科のときの配置できる数
+                Input(wFile, Sentaku(i).Counts.LectureNumbers(nn))    '同時専科のときの番号
+                Input(wFile, Sentaku(i).Counts.KamokuNumbers(nn))    '同時専科のときの配置できる数
             Next
         Next
         gintSMAX = SpecialLessonCount
@@ -331,18 +331,18 @@ Module fileinout
             Input(wFile, LectureTable(i).strName2)
             Input(wFile, LectureTable(i).iLock)
             Input(wFile, wORG)
-            Input(wFile, LectureTable(i).CellFlags.intC)  'クラスコード　
-            Input(wFile, LectureTable(i).CellFlags.intL)  '授業コード　
-            Input(wFile, LectureTable(i).CellFlags.intR)  '教室コード　
-            Input(wFile, LectureTable(i).CellFlags.intT)  '先生コード　
-            Input(wFile, LectureTable(i).CellFlags.jFlg)  '授業選択フラグ
+            Input(wFile, LectureTable(i).CellFlags.Column)  'クラスコード　
+            Input(wFile, LectureTable(i).CellFlags.Left)  '授業コード　
+            Input(wFile, LectureTable(i).CellFlags.Row)  '教室コード　
+            Input(wFile, LectureTable(i).CellFlags.Top)  '先生コード　
+            Input(wFile, LectureTable(i).CellFlags.FlagChars)  '授業選択フラグ
             Input(wFile, LectureTable(i).Counts.numMAX)
             For j = 1 To LectureTable(i).Counts.numMAX
-                Input(wFile, LectureTable(i).Counts.intDnum(j))    '日
-                Input(wFile, LectureTable(i).Counts.intHnum(j))    '時
+                Input(wFile, LectureTable(i).Counts.DayNumbers(j))    '日
+                Input(wFile, LectureTable(i).Counts.HourNumbers(j))    '時
                 Input(wFile, LectureTable(i).Counts.intHOPT(j))    'ｵﾌﾟｼｮﾝ
-                Input(wFile, LectureTable(i).Counts.intJnum(j))    '同時専科のときの番号
-                Input(wFile, LectureTable(i).Counts.intKnum(j))    '同時専科のときの配置できる数
+                Input(wFile, LectureTable(i).Counts.LectureNumbers(j))    '同時専科のときの番号
+                Input(wFile, LectureTable(i).Counts.KamokuNumbers(j))    '同時専科のときの配置できる数
             Next
         Next
 
@@ -368,18 +368,18 @@ Module fileinout
                     ' slot.
                     For j = 0 To InClass(i).Slots(d1, d2).intNum(0)
                         Input(wFile, InClass(i).Slots(d1, d2).intNum(j))  '授業ｺｰﾄﾞ、クラスの数だけ入ってる
-                        Input(wFile, InClass(i).Slots(d1, d2).intKnum(j))  '連続する場合のため、同一の教室名なし
-                        Input(wFile, InClass2(i).Slots(d1, d2).intJnum(j))  '時間リ制約用累計数
+                        Input(wFile, InClass(i).Slots(d1, d2).KamokuNumbers(j))  '連続する場合のため、同一の教室名なし
+                        Input(wFile, InClass2(i).Slots(d1, d2).LectureNumbers(j))  '時間リ制約用累計数
                         Input(wFile, InClass2(i).Slots(d1, d2).intHOPT(j))  ' 最適化事前情報
                     Next
                     ' Every slot ends with six values: a count and five flags. This holds even
                     ' when the slot has no entries.
                     Input(wFile, InClass2(i).Slots(d1, d2).iBADCount)
-                    Input(wFile, InClass2(i).Slots(d1, d2).iBadFLG1)
-                    Input(wFile, InClass2(i).Slots(d1, d2).iBadFLG2)
-                    Input(wFile, InClass2(i).Slots(d1, d2).iBadFLG3)
-                    Input(wFile, InClass2(i).Slots(d1, d2).iBadFLG4)
-                    Input(wFile, InClass2(i).Slots(d1, d2).iBadFLG5)
+                    Input(wFile, InClass2(i).Slots(d1, d2).BadFlag1)
+                    Input(wFile, InClass2(i).Slots(d1, d2).BadFlag2)
+                    Input(wFile, InClass2(i).Slots(d1, d2).BadFlag3)
+                    Input(wFile, InClass2(i).Slots(d1, d2).BadFlag4)
+                    Input(wFile, InClass2(i).Slots(d1, d2).BadFlag5)
                 Next
             Next
         Next
@@ -402,16 +402,16 @@ Module fileinout
                     Input(wFile, InRoom(i).Slots(d1, d2).intNum(0))  'HH(d1,d2).IntNum(0)は数が入ってる
                     For j = 0 To InRoom(i).Slots(d1, d2).intNum(0)
                         Input(wFile, InRoom(i).Slots(d1, d2).intNum(j))  '授業ｺｰﾄﾞ、クラスの数だけ入ってる
-                        Input(wFile, InRoom(i).Slots(d1, d2).intKnum(j))  '連続する場合のため、同一の教室名なし
-                        Input(wFile, InRoom2(i).Slots(d1, d2).intJnum(j))  '時間リ制約用累計数
+                        Input(wFile, InRoom(i).Slots(d1, d2).KamokuNumbers(j))  '連続する場合のため、同一の教室名なし
+                        Input(wFile, InRoom2(i).Slots(d1, d2).LectureNumbers(j))  '時間リ制約用累計数
                         Input(wFile, InRoom2(i).Slots(d1, d2).intHOPT(j))  '時間リ制約用累計数
                     Next
                     Input(wFile, InRoom2(i).Slots(d1, d2).iBADCount)
-                    Input(wFile, InRoom2(i).Slots(d1, d2).iBadFLG1)
-                    Input(wFile, InRoom2(i).Slots(d1, d2).iBadFLG2)
-                    Input(wFile, InRoom2(i).Slots(d1, d2).iBadFLG3)
-                    Input(wFile, InRoom2(i).Slots(d1, d2).iBadFLG4)
-                    Input(wFile, InRoom2(i).Slots(d1, d2).iBadFLG5)
+                    Input(wFile, InRoom2(i).Slots(d1, d2).BadFlag1)
+                    Input(wFile, InRoom2(i).Slots(d1, d2).BadFlag2)
+                    Input(wFile, InRoom2(i).Slots(d1, d2).BadFlag3)
+                    Input(wFile, InRoom2(i).Slots(d1, d2).BadFlag4)
+                    Input(wFile, InRoom2(i).Slots(d1, d2).BadFlag5)
                 Next
             Next
         Next
@@ -434,16 +434,16 @@ Module fileinout
                     Input(wFile, InLesson(i).Slots(d1, d2).intNum(0))   'HH(d1,d2).IntNum(0)は数が入ってる
                     For j = 0 To InLesson(i).Slots(d1, d2).intNum(0)
                         Input(wFile, InLesson(i).Slots(d1, d2).intNum(j))  '授業ｺｰﾄﾞ、クラスの数だけ入ってる
-                        Input(wFile, InLesson(i).Slots(d1, d2).intKnum(j))  '連続する場合のため、同一の教室名なし
-                        Input(wFile, InLesson2(i).Slots(d1, d2).intJnum(j))  '時間リ制約用累計数
+                        Input(wFile, InLesson(i).Slots(d1, d2).KamokuNumbers(j))  '連続する場合のため、同一の教室名なし
+                        Input(wFile, InLesson2(i).Slots(d1, d2).LectureNumbers(j))  '時間リ制約用累計数
                         Input(wFile, InLesson2(i).Slots(d1, d2).intHOPT(j))  '時間リ制約用累計数
                     Next
                     Input(wFile, InLesson2(i).Slots(d1, d2).iBADCount)
-                    Input(wFile, InLesson2(i).Slots(d1, d2).iBadFLG1)
-                    Input(wFile, InLesson2(i).Slots(d1, d2).iBadFLG2)
-                    Input(wFile, InLesson2(i).Slots(d1, d2).iBadFLG3)
-                    Input(wFile, InLesson2(i).Slots(d1, d2).iBadFLG4)
-                    Input(wFile, InLesson2(i).Slots(d1, d2).iBadFLG5)
+                    Input(wFile, InLesson2(i).Slots(d1, d2).BadFlag1)
+                    Input(wFile, InLesson2(i).Slots(d1, d2).BadFlag2)
+                    Input(wFile, InLesson2(i).Slots(d1, d2).BadFlag3)
+                    Input(wFile, InLesson2(i).Slots(d1, d2).BadFlag4)
+                    Input(wFile, InLesson2(i).Slots(d1, d2).BadFlag5)
                 Next
             Next
         Next
@@ -466,16 +466,16 @@ Module fileinout
                     Input(wFile, InTeach(i).Slots(d1, d2).intNum(0))
                     For j = 0 To InTeach(i).Slots(d1, d2).intNum(0)
                         Input(wFile, InTeach(i).Slots(d1, d2).intNum(j))
-                        Input(wFile, InTeach(i).Slots(d1, d2).intKnum(j))
-                        Input(wFile, InTeach2(i).Slots(d1, d2).intJnum(j))
+                        Input(wFile, InTeach(i).Slots(d1, d2).KamokuNumbers(j))
+                        Input(wFile, InTeach2(i).Slots(d1, d2).LectureNumbers(j))
                         Input(wFile, InTeach2(i).Slots(d1, d2).intHOPT(j))
                     Next
                     Input(wFile, InTeach2(i).Slots(d1, d2).iBADCount)
-                    Input(wFile, InTeach2(i).Slots(d1, d2).iBadFLG1)
-                    Input(wFile, InTeach2(i).Slots(d1, d2).iBadFLG2)
-                    Input(wFile, InTeach2(i).Slots(d1, d2).iBadFLG3)
-                    Input(wFile, InTeach2(i).Slots(d1, d2).iBadFLG4)
-                    Input(wFile, InTeach2(i).Slots(d1, d2).iBadFLG5)
+                    Input(wFile, InTeach2(i).Slots(d1, d2).BadFlag1)
+                    Input(wFile, InTeach2(i).Slots(d1, d2).BadFlag2)
+                    Input(wFile, InTeach2(i).Slots(d1, d2).BadFlag3)
+                    Input(wFile, InTeach2(i).Slots(d1, d2).BadFlag4)
+                    Input(wFile, InTeach2(i).Slots(d1, d2).BadFlag5)
                 Next
             Next
         Next
@@ -1065,35 +1065,35 @@ MyError:
                         jname = "                 "
                         LineData += 1
                         itemData = crltList(LineData).Split(","c)
-                        Sentaku(i).CellFlags(nn).intC = itemData(0)
-                        Sentaku(i).CellFlags(nn).intL = itemData(1)
-                        Sentaku(i).CellFlags(nn).intR = itemData(2)
-                        Sentaku(i).CellFlags(nn).intT = itemData(3)
+                        Sentaku(i).CellFlags(nn).Column = itemData(0)
+                        Sentaku(i).CellFlags(nn).Left = itemData(1)
+                        Sentaku(i).CellFlags(nn).Row = itemData(2)
+                        Sentaku(i).CellFlags(nn).Top = itemData(3)
                         ' jFlg is padded to at least 33 chars, and NULs become spaces.
-                        Sentaku(i).CellFlags(nn).jFlg = CType(itemData(4), String).PadRight(33).Replace(Chr(0), " ").ToCharArray
-                        If Sentaku(i).CellFlags(nn).jFlg Is Nothing Then
-                            Sentaku(i).CellFlags(nn).jFlg = New Char(32) {}
-                        ElseIf Sentaku(i).CellFlags(nn).jFlg.Length <> 33 Then
-                            ReDim Preserve Sentaku(i).CellFlags(nn).jFlg(32)
+                        Sentaku(i).CellFlags(nn).FlagChars = CType(itemData(4), String).PadRight(33).Replace(Chr(0), " ").ToCharArray
+                        If Sentaku(i).CellFlags(nn).FlagChars Is Nothing Then
+                            Sentaku(i).CellFlags(nn).FlagChars = New Char(32) {}
+                        ElseIf Sentaku(i).CellFlags(nn).FlagChars.Length <> 33 Then
+                            ReDim Preserve Sentaku(i).CellFlags(nn).FlagChars(32)
                         End If
                         '選択状態のcrltの日本語値を日本語変数にコピー
                         jname = itemData(5)
                         ' Member 0 is neither validated nor given a name. An invalid room or
                         ' teacher is only cleared and does not set x.
                         If nn > 0 Then
-                            If Sentaku(i).CellFlags(nn).intC > gintClass20 Or Sentaku(i).CellFlags(nn).intC <= 0 Then
-                                Sentaku(i).CellFlags(nn).intC = 0
+                            If Sentaku(i).CellFlags(nn).Column > gintClass20 Or Sentaku(i).CellFlags(nn).Column <= 0 Then
+                                Sentaku(i).CellFlags(nn).Column = 0
                                 x = 1
                             End If
-                            If Sentaku(i).CellFlags(nn).intR > gintRoom Or Sentaku(i).CellFlags(nn).intR <= 0 Then
-                                Sentaku(i).CellFlags(nn).intR = 0
+                            If Sentaku(i).CellFlags(nn).Row > gintRoom Or Sentaku(i).CellFlags(nn).Row <= 0 Then
+                                Sentaku(i).CellFlags(nn).Row = 0
                             End If
-                            If Sentaku(i).CellFlags(nn).intL > gintLesson20 Or Sentaku(i).CellFlags(nn).intL <= 0 Then
-                                Sentaku(i).CellFlags(nn).intL = 0
+                            If Sentaku(i).CellFlags(nn).Left > gintLesson20 Or Sentaku(i).CellFlags(nn).Left <= 0 Then
+                                Sentaku(i).CellFlags(nn).Left = 0
                                 x = 1
                             End If
-                            If Sentaku(i).CellFlags(nn).intT > gintTeach20 Or Sentaku(i).CellFlags(nn).intT <= 0 Then
-                                Sentaku(i).CellFlags(nn).intT = 0
+                            If Sentaku(i).CellFlags(nn).Top > gintTeach20 Or Sentaku(i).CellFlags(nn).Top <= 0 Then
+                                Sentaku(i).CellFlags(nn).Top = 0
                             End If
                             ' Names longer than 16 chars split into three 16-char parts, and a
                             ' blank part falls back to the first. Example: a 20-char name gives
@@ -1144,28 +1144,28 @@ MyError:
                     For nn = 1 To Sentaku(i).Counts.numMAX
                         LineData += 1
                         itemData = crltList(LineData).Split(","c)
-                        Sentaku(i).Counts.intDnum(nn) = itemData(0)
-                        Sentaku(i).Counts.intHnum(nn) = itemData(1)
+                        Sentaku(i).Counts.DayNumbers(nn) = itemData(0)
+                        Sentaku(i).Counts.HourNumbers(nn) = itemData(1)
                         Sentaku(i).Counts.intHOPT(nn) = itemData(2)
-                        Sentaku(i).Counts.intJnum(nn) = itemData(3)
-                        Sentaku(i).Counts.intKnum(nn) = itemData(4)
+                        Sentaku(i).Counts.LectureNumbers(nn) = itemData(3)
+                        Sentaku(i).Counts.KamokuNumbers(nn) = itemData(4)
                         ' An invalid class or lesson found above drops every placement to day 0
                         ' and hour 0. The option and grouping values are kept.
                         If x > 0 Then
-                            Sentaku(i).Counts.intDnum(nn) = 0
-                            Sentaku(i).Counts.intHnum(nn) = 0
+                            Sentaku(i).Counts.DayNumbers(nn) = 0
+                            Sentaku(i).Counts.HourNumbers(nn) = 0
                         End If
                         '同時専科数の設定の場合
-                        If Sentaku(i).Counts.intKnum(nn) > nn Then
+                        If Sentaku(i).Counts.KamokuNumbers(nn) > nn Then
                             ' intKnum may not exceed nn. Both values shift down by the same
                             ' amount, and if either ends at 0 or below, both become nn. Example:
                             ' nn = 2, J = 5, K = 4 gives J = 3, K = 2. Example: nn = 1, J = 1, K =
                             ' 3 gives 1 and 1.
-                            Sentaku(i).Counts.intJnum(nn) = nn + Sentaku(i).Counts.intJnum(nn) - Sentaku(i).Counts.intKnum(nn)
-                            Sentaku(i).Counts.intKnum(nn) = nn
-                            If Sentaku(i).Counts.intJnum(nn) <= 0 Or Sentaku(i).Counts.intKnum(nn) <= 0 Then
-                                Sentaku(i).Counts.intJnum(nn) = nn
-                                Sentaku(i).Counts.intKnum(nn) = nn
+                            Sentaku(i).Counts.LectureNumbers(nn) = nn + Sentaku(i).Counts.LectureNumbers(nn) - Sentaku(i).Counts.KamokuNumbers(nn)
+                            Sentaku(i).Counts.KamokuNumbers(nn) = nn
+                            If Sentaku(i).Counts.LectureNumbers(nn) <= 0 Or Sentaku(i).Counts.KamokuNumbers(nn) <= 0 Then
+                                Sentaku(i).Counts.LectureNumbers(nn) = nn
+                                Sentaku(i).Counts.KamokuNumbers(nn) = nn
                             End If
                         End If
                     Next
@@ -1197,31 +1197,31 @@ MyError:
                     LectureTable(i).iOPT = fstriNMExpand(itemData(1))
                     LineData += 1
                     itemData = crltList(LineData).Split(","c)
-                    LectureTable(i).CellFlags.intC = itemData(0)  'クラスコード　
-                    LectureTable(i).CellFlags.intL = itemData(1)  '授業コード　
-                    LectureTable(i).CellFlags.intR = itemData(2)  '教室コード　
-                    LectureTable(i).CellFlags.intT = itemData(3)  '先生コード　
-                    LectureTable(i).CellFlags.jFlg = CType(itemData(4), String).PadRight(33).Replace(Chr(0), " ").ToCharArray
+                    LectureTable(i).CellFlags.Column = itemData(0)  'クラスコード　
+                    LectureTable(i).CellFlags.Left = itemData(1)  '授業コード　
+                    LectureTable(i).CellFlags.Row = itemData(2)  '教室コード　
+                    LectureTable(i).CellFlags.Top = itemData(3)  '先生コード　
+                    LectureTable(i).CellFlags.FlagChars = CType(itemData(4), String).PadRight(33).Replace(Chr(0), " ").ToCharArray
                     ' PadRight never shortens, so a field longer than 33 chars is cut to 33
                     ' elements here.
-                    If LectureTable(i).CellFlags.jFlg.Length <> 33 Then
-                        ReDim Preserve LectureTable(i).CellFlags.jFlg(32)
+                    If LectureTable(i).CellFlags.FlagChars.Length <> 33 Then
+                        ReDim Preserve LectureTable(i).CellFlags.FlagChars(32)
                     End If
                     ' Unlike joint-lesson members, every lecture entry including 0 is validated.
                     ' Only a bad class or lesson sets x.
-                    If LectureTable(i).CellFlags.intC > gintClass20 Or LectureTable(i).CellFlags.intC <= 0 Then
-                        LectureTable(i).CellFlags.intC = 0
+                    If LectureTable(i).CellFlags.Column > gintClass20 Or LectureTable(i).CellFlags.Column <= 0 Then
+                        LectureTable(i).CellFlags.Column = 0
                         x = 1
                     End If
-                    If LectureTable(i).CellFlags.intR > gintRoom Or LectureTable(i).CellFlags.intR <= 0 Then
-                        LectureTable(i).CellFlags.intR = 0
+                    If LectureTable(i).CellFlags.Row > gintRoom Or LectureTable(i).CellFlags.Row <= 0 Then
+                        LectureTable(i).CellFlags.Row = 0
                     End If
-                    If LectureTable(i).CellFlags.intL > gintLesson20 Or LectureTable(i).CellFlags.intL <= 0 Then
-                        LectureTable(i).CellFlags.intL = 0
+                    If LectureTable(i).CellFlags.Left > gintLesson20 Or LectureTable(i).CellFlags.Left <= 0 Then
+                        LectureTable(i).CellFlags.Left = 0
                         x = 1
                     End If
-                    If LectureTable(i).CellFlags.intT > gintTeach20 Or LectureTable(i).CellFlags.intT <= 0 Then
-                        LectureTable(i).CellFlags.intT = 0
+                    If LectureTable(i).CellFlags.Top > gintTeach20 Or LectureTable(i).CellFlags.Top <= 0 Then
+                        LectureTable(i).CellFlags.Top = 0
                     End If
 
                     LineData += 1
@@ -1230,25 +1230,25 @@ MyError:
                     For nn = 1 To LectureTable(i).Counts.numMAX
                         LineData += 1
                         itemData = crltList(LineData).Split(","c)
-                        LectureTable(i).Counts.intDnum(nn) = itemData(0)
-                        LectureTable(i).Counts.intHnum(nn) = itemData(1)
+                        LectureTable(i).Counts.DayNumbers(nn) = itemData(0)
+                        LectureTable(i).Counts.HourNumbers(nn) = itemData(1)
                         LectureTable(i).Counts.intHOPT(nn) = itemData(2)
-                        LectureTable(i).Counts.intJnum(nn) = itemData(3)
-                        LectureTable(i).Counts.intKnum(nn) = itemData(4)
+                        LectureTable(i).Counts.LectureNumbers(nn) = itemData(3)
+                        LectureTable(i).Counts.KamokuNumbers(nn) = itemData(4)
                         ' Negative day or hour values become 0 before the x reset.
-                        If LectureTable(i).Counts.intDnum(nn) < 0 Then LectureTable(i).Counts.intDnum(nn) = 0
-                        If LectureTable(i).Counts.intHnum(nn) < 0 Then LectureTable(i).Counts.intHnum(nn) = 0
+                        If LectureTable(i).Counts.DayNumbers(nn) < 0 Then LectureTable(i).Counts.DayNumbers(nn) = 0
+                        If LectureTable(i).Counts.HourNumbers(nn) < 0 Then LectureTable(i).Counts.HourNumbers(nn) = 0
                         If x > 0 Then
-                            LectureTable(i).Counts.intDnum(nn) = 0
-                            LectureTable(i).Counts.intHnum(nn) = 0
+                            LectureTable(i).Counts.DayNumbers(nn) = 0
+                            LectureTable(i).Counts.HourNumbers(nn) = 0
                         End If
                         '同時専科数の設定の場合
-                        If LectureTable(i).Counts.intKnum(nn) > nn Then
-                            LectureTable(i).Counts.intJnum(nn) = nn + LectureTable(i).Counts.intJnum(nn) - LectureTable(i).Counts.intKnum(nn)
-                            LectureTable(i).Counts.intKnum(nn) = nn
-                            If LectureTable(i).Counts.intJnum(nn) <= 0 Or LectureTable(i).Counts.intKnum(nn) <= 0 Then
-                                LectureTable(i).Counts.intJnum(nn) = nn
-                                LectureTable(i).Counts.intKnum(nn) = nn
+                        If LectureTable(i).Counts.KamokuNumbers(nn) > nn Then
+                            LectureTable(i).Counts.LectureNumbers(nn) = nn + LectureTable(i).Counts.LectureNumbers(nn) - LectureTable(i).Counts.KamokuNumbers(nn)
+                            LectureTable(i).Counts.KamokuNumbers(nn) = nn
+                            If LectureTable(i).Counts.LectureNumbers(nn) <= 0 Or LectureTable(i).Counts.KamokuNumbers(nn) <= 0 Then
+                                LectureTable(i).Counts.LectureNumbers(nn) = nn
+                                LectureTable(i).Counts.KamokuNumbers(nn) = nn
                             End If
                         End If
                     Next
@@ -1258,10 +1258,10 @@ MyError:
                 LectureTable(0).strName2 = ""
                 ' Entry 0's references are cleared as well as its names. sJSSETALL starts at 1 in
                 ' any case.
-                LectureTable(0).CellFlags.intC = 0
-                LectureTable(0).CellFlags.intR = 0
-                LectureTable(0).CellFlags.intL = 0
-                LectureTable(0).CellFlags.intT = 0
+                LectureTable(0).CellFlags.Column = 0
+                LectureTable(0).CellFlags.Row = 0
+                LectureTable(0).CellFlags.Left = 0
+                LectureTable(0).CellFlags.Top = 0
 
                 'ｸﾗｽに始まる　配置
                 LineData += 1
@@ -1284,18 +1284,18 @@ MyError:
                                 LineData += 1
                                 itemData = crltList(LineData).Split(","c)
                                 InClass(i).Slots(d1, d2).intNum(j) = itemData(0) '授業ｺｰﾄﾞ、クラスの数だけ入ってる
-                                InClass(i).Slots(d1, d2).intKnum(j) = itemData(1) '連続する場合のため、同一の教室名なし
-                                InClass2(i).Slots(d1, d2).intJnum(j) = itemData(2) '時間リ制約用累計数
+                                InClass(i).Slots(d1, d2).KamokuNumbers(j) = itemData(1) '連続する場合のため、同一の教室名なし
+                                InClass2(i).Slots(d1, d2).LectureNumbers(j) = itemData(2) '時間リ制約用累計数
                                 InClass2(i).Slots(d1, d2).intHOPT(j) = itemData(3) ' 最適化事前情報
                             Next
                             LineData += 1
                             itemData = crltList(LineData).Split(","c)
                             InClass2(i).Slots(d1, d2).iBADCount = itemData(0)
-                            InClass2(i).Slots(d1, d2).iBadFLG1 = itemData(1)
-                            InClass2(i).Slots(d1, d2).iBadFLG2 = itemData(2)
-                            InClass2(i).Slots(d1, d2).iBadFLG3 = itemData(3)
-                            InClass2(i).Slots(d1, d2).iBadFLG4 = itemData(4)
-                            InClass2(i).Slots(d1, d2).iBadFLG5 = itemData(5)
+                            InClass2(i).Slots(d1, d2).BadFlag1 = itemData(1)
+                            InClass2(i).Slots(d1, d2).BadFlag2 = itemData(2)
+                            InClass2(i).Slots(d1, d2).BadFlag3 = itemData(3)
+                            InClass2(i).Slots(d1, d2).BadFlag4 = itemData(4)
+                            InClass2(i).Slots(d1, d2).BadFlag5 = itemData(5)
                         Next
                     Next
                 Next
@@ -1316,18 +1316,18 @@ MyError:
                                 LineData += 1
                                 itemData = crltList(LineData).Split(","c)
                                 InRoom(i).Slots(d1, d2).intNum(j) = itemData(0) '授業ｺｰﾄﾞ、クラスの数だけ入ってる
-                                InRoom(i).Slots(d1, d2).intKnum(j) = itemData(1) '連続する場合のため、同一の教室名なし
-                                InRoom2(i).Slots(d1, d2).intJnum(j) = itemData(2) '時間リ制約用累計数
+                                InRoom(i).Slots(d1, d2).KamokuNumbers(j) = itemData(1) '連続する場合のため、同一の教室名なし
+                                InRoom2(i).Slots(d1, d2).LectureNumbers(j) = itemData(2) '時間リ制約用累計数
                                 InRoom2(i).Slots(d1, d2).intHOPT(j) = itemData(3) '時間リ制約用累計数
                             Next
                             LineData += 1
                             itemData = crltList(LineData).Split(","c)
                             InRoom2(i).Slots(d1, d2).iBADCount = itemData(0)
-                            InRoom2(i).Slots(d1, d2).iBadFLG1 = itemData(1)
-                            InRoom2(i).Slots(d1, d2).iBadFLG2 = itemData(2)
-                            InRoom2(i).Slots(d1, d2).iBadFLG3 = itemData(3)
-                            InRoom2(i).Slots(d1, d2).iBadFLG4 = itemData(4)
-                            InRoom2(i).Slots(d1, d2).iBadFLG5 = itemData(5)
+                            InRoom2(i).Slots(d1, d2).BadFlag1 = itemData(1)
+                            InRoom2(i).Slots(d1, d2).BadFlag2 = itemData(2)
+                            InRoom2(i).Slots(d1, d2).BadFlag3 = itemData(3)
+                            InRoom2(i).Slots(d1, d2).BadFlag4 = itemData(4)
+                            InRoom2(i).Slots(d1, d2).BadFlag5 = itemData(5)
                         Next
                     Next
                 Next
@@ -1348,18 +1348,18 @@ MyError:
                                 LineData += 1
                                 itemData = crltList(LineData).Split(","c)
                                 InLesson(i).Slots(d1, d2).intNum(j) = itemData(0) '授業ｺｰﾄﾞ、クラスの数だけ入ってる
-                                InLesson(i).Slots(d1, d2).intKnum(j) = itemData(1) '連続する場合のため、同一の教室名なし
-                                InLesson2(i).Slots(d1, d2).intJnum(j) = itemData(2) '時間リ制約用累計数
+                                InLesson(i).Slots(d1, d2).KamokuNumbers(j) = itemData(1) '連続する場合のため、同一の教室名なし
+                                InLesson2(i).Slots(d1, d2).LectureNumbers(j) = itemData(2) '時間リ制約用累計数
                                 InLesson2(i).Slots(d1, d2).intHOPT(j) = itemData(3) '時間リ制約用累計数
                             Next
                             LineData += 1
                             itemData = crltList(LineData).Split(","c)
                             InLesson2(i).Slots(d1, d2).iBADCount = itemData(0)
-                            InLesson2(i).Slots(d1, d2).iBadFLG1 = itemData(1)
-                            InLesson2(i).Slots(d1, d2).iBadFLG2 = itemData(2)
-                            InLesson2(i).Slots(d1, d2).iBadFLG3 = itemData(3)
-                            InLesson2(i).Slots(d1, d2).iBadFLG4 = itemData(4)
-                            InLesson2(i).Slots(d1, d2).iBadFLG5 = itemData(5)
+                            InLesson2(i).Slots(d1, d2).BadFlag1 = itemData(1)
+                            InLesson2(i).Slots(d1, d2).BadFlag2 = itemData(2)
+                            InLesson2(i).Slots(d1, d2).BadFlag3 = itemData(3)
+                            InLesson2(i).Slots(d1, d2).BadFlag4 = itemData(4)
+                            InLesson2(i).Slots(d1, d2).BadFlag5 = itemData(5)
                         Next
                     Next
                 Next
@@ -1380,18 +1380,18 @@ MyError:
                                 LineData += 1
                                 itemData = crltList(LineData).Split(","c)
                                 InTeach(i).Slots(d1, d2).intNum(j) = itemData(0)
-                                InTeach(i).Slots(d1, d2).intKnum(j) = itemData(1)
-                                InTeach2(i).Slots(d1, d2).intJnum(j) = itemData(2)
+                                InTeach(i).Slots(d1, d2).KamokuNumbers(j) = itemData(1)
+                                InTeach2(i).Slots(d1, d2).LectureNumbers(j) = itemData(2)
                                 InTeach2(i).Slots(d1, d2).intHOPT(j) = itemData(3)
                             Next
                             LineData += 1
                             itemData = crltList(LineData).Split(","c)
                             InTeach2(i).Slots(d1, d2).iBADCount = itemData(0)
-                            InTeach2(i).Slots(d1, d2).iBadFLG1 = itemData(1)
-                            InTeach2(i).Slots(d1, d2).iBadFLG2 = itemData(2)
-                            InTeach2(i).Slots(d1, d2).iBadFLG3 = itemData(3)
-                            InTeach2(i).Slots(d1, d2).iBadFLG4 = itemData(4)
-                            InTeach2(i).Slots(d1, d2).iBadFLG5 = itemData(5)
+                            InTeach2(i).Slots(d1, d2).BadFlag1 = itemData(1)
+                            InTeach2(i).Slots(d1, d2).BadFlag2 = itemData(2)
+                            InTeach2(i).Slots(d1, d2).BadFlag3 = itemData(3)
+                            InTeach2(i).Slots(d1, d2).BadFlag4 = itemData(4)
+                            InTeach2(i).Slots(d1, d2).BadFlag5 = itemData(5)
                         Next
                     Next
                 Next
@@ -1500,34 +1500,34 @@ MyError:
                 ' reference, so edits do not reach gintKihon.
                 LectureTable(ii).iOPT.Cells = gintKihon.Cells.Clone()
                 ' Placements count only when all four references are nonzero.
-                If LectureTable(ii).CellFlags.intC <> 0 And LectureTable(ii).CellFlags.intR <> 0 And LectureTable(ii).CellFlags.intL <> 0 And LectureTable(ii).CellFlags.intT <> 0 Then
+                If LectureTable(ii).CellFlags.Column <> 0 And LectureTable(ii).CellFlags.Row <> 0 And LectureTable(ii).CellFlags.Left <> 0 And LectureTable(ii).CellFlags.Top <> 0 Then
                     If LectureTable(ii).Counts.numMAX > 0 Then
                         y = 0
                         For i = 1 To LectureTable(ii).Counts.numMAX
                             ' A placement with a day or hour of 0 leaves the grid cell as copied
                             ' from gintKihon.
-                            If LectureTable(ii).Counts.intDnum(i) > 0 And LectureTable(ii).Counts.intHnum(i) > 0 Then
-                                LectureTable(ii).iOPT.Cells(LectureTable(ii).Counts.intDnum(i), LectureTable(ii).Counts.intHnum(i)) = LectureTable(ii).Counts.intHOPT(i)
+                            If LectureTable(ii).Counts.DayNumbers(i) > 0 And LectureTable(ii).Counts.HourNumbers(i) > 0 Then
+                                LectureTable(ii).iOPT.Cells(LectureTable(ii).Counts.DayNumbers(i), LectureTable(ii).Counts.HourNumbers(i)) = LectureTable(ii).Counts.intHOPT(i)
                             End If
                             ' Above 19, the placement is counted in KomaCount but never in
                             ' gintNOKORI, even at day 0 and hour 0.
                             If LectureTable(ii).Counts.intHOPT(i) > 19 Then
-                                xx = LectureTable(ii).Counts.intDnum(i)
-                                yy = LectureTable(ii).Counts.intHnum(i)
+                                xx = LectureTable(ii).Counts.DayNumbers(i)
+                                yy = LectureTable(ii).Counts.HourNumbers(i)
                                 '同時専科チェック
                                 OxCount = 0
                                 For j = 1 To LectureTable(ii).Counts.numMAX
-                                    If LectureTable(ii).Counts.intJnum(i) = LectureTable(ii).Counts.intJnum(j) Then
+                                    If LectureTable(ii).Counts.LectureNumbers(i) = LectureTable(ii).Counts.LectureNumbers(j) Then
                                         OxCount += 1
                                         '同時専科は数を数える。
                                     End If
                                 Next
-                                y = LectureTable(ii).Counts.intJnum(i)
+                                y = LectureTable(ii).Counts.LectureNumbers(i)
                                 KomaCount += 1
                             Else
-                                y = LectureTable(ii).Counts.intJnum(i)
+                                y = LectureTable(ii).Counts.LectureNumbers(i)
                                 KomaCount += 1
-                                If LectureTable(ii).Counts.intDnum(i) = 0 And LectureTable(ii).Counts.intHnum(i) = 0 Then
+                                If LectureTable(ii).Counts.DayNumbers(i) = 0 And LectureTable(ii).Counts.HourNumbers(i) = 0 Then
                                     gintNOKORI += 1
                                 End If
                             End If
@@ -1547,10 +1547,10 @@ MyError:
                         ' Members run from 1, and each member with a zero reference adds one to
                         ' errSJUGYO. A joint lesson with intCRLTMAX = 0 is neither checked nor
                         ' counted.
-                        If Sentaku(j).CellFlags(ii).intC = 0 Or
-                           Sentaku(j).CellFlags(ii).intR = 0 Or
-                           Sentaku(j).CellFlags(ii).intL = 0 Or
-                           Sentaku(j).CellFlags(ii).intT = 0 Then
+                        If Sentaku(j).CellFlags(ii).Column = 0 Or
+                           Sentaku(j).CellFlags(ii).Row = 0 Or
+                           Sentaku(j).CellFlags(ii).Left = 0 Or
+                           Sentaku(j).CellFlags(ii).Top = 0 Then
                             errSJUGYO += 1
                             x = 1
                         End If
@@ -1562,27 +1562,27 @@ MyError:
                         Else
                             y = 0
                             For i = 1 To Sentaku(j).Counts.numMAX
-                                If Sentaku(j).Counts.intDnum(i) > 0 And Sentaku(j).Counts.intHnum(i) > 0 Then
-                                    Sentaku(j).iOPT.Cells(Sentaku(j).Counts.intDnum(i), Sentaku(j).Counts.intHnum(i)) = Sentaku(j).Counts.intHOPT(i)
+                                If Sentaku(j).Counts.DayNumbers(i) > 0 And Sentaku(j).Counts.HourNumbers(i) > 0 Then
+                                    Sentaku(j).iOPT.Cells(Sentaku(j).Counts.DayNumbers(i), Sentaku(j).Counts.HourNumbers(i)) = Sentaku(j).Counts.intHOPT(i)
                                 End If
                                 ' For joint lessons the threshold is 39 instead of the lecture's
                                 ' 19.
                                 If Sentaku(j).Counts.intHOPT(i) > 39 Then
-                                    xx = Sentaku(j).Counts.intDnum(i)
-                                    yy = Sentaku(j).Counts.intHnum(i)
+                                    xx = Sentaku(j).Counts.DayNumbers(i)
+                                    yy = Sentaku(j).Counts.HourNumbers(i)
                                     '同時専科チェック
                                     OxCount = 0
                                     For i1 = 1 To Sentaku(j).Counts.numMAX
-                                        If Sentaku(j).Counts.intJnum(i) = Sentaku(j).Counts.intJnum(i1) Then
+                                        If Sentaku(j).Counts.LectureNumbers(i) = Sentaku(j).Counts.LectureNumbers(i1) Then
                                             OxCount += 1
                                         End If
                                     Next
-                                    y = Sentaku(j).Counts.intJnum(i)
+                                    y = Sentaku(j).Counts.LectureNumbers(i)
                                     KomaCount += 1
                                 Else
-                                    y = Sentaku(j).Counts.intJnum(i)
+                                    y = Sentaku(j).Counts.LectureNumbers(i)
                                     KomaCount += 1
-                                    If Sentaku(j).Counts.intDnum(i) = 0 And Sentaku(j).Counts.intHnum(i) = 0 Then
+                                    If Sentaku(j).Counts.DayNumbers(i) = 0 And Sentaku(j).Counts.HourNumbers(i) = 0 Then
                                         gintNOKORI += 1
                                     End If
                                 End If

@@ -50,23 +50,23 @@ Module fileout
 		Dim STRPATHfn As String
 		Select Case intSEL
 			Case 0
-				fmdiSt.cdlgMdiOpen.Title = "Ｖ３形式ファイル(CLASS001)を指定"
-				fmdiSt.cdlgMdiSave.Title = "Ｖ３形式ファイル(CLASS001)を指定"
-				fmdiSt.cdlgMdiOpen.FileName = "CLASS001"
-				fmdiSt.cdlgMdiSave.FileName = "CLASS001"
-				fmdiSt.cdlgMdiOpen.DefaultExt = ""
-				fmdiSt.cdlgMdiSave.DefaultExt = ""
-				fmdiSt.cdlgMdiOpen.Filter = gconstFileoutFilter0
-				fmdiSt.cdlgMdiSave.Filter = gconstFileoutFilter0
-				fmdiSt.cdlgMdiOpen.CheckFileExists = True
-				fmdiSt.cdlgMdiOpen.CheckPathExists = True
-				fmdiSt.cdlgMdiOpen.ShowReadOnly = False
+				MdiStartForm.cdlgMdiOpen.Title = "Ｖ３形式ファイル(CLASS001)を指定"
+				MdiStartForm.cdlgMdiSave.Title = "Ｖ３形式ファイル(CLASS001)を指定"
+				MdiStartForm.cdlgMdiOpen.FileName = "CLASS001"
+				MdiStartForm.cdlgMdiSave.FileName = "CLASS001"
+				MdiStartForm.cdlgMdiOpen.DefaultExt = ""
+				MdiStartForm.cdlgMdiSave.DefaultExt = ""
+				MdiStartForm.cdlgMdiOpen.Filter = gconstFileoutFilter0
+				MdiStartForm.cdlgMdiSave.Filter = gconstFileoutFilter0
+				MdiStartForm.cdlgMdiOpen.CheckFileExists = True
+				MdiStartForm.cdlgMdiOpen.CheckPathExists = True
+				MdiStartForm.cdlgMdiOpen.ShowReadOnly = False
 
 				On Error GoTo VBTAOFLBL
-				fmdiSt.cdlgMdiOpen.ShowDialog()
-				fmdiSt.cdlgMdiSave.FileName = fmdiSt.cdlgMdiOpen.FileName
+				MdiStartForm.cdlgMdiOpen.ShowDialog()
+				MdiStartForm.cdlgMdiSave.FileName = MdiStartForm.cdlgMdiOpen.FileName
 				'
-				STRPATHfn = fmdiSt.cdlgMdiOpen.FileName
+				STRPATHfn = MdiStartForm.cdlgMdiOpen.FileName
 				' Strips the file name but keeps the trailing backslash, so "C:\data\CLASS001"
 				' becomes "C:\data\". The length check stops the loop on a path that has no
 				' backslash.
@@ -75,60 +75,60 @@ Module fileout
 				Loop
 				'mainly file input
 			Case 1
-				fmdiSt.cdlgMdiOpen.Title = "時間割データファイルを指定してください"
-				fmdiSt.cdlgMdiSave.Title = "時間割データファイルを指定してください"
-				fmdiSt.cdlgMdiOpen.FileName = ""
-				fmdiSt.cdlgMdiSave.FileName = ""
-				fmdiSt.cdlgMdiOpen.DefaultExt = ".ide"
-				fmdiSt.cdlgMdiSave.DefaultExt = ".ide"
-				fmdiSt.cdlgMdiOpen.Filter = "時間割データ (*.ide)|*.ide|時間割データ (*.idd)|*.idd" '
-				fmdiSt.cdlgMdiSave.Filter = "時間割データ (*.ide)|*.ide|時間割データ (*.idd)|*.idd"
-				fmdiSt.cdlgMdiOpen.CheckFileExists = True
-				fmdiSt.cdlgMdiOpen.CheckPathExists = True
-				fmdiSt.cdlgMdiOpen.ShowReadOnly = False
+				MdiStartForm.cdlgMdiOpen.Title = "時間割データファイルを指定してください"
+				MdiStartForm.cdlgMdiSave.Title = "時間割データファイルを指定してください"
+				MdiStartForm.cdlgMdiOpen.FileName = ""
+				MdiStartForm.cdlgMdiSave.FileName = ""
+				MdiStartForm.cdlgMdiOpen.DefaultExt = ".ide"
+				MdiStartForm.cdlgMdiSave.DefaultExt = ".ide"
+				MdiStartForm.cdlgMdiOpen.Filter = "時間割データ (*.ide)|*.ide|時間割データ (*.idd)|*.idd" '
+				MdiStartForm.cdlgMdiSave.Filter = "時間割データ (*.ide)|*.ide|時間割データ (*.idd)|*.idd"
+				MdiStartForm.cdlgMdiOpen.CheckFileExists = True
+				MdiStartForm.cdlgMdiOpen.CheckPathExists = True
+				MdiStartForm.cdlgMdiOpen.ShowReadOnly = False
 				On Error GoTo VBTAOFLBL
-				fmdiSt.cdlgMdiOpen.ShowDialog()
-				fmdiSt.cdlgMdiSave.FileName = fmdiSt.cdlgMdiOpen.FileName
-				STRPATHfn = fmdiSt.cdlgMdiOpen.FileName
+				MdiStartForm.cdlgMdiOpen.ShowDialog()
+				MdiStartForm.cdlgMdiSave.FileName = MdiStartForm.cdlgMdiOpen.FileName
+				STRPATHfn = MdiStartForm.cdlgMdiOpen.FileName
 				'
 			Case 11
-				fmdiSt.cdlgMdiOpen.Title = "保存先の時間割データファイル名を指定（入力）"
-				fmdiSt.cdlgMdiSave.Title = "保存先の時間割データファイル名を指定（入力）"
-				fmdiSt.cdlgMdiOpen.FileName = ""
-				fmdiSt.cdlgMdiSave.FileName = ""
-				fmdiSt.cdlgMdiOpen.DefaultExt = ".idd"
-				fmdiSt.cdlgMdiSave.DefaultExt = ".idd"
-				fmdiSt.cdlgMdiOpen.Filter = gconstFileoutFilter1 '
-				fmdiSt.cdlgMdiSave.Filter = gconstFileoutFilter1 '
-				fmdiSt.cdlgMdiOpen.CheckFileExists = False
-				fmdiSt.cdlgMdiOpen.CheckPathExists = False
-				fmdiSt.cdlgMdiOpen.ShowReadOnly = False
-				fmdiSt.cdlgMdiSave.OverwritePrompt = True
+				MdiStartForm.cdlgMdiOpen.Title = "保存先の時間割データファイル名を指定（入力）"
+				MdiStartForm.cdlgMdiSave.Title = "保存先の時間割データファイル名を指定（入力）"
+				MdiStartForm.cdlgMdiOpen.FileName = ""
+				MdiStartForm.cdlgMdiSave.FileName = ""
+				MdiStartForm.cdlgMdiOpen.DefaultExt = ".idd"
+				MdiStartForm.cdlgMdiSave.DefaultExt = ".idd"
+				MdiStartForm.cdlgMdiOpen.Filter = gconstFileoutFilter1 '
+				MdiStartForm.cdlgMdiSave.Filter = gconstFileoutFilter1 '
+				MdiStartForm.cdlgMdiOpen.CheckFileExists = False
+				MdiStartForm.cdlgMdiOpen.CheckPathExists = False
+				MdiStartForm.cdlgMdiOpen.ShowReadOnly = False
+				MdiStartForm.cdlgMdiSave.OverwritePrompt = True
 				'
 				On Error GoTo VBTAOFLBL
-				fmdiSt.cdlgMdiSave.ShowDialog()
-				fmdiSt.cdlgMdiOpen.FileName = fmdiSt.cdlgMdiSave.FileName
-				STRPATHfn = fmdiSt.cdlgMdiOpen.FileName
+				MdiStartForm.cdlgMdiSave.ShowDialog()
+				MdiStartForm.cdlgMdiOpen.FileName = MdiStartForm.cdlgMdiSave.FileName
+				STRPATHfn = MdiStartForm.cdlgMdiOpen.FileName
 			Case gconstFilePrint
-				fmdiSt.cdlgMdiOpen.Title = "出力先のファイル名を指定（入力）"
-				fmdiSt.cdlgMdiSave.Title = "出力先のファイル名を指定（入力）"
+				MdiStartForm.cdlgMdiOpen.Title = "出力先のファイル名を指定（入力）"
+				MdiStartForm.cdlgMdiSave.Title = "出力先のファイル名を指定（入力）"
 				'
-				fmdiSt.cdlgMdiOpen.DefaultExt = ".txt"
-				fmdiSt.cdlgMdiSave.DefaultExt = ".txt"
-				fmdiSt.cdlgMdiOpen.Filter = gconstFileoutFilter4
-				fmdiSt.cdlgMdiSave.Filter = gconstFileoutFilter4
+				MdiStartForm.cdlgMdiOpen.DefaultExt = ".txt"
+				MdiStartForm.cdlgMdiSave.DefaultExt = ".txt"
+				MdiStartForm.cdlgMdiOpen.Filter = gconstFileoutFilter4
+				MdiStartForm.cdlgMdiSave.Filter = gconstFileoutFilter4
 				'
-				fmdiSt.cdlgMdiOpen.CheckFileExists = False
-				fmdiSt.cdlgMdiOpen.CheckPathExists = False
-				fmdiSt.cdlgMdiOpen.ShowReadOnly = False
-				fmdiSt.cdlgMdiSave.OverwritePrompt = True
+				MdiStartForm.cdlgMdiOpen.CheckFileExists = False
+				MdiStartForm.cdlgMdiOpen.CheckPathExists = False
+				MdiStartForm.cdlgMdiOpen.ShowReadOnly = False
+				MdiStartForm.cdlgMdiSave.OverwritePrompt = True
 				On Error GoTo VBTAOFLBL
 				'
-				If fmdiSt.cdlgMdiSave.ShowDialog() = Windows.Forms.DialogResult.Cancel Then '
+				If MdiStartForm.cdlgMdiSave.ShowDialog() = Windows.Forms.DialogResult.Cancel Then '
 					GoTo VBTAOFLBL
 				End If
-				fmdiSt.cdlgMdiOpen.FileName = fmdiSt.cdlgMdiSave.FileName
-				STRPATHfn = fmdiSt.cdlgMdiOpen.FileName
+				MdiStartForm.cdlgMdiOpen.FileName = MdiStartForm.cdlgMdiSave.FileName
+				STRPATHfn = MdiStartForm.cdlgMdiOpen.FileName
 				'
 		End Select
 		On Error GoTo 0

@@ -176,7 +176,7 @@ Partial Friend Class fmdcPrnFrm2
         Next
 
         If closetype = 0 Then
-            frmSenPrn1.Show()
+            PrintTargetSelectForm.Show()
 
         ElseIf gintPrnBANGO < 3 Then
 
@@ -208,7 +208,7 @@ Partial Friend Class fmdcPrnFrm2
             Exit Sub
         Else
             Me.Visible = False
-            fmdcPrnFrm6.Show()
+            SubjectSelectionForm.Show()
         End If
 
     End Sub

@@ -165,7 +165,7 @@ Friend Class fmdcPrnFrm3
 			End If
 		Next 
         If closetype = 0 Then
-            frmSenPrn1.Show()
+            PrintTargetSelectForm.Show()
             '12:印刷
         ElseIf gintPrnBANGO = 12 Then
             fmdiNenkan.PrintDialog1.Document = PrinterSetNT.PrnDoc

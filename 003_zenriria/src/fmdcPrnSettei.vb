@@ -33,29 +33,29 @@ Friend Class fmdcPrnSettei
     End Sub
 
     Private Sub ComPrnSetFont_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comPrnSetFont.Click
-        fmdiSt.cdlgMdiFont.ShowEffects = True
-        fmdiSt.cdlgMdiFont.FontMustExist = True
+        MdiStartForm.cdlgMdiFont.ShowEffects = True
+        MdiStartForm.cdlgMdiFont.FontMustExist = True
         ' The dialog's result is not checked. On Cancel, the Font set in Load is copied back into
         ' the globals. Any error jumps to ErrProc and skips the remaining assignments, so the
         ' globals can be left partly updated.
         On Error GoTo ErrProc
-        fmdiSt.cdlgMdiFont.ShowDialog()
+        MdiStartForm.cdlgMdiFont.ShowDialog()
         '選択したフォントをプリンタダイアログへセットする
-        fmdiNenkan.PrintDialog1.PrinterSettings.MaximumPage = fmdiSt.cdlgMdiFont.MaxSize
-        fmdiNenkan.PrintDialog1.PrinterSettings.MinimumPage = fmdiSt.cdlgMdiFont.MinSize
+        fmdiNenkan.PrintDialog1.PrinterSettings.MaximumPage = MdiStartForm.cdlgMdiFont.MaxSize
+        fmdiNenkan.PrintDialog1.PrinterSettings.MinimumPage = MdiStartForm.cdlgMdiFont.MinSize
 
 
-        PRNfont = fmdiSt.cdlgMdiFont.Font
+        PRNfont = MdiStartForm.cdlgMdiFont.Font
 
-        _lblFontSET_0.Text = fmdiSt.cdlgMdiFont.Font.Name
+        _lblFontSET_0.Text = MdiStartForm.cdlgMdiFont.Font.Name
         ' CInt rounds half to even, so a size of 10.5 shows as 10 and 11.5 shows as 12.
-        _lblFontSET_3.Text = CStr(CInt(fmdiSt.cdlgMdiFont.Font.Size))
-        gstrRFontName = fmdiSt.cdlgMdiFont.Font.Name
-        gintRFontSize = fmdiSt.cdlgMdiFont.Font.Size
-        gstrRFontBold = fmdiSt.cdlgMdiFont.Font.Bold
-        gstrRFontItalic = fmdiSt.cdlgMdiFont.Font.Italic
-        gstrRFontStrike = fmdiSt.cdlgMdiFont.Font.Strikeout
-        gstrRFontLine = fmdiSt.cdlgMdiFont.Font.Underline
+        _lblFontSET_3.Text = CStr(CInt(MdiStartForm.cdlgMdiFont.Font.Size))
+        gstrRFontName = MdiStartForm.cdlgMdiFont.Font.Name
+        gintRFontSize = MdiStartForm.cdlgMdiFont.Font.Size
+        gstrRFontBold = MdiStartForm.cdlgMdiFont.Font.Bold
+        gstrRFontItalic = MdiStartForm.cdlgMdiFont.Font.Italic
+        gstrRFontStrike = MdiStartForm.cdlgMdiFont.Font.Strikeout
+        gstrRFontLine = MdiStartForm.cdlgMdiFont.Font.Underline
 
 ErrProc:
         On Error GoTo 0
@@ -70,7 +70,7 @@ ErrProc:
                 gintRPriterTateyo = cmbPrnSet1.SelectedItem 'コンボボックスの値格納
                 gintRPriterYokoyo = cmbPrnSet3.SelectedItem 'コンボボックスの値格納
                 'フォント指定を行う
-                frmSenPrn1.Show()         '上, 左余白のフォームを表示
+                PrintTargetSelectForm.Show()         '上, 左余白のフォームを表示
                 Call subSetPrinterReg() '設定値を保存
 
                 Me.Close()
@@ -84,7 +84,7 @@ ErrProc:
                 gintRPriterTateyo = cmbPrnSet1.SelectedItem 'コンボボックスの値格納
                 gintRPriterYokoyo = cmbPrnSet3.SelectedItem 'コンボボックスの値格納
                 'フォント指定を行う
-                frmSenPrn1.Show()         '上, 左余白のフォームを表示
+                PrintTargetSelectForm.Show()         '上, 左余白のフォームを表示
                 Call subSetPrinterReg() '設定値を保存
 
                 Me.Close()
@@ -146,7 +146,7 @@ ErrPrinter:
         ' Style flags are combined with Or, and Regular is zero, so a False flag adds nothing. For
         ' example, Bold and Italic give 1 Or 2 = 3. Trim drops spaces around the stored name
         ' before the Font is built.
-        fmdiSt.cdlgMdiFont.Font = New System.Drawing.Font(Trim(gstrRFontName), gintRFontSize, CType((IIf(gstrRFontBold, FontStyle.Bold, FontStyle.Regular) _
+        MdiStartForm.cdlgMdiFont.Font = New System.Drawing.Font(Trim(gstrRFontName), gintRFontSize, CType((IIf(gstrRFontBold, FontStyle.Bold, FontStyle.Regular) _
                                     Or IIf(gstrRFontItalic, FontStyle.Italic, FontStyle.Regular) _
                                     Or IIf(gstrRFontStrike, FontStyle.Strikeout, FontStyle.Regular) _
                                     Or IIf(gstrRFontLine, FontStyle.Underline, FontStyle.Regular)), System.Drawing.FontStyle)

@@ -104,7 +104,7 @@ Friend Class fmdiNenkan
                 Call SetMousePtr(gintMOUSE_HOURGLASS) 'basCommon.bas
                 Call subGetNewNFile() '遅い（２秒弱）
                 If gstrNDestName <> "" Then
-                    If Right(gstrNDestName, 1) = "n" Or Right(gstrNDestName, 1) = "N" Then
+                    If Strings.Right(gstrNDestName, 1) = "n" Or Strings.Right(gstrNDestName, 1) = "N" Then
                         MsgBox("年間計画ファイル(.idn)を読み込みました。保存の際には年間実績ファイル(.idj)として拡張子が変わって保存されます", MsgBoxStyle.OkOnly, "確認")
                         Dim lenG As Short
                         lenG = Len(gstrNDestName)
@@ -318,7 +318,7 @@ Friend Class fmdiNenkan
                 ' Any name ending in n or N gets its last letter replaced by j, e.g. "plan.idn"
                 ' becomes "plan.idj", so a later save goes to a new file rather than the plan
                 ' file.
-                If Right(gstrNDestName, 1) = "n" Or Right(gstrNDestName, 1) = "N" Then
+                If Strings.Right(gstrNDestName, 1) = "n" Or Strings.Right(gstrNDestName, 1) = "N" Then
                     MsgBox("年間計画ファイル(.idn)を読み込みました。保存の際には年間実績ファイル(.idj)として拡張子が変わって保存されます", MsgBoxStyle.OkOnly, "確認")
                     Dim lenG As Short
                     lenG = Len(gstrNDestName)
@@ -440,7 +440,7 @@ Friend Class fmdiNenkan
 
                 ' 0 is Monday through 6 Sunday; any other value gives blank padding of the same
                 ' width.
-                Select Case workNenKan(1).intYOBI
+                Select Case workNenKan(1).WeekdayIndex
                     Case 0
                         dayN = "（月）"
                     Case 1
@@ -679,7 +679,7 @@ Friend Class fmdiNenkan
                     Exit Sub
                 End If
                 Call MdiUnAll()
-                frmSenPrn1.Show()
+                PrintTargetSelectForm.Show()
             ' Setting the flag to 0 before Me.Close keeps FormClosing from asking a second time.
             Case 99
                 Call MdiUnAll()
@@ -754,7 +754,7 @@ Friend Class fmdiNenkan
             Case 10
                 frmJyuDilgClass.Show()
             Case 12
-                frmJyuDilgClassA.Show()
+                ClassLessonResultsForm.Show()
             Case 20
                 frmJyuDilgTea.Show()
             Case 22
@@ -849,8 +849,8 @@ Friend Class fmdiNenkan
     ''' The print selection window is shown again once printing ends.
     ''' </summary>
     Private Sub PrintDocument1_EndPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.EndPrint
-        If Not frmSenPrn1.Visible Then
-            frmSenPrn1.Show()
+        If Not PrintTargetSelectForm.Visible Then
+            PrintTargetSelectForm.Show()
         End If
     End Sub
 	

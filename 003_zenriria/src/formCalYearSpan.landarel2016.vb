@@ -242,7 +242,7 @@ Partial Friend Class frmCalChilSet
 
                 '2009/01/23 状態を変更する場合だけ処理を行う
                 If Check1.CheckState = System.Windows.Forms.CheckState.Unchecked Or _
-                    (Check1.CheckState = System.Windows.Forms.CheckState.Checked And workNenKan(workNenIndex).intYOBI < 5) Then
+                    (Check1.CheckState = System.Windows.Forms.CheckState.Checked And workNenKan(workNenIndex).WeekdayIndex < 5) Then
 
                     '月曜から日曜まで
                     If _Option1_0.Checked = True Then
@@ -280,7 +280,7 @@ Partial Friend Class frmCalChilSet
                         End If
                     Else
                         If lngNum = 1 Then
-                            If workNenKan(workNenIndex).intYOBI = 5 Then
+                            If workNenKan(workNenIndex).WeekdayIndex = 5 Then
                                 workNenKan(workNenIndex).intJigen(0) = 8
                             Else
                                 workNenKan(workNenIndex).intJigen(0) = 1

@@ -500,6 +500,7 @@ Partial Class frmCalChilSet2
         Me.Grid1.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
         Me.Grid1.Location = New System.Drawing.Point(0, 0)
         Me.Grid1.Name = "Grid1"
+        Me.Grid1.AllowUserToAddRows = False
         Me.Grid1.RowHeadersVisible = False
         Me.Grid1.RowTemplate.Height = 21
         Me.Grid1.Size = New System.Drawing.Size(495, 287)

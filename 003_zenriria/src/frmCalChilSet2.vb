@@ -120,7 +120,7 @@ Friend Class frmCalChilSet2
         ' Combo0 items share their index with strLname (combSET builds them that way), so
         ' SelectedIndex is stored directly as Lnum.
         Grid1(c0C, c0R).Value = basFileN.strLname(Combo0.SelectedIndex)
-        basFileN.WorkNnTBL(basFileN.workNenIndex).CL(Int((c0R + 1) / 2)).Lnum(c0C) = Combo0.SelectedIndex
+        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(Int((c0R + 1) / 2)).LessonNumbers(c0C) = Combo0.SelectedIndex
         If Combo0.SelectedIndex > basFileN.LessonNameCount Then
             gyojiSET(c0C, c0C, c0R, c0R)
         End If
@@ -167,7 +167,7 @@ Friend Class frmCalChilSet2
         ' An empty selection is treated as item 0. Combo1 items share their index with strTname.
         If Combo1.SelectedIndex < 0 Then Combo1.SelectedIndex = 0
         Grid1(c1C, c1R).Value = basFileN.strTname(Combo1.SelectedIndex)
-        basFileN.WorkNnTBL(basFileN.workNenIndex).CL(Int((c1R + 1) / 2)).Tnum(c1C) = Combo1.SelectedIndex
+        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(Int((c1R + 1) / 2)).TeacherNumbers(c1C) = Combo1.SelectedIndex
         If SFin Then UpdateFlg = 1
         AllDELflg = 0
         Grid1(c1BC, c1BR).Selected = True
@@ -209,7 +209,7 @@ Friend Class frmCalChilSet2
         Grid1(c2C, c2R).Value = FandS.CMBGetItemString(Combo2, Combo2.SelectedIndex)
 
         ' Stores the band for this period. In band mode item n is band n, and item 0 clears it.
-        basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(c2C) = Combo2.SelectedIndex
+        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(c2C) = Combo2.SelectedIndex
         If SFin Then UpdateFlg = 1
         AllDELflg = 0
         Call basCommon.SetMousePtr(basCommon.gintMOUSE_DEFAULT)
@@ -243,7 +243,7 @@ Friend Class frmCalChilSet2
                 ' the timetable slot for the day. Each day takes 8 slots, so intDayindex 3, period
                 ' 2 reads gintobiNum(18).
                 For i = 1 To filedefine.gintHMAX
-                    c4(i) = basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i)
+                    c4(i) = basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i)
                     If c4(i) = 0 And basFileN.strOBIflg = "" Then
                         If basFileN.workNenKan(basFileN.workNenIndex).intDayindex > 0 Then
                             c4(i) = basFileN.gintobiNum(((basFileN.workNenKan(basFileN.workNenIndex).intDayindex - 1) * 8) + i)
@@ -320,9 +320,9 @@ Friend Class frmCalChilSet2
                         NCL = j
                         NJG = Int((MCL + 1) / 2)
                         If MCL Mod 2 = 1 Then
-                            basFileN.WorkNnTBL(basFileN.workNenIndex).CL(NJG).Lnum(NCL) = 0
+                            basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(NJG).LessonNumbers(NCL) = 0
                         Else
-                            basFileN.WorkNnTBL(basFileN.workNenIndex).CL(NJG).Tnum(NCL) = 0
+                            basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(NJG).TeacherNumbers(NCL) = 0
                         End If
                     End If
                 Next i
@@ -358,14 +358,14 @@ Friend Class frmCalChilSet2
                                         If filedefine.KOMA(MJG).intType = 2 Or filedefine.KOMA(MJG).intType = 3 Then
                                             '半期・学期行事
                                             lngUNDO = Int(filedefine.KOMA(MJG).intNum / 100)
-                                            basFileN.WorkNnTBL(basFileN.workNenIndex).CL(NJG).CNUM = NJG
-                                            basFileN.WorkNnTBL(basFileN.workNenIndex).CL(NJG).Lnum(NCL) = basFileN.strSLNUM(lngUNDO)
-                                            basFileN.WorkNnTBL(basFileN.workNenIndex).CL(NJG).Tnum(NCL) = basFileN.strSTNUM(lngUNDO)
+                                            basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(NJG).ClassNumber = NJG
+                                            basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(NJG).LessonNumbers(NCL) = basFileN.strSLNUM(lngUNDO)
+                                            basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(NJG).TeacherNumbers(NCL) = basFileN.strSTNUM(lngUNDO)
                                             hitFlg = 1
                                         Else
-                                            basFileN.WorkNnTBL(basFileN.workNenIndex).CL(NJG).CNUM = NJG
-                                            basFileN.WorkNnTBL(basFileN.workNenIndex).CL(NJG).Lnum(NCL) = lnum_Renamed
-                                            basFileN.WorkNnTBL(basFileN.workNenIndex).CL(NJG).Tnum(NCL) = tnum_Renamed
+                                            basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(NJG).ClassNumber = NJG
+                                            basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(NJG).LessonNumbers(NCL) = lnum_Renamed
+                                            basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(NJG).TeacherNumbers(NCL) = tnum_Renamed
                                             hitFlg = 1
                                         End If
                                     End If
@@ -408,19 +408,19 @@ Friend Class frmCalChilSet2
                                     ' The standard timetable branch overwrites c2R and c2C with
                                     ' day and period. The selection bounds are read only in the
                                     ' IDEFLG = 0 branch, so that branch is not affected.
-                                    lngUNDO = 定義.InClass(NJG).DDHH(c2R, c2C).intNum(1)
+                                    lngUNDO = 定義.InClass(NJG).Slots(c2R, c2C).intNum(1)
                                     ' intHOPT above 29 marks a term event, which takes its names
                                     ' from the term tables instead of LectureTable.
-                                    If 定義.InClass2(NJG).DDHH(c2R, c2C).intHOPT(1) > 29 Then
+                                    If 定義.InClass2(NJG).Slots(c2R, c2C).intHOPT(1) > 29 Then
                                         '半期・学期行事
-                                        basFileN.WorkNnTBL(basFileN.workNenIndex).CL(CLno).CNUM = CLno
-                                        basFileN.WorkNnTBL(basFileN.workNenIndex).CL(CLno).Lnum(NCL) = basFileN.strSLNUM(lngUNDO)
-                                        basFileN.WorkNnTBL(basFileN.workNenIndex).CL(CLno).Tnum(NCL) = basFileN.strSTNUM(lngUNDO)
+                                        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(CLno).ClassNumber = CLno
+                                        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(CLno).LessonNumbers(NCL) = basFileN.strSLNUM(lngUNDO)
+                                        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(CLno).TeacherNumbers(NCL) = basFileN.strSTNUM(lngUNDO)
                                         hitFlg = 1
                                     Else
-                                        basFileN.WorkNnTBL(basFileN.workNenIndex).CL(CLno).CNUM = CLno
-                                        basFileN.WorkNnTBL(basFileN.workNenIndex).CL(CLno).Lnum(NCL) = basFileN.strLNUM(定義.LectureTable(lngUNDO).CRLT.intL)
-                                        basFileN.WorkNnTBL(basFileN.workNenIndex).CL(CLno).Tnum(NCL) = basFileN.strTNUM(定義.LectureTable(lngUNDO).CRLT.intT)
+                                        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(CLno).ClassNumber = CLno
+                                        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(CLno).LessonNumbers(NCL) = basFileN.strLNUM(定義.LectureTable(lngUNDO).CellFlags.Left)
+                                        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(CLno).TeacherNumbers(NCL) = basFileN.strTNUM(定義.LectureTable(lngUNDO).CellFlags.Top)
                                         hitFlg = 1
                                     End If
 
@@ -454,9 +454,9 @@ Friend Class frmCalChilSet2
                         NCL = j
                         NJG = Int((i + 1) / 2)
                         If i Mod 2 = 1 Then
-                            basFileN.WorkNnTBL(basFileN.workNenIndex).CL(NJG).Lnum(NCL) = 0
+                            basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(NJG).LessonNumbers(NCL) = 0
                         Else
-                            basFileN.WorkNnTBL(basFileN.workNenIndex).CL(NJG).Tnum(NCL) = 0
+                            basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(NJG).TeacherNumbers(NCL) = 0
                         End If
                     Next i
                 Next j
@@ -503,9 +503,9 @@ Friend Class frmCalChilSet2
                             NCL = j
                             NJG = Int((i + 1) / 2)
                             If i Mod 2 = 1 Then
-                                basFileN.WorkNnTBL(basFileN.workNenIndex).CL(NJG).Lnum(NCL) = 0
+                                basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(NJG).LessonNumbers(NCL) = 0
                             Else
-                                basFileN.WorkNnTBL(basFileN.workNenIndex).CL(NJG).Tnum(NCL) = 0
+                                basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(NJG).TeacherNumbers(NCL) = 0
                             End If
                         Next i
 
@@ -526,20 +526,20 @@ Friend Class frmCalChilSet2
             ' the band of the last period changed.
             Case 0
                 For i = 1 To filedefine.gintHMAX
-                    If basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i) <> 0 Then
-                        basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i) = basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i) + 1
-                        If basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i) > basFileN.obiMAX Then basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i) = 1
-                        basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(0) = basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i)
-                        Grid1(i, 0).Value = "　帯 " & Trim(Val(basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i))) & " 番"
+                    If basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i) <> 0 Then
+                        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i) = basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i) + 1
+                        If basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i) > basFileN.obiMAX Then basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i) = 1
+                        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(0) = basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i)
+                        Grid1(i, 0).Value = "　帯 " & Trim(Val(basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i))) & " 番"
                     End If
                 Next i
             Case 1
                 For i = 1 To filedefine.gintHMAX
-                    If basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i) <> 0 Then
-                        basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i) = basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i) - 1
-                        If basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i) < 1 Then basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i) = basFileN.obiMAX
-                        basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(0) = basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i)
-                        Grid1(i, 0).Value = "　帯 " & Trim(Val(basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i))) & " 番"
+                    If basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i) <> 0 Then
+                        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i) = basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i) - 1
+                        If basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i) < 1 Then basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i) = basFileN.obiMAX
+                        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(0) = basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i)
+                        Grid1(i, 0).Value = "　帯 " & Trim(Val(basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i))) & " 番"
                     End If
                 Next
         End Select
@@ -668,13 +668,13 @@ Friend Class frmCalChilSet2
             If AllDELflg = 1 Then
                 For j = 1 To basFileN.WorkNnTBL(basFileN.workNenIndex).CLMAX
                     For i = 1 To 8
-                        basFileN.WorkNnTBL(basFileN.workNenIndex).CL(j).CNUM = 0
-                        basFileN.WorkNnTBL(basFileN.workNenIndex).CL(j).Tnum(i) = 0
-                        basFileN.WorkNnTBL(basFileN.workNenIndex).CL(j).Lnum(i) = 0
+                        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(j).ClassNumber = 0
+                        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(j).TeacherNumbers(i) = 0
+                        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(j).LessonNumbers(i) = 0
                     Next i
                 Next j
                 For i = 0 To 8
-                    basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i) = 0
+                    basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i) = 0
                 Next i
                 basFileN.WorkNnTBL(basFileN.workNenIndex).CLMAX = 0
                 basFileN.WorkNnTBL(basFileN.workNenIndex).JikanFile = ""
@@ -682,8 +682,8 @@ Friend Class frmCalChilSet2
                 ' obiNo(0) keeps the band of the last period that has one. Later days use it to
                 ' continue the band count.
                 For i = 8 To 1 Step -1
-                    If basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i) > 0 Then
-                        basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(0) = basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(i)
+                    If basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i) > 0 Then
+                        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(0) = basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(i)
                         Exit For
                     End If
                 Next i
@@ -728,16 +728,16 @@ Friend Class frmCalChilSet2
 
             If basFileN.strOBIflg = "" Then
                 '標準時間割モードの場合
-                If basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(j) > 0 Then
+                If basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(j) > 0 Then
                     ' Standard mode header: the first character of the weekday plus the period
                     ' name of the band's timetable slot.
-                    Grid1(j, 0).Value = VB.Left(fileout.FunstrYobi(basFileN.gintNumobi(basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(j))), 1) & fileout.FunstrJigen(basFileN.gintNumobi(basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(j)))
+                    Grid1(j, 0).Value = VB.Left(fileout.FunstrYobi(basFileN.gintNumobi(basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(j))), 1) & fileout.FunstrJigen(basFileN.gintNumobi(basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(j)))
                 Else
                     Grid1(j, 0).Value = " " & fileout.FunstrJigen((j))
                 End If
             Else
-                If basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(j) > 0 Then
-                    Grid1(j, 0).Value = "　帯 " & Trim(Val(basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(j))) & " 番"
+                If basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(j) > 0 Then
+                    Grid1(j, 0).Value = "　帯 " & Trim(Val(basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(j))) & " 番"
                 Else
                     Grid1(j, 0).Value = ""
                 End If
@@ -748,13 +748,13 @@ Friend Class frmCalChilSet2
             If k = 1 Then
                 If basFileN.WorkNnTBL(basFileN.workNenIndex).CLMAX < i Then
                     Grid1(0, i * 2 - 1).Value = basFileN.strCname(i)
-                    basFileN.WorkNnTBL(basFileN.workNenIndex).CL(i).CNUM = i
+                    basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(i).ClassNumber = i
                 Else
-                    Grid1(0, i * 2 - 1).Value = basFileN.strCname(basFileN.WorkNnTBL(basFileN.workNenIndex).CL(i).CNUM)
+                    Grid1(0, i * 2 - 1).Value = basFileN.strCname(basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(i).ClassNumber)
                 End If
             Else
                 Grid1(0, i * 2 - 1).Value = basFileN.strCname(i)
-                basFileN.WorkNnTBL(basFileN.workNenIndex).CL(i).CNUM = i
+                basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(i).ClassNumber = i
             End If
         Next i
         '１クラス
@@ -762,16 +762,16 @@ Friend Class frmCalChilSet2
             'それぞれの列
             For k = 1 To filedefine.gintHMAX
                 'それぞれの時限
-                If basFileN.WorkNnTBL(basFileN.workNenIndex).CL(j).Lnum(k) > 0 Then
-                    Grid1(k, j * 2 - 1).Value = basFileN.strLname(basFileN.WorkNnTBL(basFileN.workNenIndex).CL(j).Lnum(k))
+                If basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(j).LessonNumbers(k) > 0 Then
+                    Grid1(k, j * 2 - 1).Value = basFileN.strLname(basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(j).LessonNumbers(k))
                 Else
                     Grid1(k, j * 2 - 1).Value = ""
                 End If
             Next k
             For k = 1 To filedefine.gintHMAX
                 'それぞれの時限
-                If basFileN.WorkNnTBL(basFileN.workNenIndex).CL(j).Tnum(k) > 0 Then
-                    Grid1(k, j * 2).Value = basFileN.strTname(basFileN.WorkNnTBL(basFileN.workNenIndex).CL(j).Tnum(k))
+                If basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(j).TeacherNumbers(k) > 0 Then
+                    Grid1(k, j * 2).Value = basFileN.strTname(basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(j).TeacherNumbers(k))
                 Else
                     Grid1(k, j * 2).Value = ""
                 End If
@@ -809,7 +809,7 @@ Friend Class frmCalChilSet2
                 End If
         End Select
         Dim YBI As String
-        Select Case basFileN.workNenKan(basFileN.workNenIndex).intYOBI
+        Select Case basFileN.workNenKan(basFileN.workNenIndex).WeekdayIndex
             Case 0
                 YBI = "（月）"
             Case 1
@@ -834,12 +834,12 @@ Friend Class frmCalChilSet2
         Dim j As Short
         ' In band mode, a day with no band continues from the most recent earlier day that has
         ' one. Setting j to 0 ends the backward search.
-        If basFileN.strOBIflg <> "" And basFileN.ActualRecords(basFileN.workNenIndex).obiNo(0) = 0 Then
+        If basFileN.strOBIflg <> "" And basFileN.ActualRecords(basFileN.workNenIndex).ClassSlotNumbers(0) = 0 Then
             '初期表示で帯指定が無く、この日の最後付近にさかのぼり、帯指定が有る場合、
             '帯を割り付ける
             MaxI = 0
             For j = basFileN.workNenIndex To 1 Step -1
-                MaxI = basFileN.ActualRecords(j).obiNo(0)
+                MaxI = basFileN.ActualRecords(j).ClassSlotNumbers(0)
                 If MaxI > 0 Then
                     j = 0
                 End If
@@ -852,13 +852,13 @@ Friend Class frmCalChilSet2
                     If basFileN.gintobiNum((basFileN.workNenKan(basFileN.workNenIndex).intDayindex - 1) * 8 + j) > 0 Then
                         MaxI = MaxI + 1
                         If MaxI > basFileN.obiMAX Then MaxI = 1
-                        basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(j) = MaxI
+                        basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(j) = MaxI
                     End If
                 Else
-                    basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(j) = 0
+                    basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(j) = 0
                 End If
             Next j
-            basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(0) = MaxI
+            basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(0) = MaxI
         End If
 
         ReDim basFileN.workIJigen(8)
@@ -985,14 +985,14 @@ Friend Class frmCalChilSet2
                     If i Mod 2 = 1 Then
                         ' Only empty lesson cells in event periods get the event. Filled cells are
                         ' just shown again, and teacher rows are not touched.
-                        If basFileN.WorkNnTBL(basFileN.workNenIndex).CL(k).Lnum(j) = 0 Then
+                        If basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(k).LessonNumbers(j) = 0 Then
                             Grid1(j, i).Value = strGyojiBuf
-                            basFileN.WorkNnTBL(basFileN.workNenIndex).CL(k).Lnum(j) = temp
-                            basFileN.WorkNnTBL(basFileN.workNenIndex).CL(k).CNUM = k
+                            basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(k).LessonNumbers(j) = temp
+                            basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(k).ClassNumber = k
                             If SFin Then UpdateFlg = 1
                             AllDELflg = 0
                         Else
-                            Grid1(j, i).Value = basFileN.strLname(basFileN.WorkNnTBL(basFileN.workNenIndex).CL(k).Lnum(j))
+                            Grid1(j, i).Value = basFileN.strLname(basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(k).LessonNumbers(j))
                         End If
                     End If
                 Next i
@@ -1059,7 +1059,7 @@ Friend Class frmCalChilSet2
                 Case 1
                     c0R = H
                     c0C = J
-                    lngUNDO = basFileN.strLname(basFileN.WorkNnTBL(basFileN.workNenIndex).CL(Int((c0R + 1) / 2)).Lnum(c0C))
+                    lngUNDO = basFileN.strLname(basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(Int((c0R + 1) / 2)).LessonNumbers(c0C))
                     c4 = basFileN.LessonNameCount
                     ' Searches from the last item down for the current name. If there is no match,
                     ' it stops at item 0, the rest entry.
@@ -1087,7 +1087,7 @@ Friend Class frmCalChilSet2
                     c1R = H
                     c1C = J
                     c4 = basFileN.TeacherCount
-                    lngUNDO = basFileN.strTname(basFileN.WorkNnTBL(basFileN.workNenIndex).CL(Int((c1R + 1) / 2)).Tnum(c1C))
+                    lngUNDO = basFileN.strTname(basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(Int((c1R + 1) / 2)).TeacherNumbers(c1C))
                     Do While lngUNDO <> FandS.CMBGetItemString(Combo1, c4) And c4 > 0
                         c4 = c4 - 1
                     Loop
@@ -1156,12 +1156,12 @@ Friend Class frmCalChilSet2
         Combo2.Left = (Grid1.Left + CellRect.Left)
         Combo2.Width = CellRect.Width
         Combo2.Height = CellRect.Height
-        Combo2.SelectedIndex = basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(c2C)
+        Combo2.SelectedIndex = basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(c2C)
         Combo2.Visible = True
         Combo2.Focus()
         Combo2.BringToFront()
 
-        c2K = basFileN.WorkNnTBL(basFileN.workNenIndex).obiNo(c2C)
+        c2K = basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlotNumbers(c2C)
     End Sub
 
     Private Sub Grid1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Grid1.KeyPress
@@ -1193,10 +1193,10 @@ Friend Class frmCalChilSet2
                         If Grid1(j, k).Selected = True Then
                             CNUM = Int((k + 1) / 2)
                             If k Mod 2 = 1 Then
-                                basFileN.WorkNnTBL(basFileN.workNenIndex).CL(CNUM).Lnum(j) = 0
+                                basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(CNUM).LessonNumbers(j) = 0
 
                             Else
-                                basFileN.WorkNnTBL(basFileN.workNenIndex).CL(CNUM).Tnum(j) = 0
+                                basFileN.WorkNnTBL(basFileN.workNenIndex).ClassSlots(CNUM).TeacherNumbers(j) = 0
 
                             End If
 

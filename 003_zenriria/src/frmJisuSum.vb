@@ -85,7 +85,7 @@ Friend Class frmJisuSum
             End If
 
             ' 曜日
-            iGetsu = Nenkan(DDDHH).intYOBI + 1
+            iGetsu = Nenkan(DDDHH).WeekdayIndex + 1
             ' Weekday indexes above 14 fall back to 0, which keeps them inside the arrays. Row 0
             ' is never drawn.
             If iGetsu > 14 Then iGetsu = 0
@@ -101,7 +101,7 @@ Friend Class frmJisuSum
                         Case 1
                             ' A lesson is counted only where the basic timetable has an entry.
                             ' Event codes 2 and 3 are counted regardless.
-                            If gintKihon.iNM(iGetsu, hcnt) > 0 Then '基本時間表に存在？
+                            If gintKihon.Cells(iGetsu, hcnt) > 0 Then '基本時間表に存在？
                                 '授業可能項目数
                                 DDHHJCount(iGetsu, hcnt) = DDHHJCount(iGetsu, hcnt) + 1 * ntyp
                             End If

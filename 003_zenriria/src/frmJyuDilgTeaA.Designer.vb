@@ -108,6 +108,7 @@
         Me.grdJyuTea1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.grdJyuTea1.Location = New System.Drawing.Point(0, 0)
         Me.grdJyuTea1.Name = "grdJyuTea1"
+        Me.grdJyuTea1.AllowUserToAddRows = False
         Me.grdJyuTea1.RowHeadersVisible = False
         Me.grdJyuTea1.RowTemplate.Height = 21
         Me.grdJyuTea1.Size = New System.Drawing.Size(791, 287)

@@ -211,7 +211,7 @@ Friend Class frmKikan2
 
             For p3 = 1 To gintHMAX
 
-                sCode2(p3) = ActualRecords(workNenIndex).obiNo(p3)
+                sCode2(p3) = ActualRecords(workNenIndex).ClassSlotNumbers(p3)
 
                 If sCode2(p3) = 0 And strOBIflg = "" Then
 
@@ -222,14 +222,14 @@ Friend Class frmKikan2
                     Else
                         sCode2(p3) = 0
                     End If
-                ElseIf strOBIflg <> "" And ActualRecords(workNenIndex).obiNo(0) = 0 Then
+                ElseIf strOBIflg <> "" And ActualRecords(workNenIndex).ClassSlotNumbers(0) = 0 Then
 
 
                     ' Rotation mode: carry on from the counter of this day or the nearest earlier
                     ' day, 0 if none. Setting ii to 0 ends the backward loop.
                     myobi = 0
                     For ii = workNenIndex To 1 Step -1
-                        myobi = ActualRecords(ii).obiNo(0)
+                        myobi = ActualRecords(ii).ClassSlotNumbers(0)
                         If myobi > 0 Then
                             ii = 0
                         End If
@@ -243,16 +243,16 @@ Friend Class frmKikan2
                                 If myobi > obiMAX Then
                                     myobi = 1
                                 End If
-                                ActualRecords(workNenIndex).obiNo(ii) = myobi
+                                ActualRecords(workNenIndex).ClassSlotNumbers(ii) = myobi
                             End If
                         Else
-                            ActualRecords(workNenIndex).obiNo(ii) = 0
+                            ActualRecords(workNenIndex).ClassSlotNumbers(ii) = 0
                         End If
                     Next
                     ' Once obiNo(0) is set, later periods of this day skip this branch and read
                     ' obiNo directly.
-                    ActualRecords(workNenIndex).obiNo(0) = myobi
-                    sCode2(p3) = ActualRecords(workNenIndex).obiNo(p3)
+                    ActualRecords(workNenIndex).ClassSlotNumbers(0) = myobi
+                    sCode2(p3) = ActualRecords(workNenIndex).ClassSlotNumbers(p3)
                 End If
 
             Next
@@ -292,8 +292,8 @@ Friend Class frmKikan2
                     For lastcno = workLno To worklastrow
                         workcno = lastcno
 
-                        ActualRecords(workNenIndex).CL(workcno).Lnum(lastid) = 0
-                        ActualRecords(workNenIndex).CL(workcno).Tnum(lastid) = 0
+                        ActualRecords(workNenIndex).ClassSlots(workcno).LessonNumbers(lastid) = 0
+                        ActualRecords(workNenIndex).ClassSlots(workcno).TeacherNumbers(lastid) = 0
                     Next
                 End If
             Next
@@ -320,14 +320,14 @@ Friend Class frmKikan2
                                             ' For types 2 and 3 the hundreds part of intNum is the
                                             ' index: 1203 gives 12.
                                             tmp20 = CShort(Int(KOMA(p3).intNum / 100))
-                                            ActualRecords(workNenIndex).CL(workcno).CNUM = workcno
-                                            ActualRecords(workNenIndex).CL(workcno).Lnum(workid) = strSLNUM(tmp20)
-                                            ActualRecords(workNenIndex).CL(workcno).Tnum(workid) = strSTNUM(tmp20)
+                                            ActualRecords(workNenIndex).ClassSlots(workcno).ClassNumber = workcno
+                                            ActualRecords(workNenIndex).ClassSlots(workcno).LessonNumbers(workid) = strSLNUM(tmp20)
+                                            ActualRecords(workNenIndex).ClassSlots(workcno).TeacherNumbers(workid) = strSTNUM(tmp20)
                                             obicnt = 1
                                         Else
-                                            ActualRecords(workNenIndex).CL(workcno).CNUM = workcno
-                                            ActualRecords(workNenIndex).CL(workcno).Lnum(workid) = workno
-                                            ActualRecords(workNenIndex).CL(workcno).Tnum(workid) = worktno
+                                            ActualRecords(workNenIndex).ClassSlots(workcno).ClassNumber = workcno
+                                            ActualRecords(workNenIndex).ClassSlots(workcno).LessonNumbers(workid) = workno
+                                            ActualRecords(workNenIndex).ClassSlots(workcno).TeacherNumbers(workid) = worktno
                                             obicnt = 1
                                         End If
                                     End If
@@ -356,16 +356,16 @@ Friend Class frmKikan2
                             workjig = Nenkan(workNenIndex).intJigen(workid)
                             If (workjig = 0 And SCode(0) = 6) Or (workjig = 1 And SCode(1) = 6) Or (workjig = 2 And SCode(2) = 6) Or (workjig = 3 And SCode(2) = 6) Or workjig = 9 Then
                                 If weekREC = 1 Then
-                                    tmp20 = InClass(worktno).DDHH(P3, tmp21).intNum(1)
-                                    If InClass2(worktno).DDHH(P3, tmp21).intHOPT(1) > 29 Then
-                                        ActualRecords(workNenIndex).CL(workcno).CNUM = workcno
-                                        ActualRecords(workNenIndex).CL(workcno).Lnum(workid) = strSLNUM(tmp20)
-                                        ActualRecords(workNenIndex).CL(workcno).Tnum(workid) = strSTNUM(tmp20)
+                                    tmp20 = InClass(worktno).Slots(P3, tmp21).intNum(1)
+                                    If InClass2(worktno).Slots(P3, tmp21).intHOPT(1) > 29 Then
+                                        ActualRecords(workNenIndex).ClassSlots(workcno).ClassNumber = workcno
+                                        ActualRecords(workNenIndex).ClassSlots(workcno).LessonNumbers(workid) = strSLNUM(tmp20)
+                                        ActualRecords(workNenIndex).ClassSlots(workcno).TeacherNumbers(workid) = strSTNUM(tmp20)
                                         obicnt = 1
                                     Else
-                                        ActualRecords(workNenIndex).CL(workcno).CNUM = workcno
-                                        ActualRecords(workNenIndex).CL(workcno).Lnum(workid) = strLNUM(LectureTable(tmp20).CRLT.intL)
-                                        ActualRecords(workNenIndex).CL(workcno).Tnum(workid) = strTNUM(LectureTable(tmp20).CRLT.intT)
+                                        ActualRecords(workNenIndex).ClassSlots(workcno).ClassNumber = workcno
+                                        ActualRecords(workNenIndex).ClassSlots(workcno).LessonNumbers(workid) = strLNUM(LectureTable(tmp20).CellFlags.Left)
+                                        ActualRecords(workNenIndex).ClassSlots(workcno).TeacherNumbers(workid) = strTNUM(LectureTable(tmp20).CellFlags.Top)
                                         obicnt = 1
                                     End If
                                 End If
@@ -394,9 +394,9 @@ Friend Class frmKikan2
                                     strLname(gyojinum) = gyojiname
                                 End If
 
-                                If ActualRecords(workNenIndex).CL(workcno).Lnum(workid) = 0 Then
-                                    ActualRecords(workNenIndex).CL(workcno).Lnum(workid) = gyojinum
-                                    ActualRecords(workNenIndex).CL(workcno).CNUM = workcno
+                                If ActualRecords(workNenIndex).ClassSlots(workcno).LessonNumbers(workid) = 0 Then
+                                    ActualRecords(workNenIndex).ClassSlots(workcno).LessonNumbers(workid) = gyojinum
+                                    ActualRecords(workNenIndex).ClassSlots(workcno).ClassNumber = workcno
                                 End If
                             End If
                         End If
@@ -461,9 +461,9 @@ Friend Class frmKikan2
                 For i = gyojilast To lastrow
 
                     workcno = Int((i + 1) / 2)
-                    If ActualRecords(workNenIndex).CL(workcno).Lnum(j) = 0 Then
-                        ActualRecords(workNenIndex).CL(workcno).Lnum(j) = gyojinum
-                        ActualRecords(workNenIndex).CL(workcno).CNUM = workcno
+                    If ActualRecords(workNenIndex).ClassSlots(workcno).LessonNumbers(j) = 0 Then
+                        ActualRecords(workNenIndex).ClassSlots(workcno).LessonNumbers(j) = gyojinum
+                        ActualRecords(workNenIndex).ClassSlots(workcno).ClassNumber = workcno
                         UpdateFlg = 1
                     End If
                 Next

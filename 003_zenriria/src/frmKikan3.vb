@@ -228,7 +228,7 @@ Friend Class frmKikan3
 
             '（§０）時間設定をＯＦＦする。
             For idxEYo = 1 To gintHMAX
-                ActualRecords(workNenIndex).obiNo(idxEYo) = 0
+                ActualRecords(workNenIndex).ClassSlotNumbers(idxEYo) = 0
                 Nenkan(workNenIndex).intJigen(idxEYo) = 0
             Next idxEYo
 
@@ -251,8 +251,8 @@ Friend Class frmKikan3
             For idxETsuki = itemStartTuki To itemEndTuki
                 For idxNo = idxStartNo To idxEndNo
                     idxLNo = idxNo
-                    ActualRecords(workNenIndex).CL(idxLNo).Lnum(idxETsuki) = 0
-                    ActualRecords(workNenIndex).CL(idxLNo).Tnum(idxETsuki) = 0
+                    ActualRecords(workNenIndex).ClassSlots(idxLNo).LessonNumbers(idxETsuki) = 0
+                    ActualRecords(workNenIndex).ClassSlots(idxLNo).TeacherNumbers(idxETsuki) = 0
                 Next idxNo
             Next idxETsuki
             ActualRecords(workNenIndex).CLMAX = 0

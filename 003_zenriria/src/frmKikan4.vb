@@ -257,7 +257,7 @@ Friend Class frmKikan4
                 Next
             End If
             ' intYOBI 5 or 6 gets the same day-off marking as a holiday: code 9 and all periods 0.
-            If basFileN.Nenkan(basFileN.workNenIndex).intYOBI = 5 Or basFileN.Nenkan(basFileN.workNenIndex).intYOBI = 6 Then
+            If basFileN.Nenkan(basFileN.workNenIndex).WeekdayIndex = 5 Or basFileN.Nenkan(basFileN.workNenIndex).WeekdayIndex = 6 Then
                 basFileN.Nenkan(basFileN.workNenIndex).intJigen(0) = 9
                 For k As Short = 1 To filedefine.gintHMAX
                     basFileN.Nenkan(basFileN.workNenIndex).intJigen(k) = 0

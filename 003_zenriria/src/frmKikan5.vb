@@ -166,9 +166,9 @@ Friend Class frmKikan5
 
         For workNenIndex = stN To edN
             ActualRecords(workNenIndex).JikanFile = ""
-            ActualRecords(workNenIndex).obiNo(0) = 0
+            ActualRecords(workNenIndex).ClassSlotNumbers(0) = 0
             For S = 1 To gintHMAX
-                ActualRecords(workNenIndex).obiNo(S) = 0
+                ActualRecords(workNenIndex).ClassSlotNumbers(S) = 0
             Next S
 
             workC1 = 1
@@ -188,9 +188,9 @@ Friend Class frmKikan5
             For i2 = workC1 To workC2
                 For j2 = workM1 To CCMAX
                     workJigen = j2
-                    ActualRecords(workNenIndex).CL(workJigen).Lnum(i2) = 0
-                    ActualRecords(workNenIndex).CL(workJigen).Tnum(i2) = 0
-                    ActualRecords(workNenIndex).CL(workJigen).CNUM = 0
+                    ActualRecords(workNenIndex).ClassSlots(workJigen).LessonNumbers(i2) = 0
+                    ActualRecords(workNenIndex).ClassSlots(workJigen).TeacherNumbers(i2) = 0
+                    ActualRecords(workNenIndex).ClassSlots(workJigen).ClassNumber = 0
                 Next j2
             Next i2
             ActualRecords(workNenIndex).CLMAX = 0

@@ -1,0 +1,64 @@
+''' <summary>Issue 15, jobs 1 and 3: open (menu, old .idd, recent files) and save as.</summary>
+Public Class FileMenuTests
+    <Fact>
+    Sub OpenMenuLoadsTheTimetableAndListsItInRecentFiles()
+        StartBehindCheck("")
+        Dim ide As String = CopyData("small.ide")
+        Answering(AddressOf Forms.mdi2010.menuOpen.PerformClick, ide)
+        Assert.Equal(3, CInt(定義.gintJyugyo))
+        Assert.EndsWith("small.ide", Forms.mdi2010.Text)
+        Assert.Equal(ide, Forms.mdi2010.menuFile.DropDownItems(8).Text)
+        Assert.Equal(ide, GetSetting(TestRegName, "Recent", "1"))
+    End Sub
+
+    <Fact>
+    Sub RecentFileReopensTheTimetable()
+        StartBehindCheck("")
+        Dim ide As String = CopyData("small.ide")
+        Answering(AddressOf Forms.mdi2010.menuOpen.PerformClick, ide)
+        subInitTBL()
+        Forms.mdi2010.menuFile.DropDownItems(8).PerformClick()
+        Assert.Equal(2, CInt(定義.gintClass))
+        Assert.Equal(1, Forms.mdi2010.menuFile.DropDownItems.Count - 9)
+    End Sub
+
+    <Fact>
+    Sub OpenMenuReadsAnOldIddAsANewIde()
+        StartBehindCheck("")
+        Dim idd As String = CopyData("small.idd")
+        Dim seen = Answering(AddressOf Forms.mdi2010.menuOpen.PerformClick, idd, "OK")
+        Assert.Contains(seen, Function(s) s.Contains("新しいファイル形式"))
+        Assert.Equal("C2", Trim(定義.Class_Renamed(2).strName))
+        Assert.Equal(2, CInt(定義.JUGYO(1).JYU.intDnum(2)))
+        Assert.Equal("small.ide", 定義.gstrDataFileName)
+        Assert.Equal(1, CInt(定義.gintUpdateFlg))
+    End Sub
+
+    <Fact>
+    Sub AFileThatIsNoTimetableGivesTheProgramsMessage()
+        StartBehindCheck("")
+        Dim bad As String = Path.Combine(Path.GetDirectoryName(CopyData("small.idd")), "bad.ide")
+        File.WriteAllText(bad, "not a timetable" & vbCrLf)
+        Dim seen = Answering(AddressOf Forms.mdi2010.menuOpen.PerformClick, bad, "OK")
+        Assert.Contains(seen, Function(s) s.StartsWith("エラー:"))
+        Assert.False(Forms.mdi2010.menuSaveAs.Enabled)
+        File.WriteAllText(Path.ChangeExtension(bad, ".idd"), "1,2,3,4,5,6,7,8,9,10,11,12,13,14" & vbCrLf)
+        seen = Answering(AddressOf Forms.mdi2010.menuOpen.PerformClick, Path.ChangeExtension(bad, ".idd"), "OK")
+        Assert.Contains(seen, Function(s) s.Contains("ファイルの形式が異なります"))
+    End Sub
+
+    <Fact>
+    Sub SaveAsWritesAnIdeThatReadsBackUnchanged()
+        Dim ide As String = CopyData("small.ide")
+        StartBehindCheck(ide)
+        Dim saved As String = Path.Combine(Path.GetDirectoryName(ide), "saved.ide")
+        Answering(AddressOf Forms.mdi2010.menuSaveAs.PerformClick, saved)
+        Assert.EndsWith("saved.ide", Forms.mdi2010.Text)
+        Dim again As String = Path.Combine(Path.GetDirectoryName(ide), "again.ide")
+        Assert.Equal(0, funGetIdeFile(saved))
+        Assert.Equal(0, funPutIdeFile(again))
+        ' Only the first line, the time of saving, may differ.
+        Assert.Equal(File.ReadAllLines(saved).Skip(1), File.ReadAllLines(again).Skip(1))
+        Assert.Equal(File.ReadAllLines(ide).Skip(1), File.ReadAllLines(saved).Skip(1))
+    End Sub
+End Class

@@ -32,7 +32,7 @@ Module fileinout
             gintPrinter = True
             Call CDLinsatu()
             GBolTextFile = True
-            GObjTextReader = New StreamReader(TempFileN, Encoding.GetEncoding("shift-jis"), False)
+            GObjTextReader = New StreamReader(TempFileN, Encoding.Default, False)
             Body = GObjTextReader.ReadToEnd()
             GObjTextReader.Close()
             fk = False

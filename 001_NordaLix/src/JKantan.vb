@@ -985,9 +985,9 @@ Module JKantan
             Sstr = Trim(Join(Sxxx))
             Sxxx = Split(Sstr, """")
             Sstr = Trim(Join(Sxxx))
-            Sxxx = Split(Sstr, Chr(-32408))
+            Sxxx = Split(Sstr, ChrW(&H201D))
             Sstr = Trim(Join(Sxxx))
-            Sxxx = Split(Sstr, Chr(-32409))
+            Sxxx = Split(Sstr, ChrW(&H201C))
             Sstr = Trim(Join(Sxxx))
             ' The full-width "、" becomes a comma so it works as a list separator.
             Sxxx = Split(Sstr, "、")

@@ -129,11 +129,11 @@ Partial Module MainAndSub
 		gstrGakkoFLG = "　　　　　　"
 		' Each school type owns one fixed position in the six-character string. The Mid statement
 		' overwrites in place, so the length stays six.
-		If GetSetting("nordaLixT", "USER", "SYOU", 0) = 1 Then Mid(gstrGakkoFLG, 1, 1) = "小"
-		If GetSetting("nordaLixT", "USER", "TYUU", 0) = 1 Then Mid(gstrGakkoFLG, 2, 1) = "中"
-		If GetSetting("nordaLixT", "USER", "KOUK", 0) = 1 Then Mid(gstrGakkoFLG, 3, 1) = "高"
-		If GetSetting("nordaLixT", "USER", "TANK", 0) = 1 Then Mid(gstrGakkoFLG, 4, 1) = "高専"
-		If GetSetting("nordaLixT", "USER", "DAIG", 0) = 1 Then Mid(gstrGakkoFLG, 5, 1) = "大"
+		If GetSetting("evbeVia", "USER", "SYOU", 0) = 1 Then Mid(gstrGakkoFLG, 1, 1) = "小"
+		If GetSetting("evbeVia", "USER", "TYUU", 0) = 1 Then Mid(gstrGakkoFLG, 2, 1) = "中"
+		If GetSetting("evbeVia", "USER", "KOUK", 0) = 1 Then Mid(gstrGakkoFLG, 3, 1) = "高"
+		If GetSetting("evbeVia", "USER", "TANK", 0) = 1 Then Mid(gstrGakkoFLG, 4, 1) = "高専"
+		If GetSetting("evbeVia", "USER", "DAIG", 0) = 1 Then Mid(gstrGakkoFLG, 5, 1) = "大"
 
 		'クラス数
 		gintClass = 0

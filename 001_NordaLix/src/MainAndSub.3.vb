@@ -66,6 +66,8 @@ Partial Module MainAndSub
         Do While True
             For Each FRM In Application.OpenForms
                 If My.Forms.m_mdi2019 IsNot FRM Then
+                    ' Mono ignores Close on a disabled form, so it is enabled again just before.
+                    FRM.Enabled = True
                     FRM.Close()
                     My.Application.DoEvents()
                     Continue Do

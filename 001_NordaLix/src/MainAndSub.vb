@@ -121,10 +121,6 @@ Partial Module MainAndSub
     End Sub
     Public Sub Main()
 
-        Dim In_Command As String
-        Dim i As Integer
-        Dim threadInit As Threading.Thread
-
         gstrAplPath = "Z:ﾁﾆ\"
         gintCores = Environment.ProcessorCount
         ' Scales layout to the system font, e.g. a default font height of 15 gives 0.8.
@@ -135,6 +131,15 @@ Partial Module MainAndSub
             MsgBox("ユーザー登録が正しく行われていません。再度ｾｯﾄｱｯﾌﾟを行ってください。", MsgBoxStyle.Critical, "エラーメッセージ")
             End
         End If
+        subMainStart(Command())
+    End Sub
+
+    ' What Main does behind the trial check, for the command line strCommand.
+    Public Sub subMainStart(ByVal strCommand As String)
+
+        Dim In_Command As String
+        Dim i As Integer
+        Dim threadInit As Threading.Thread
 
         threadInit = New Threading.Thread(AddressOf subInitTBL)
         ' subInitTBL runs in parallel with the image loading below; Main never waits for it.
@@ -173,8 +178,8 @@ Partial Module MainAndSub
         JyugyoYSize = 0
         SentakYSize = 0
 
-        If Trim(Command()) <> "" Then
-            In_Command = Trim(Command())
+        If Trim(strCommand) <> "" Then
+            In_Command = Trim(strCommand)
             ' Replaces a leading quote with a space that the Trim below removes, so a quoted path
             ' with spaces still resolves.
             If Left(In_Command, 1) = """" Then Mid(In_Command, 1, 1) = " "
@@ -251,7 +256,7 @@ Partial Module MainAndSub
         End If
         mdi2019.Visible = True
         ' The start form is shown only when no file was given on the command line.
-        If Trim(Command()) = "" Then
+        If Trim(strCommand) = "" Then
             If gintUsers = 1 Then
                 frmKidou.Show()
             Else

@@ -86,9 +86,9 @@ Partial Module fileinout
             aa = Trim(Join(arr))
             arr = Split(aa, """")
             aa = Trim(Join(arr))
-            arr = Split(aa, Chr(&H8168S))
+            arr = Split(aa, ChrW(&H201D))
             aa = Trim(Join(arr))
-            arr = Split(aa, Chr(&H8167S))
+            arr = Split(aa, ChrW(&H201C))
             aa = Trim(Join(arr))
 
             ' The limit of 9 pieces means a line is used only when it has exactly one "=", so

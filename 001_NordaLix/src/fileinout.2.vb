@@ -6,8 +6,8 @@ Partial Module fileinout
         ' trimming. For example, "A",B becomes A ,B and field 0 is "A " with a trailing space.
         s = Split(strAA, vbTab) : strAA = Trim(Join(s))
         s = Split(strAA, """") : strAA = Trim(Join(s))
-        s = Split(strAA, Chr(-32408)) : strAA = Trim(Join(s))
-        s = Split(strAA, Chr(-32409)) : strAA = Trim(Join(s))
+        s = Split(strAA, ChrW(&H201D)) : strAA = Trim(Join(s))
+        s = Split(strAA, ChrW(&H201C)) : strAA = Trim(Join(s))
         ' Split is capped at 8 fields, so fields 0 to 6 are used and any extra commas stay inside
         ' the unused eighth field. Only field 4 is trimmed, so spaces around a comma stay in the
         ' names.
@@ -201,8 +201,8 @@ ERR_MAIN_READLESSON03:
         Dim j As Integer
         s = Split(strAA, vbTab) : strAA = Trim(Join(s))
         s = Split(strAA, """") : strAA = Trim(Join(s))
-        s = Split(strAA, Chr(-32408)) : strAA = Trim(Join(s))
-        s = Split(strAA, Chr(-32409)) : strAA = Trim(Join(s))
+        s = Split(strAA, ChrW(&H201D)) : strAA = Trim(Join(s))
+        s = Split(strAA, ChrW(&H201C)) : strAA = Trim(Join(s))
         ' The lesson layout inserts a room name at field 5, so the name fields sit one place
         ' earlier and the colour moves to field 7. Field 7 also keeps any text after later commas,
         ' and then CInt fails.

@@ -157,9 +157,9 @@ ExitHandler:
 
         ' Tabs, double quotes and the two characters given by code value here are each replaced by
         ' a space, since Join without a delimiter joins with a space; Trim clears only the ends.
-        bb.aaarray = Split(strAA, Chr(-32408))
+        bb.aaarray = Split(strAA, ChrW(&H201D))
         strAA = Trim(Join(bb.aaarray))
-        bb.aaarray = Split(strAA, Chr(-32409))
+        bb.aaarray = Split(strAA, ChrW(&H201C))
         strAA = Trim(Join(bb.aaarray))
         ' The limit of 9 keeps at most nine fields; any further commas stay inside the ninth,
         ' which then fails the color parse and leaves the color unset.

@@ -24,9 +24,9 @@ Partial Module fileinout
 		' textboxは文字列を「"」で括る仕様のため
         strBB = VB.Split(strAA, Chr(34))
         strAA = Trim(Join(strBB, " "))
-        strBB = VB.Split(strAA, Chr(-32408)) '「
+        strBB = VB.Split(strAA, ChrW(&H201D)) '「
         strAA = Trim(Join(strBB, " "))
-        strBB = VB.Split(strAA, Chr(-32409)) '」
+        strBB = VB.Split(strAA, ChrW(&H201C)) '」
         strAA = Trim(Join(strBB, " "))
 
         ' Split always returns at least one element, so even an empty line gives j = 0 and adds a

@@ -1091,7 +1091,7 @@ Do_Continue:
             ' The file name is compared as exact, case-sensitive text against the stored save
             ' path, or against the application path plus 自動バックアップ.ide when none is stored. The
             ' same file opened through another spelling of its path gets no warning.
-            If FileName = GetSetting("evbeVia", "OPTION", "SAVEPATH", GetSetting("evbeVia", "USER", "AplPath", ".\") & "自動バックアップ.ide") Then
+            If FileName = GetSetting("nordaLixT", "OPTION", "SAVEPATH", GetSetting("nordaLixT", "USER", "AplPath", ".\") & "自動バックアップ.ide") Then
                 MsgBox("バックアップファイルからデータを読み込みました。この後、すぐに「名前を変えて保存」を行って下さい。", MsgBoxStyle.Exclamation, "注意")
             End If
 

@@ -59,9 +59,9 @@ READ_START:
             tempRS = Trim(Join(sa))
             sa = Split(tempRS, """")
             tempRS = Trim(Join(sa))
-            sa = Split(tempRS, Chr(-32408))
+            sa = Split(tempRS, ChrW(&H201D))
             tempRS = Trim(Join(sa))
-            sa = Split(tempRS, Chr(-32409))
+            sa = Split(tempRS, ChrW(&H201C))
             tempRS = Trim(Join(sa))
 			' A full-width equals sign is joined back as "=", so both forms split the same way.
 			sa = Split(tempRS, "＝")

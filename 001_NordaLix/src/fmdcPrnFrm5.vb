@@ -243,7 +243,7 @@ Friend Class fmdcPrnFrm5
 			chkSenPrn5(j).CheckState = gintPrnOptRoom(j).FLG
 			' For 授業振替分(教室) only the rooms whose timetable differs from the one kept before
 			' the changes (HnRoom) can be printed.
-			If gintPrnBANGO = 56 And fintCMPInHn(InRoom(j), HnRoom(j), InRoom2(j), HnRoom2(j)) = 0 Then
+			If gintPrnBANGO = 56 AndAlso fintCMPInHn(InRoom(j), HnRoom(j), InRoom2(j), HnRoom2(j)) = 0 Then
 				chkSenPrn5(j).CheckState = 0
 				txtSenPrin(j).Enabled = False
 				chkSenPrn5(j).Enabled = False

@@ -25,7 +25,7 @@ Partial Friend Class frmJID
         grdAtoB.Columns(2).Width = 120
         grdAtoB(2, 0).Value = " 変更後"
         ' This later width setting overrides the 7 set above.
-        grdAtoB.Columns(0).Width = 1  '2003.06.06
+        grdAtoB.Columns(0).Width = Math.Max(grdAtoB.Columns(0).MinimumWidth, 1)  '2003.06.06
 
         grdAtoB.Columns(3).Visible = False
 

@@ -237,6 +237,9 @@ Friend Class frmKMKakikae
 				ElseIf JisyuSJ = 1 Then
 					Call ItteModosi.sItteJ(0)
 					Ｙ = JisyuJJ
+					' The piece leaves its period first, as in subMakeJisyu; the split part has a new
+					' lesson number, so sJchange could not take it out and would find the period taken.
+					i = 0 : Call AIgogo.sJOutTujyo(JisyuJJ, JisyuJnum, i, JisyuDD, JisyuHH)
 					If (JUGYO(JisyuJJ).JYU.numMAX > 1) Then
 						Call MainAndSub.fJSplit(CInt(JisyuJJ), JisyuJnum)
 						Ｙ = gintJyugyo

@@ -92,8 +92,6 @@ Friend Class frmKidou
     Private Sub frmKidou_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         On Error Resume Next
 
-        gstrLastFile = ""
-
         giRecentNumber = GetSetting("nordaLixT", "Recent", "Num", CStr(0))
         Dim iCnt As Short
         If giRecentNumber > 0 Then

@@ -16,15 +16,15 @@ Partial Friend Class frmOption
 		
 		grdABC.IsReadOnly = True
 		
-		gstrOptReg = GetSetting("evbeVia", "USER", "gstrOptReg", "0")
+		gstrOptReg = GetSetting("nordaLixT", "USER", "gstrOptReg", "0")
 
 		' gstrOptReg must be "0" to "4" to index Option2; with On Error Resume Next any other
 		' value just leaves no set checked.
 		Option2(CShort(gstrOptReg)).Checked = True
 		
-		Option2(1).Text = GetSetting("evbeVia", "OPTION1", "SetteiName", "オプション１")
-		Option2(2).Text = GetSetting("evbeVia", "OPTION2", "SetteiName", "オプション２")
-		Option2(3).Text = GetSetting("evbeVia", "OPTION3", "SetteiName", "オプション３")
+		Option2(1).Text = GetSetting("nordaLixT", "OPTION1", "SetteiName", "オプション１")
+		Option2(2).Text = GetSetting("nordaLixT", "OPTION2", "SetteiName", "オプション２")
+		Option2(3).Text = GetSetting("nordaLixT", "OPTION3", "SetteiName", "オプション３")
 		
 		Call Redesign()
 		' sFin is set only after Redesign has checked the radio buttons, so their CheckedChanged
@@ -434,7 +434,7 @@ Partial Friend Class frmOption
 		If Not sFin Then Exit Sub
 		If eventSender.Checked Then
 			gintSIKO = eventSender.Tag
-			SaveSetting("evbeVia", "OPTION", "SIKO", gintSIKO)
+			SaveSetting("nordaLixT", "OPTION", "SIKO", gintSIKO)
 		End If
 	End Sub
 	
@@ -447,7 +447,7 @@ Partial Friend Class frmOption
 			' Called while gstrOptReg still holds the previous set number.
 			subSetOptReg()
 			gstrOptReg = VB.Strings.Trim(vintNo)
-			SaveSetting("evbeVia", "USER", "gstrOptReg", gstrOptReg)
+			SaveSetting("nordaLixT", "USER", "gstrOptReg", gstrOptReg)
 			
 			' Index 4 is the temporary "all options off" set, marked by gstrOptionSettei = "全解除".
 			If vintNo = 4 Then 
@@ -478,8 +478,8 @@ Partial Friend Class frmOption
 		
 		If Index = 4 Then 
 			' Double-clicking the all-off set switches back to the set stored as gstrPRVOptReg.
-			gstrOptReg = GetSetting("evbeVia", "USER", "gstrPRVOptReg", "0")
-			SaveSetting("evbeVia", "USER", "gstrOptReg", gstrOptReg)
+			gstrOptReg = GetSetting("nordaLixT", "USER", "gstrPRVOptReg", "0")
+			SaveSetting("nordaLixT", "USER", "gstrOptReg", gstrOptReg)
 			Call subGetOptReg()
 			Call Redesign()
 			Call sfrmPaintALL()
@@ -495,7 +495,7 @@ Partial Friend Class frmOption
 			
 			gstrOptionSettei = Option2(Index).Text
 			' The name is stored under the key of the current gstrOptReg.
-			SaveSetting("evbeVia", "OPTION" & gstrOptReg, "SetteiName", gstrOptionSettei)
+			SaveSetting("nordaLixT", "OPTION" & gstrOptReg, "SetteiName", gstrOptionSettei)
 		End If 
 	End Sub
 	

@@ -13,17 +13,16 @@ Friend Class frmOptionV
     Private L1 As Integer, L3 As Integer, JNO As Integer, Jnum As Integer '2011/06/02
     Private Xsize As Single, Ysize As Single, XOsize As Single, YOsize As Single, XGsize As Single, YGsize As Single
     ''' <summary>
-    ''' Probes write access by creating and then deleting a file named after the stored SAVEPATH
-    ''' setting plus "aaaa". When SAVEPATH is unset, it uses the AplPath setting (default ".\")
-    ''' followed by 自動バックアップ.ide. Any failure only shows a warning; no stored value is reset.
+    ''' Probes write access by creating and then deleting a file named FileName plus "aaaa". Any
+    ''' failure only shows a warning; no stored value is reset.
     ''' </summary>
     Public Sub filechk(ByRef FileName As String) '2007/05/08 BAKUP
         Try
             Dim L6 As Integer
             L6 = FreeFile()
-            FileOpen(L6, GetSetting("nordaLixT", "OPTION", "SAVEPATH", GetSetting("nordaLixT", "USER", "AplPath", ".\") & "自動バックアップ.ide") & "aaaa", OpenMode.Output, OpenAccess.Default, OpenShare.Default) '2010/10/06 SAVEPATH
+            FileOpen(L6, FileName & "aaaa", OpenMode.Output, OpenAccess.Default, OpenShare.Default) '2010/10/06 SAVEPATH
             FileClose(L6)
-            Kill(GetSetting("nordaLixT", "OPTION", "SAVEPATH", GetSetting("nordaLixT", "USER", "AplPath", ".\") & "自動バックアップ.ide") & "aaaa")
+            Kill(FileName & "aaaa")
         Catch ex As Exception
             Dim ER As Exception = ex
             Err.Clear()
@@ -306,8 +305,6 @@ Friend Class frmOptionV
             ' This assignment fires TextChanged. gstrSavePath already equals the new text at that
             ' point, so the Leave logic saves the setting but skips the probe.
             TextSavePath.Text = gstrSavePath
-            ' The path must be saved before filechk runs, because filechk reads the path from the
-            ' stored setting.
             Call SaveSetting("nordaLixT", "OPTION", "SAVEPATH", gstrSavePath)
             filechk(gstrSavePath)
         Else

@@ -343,7 +343,7 @@ Partial Friend Class frmSJyugyo
 
         'カレントの設定
 
-        grdSJyu.Columns.Item(0).Width = 1 / 15 * CSng(GetSetting("evbeVia", "SSIZE", "COLW00", CStr(000))) / GSngSysFntHRatio
+        grdSJyu.Columns.Item(0).Width = Math.Max(grdSJyu.Columns.Item(0).MinimumWidth, 1 / 15 * CSng(GetSetting("evbeVia", "SSIZE", "COLW00", CStr(000))) / GSngSysFntHRatio)
         grdSJyu.Columns.Item(0).Visible = False
         grdSJyu.Columns.Item(1).Width = 1 / 15 * CSng(GetSetting("evbeVia", "SSIZE", "COLW01", CStr(980))) / GSngSysFntHRatio
         grdSJyu.Columns.Item(2).Width = 1 / 15 * CSng(GetSetting("evbeVia", "SSIZE", "COLW02", CStr(1080))) / GSngSysFntHRatio

@@ -375,7 +375,7 @@ Friend Class frmSLessonSEL
 		'表示欄の大きさ
 		On Error Resume Next
 		' The saved text size is 7, 10 or 13. Any other value selects the 10 button.
-		gintFontRatioL = CShort(GetSetting("evbeVia", "SIZE", "FontRatioL", 10))
+		gintFontRatioL = CShort(GetSetting("nordaLixT", "SIZE", "FontRatioL", 10))
 		Select Case gintFontRatioL
 			Case 7
 				_Option4_7.Checked = True
@@ -694,7 +694,7 @@ Friend Class frmSLessonSEL
 			' Tag holds the text size itself: 7, 10 or 13.
 			Dim Index As Integer = eventSender.Tag
 			gintFontRatioL = Index
-			SaveSetting("evbeVia", "SIZE", "FontRatioL", gintFontRatioL)
+			SaveSetting("nordaLixT", "SIZE", "FontRatioL", gintFontRatioL)
 			LowPer = 20 + 2 * (10 - gintFontRatioL)
 			PageMax = Int(((Int(gintLesson / LowPer) + 1) * 1700 / LowPer * 20 + 1668) / (15 * Me.Width) + 1)
 			Call frmSLessonSEL_Paint(Me)

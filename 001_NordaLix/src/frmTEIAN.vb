@@ -52,10 +52,9 @@ Friend Class frmTEIAN
 		TEACHTeNA.intDHH = 0
 		Label1.Text = fKomaName(TEACHTeNA) & "（" & fDHName(TenaDD, TenaHH) & "）"
 
-		' The search budgets grow with these counters, so each request starts them afresh.
+		' The search goes less deep as these counters grow, so each request starts them afresh.
 		iTeianCNT = 0 : wkTeianCNT = 0 : gintTeianCNT = 0 : gintTeianCNT2 = 0
 		giSikoBAK = gintSIKO
-		TeNAMAX = 0
 		Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 		Call sTeianGO(TEACHTeNA, TenaARI, AnnNo, AnnNo2)
 		Me.Cursor = System.Windows.Forms.Cursors.Default

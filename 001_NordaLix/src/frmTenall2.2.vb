@@ -340,7 +340,7 @@ Partial Friend Class frmTenall2
             eventSender.CheckState = CheckState.Checked
         End If
         ' Saved per box under the Tag value, in a section keyed by sAA.
-        SaveSetting("evbeVia", "SIZE" & sAA, "Chk1" & sBB, CStr(eventSender.CheckState))
+        SaveSetting("nordaLixT", "SIZE" & sAA, "Chk1" & sBB, CStr(eventSender.CheckState))
         Call frmTenall2_Resize(Me, New System.EventArgs())
     End Sub
     Private Sub Check1_DragDrop(ByRef Index As Integer, ByRef Source As System.Windows.Forms.Control, ByRef X As Single, ByRef Y As Single)
@@ -372,7 +372,7 @@ Partial Friend Class frmTenall2
         If Not sFin Then Exit Sub
 
         gintDisp2 = ChkDisp2.CheckState
-        SaveSetting("evbeVia", "SIZE" & sAA, "DISP2", CStr(gintDisp2))
+        SaveSetting("nordaLixT", "SIZE" & sAA, "DISP2", CStr(gintDisp2))
         'UPGRADE_NOTE: オブジェクト ChkDisp2.Enabled の既定プロパティを解決できませんでした。
         If ChkDisp2.Enabled Then Call frmTenall2_Resize(Me, New System.EventArgs())
     End Sub
@@ -422,8 +422,8 @@ Partial Friend Class frmTenall2
         Ystart = 1
         iYOKOFLG = 0
         ' Both flags are saved before the zoom step, and iYokoFLG is saved as 0.
-        SaveSetting("evbeVia", "SIZE" & sAA, "iYokoFLG", CStr(iYOKOFLG))
-        SaveSetting("evbeVia", "SIZE" & sAA, "BSFLG", CStr(BSFLG))
+        SaveSetting("nordaLixT", "SIZE" & sAA, "iYokoFLG", CStr(iYOKOFLG))
+        SaveSetting("nordaLixT", "SIZE" & sAA, "BSFLG", CStr(BSFLG))
         Select Case Index
 
             Case 0

@@ -31,6 +31,8 @@ Partial Friend Class frmTenav2
         Option2 = New System.Windows.Forms.RadioButton() {Nothing, _Option2_1, _Option2_2, _Option2_3, _Option2_4}
         Option4 = New System.Windows.Forms.RadioButton() {Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, _Option4_7, Nothing, Nothing, _Option4_10, Nothing, _Option4_12}
 
+        ' As in frmTenall2: Mono records the menu's SourceControl only through this property.
+        Pic1.ContextMenuStrip = mdi2019.popITIRAN
         mdi2019.menuITIRAN.Checked = True
         sNarabiSET()
 
@@ -57,7 +59,7 @@ Partial Friend Class frmTenav2
 
         For i = 1 To 4
             sAA = Trim(i)
-            gstrItiranSetteiv2(i) = GetSetting("evbeVia", "v2SIZE" & sAA, "SetteiName", "")
+            gstrItiranSetteiv2(i) = GetSetting("nordaLixT", "v2SIZE" & sAA, "SetteiName", "")
             If gstrItiranSetteiv2(i) <> "" Then
                 Option2(i).Text = gstrItiranSetteiv2(i)
                 ' True is -1 in VB, so the size drops one point past 3 characters and another past
@@ -66,23 +68,23 @@ Partial Friend Class frmTenav2
                 Option2(i).Font = CFontSize(Option2(i).Font, 8 + (Len(Trim(gstrItiranSetteiv2(i))) > 3) + (Len(Trim(gstrItiranSetteiv2(i))) > 4) + ((Len(Trim(gstrItiranSetteiv2(i))) > 5) * 0))
             End If
         Next i
-        iSizeSEL = GetSetting("evbeVia", "v2SIZE", "iSizeSEL", 1)
+        iSizeSEL = GetSetting("nordaLixT", "v2SIZE", "iSizeSEL", 1)
         Option2(iSizeSEL).Enabled = False
         Option2(iSizeSEL).Checked = True
         Option2(iSizeSEL).Enabled = True
         ' sAA is the selected size slot. It suffixes every per-size key read below.
         sAA = Trim(iSizeSEL)
 
-        iYOKOFLG = GetSetting("evbeVia", "v2SIZE" & sAA, "iYokoFLG", 0)
-        BSFLG = GetSetting("evbeVia", "v2SIZE" & sAA, "BSFLG", True)
+        iYOKOFLG = GetSetting("nordaLixT", "v2SIZE" & sAA, "iYokoFLG", 0)
+        BSFLG = GetSetting("nordaLixT", "v2SIZE" & sAA, "BSFLG", True)
 
-        YMAX = GetSetting("evbeVia", "v2SIZE" & sAA, "YMAX", 8)
+        YMAX = GetSetting("nordaLixT", "v2SIZE" & sAA, "YMAX", 8)
         If YMAX <= 0 Then YMAX = 8
-        XMAX = GetSetting("evbeVia", "v2SIZE" & sAA, "XMAX", 12)
+        XMAX = GetSetting("nordaLixT", "v2SIZE" & sAA, "XMAX", 12)
         If XMAX <= 0 Then XMAX = 12
-        Hiritu = GetSetting("evbeVia", "v2SIZE" & sAA, "Hiritu", 4)
+        Hiritu = GetSetting("nordaLixT", "v2SIZE" & sAA, "Hiritu", 4)
         If Hiritu <= 0 Then Hiritu = 8
-        gintFontRatiov2 = GetSetting("evbeVia", "SIZE" & sAA, "FontRatiov2", 10)
+        gintFontRatiov2 = GetSetting("nordaLixT", "SIZE" & sAA, "FontRatiov2", 10)
         ' Only 7, 10 and 12 have buttons. Any other value is kept but checks no button.
         If (gintFontRatiov2 = 12) Or (gintFontRatiov2 = 10) Or (gintFontRatiov2 = 7) Then
             Option4(gintFontRatiov2).Checked = True
@@ -90,16 +92,16 @@ Partial Friend Class frmTenav2
 
         ' Sizes are stored in twips (15 per pixel), and Abs drops a stored sign. 7830 twips gives
         ' a height of 522 and 14820 gives a width of 988.
-        Height = 1 / 15 * Math.Abs(CDbl(GetSetting("evbeVia", "v2SIZE" & sAA, "TenaHei", 7830)))
-        Width = 1 / 15 * Math.Abs(CDbl(GetSetting("evbeVia", "v2SIZE" & sAA, "Tenawid", 14820)))
+        Height = 1 / 15 * Math.Abs(CDbl(GetSetting("nordaLixT", "v2SIZE" & sAA, "TenaHei", 7830)))
+        Width = 1 / 15 * Math.Abs(CDbl(GetSetting("nordaLixT", "v2SIZE" & sAA, "Tenawid", 14820)))
 
-        Top = 1 / 15 * Math.Abs(CDbl(GetSetting("evbeVia", "v2SIZE", "ATOP", 240)))
-        Left = 1 / 15 * Math.Abs(CDbl(GetSetting("evbeVia", "v2SIZE", "ALEFT", 240)))
+        Top = 1 / 15 * Math.Abs(CDbl(GetSetting("nordaLixT", "v2SIZE", "ATOP", 240)))
+        Left = 1 / 15 * Math.Abs(CDbl(GetSetting("nordaLixT", "v2SIZE", "ALEFT", 240)))
 
-        _Check1_0.CheckState = CShort(GetSetting("evbeVia", "v2SIZE" & sAA, "Chk10", 1))
-        _Check1_1.CheckState = CShort(GetSetting("evbeVia", "v2SIZE" & sAA, "Chk11", 1))
-        _Check1_2.CheckState = CShort(GetSetting("evbeVia", "v2SIZE" & sAA, "Chk12", 0))
-        _Check1_3.CheckState = CShort(GetSetting("evbeVia", "v2SIZE" & sAA, "Chk13", 0))
+        _Check1_0.CheckState = CShort(GetSetting("nordaLixT", "v2SIZE" & sAA, "Chk10", 1))
+        _Check1_1.CheckState = CShort(GetSetting("nordaLixT", "v2SIZE" & sAA, "Chk11", 1))
+        _Check1_2.CheckState = CShort(GetSetting("nordaLixT", "v2SIZE" & sAA, "Chk12", 0))
+        _Check1_3.CheckState = CShort(GetSetting("nordaLixT", "v2SIZE" & sAA, "Chk13", 0))
 
         ' A restored window of 2450 twips (about 163 px) or less is reset.
         If (15 * Me.Height) <= 2450 Then Me.Height = 521
@@ -129,8 +131,8 @@ Partial Friend Class frmTenav2
         iLcnt = (_Check1_0.CheckState + _Check1_1.CheckState + _Check1_2.CheckState + _Check1_3.CheckState)
         ' The default row height is the window height less 1620 twips over YMAX+2. For 7830 twips
         ' and YMAX 8, that is (7830-1620)/10/15 = 41.4.
-        Ydiff = CInt(GetSetting("evbeVia", "v2SIZE" & sAA, "Ydiff", ((15 * Me.Height - 1620) / (YMAX + 2)) / 15))
-        Xdiff = CInt(GetSetting("evbeVia", "v2SIZE" & sAA, "Xdiff", Ydiff * Hiritu / 5))
+        Ydiff = CInt(GetSetting("nordaLixT", "v2SIZE" & sAA, "Ydiff", ((15 * Me.Height - 1620) / (YMAX + 2)) / 15))
+        Xdiff = CInt(GetSetting("nordaLixT", "v2SIZE" & sAA, "Xdiff", Ydiff * Hiritu / 5))
         If XMAX <= 0 Then XMAX = 7
         If XMAX > Narabi Then XMAX = Narabi
 
@@ -226,12 +228,12 @@ Partial Friend Class frmTenav2
             Slider1.Value = Slider1.Maximum - YMAX + Slider1.Minimum
         End If
 
-        iNokoriDisp = GetSetting("evbeVia", "v2SIZE" & sAA, "iNokoriDisp", 10)
+        iNokoriDisp = GetSetting("nordaLixT", "v2SIZE" & sAA, "iNokoriDisp", 10)
         Vbar.Enabled = True
         Hbar.Enabled = True
         Slider1.Enabled = True
 
-        H = CShort(GetSetting("evbeVia", "v2SIZE" & sAA, "AOption", 1))
+        H = CShort(GetSetting("nordaLixT", "v2SIZE" & sAA, "AOption", 1))
 
         Option1(H).Checked = True
 
@@ -320,17 +322,17 @@ Partial Friend Class frmTenav2
         Next
 
         pa = False
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "YMAX", CStr(YMAX))
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "XMAX", CStr(XMAX))
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "Hiritu", CStr(Hiritu))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "YMAX", CStr(YMAX))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "XMAX", CStr(XMAX))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "Hiritu", CStr(Hiritu))
 
         ' Sizes are written back in twips, the unit the Shown handler divides by 15.
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "TenaHei", CStr((15 * Me.Height)))
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "Tenawid", CStr((15 * Me.Width)))
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "Ydiff", CStr(Ydiff))
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "Xdiff", CStr(Xdiff))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "TenaHei", CStr((15 * Me.Height)))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "Tenawid", CStr((15 * Me.Width)))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "Ydiff", CStr(Ydiff))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "Xdiff", CStr(Xdiff))
 
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "iYokoFLG", CStr(iYOKOFLG))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "iYokoFLG", CStr(iYOKOFLG))
 
         Err.Clear()
 
@@ -465,17 +467,17 @@ Partial Friend Class frmTenav2
             Next
             subSDisp(0)
 
-            SaveSetting("evbeVia", "v2SIZE" & sAA, "YMAX", CStr(YMAX))
-            SaveSetting("evbeVia", "v2SIZE" & sAA, "XMAX", CStr(XMAX))
-            SaveSetting("evbeVia", "v2SIZE" & sAA, "Hiritu", CStr(Hiritu))
+            SaveSetting("nordaLixT", "v2SIZE" & sAA, "YMAX", CStr(YMAX))
+            SaveSetting("nordaLixT", "v2SIZE" & sAA, "XMAX", CStr(XMAX))
+            SaveSetting("nordaLixT", "v2SIZE" & sAA, "Hiritu", CStr(Hiritu))
 
-            SaveSetting("evbeVia", "v2SIZE" & sAA, "TenaHei", CStr((15 * Me.Height)))
-            SaveSetting("evbeVia", "v2SIZE" & sAA, "Tenawid", CStr((15 * Me.Width)))
-            SaveSetting("evbeVia", "v2SIZE" & sAA, "Ydiff", CStr(Ydiff))
-            SaveSetting("evbeVia", "v2SIZE" & sAA, "Xdiff", CStr(Xdiff))
+            SaveSetting("nordaLixT", "v2SIZE" & sAA, "TenaHei", CStr((15 * Me.Height)))
+            SaveSetting("nordaLixT", "v2SIZE" & sAA, "Tenawid", CStr((15 * Me.Width)))
+            SaveSetting("nordaLixT", "v2SIZE" & sAA, "Ydiff", CStr(Ydiff))
+            SaveSetting("nordaLixT", "v2SIZE" & sAA, "Xdiff", CStr(Xdiff))
 
-            SaveSetting("evbeVia", "v2SIZE" & sAA, "iYokoFLG", CStr(iYOKOFLG))
-            SaveSetting("evbeVia", "v2SIZE" & sAA, "BSFLG", BSFLG)
+            SaveSetting("nordaLixT", "v2SIZE" & sAA, "iYokoFLG", CStr(iYOKOFLG))
+            SaveSetting("nordaLixT", "v2SIZE" & sAA, "BSFLG", BSFLG)
 
         End If
 
@@ -503,24 +505,24 @@ Partial Friend Class frmTenav2
             Me.WindowState = System.Windows.Forms.FormWindowState.Normal
         End If
 
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "YMAX", CStr(YMAX))
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "XMAX", CStr(XMAX))
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "Hiritu", CStr(Hiritu))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "YMAX", CStr(YMAX))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "XMAX", CStr(XMAX))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "Hiritu", CStr(Hiritu))
 
 
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "TenaHei", CStr((15 * Me.Height)))
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "Tenawid", CStr((15 * Me.Width)))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "TenaHei", CStr((15 * Me.Height)))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "Tenawid", CStr((15 * Me.Width)))
 
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "Ydiff", CStr(Ydiff))
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "Xdiff", CStr(Xdiff))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "Ydiff", CStr(Ydiff))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "Xdiff", CStr(Xdiff))
         ' Position is saved under the shared "v2SIZE" key, so all size slots open at the same
         ' place.
-        SaveSetting("evbeVia", "v2SIZE", "ATOP", CStr((15 * Me.Top)))
-        SaveSetting("evbeVia", "v2SIZE", "ALEFT", CStr((15 * Me.Left)))
+        SaveSetting("nordaLixT", "v2SIZE", "ATOP", CStr((15 * Me.Top)))
+        SaveSetting("nordaLixT", "v2SIZE", "ALEFT", CStr((15 * Me.Left)))
 
 
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "iYokoFLG", CStr(iYOKOFLG))
-        SaveSetting("evbeVia", "v2SIZE" & sAA, "BSFLG", BSFLG)
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "iYokoFLG", CStr(iYOKOFLG))
+        SaveSetting("nordaLixT", "v2SIZE" & sAA, "BSFLG", BSFLG)
 
         TeDDS.sCC = 0
         TeDDS.sTT = 0

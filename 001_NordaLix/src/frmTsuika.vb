@@ -855,8 +855,9 @@ Public Class frmTsuika
     End Sub
 
     Private Sub DGVclass_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles DGVclass.RowsRemoved, DGVroom.RowsRemoved, DGVLesson.RowsRemoved, DGVteach.RowsRemoved
-        ' At least two rows are kept after any removal in the four grids.
-        If sender.RowCount = 1 OrElse sender.RowCount = 0 Then
+        ' At least two rows are kept after any removal in the four grids, but not while the
+        ' window is being disposed, when the grids drop their columns too.
+        If (sender.RowCount = 1 OrElse sender.RowCount = 0) AndAlso Not Disposing Then
             sender.RowCount = 2
         End If
     End Sub

@@ -124,9 +124,9 @@ Friend Class frmsinki
 			If gintOBIFLG > 5 Then gintOBIFLG = 5
 		End If
 		' Written to the registry at once, even if the form is later cancelled.
-		SaveSetting("evbeVia", "OPTION", "OBIFLG", CStr(gintOBIFLG))
-		SaveSetting("evbeVia", "OPTION", "OPTMAX", CStr(定義.gintOPTMAX))
-		SaveSetting("evbeVia", "OPTION", "ONAJI", CStr(定義.gintONAJI))
+		SaveSetting("nordaLixT", "OPTION", "OBIFLG", CStr(gintOBIFLG))
+		SaveSetting("nordaLixT", "OPTION", "OPTMAX", CStr(定義.gintOPTMAX))
+		SaveSetting("nordaLixT", "OPTION", "ONAJI", CStr(定義.gintONAJI))
 		PicY_Paint(PicY)
 		PicJ_Paint(PicJ)
 		Picture1_Paint(Picture1)
@@ -778,16 +778,16 @@ TUGI:
 					' keeps its earlier value unless the check above reset it. The exam branch
 					' sets the same rule but does not write it to the registry.
 					If _Option1_3.Checked = True And 定義.gintHour > 3 Then
-						Call SaveSetting("evbeVia", "USER", "HIRUYASUMI", CStr(3))
+						Call SaveSetting("nordaLixT", "USER", "HIRUYASUMI", CStr(3))
 						定義.gintHiruyasumi = 3
 					ElseIf _Option1_4.Checked = True And 定義.gintHour > 4 Then 
-						Call SaveSetting("evbeVia", "USER", "HIRUYASUMI", CStr(4))
+						Call SaveSetting("nordaLixT", "USER", "HIRUYASUMI", CStr(4))
 						定義.gintHiruyasumi = 4
 					ElseIf _Option1_5.Checked = True And 定義.gintHour > 5 Then 
-						Call SaveSetting("evbeVia", "USER", "HIRUYASUMI", CStr(5))
+						Call SaveSetting("nordaLixT", "USER", "HIRUYASUMI", CStr(5))
 						定義.gintHiruyasumi = 5
 					ElseIf _Option1_8.Checked = True And 定義.gintHour > 8 Then 
-						Call SaveSetting("evbeVia", "USER", "HIRUYASUMI", CStr(8))
+						Call SaveSetting("nordaLixT", "USER", "HIRUYASUMI", CStr(8))
 						定義.gintHiruyasumi = 8
 					End If
 					

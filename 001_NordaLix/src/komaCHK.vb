@@ -19,7 +19,7 @@ Partial Module komaCHK
         Dim iSFLG As Integer
 
         Dim ip As Integer
-        Dim ihFLG As Integer
+        Dim ihFLG, ihALL As Integer
         Dim mxwk As Integer
 
         LCcheckF = 0
@@ -94,6 +94,7 @@ Partial Module komaCHK
                 End If
 
                 ck3 = ""
+                ihALL = If(Lesson(i1).int2PerDay = 0, 0, 1)
 
                 For i5 = 0 To gintSJyugyo
 
@@ -166,6 +167,7 @@ Partial Module komaCHK
                     Next ip
 
                     If iSFLG = 1 Then                                'フラグの"○"をカウントし、残り駒になる可能性があれば知らせる
+                        If ihFLG = 0 Then ihALL = 0
                         If ck3 = "" Then
                             ck3 = ck3 & Trim(Sentaku(i5).strName)
                         Else
@@ -229,21 +231,21 @@ Partial Module komaCHK
                     End If
                 Next i5
 
-                ' Reached only when the hours of all electives were summed. ihFLG here is the
-                ' value left by the last elective scanned.
+                ' Reached only when the hours of all electives were summed. ihALL is 1 only when
+                ' the subject and every elective counted above allow two hours a day.
                 If gintONAJIJSEN = 0 Then
 
                     If gintONAJIJS > 0 Then
 
                         If TESUL > gintDay Then
-                            If ihFLG = 0 Then                       '同じ科目で一日に２時間授業が配置されないようなオプション設定になっている
+                            If ihALL = 0 Then                       '同じ科目で一日に２時間授業が配置されないようなオプション設定になっている
                                 fmLOG.Text1.Text = fmLOG.Text1.Text & "●クラス（" & (Trim(Class_Renamed(i2).strName)) & "）の科目（" & Trim(Lesson(i1).strName) & "）の選択合同展開ＴＴ授業（" & ck3 & "）の授業の合計が" & Str(TESUL) & "時間あります。現在のままでは、「一日に同じ授業を二度しない」オプション設定があるために残り駒になる授業が出ます" & vbCrLf
                             Else                                                      'オプションで1週間に２回の合計授業になることを知らせる
                                 fmLOG.Text1.Text = fmLOG.Text1.Text & "●クラス（" & (Trim(Class_Renamed(i2).strName)) & "）の科目（" & Trim(Lesson(i1).strName) & "）の選択合同展開ＴＴ授業（" & ck3 & "）の授業の合計が" & Str(TESUL) & "時間あります。科目のオプション設定があるので一日に２時間まで配置します" & vbCrLf
                             End If
                         End If
 
-                        If ihFLG = 1 Then
+                        If ihALL = 1 Then
                             ' When all electives are summed, this note also fires when the regular
                             ' hours alone exceed one.
                             If TESUL > 1 Or i3 > 1 Then
@@ -324,9 +326,8 @@ Partial Module komaCHK
                 ' with 0 for an unused place.
                 For ABCflg = 1 To gintOPTKamMAX
 
-                    ' i3, TESUL and atmp2 restart for each group, and ck1 below as well. The
-                    ' checks after the group loop therefore see only the values left by the last
-                    ' group.
+                    ' i3, TESUL and atmp2 restart for each group, and ck1 below as well, so each
+                    ' group is judged on its own hours.
                     i3 = 0               '授業の時数の集計
                     TESUL = 0
                     atmp2 = ""
@@ -647,9 +648,7 @@ Partial Module komaCHK
 
                     End If
 
-                Next ABCflg
-
-                ' One judgement per class, made after all groups.
+                ' One judgement per group.
                 If gintONAJIJS > 0 Then
 
                     If TESUL > gintDay Then
@@ -677,6 +676,8 @@ Partial Module komaCHK
                     End If
 
                 End If
+
+                Next ABCflg
 
                 ' Yields to the UI once per class here, not once per subject as in fiLCCheck.
                 System.Windows.Forms.Application.DoEvents()
@@ -784,7 +785,7 @@ Partial Module komaCHK
                         Rkcnt = 0
 
                         For LC3 = 1 To Sentaku(i5).intCRLTMAX
-                            If Mid(Sentaku(i5).CRLT(LC3).jFlg, i9, 1) = "○" AndAlso Sentaku(i5).CRLT(LC3).intR > 0 Then
+                            If InStr(Sentaku(i5).CRLT(LC3).jFlg, "○") > 0 AndAlso Sentaku(i5).CRLT(LC3).intR > 0 Then
                                 If Sentaku(i5).CRLT(LC3).intC = i4 Then
                                     fblk2 = 1
                                 End If

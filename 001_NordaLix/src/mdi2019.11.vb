@@ -406,7 +406,7 @@ Partial Friend Class mdi2019
 
         ' The key is the index as text. Str adds a leading space, which Trim removes, so index 3
         ' reads key "3".
-        strF = GetSetting("evbeVia", "Recent", Trim(Str(index)))
+        strF = GetSetting("nordaLixT", "Recent", Trim(Str(index)))
 
         Call subPutRecentFiles(strF)
         RegSort(0)

@@ -285,8 +285,11 @@ Partial Friend Class mdi2019
             pop2Kanren.Enabled = True
         End If
 
-        popITIRANN.SourceControl.FindForm().BringToFront()
-        popITIRANN.SourceControl.FindForm().Focus()
+        ' Mono sets SourceControl only for a control's own ContextMenuStrip; this menu is shown
+        ' by frmTenall2 alone.
+        Dim shownFrom As Control = If(popITIRANN.SourceControl, frmTenall2)
+        shownFrom.FindForm().BringToFront()
+        shownFrom.FindForm().Focus()
     End Sub
 
     Private Sub Pop1komaDel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Pop1komaDel.Click
@@ -474,9 +477,12 @@ Partial Friend Class mdi2019
 
     Private Sub popITIRANK_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles popITIRANK.Opening
 
-        popITIRANK.SourceControl.FindForm().BringToFront()
+        ' Mono sets SourceControl only for a control's own ContextMenuStrip; this menu is shown
+        ' by frmTenav3 alone.
+        Dim shownFrom As Control = If(popITIRANK.SourceControl, frmTenav3)
+        shownFrom.FindForm().BringToFront()
 
-        popITIRANK.SourceControl.FindForm().Focus()
+        shownFrom.FindForm().Focus()
 
         ' sCRLT 3 disables these five items. sCRLT 4 alone enables pop1KinseiK, and any other
         ' value enables the five and disables pop1KinseiK.

@@ -533,7 +533,7 @@ Partial Friend Class mdi2019
         End If
         ' gintItteFLG is stored as 0 (no history), 1 (normal) or 2 (the mode set above). This item
         ' and menuItteNot uncheck each other.
-        SaveSetting("evbeVia", "USER", "ITTE", CStr(gintItteFLG))
+        SaveSetting("nordaLixT", "USER", "ITTE", CStr(gintItteFLG))
     End Sub
 
     Public Sub menuItteModosi_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menuItteModosi.Click
@@ -576,7 +576,7 @@ Partial Friend Class mdi2019
             gintItteFLG = 0
             Call sItteCLEAR()
         End If
-        SaveSetting("evbeVia", "USER", "ITTE", CStr(gintItteFLG))
+        SaveSetting("nordaLixT", "USER", "ITTE", CStr(gintItteFLG))
     End Sub
 
     Public Sub menuItteView_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menuItteView.Click
@@ -592,7 +592,7 @@ Partial Friend Class mdi2019
             menuItteViewAll.Checked = False
             gintItteView = 0
         End If
-        SaveSetting("evbeVia", "OPTION", "ITTEVIEW", CStr(gintItteView))
+        SaveSetting("nordaLixT", "OPTION", "ITTEVIEW", CStr(gintItteView))
         Call sfrmPaintALL()
         Dim fm As Object
         ' fm is late-bound under Option Strict Off, so CheckItteVA and CheckItteV are looked up at

@@ -437,7 +437,10 @@ Partial Friend Class mdi2019
         If Not System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(VB.GetSetting("nordaLixT", "OPTION", "SAVEPATH", VB.GetSetting("nordaLixT", "USER", "AplPath", ".\") & "自動バックアップ.ide"))) Then
             VB.MsgBox("バックアップ先のフォルダが正しく設定されていません。再設定してください。", MsgBoxStyle.OkOnly, "自動バックアップの設定")
             Dim frmOptionV As New frmOptionV
-            frmOptionV.ShowDialog(Me)
+            ' Its constructor makes it an MDI child, which ShowDialog refuses, so it is shown and
+            ' waited for until it is hidden or closed.
+            frmOptionV.Show()
+            Do While frmOptionV.Visible : Application.DoEvents() : Threading.Thread.Sleep(10) : Loop
             frmOptionV.Dispose()
             ' If the folder is still missing, a warning is shown and setup still goes on to the
             ' interval prompt.

@@ -176,9 +176,10 @@ L0:
 		Dim intCMP As Integer
 
 		' Slot 0 is scratch and slots 1..GintSize hold entries, so both arrays need GintSize + 1
-		' slots. Existing values are kept.
+		' slots. GintPrnTBL keeps its values; WKintPrnTBL starts empty, since it is indexed by
+		' order number below and a stale entry would hide a gap.
 		ReDim Preserve GintPrnTBL(GintSize + 1)
-		ReDim Preserve WKintPrnTBL(GintSize + 1)
+		ReDim WKintPrnTBL(GintSize + 1)
 		'<<<< GINTPRNTBL()に条件順をセットする >>>>
 
 		For j = 1 To GintSize     '配列の上限まで繰り返す。

@@ -1,7 +1,8 @@
 Partial Module prin
     ''' <summary>
-    ''' Writes the unplaced lessons as quoted, comma-separated lines in Shift-JIS. An empty path
-    ''' from the dialog means nothing is written. The column names follow gintprnRYAKU: 0 uses
+    ''' Writes the unplaced lessons as quoted, comma-separated lines in the encoding of the other
+    ''' text outputs (Shift-JIS on Japanese Windows). An empty path from the dialog means nothing
+    ''' is written. The column names follow gintprnRYAKU: 0 uses
     ''' strName, 1 uses strName1, 2 uses strName2.
     ''' </summary>
     Public Sub prnNokoriKekaF()
@@ -23,7 +24,7 @@ Partial Module prin
         On Error GoTo GerrorE        '130422
         ' Passing False overwrites any existing file. Only this open is covered by GerrorE. Once
         ' On Error GoTo 0 runs, errors while writing go up to the caller.
-        GObjTextWriter = New System.IO.StreamWriter(strFileName, False, System.Text.Encoding.GetEncoding("shift-jis"))
+        GObjTextWriter = New System.IO.StreamWriter(strFileName, False, System.Text.Encoding.Default)
         On Error GoTo 0             '130422
 
         GObjTextWriter.WriteLine("＜残り駒＞")

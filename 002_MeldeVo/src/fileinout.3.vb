@@ -382,9 +382,11 @@ TC001: Input(FileNo, ob)
                 Sentaku(p).Initialize()
 
                 gintSJyugyo = p
-                ' This section has no header record. KS + 1 records fill indices q to p, and the
-                ' first lands at the former last index q.
+                ' Like the other sections, this one starts with a header record: KS + 1 records
+                ' fill indices q to p, the header landing at the former last index q.
                 For i = q To p
+                    ' Only Sentaku(p) was initialised above; each record needs its own arrays.
+                    Sentaku(i).Initialize()
                     Input(FileNo, chr)
                     ' When the KDATA marker appears where a group name is expected, the section
                     ' ends early. ob keeps the marker so the scan below does not consume another

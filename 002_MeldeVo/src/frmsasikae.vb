@@ -80,10 +80,15 @@ Friend Class frmsasikae
         For cc = 1 To gintJyugyo
             MJUGYO(cc) = JUGYO(cc).Clones
 
-            ' numMAX ends at 0 here, so every placed slot is cleared and the appends below start
-            ' from index 1.
+            ' Every placed slot is cleared. Unplaced ones stay: they move down to 1..LL2, their
+            ' group and slot numbers with them, and the appends below start after them.
             LL2 = 0
             For ii = 1 To MJUGYO(cc).JYU.numMAX
+                If MJUGYO(cc).JYU.intDnum(ii) = 0 And MJUGYO(cc).JYU.intHnum(ii) = 0 Then
+                    LL2 = LL2 + 1
+                    MJUGYO(cc).JYU.intHOPT(LL2) = MJUGYO(cc).JYU.intHOPT(ii) : MJUGYO(cc).JYU.intJnum(LL2) = MJUGYO(cc).JYU.intJnum(ii) - ii + LL2 : MJUGYO(cc).JYU.intKnum(LL2) = MJUGYO(cc).JYU.intKnum(ii) - ii + LL2
+                    Mid(MJUGYO(cc).CRLT.jFlg, LL2, 1) = Mid(JUGYO(cc).CRLT.jFlg, ii, 1)
+                End If
                 If MJUGYO(cc).JYU.intDnum(ii) = 0 And MJUGYO(cc).JYU.intHnum(ii) = 0 Then Continue For
                 MJUGYO(cc).JYU.intDnum(ii) = 0
                 MJUGYO(cc).JYU.intHnum(ii) = 0
@@ -98,6 +103,13 @@ Friend Class frmsasikae
 
             LL2 = 0
             For ii = 1 To MSentaku(cc).JYU.numMAX
+                If MSentaku(cc).JYU.intDnum(ii) = 0 And MSentaku(cc).JYU.intHnum(ii) = 0 Then
+                    LL2 = LL2 + 1
+                    MSentaku(cc).JYU.intHOPT(LL2) = MSentaku(cc).JYU.intHOPT(ii) : MSentaku(cc).JYU.intJnum(LL2) = MSentaku(cc).JYU.intJnum(ii) - ii + LL2 : MSentaku(cc).JYU.intKnum(LL2) = MSentaku(cc).JYU.intKnum(ii) - ii + LL2
+                    For kk = 0 To MSentaku(cc).intCRLTMAX
+                        Mid(MSentaku(cc).CRLT(kk).jFlg, LL2, 1) = Mid(Sentaku(cc).CRLT(kk).jFlg, ii, 1)
+                    Next
+                End If
                 If MSentaku(cc).JYU.intDnum(ii) = 0 And MSentaku(cc).JYU.intHnum(ii) = 0 Then Continue For
                 MSentaku(cc).JYU.intDnum(ii) = 0
                 MSentaku(cc).JYU.intHnum(ii) = 0

@@ -1,44 +1,16 @@
 Imports System.Reflection
 
 ' Events of issue 9, raised on the open forms with Data/start.ide loaded (1 class, room, subject
-' and teacher; lesson 1 fixed on 月1). fiRegCheck is not called: mdi2019 is shown without its Load
-' handler, which runs Main and the trial check, and the forms made here put themselves in it as
-' they do in the program.
+' and teacher; lesson 1 fixed on 月1), behind the trial check (AppHarness); the forms made here
+' put themselves in mdi2019 as they do in the program.
 Public Class EventTests
 
     Private Shared Sub LoadStart()
-        ' What Main sets before and just after the check: the font ratio, the marks and cursors.
-        GSngSysFntHRatio = 12 / Drawing.SystemFonts.DefaultFont.Height
-        For i = 0 To 63
-            ClsO(i) = NordaLix.My.Resources.ResourceManager.GetObject("New_Mark_" & i.ToString("0"))
-        Next
-        PictIcnDrg = New Cursor(NordaLix.My.Resources._2003point2.Handle)
-        PictIcnMou = Cursors.Default
+        OpenIde("start.ide")
+        ' Keeps the timetable view's guide box closed: nothing here answers it.
         gintGuideMSG = 1
-        subInitTBL()
-        subGetReg(0)
-        Assert.Equal(0, funGetIdeFile(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "start.ide")))
         ' Every period of the two days is open to lessons (option code 1).
-        For d = 1 To gintDay
-            For h = 1 To gintHour
-                gintKihon.iNM(d, h) = 1
-                Teach(1).iOPT.iNM(d, h) = 1
-                Class_Renamed(1).iOPT.iNM(d, h) = 1
-                Room(1).iOPT.iNM(d, h) = 1
-            Next
-        Next
-        sJSSETALL(True)
-        Dim mdi As Form = NordaLix.My.Forms.mdi2019
-        If Not mdi.Visible Then
-            Dim key As Object = Nothing
-            For Each n In {"EVENT_LOAD", "LoadEvent"}
-                Dim fld = GetType(Form).GetField(n, BindingFlags.NonPublic Or BindingFlags.Static)
-                If fld IsNot Nothing Then key = fld.GetValue(Nothing)
-            Next
-            Dim events = CType(GetType(System.ComponentModel.Component).GetProperty("Events", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(mdi, Nothing), System.ComponentModel.EventHandlerList)
-            events.RemoveHandler(key, events(key))
-            mdi.Show()
-        End If
+        OpenAllPeriods()
     End Sub
 
     Private Shared Sub Raise(ByVal target As Control, ByVal onEvent As String, ByVal e As EventArgs)

@@ -1,59 +1,16 @@
 Imports System.Reflection
 
-' The jobs that open the forms of issue 8, run on start.ide loaded as a command-line file is.
-' mdi2019's Load runs Main, whose first step is the trial check, so its handler is detached before
-' any window shows mdi2019; the steps after the check are called as Main calls them. Modal dialogs
-' are answered from inside their modal loop.
+' The jobs that open the forms of issue 8, run on start.ide loaded as a command-line file is,
+' behind the trial check (AppHarness). Modal dialogs are answered from inside their modal loop.
 Public Class MissingForms8Tests
     Implements IDisposable
 
     Public Sub New()
-        Dim main As mdi2019 = NordaLix.My.Forms.mdi2019
-        Dim load As MethodInfo = GetType(mdi2019).GetMethod("mdi2019_Load", BindingFlags.NonPublic Or BindingFlags.Instance)
-        If load IsNot Nothing Then GetType(Form).GetEvent("Load").RemoveEventHandler(main, [Delegate].CreateDelegate(GetType(EventHandler), main, load))
-        ' Main's steps before the check that the forms' layout reads.
-        GSngSysFntHRatio = 12 / Drawing.SystemFonts.DefaultFont.Height
-        gintResolution = Screen.PrimaryScreen.Bounds.Width
-        subInitTBL()
-        For i = 0 To 63
-            ClsO(i) = NordaLix.My.Resources.ResourceManager.GetObject("New_Mark_" & i.ToString("0"))
-        Next
-        Assert.Equal(0, funGetIdeFile(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "start.ide")))
+        OpenIde("start.ide")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f IsNot NordaLix.My.Forms.mdi2019 Then f.Close()
-        Next
-        NordaLix.My.Forms.mdi2019.Enabled = True
-    End Sub
-
-    Private Shared Sub CallHandler(target As Object, name As String)
-        target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, New Object() {Nothing, EventArgs.Empty})
-    End Sub
-
-    ' Runs job while a timer of the modal loop answers dialog once it shows; a failing answer
-    ' closes the dialog and is thrown again once the job returns.
-    Private Shared Sub WhenShown(dialog As Form, answer As Action, job As Action)
-        Dim err As Exception = Nothing
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                If Not dialog.Visible Then Exit Sub
-                                tm.Stop()
-                                Try
-                                    answer()
-                                Catch ex As Exception
-                                    err = ex
-                                    dialog.Close()
-                                End Try
-                            End Sub
-        tm.Start()
-        Try
-            job()
-        Finally
-            tm.Dispose()
-        End Try
-        If err IsNot Nothing Then Throw New InvalidOperationException(dialog.Name & " answer failed", err)
+        CloseChildren()
     End Sub
 
     Private Shared Sub AddSentaku(name As String, d As Integer, h As Integer)

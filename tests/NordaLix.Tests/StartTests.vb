@@ -1,12 +1,10 @@
-' Sub Main's steps after fiRegCheck, called in Main's order; fiRegCheck itself is not called.
-' mdi2019 is built but not shown: showing it runs its Load, which calls Main and the trial check.
+' Sub Main's steps after fiRegCheck (subMainStart, through AppHarness); fiRegCheck itself is not
+' called.
 Public Class StartTests
 
     <Fact>
     Public Sub StartLoadsResourcesTablesAndStartForm()
-        Dim threadInit As New Threading.Thread(AddressOf subInitTBL)
-        threadInit.Start()
-        threadInit.Join()
+        AppHarness.StartBehindCheck()
         Assert.Equal("月曜日", gstrYOUBI(1))
 
         For i = 0 To 63
@@ -19,7 +17,6 @@ Public Class StartTests
         Dim drag As New Cursor(NordaLix.My.Resources._2003point2.Handle)
         Assert.NotEqual(IntPtr.Zero, drag.Handle)
 
-        subGetReg(0)
         Assert.NotNull(NordaLix.My.Forms.mdi2019.Icon)
         NordaLix.My.Forms.frmKidou.Show()
         Try
@@ -32,14 +29,9 @@ Public Class StartTests
 
     <Fact>
     Public Sub CommandLineIdeLoadsTimetable()
-        Dim ide As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "start.ide")
-        SeparatePathAndFile(ide, gstrDataPathName, gstrDataFileName)
-        gstrDESTPATH = ide
-
-        Assert.Equal(0, funGetIdeFile(gstrDESTPATH))
+        Dim ide As String = AppHarness.DataFile("start.ide")
+        AppHarness.OpenIde("start.ide")
         subPutRecentFiles(gstrDataPathName & gstrDataFileName)
-        gintModeFLG = 2
-        subMenuSET()
 
         Assert.Equal("起動テスト", gstrJName)
         Assert.Equal(2, gintDay)
@@ -50,6 +42,29 @@ Public Class StartTests
         Assert.Equal(1, InTeach(1).DDHH(1, 1).intNum(1))
         Assert.Equal(ide, GetSetting("nordaLixT", "Recent", "1", ""))
         Assert.True(NordaLix.My.Forms.mdi2019.menuSave.Enabled)
+    End Sub
+
+    ' The start form offers the file opened last, which the registry keeps, and opens it.
+    <Fact>
+    Public Sub StartFormOpensTheFileOpenedLast()
+        AppHarness.StartBehindCheck()
+        AppHarness.CloseChildren()
+        subPutRecentFiles(AppHarness.DataFile("start.ide"))
+        subGetReg(0)
+        gstrJName = ""
+        Dim kidou As frmKidou = NordaLix.My.Forms.frmKidou
+        AnswerBoxes(DialogResult.OK,
+            Sub()
+                Try
+                    kidou.Show()
+                    Assert.True(kidou._Command1_1.Enabled)
+                    kidou._Command1_1.PerformClick()
+                    Assert.Equal("起動テスト", gstrJName)
+                    Assert.Equal(AppHarness.DataFile("start.ide"), gstrDESTPATH)
+                Finally
+                    AppHarness.CloseChildren()
+                End Try
+            End Sub)
     End Sub
 
 End Class

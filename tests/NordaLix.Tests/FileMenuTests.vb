@@ -1,0 +1,412 @@
+Imports System.Drawing
+Imports System.Drawing.Printing
+Imports System.Reflection
+
+' The File menu (ファイル) of issue 11, run behind the trial check through AppHarness on
+' Data/file_small.ide (2 days x 2 periods, classes 1年1組/1年2組, rooms 1組教室/理科室, subjects
+' 国語/数学, teachers 山田/佐藤; 国語 fixed on 月1 for 1年1組, 数学 on 火2 for 1年2組) and the
+' old-format Data/file_old.idd (classes 2-1/2-2, English/Science, Tanaka/Suzuki; English fixed on
+' day 1 period 1, Science on day 2 period 2). The .idd keeps to ASCII names: Mono's FileOpen reads
+' every text file as UTF-8, where the program's Windows reads the ANSI code page.
+Public Class FileMenuTests
+    Implements IDisposable
+
+    Private Const TrialRefusal As String = "体験版では保存機能をご利用いただけません。"
+
+    Private Shared ReadOnly Property Main As mdi2019
+        Get
+            Return NordaLix.My.Forms.mdi2019
+        End Get
+    End Property
+
+    Private Shared Function IsOpen(ByVal name As String) As Boolean
+        Return Application.OpenForms.Cast(Of Form).Any(Function(f) f.Name = name AndAlso f.Visible)
+    End Function
+
+    Private ReadOnly temp As String = Path.Combine(Path.GetTempPath(), "file_menu_" & Guid.NewGuid().ToString("N"))
+
+    Private Function TempPath(ByVal name As String) As String
+        Directory.CreateDirectory(temp)
+        Return Path.Combine(temp, name)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Directory.Exists(temp) Then Directory.Delete(temp, True)
+    End Sub
+
+    ' Runs job while a timer answers the form that find returns once it is visible.
+    Private Shared Sub WhenOpen(ByVal find As Func(Of Form), ByVal answer As Action(Of Form), ByVal job As Action)
+        Dim done As Boolean
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                Dim f As Form = find()
+                                If done OrElse f Is Nothing OrElse Not f.Visible Then Exit Sub
+                                done = True
+                                answer(f)
+                            End Sub
+        tm.Start()
+        Try
+            job()
+        Finally
+            tm.Dispose()
+        End Try
+        Assert.True(done, "no window to answer")
+    End Sub
+
+    ' Lines of a text file the program wrote through FileOpen, which writes UTF-8 under Mono.
+    Private Shared Function Lines(ByVal file As String) As String()
+        Return IO.File.ReadAllLines(file, System.Text.Encoding.UTF8)
+    End Function
+
+    <Fact>
+    Public Sub NewMakesEmptyTimetableOfChosenSize()
+        OpenIde("file_small.ide")
+        AnswerBoxes(DialogResult.OK, Sub() CallHandler(Main, "menuShinki_Click"))
+        Dim f = NordaLix.My.Forms.frmsinki
+        Try
+            Assert.True(f.Visible)
+            f._Text1_1.Text = "新しい時間割"
+            f._Text2_0.Text = "3"
+            f._Text2_1.Text = "4"
+            For Each box As Control In {f._Text2_0, f._Text2_1}
+                GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, New Object() {EventArgs.Empty})
+            Next
+            AnswerBoxes(DialogResult.OK, Sub() f._Command1_0.PerformClick())
+
+            Assert.False(IsOpen("frmsinki"))
+            Assert.Equal("新しい時間割", gstrJName)
+            Assert.Equal(3, gintDay)
+            Assert.Equal(4, gintHour)
+            Assert.Equal(1, gintKihon.iNM(3, 4))
+            Assert.Equal(0, gintClass)
+            Assert.Equal(0, gintJyugyo)
+            Assert.Equal("", gstrDataFileName)
+            Assert.EndsWith("(新規)", Main.Text)
+            Assert.True(Main.menuSave.Enabled)
+            Assert.True(IsOpen("frmSetteiWZS"))
+            NordaLix.My.Forms.frmSetteiWZS.Close()
+            Assert.True(IsOpen("frmAutoReport"))
+            Assert.Equal("ファイル名：新規", NordaLix.My.Forms.frmAutoReport.Label1(0).Text)
+        Finally
+            gintUpdateFlg = 0
+            CloseChildren()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OpenReadsIdeAndOldIdd()
+        OpenIde("start.ide")
+        gintUpdateFlg = 0
+        gintAIRENDO = 1
+        Dim ide As String = DataFile("file_small.ide")
+        AnswerBoxes(DialogResult.OK, Sub() ChooseFile(Main.CmnDialogOpen, ide, Sub() CallHandler(Main, "menuOpen_Click")))
+        Try
+            Assert.Equal("ファイル試験", gstrJName)
+            Assert.Equal(2, gintClass)
+            Assert.Equal("1年2組", Class_Renamed(2).strName)
+            Assert.Equal("理科室", Room(2).strName)
+            Assert.Equal("数学", Lesson(2).strName)
+            Assert.Equal("佐藤", Teach(2).strName)
+            Assert.Equal(2, InClass(2).DDHH(2, 2).intNum(1))
+            Assert.Equal(2, InTeach(2).DDHH(2, 2).intNum(1))
+            Assert.Equal(1, InRoom(1).DDHH(1, 1).intNum(1))
+            Assert.EndsWith("file_small.ide", Main.Text)
+            Assert.Equal(ide, GetSetting("nordaLixT", "Recent", "1", ""))
+            Assert.True(IsOpen("frmAutoReport"))
+            Assert.True(IsOpen("frmTenall2"))
+            Assert.True(Main.menuSave.Enabled)
+
+            Dim idd As String = DataFile("file_old.idd")
+            Dim boxes = AnswerBoxes(DialogResult.OK, Sub() ChooseFile(Main.CmnDialogOpen, idd, Sub() CallHandler(Main, "menuOpen_Click")))
+            Assert.Contains("このデータを新たに保存する際には、新しいファイル形式で保存されます。", boxes)
+            Assert.Equal("file_old.ide", gstrDataFileName)
+            Assert.Equal(1, gintUpdateFlg)
+            Assert.Equal(2, gintClass)
+            Assert.Equal("2-2", Class_Renamed(2).strName)
+            Assert.Equal("Science", Lesson(2).strName)
+            Assert.Equal("Suzuki", Teach(2).strName)
+            Assert.Equal(2, gintJyugyo)
+            Assert.Equal(2, JUGYO(2).JYU.intDnum(1))
+            Assert.Equal(2, JUGYO(2).JYU.intHnum(1))
+            Assert.Equal(20, JUGYO(1).JYU.intHOPT(1))
+            Assert.Equal(2, InClass(2).DDHH(2, 2).intNum(1))
+            Assert.EndsWith("file_old.ide", Main.Text)
+            Assert.True(IsOpen("frmTenall2"))
+        Finally
+            gintUpdateFlg = 0
+            CloseChildren()
+        End Try
+    End Sub
+
+    ' The program empties its tables before it reads, so a file that is no timetable leaves none.
+    <Fact>
+    Public Sub OpenOfNonTimetableShowsProgramError()
+        Dim bad As String = TempPath("notes.ide")
+        IO.File.WriteAllText(bad, "not a timetable" & vbCrLf)
+        OpenIde("file_small.ide")
+        Try
+            Dim boxes = AnswerBoxes(DialogResult.OK, Sub() ChooseFile(Main.CmnDialogOpen, bad, Sub() CallHandler(Main, "menuOpen_Click")))
+            Assert.Equal({"読み込み中にエラーが起きました。データを正しく読み込めませんでした。"}, boxes)
+            Assert.EndsWith("(エラー)", Main.Text)
+            Assert.Equal(0, gintModeFLG)
+            Assert.Equal(0, gintClass)
+            Assert.False(Main.menuSave.Enabled)
+            Assert.False(IsOpen("frmAutoReport"))
+            Assert.NotEqual(bad, GetSetting("nordaLixT", "Recent", "1", ""))
+        Finally
+            CloseChildren()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RecentFilesOpenNewestFirstCappedAtTwenty()
+        OpenIde("start.ide")
+        Try
+            DeleteSetting("nordaLixT", "Recent")
+        Catch ex As ArgumentException
+        End Try
+        Dim small As String = DataFile("file_small.ide")
+        Dim gone As Func(Of Integer, String) = Function(i) TempPath("old" & i & ".ide")
+        For i = 1 To 19
+            subPutRecentFiles(gone(i))
+        Next
+        subPutRecentFiles(small)
+        subPutRecentFiles(gone(20))
+        RegSort(0)
+        Try
+            Assert.Equal("20", GetSetting("nordaLixT", "Recent", "Num", ""))
+            Dim items = Main.menuFile.DropDownItems
+            Assert.Equal(gone(20), items(11).Text)
+            Assert.Equal(small, items(12).Text)
+            Assert.Equal(gone(2), items(30).Text)
+            Assert.DoesNotContain(items.Cast(Of ToolStripItem), Function(m) m.Text = gone(1))
+
+            items(12).PerformClick()
+            Assert.Equal("ファイル試験", gstrJName)
+            Assert.Equal("佐藤", Teach(2).strName)
+            Assert.EndsWith("file_small.ide", Main.Text)
+            Assert.True(IsOpen("frmAutoReport"))
+            Assert.Equal(small, GetSetting("nordaLixT", "Recent", "1", ""))
+            Assert.Equal(gone(20), GetSetting("nordaLixT", "Recent", "2", ""))
+            Assert.Equal(small, Main.menuFile.DropDownItems(11).Text)
+
+            ' The start form lists the same files in the same order and opens the one picked.
+            CloseChildren()
+            gstrJName = ""
+            Dim kidou = NordaLix.My.Forms.frmKidou
+            kidou.Show()
+            Application.DoEvents()
+            Assert.Equal(21, kidou.Combo1.Items.Count)
+            Assert.Equal(small, kidou.Combo1.Items(1))
+            Assert.Equal(gone(20), kidou.Combo1.Items(2))
+            kidou.Combo1.SelectedIndex = 1
+            Assert.Equal("ファイル試験", gstrJName)
+            Assert.True(IsOpen("frmAutoReport"))
+        Finally
+            CloseChildren()
+            DeleteSetting("nordaLixT", "Recent")
+            RegSort(0)
+        End Try
+    End Sub
+
+    ' The trial refuses every save and says so; the file, the name and the unsaved mark stay.
+    <Fact>
+    Public Sub SaveAndSaveAsAreRefusedByTrial()
+        OpenIde("file_small.ide")
+        gintUpdateFlg = 1
+        Dim ide As String = DataFile("file_small.ide")
+        Dim before As Byte() = IO.File.ReadAllBytes(ide)
+        Dim target As String = TempPath("saved.ide")
+        Try
+            Assert.Equal({TrialRefusal}, AnswerBoxes(DialogResult.OK, Sub() CallHandler(Main, "menuSave_Click")))
+            Assert.Equal(1, gintUpdateFlg)
+            Assert.Equal(before, IO.File.ReadAllBytes(ide))
+
+            Dim boxes = AnswerBoxes(DialogResult.OK, Sub() ChooseFile(Main.CmnDialogSave, target, Sub() CallHandler(Main, "menuSaveAs_Click")))
+            Assert.Equal({TrialRefusal}, boxes)
+            Assert.False(IO.File.Exists(target))
+            Assert.Equal("file_small.ide", gstrDataFileName)
+            Assert.EndsWith("file_small.ide", Main.Text)
+            Assert.Equal(1, gintUpdateFlg)
+        Finally
+            gintUpdateFlg = 0
+            CloseChildren()
+        End Try
+    End Sub
+
+    ' With no backup folder the program sends the user to frmOptionV to pick one, asks the
+    ' interval and keeps both; the backup itself is then refused by the trial.
+    <Fact>
+    Public Sub AutoBackupKeepsPathAndIntervalButTrialRefusesBackup()
+        OpenIde("file_small.ide")
+        Dim target As String = TempPath("自動バックアップ.ide")
+        Dim before As String = GetSetting("nordaLixT", "OPTION", "SAVEPATH", "")
+        SaveSetting("nordaLixT", "OPTION", "SAVEPATH", TempPath("none/自動バックアップ.ide"))
+        gintSaveAuto = 0
+        Try
+            Dim boxes = AnswerBoxes(DialogResult.OK, Sub() AnswerInput("5", Sub() WhenOpen(
+                Function() Application.OpenForms.OfType(Of frmOptionV).FirstOrDefault(),
+                Sub(opt) ChooseFile(Main.CmnDialogSave, target, Sub()
+                                                                    CType(opt, frmOptionV).Command2.PerformClick()
+                                                                    CType(opt, frmOptionV).Command1.PerformClick()
+                                                                End Sub),
+                Sub() CallHandler(Main, "menuSaveAuto_Click"))))
+            Assert.Equal({"バックアップ先のフォルダが正しく設定されていません。再設定してください。"}, boxes)
+            Assert.Equal(target, GetSetting("nordaLixT", "OPTION", "SAVEPATH", ""))
+            Assert.Equal(5, gintSaveAuto)
+            Assert.Equal("5", GetSetting("nordaLixT", "OPTION", "SAVEAUTO", ""))
+
+            Assert.Equal({TrialRefusal}, AnswerBoxes(DialogResult.OK, AddressOf subSaveAuto))
+            Assert.False(IO.File.Exists(target))
+            Assert.Equal("ファイル(&F)", Main.menuFile.Text)
+
+            Assert.Equal({"自動バックアップは解除されました"}, AnswerBoxes(DialogResult.OK, Sub() CallHandler(Main, "menuSaveAuto_Click")))
+            Assert.Equal(-5, gintSaveAuto)
+        Finally
+            Main.Timer1.Enabled = False
+            gintSaveAuto = 0
+            SaveSetting("nordaLixT", "OPTION", "SAVEAUTO", "0")
+            If before = "" Then DeleteSetting("nordaLixT", "OPTION", "SAVEPATH") Else SaveSetting("nordaLixT", "OPTION", "SAVEPATH", before)
+            CloseChildren()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PrintPreviewLaysOutClassTimetableAndPrintsToPdf()
+        OpenIde("file_small.ide")
+        Try
+            AnswerBoxes(DialogResult.OK, Sub() CallHandler(Main, "menuInsatuS_Click"))
+            Dim settei = NordaLix.My.Forms.fmdcPrnSettei
+            Assert.True(settei.Visible)
+            settei._optSenakuPrn1_5.Checked = True
+            AnswerBoxes(DialogResult.OK, Sub() settei._comPrnSetOK_1.PerformClick())
+            Dim pick = NordaLix.My.Forms.fmdcPrnFrm2
+            Assert.True(pick.Visible)
+            Assert.Empty(AnswerBoxes(DialogResult.OK, Sub() pick._comSenPrn2_2.PerformClick()))
+            Assert.Equal({"1", "2"}, {pick.txtSenPrin(1).Text, pick.txtSenPrin(2).Text})
+            AnswerBoxes(DialogResult.OK, Sub() pick._comSenPrn2_0.PerformClick())
+
+            Dim preview = NordaLix.My.Forms.frmPreView
+            Assert.True(preview.Visible)
+            preview.PicPreview.Refresh()
+            Application.DoEvents()
+            Dim pages = CType(GetType(PrintPreviewControl).GetField("page_infos", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(preview.PicPreview), PreviewPageInfo())
+            Assert.NotEmpty(pages)
+            Dim page = CType(pages(0).Image, Bitmap)
+            Dim dark As Integer
+            For x = 0 To page.Width - 1 Step 2
+                For y = 0 To page.Height - 1 Step 2
+                    If page.GetPixel(x, y).GetBrightness() < 0.5 Then dark += 1
+                Next
+            Next
+            Assert.True(dark > 500, "dark pixels " & dark)
+
+            ' cups-pdf writes to ~/PDF of the job's user, root here and in CI.
+            Dim pdfs As String = "/root/PDF"
+            Dim known = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs), New String() {})
+            Dim ok As FieldInfo = GetType(PrintDialog).GetField("accept_button", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Dim boxes = AnswerBoxes(DialogResult.OK, Sub() WhenOpen(Function() CType(ok.GetValue(Main.CmnDialogPrint), Button)?.FindForm(), Sub(dialog) dialog.AcceptButton.PerformClick(), Sub() preview._Command2_0.PerformClick()))
+            Assert.Contains("印刷が終了しました", boxes)
+            Dim made As String() = {}
+            For i = 1 To 60
+                If Directory.Exists(pdfs) Then made = Directory.GetFiles(pdfs).Except(known).ToArray()
+                If made.Any() AndAlso New FileInfo(made(0)).Length > 0 Then Exit For
+                Threading.Thread.Sleep(500)
+            Next
+            Assert.NotEmpty(made)
+        Finally
+            gintPrinter = False
+            CloseChildren()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TextOutputWritesClassTimetableAndNameList()
+        OpenIde("file_small.ide")
+        Dim table As String = TempPath("class.txt")
+        Dim names As String = TempPath("names.txt")
+        Try
+            AnswerBoxes(DialogResult.OK, Sub() CallHandler(Main, "menuTEXTS_Click"))
+            Dim settei = NordaLix.My.Forms.fmdcPrnSettei1
+            Assert.True(settei.Visible)
+            For Each job In {New With {.Type = settei._Option3_5, .File = table}, New With {.Type = settei._Option3_32, .File = names}}
+                Dim pick = NordaLix.My.Forms.fmdcPrnFrm2
+                Dim file As String = job.File
+                Dim boxes = AnswerBoxes(DialogResult.OK, Sub()
+                                                             job.Type.Checked = True
+                                                             settei._comPrnSetOK_2.PerformClick()
+                                                             pick._comSenPrn2_2.PerformClick()
+                                                             ChooseFile(Main.CmnDialogSave, file, Sub() pick._comSenPrn2_0.PerformClick())
+                                                         End Sub)
+                Assert.Contains(If(file = table, "ファイルへの出力が終了しました", "クラス名などのデータを書き出しました"), boxes)
+            Next
+            Dim empty As Func(Of Integer, String) = Function(n) String.Concat(Enumerable.Repeat(",""""", n))
+            Dim rows = Lines(table)
+            Assert.Equal("""＜クラスの授業時間割＞""", rows(0))
+            Assert.Equal("""クラス名 "",""1年1組""", rows(2))
+            Assert.Equal(""" "",""月"",""火""" & empty(10), rows(3))
+            Assert.Equal({"""1"",""国語""", """ "",""山田""", """ "",""1組教室""", """ "",""国語"""}.Select(Function(r) r & empty(11)), rows.Skip(4).Take(4))
+            Assert.Contains("""2"","""",""数学""" & empty(10), rows)
+            Assert.Contains("""合計時間"",1,"" 時間""", rows)
+            Assert.Equal({",1年1組,1年1組,1,,山田,0", ",1年2組,1年2組,2,,佐藤,0"}, Lines(names))
+        Finally
+            CloseChildren()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HtmlOutputWritesClassTimetablePages()
+        OpenIde("file_small.ide")
+        Dim html As String = TempPath("ClassJikan.html")
+        Try
+            AnswerBoxes(DialogResult.OK, Sub() CallHandler(Main, "menuhtmlS_Click"))
+            Dim settei = NordaLix.My.Forms.fmdcPrnSettei2
+            Assert.True(settei.Visible)
+            settei._Option2_15.Checked = True
+            AnswerBoxes(DialogResult.OK, Sub() settei._comPrnSetOK_2.PerformClick())
+            Dim pick = NordaLix.My.Forms.fmdcPrnFrm2
+            Assert.True(pick.Visible)
+            Assert.Equal("HTMLへ", pick._comSenPrn2_0.Text)
+            pick._comSenPrn2_2.PerformClick()
+            Dim boxes = AnswerBoxes(DialogResult.OK, Sub() ChooseFile(Main.CmnDialogSave, html, Sub() pick._comSenPrn2_0.PerformClick()))
+            Assert.Contains("ファイルへの出力が終了しました", boxes)
+            Dim text As String = IO.File.ReadAllText(html, System.Text.Encoding.UTF8)
+            Assert.StartsWith("<html>", text)
+            Assert.Contains("クラス：　1年2組", text)
+            Assert.Contains("<td><font size=""+0"">数学<br>佐藤<br>理科室<br>", text)
+            Assert.Contains("<td><font size=""+0"">国語<br>山田<br>1組教室<br>", text)
+        Finally
+            CloseChildren()
+        End Try
+    End Sub
+
+    ' 終了 asks about unsaved work; Yes goes to Save As, which the trial refuses, and the window
+    ' then closes with its bounds kept. The test cancels the close after the program's handler so
+    ' the rest of the run keeps its main window.
+    <Fact>
+    Public Sub EndAsksToSaveThenClosesKeepingBounds()
+        OpenIde("file_small.ide")
+        gintUpdateFlg = 1
+        Dim target As String = TempPath("end.ide")
+        Dim closing As FormClosingEventArgs = Nothing
+        Dim keep As FormClosingEventHandler = Sub(s, e)
+                                                  closing = New FormClosingEventArgs(e.CloseReason, e.Cancel)
+                                                  e.Cancel = True
+                                              End Sub
+        AddHandler Main.FormClosing, keep
+        Try
+            Dim boxes = AnswerBoxes(DialogResult.Yes, Sub() ChooseFile(Main.CmnDialogSave, target, Sub() CallHandler(Main, "menuEnd_Click")))
+            Assert.Equal({"現在の編集内容をファイルに保存しますか", TrialRefusal}, boxes)
+            Assert.NotNull(closing)
+            Assert.False(closing.Cancel)
+            Assert.False(IO.File.Exists(target))
+            Assert.Equal(CStr(15 * Main.Width), GetSetting("nordaLixT", "Rect", "width", ""))
+            Assert.Equal(CStr(15 * Main.Height), GetSetting("nordaLixT", "Rect", "height", ""))
+        Finally
+            RemoveHandler Main.FormClosing, keep
+            gintUpdateFlg = 0
+            CloseChildren()
+        End Try
+    End Sub
+
+End Class

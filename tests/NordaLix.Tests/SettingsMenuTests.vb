@@ -1,0 +1,510 @@
+' The jobs of mdi2019's 設定と表示 menu, run behind the trial check on start.ide or on the small
+' files under Data/set_*.
+Public Class SettingsMenuTests
+    Implements IDisposable
+
+    Private ReadOnly main As mdi2019
+
+    Public Sub New()
+        OpenIde("start.ide")
+        main = NordaLix.My.Forms.mdi2019
+        ' The trial check sets the program folder from the registry; here it is Data/set_apl.
+        gstrAplPath = DataFile("set_apl") & "/"
+        ' It also turns undo recording on (registry ITTE, default 2).
+        gintItteFLG = 2
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ' A window left with unapplied edits asks before it closes.
+        AnswerBoxes(DialogResult.Yes, AddressOf CloseChildren)
+    End Sub
+
+    ' WhenShown, with the answer held back until ready says the dialog's Load has ended: a Load that
+    ' lets the message loop run (DoEvents) would otherwise be answered halfway.
+    Private Shared Sub WhenReady(ByVal dialog As Form, ByVal ready As Func(Of Boolean), ByVal answer As Action, ByVal job As Action)
+        Dim err As Exception = Nothing
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                If Not dialog.Visible OrElse Not ready() Then Exit Sub
+                                tm.Stop()
+                                Try
+                                    answer()
+                                Catch ex As Exception
+                                    err = ex
+                                    dialog.Close()
+                                End Try
+                            End Sub
+        tm.Start()
+        Try
+            job()
+        Finally
+            tm.Dispose()
+        End Try
+        If err IsNot Nothing Then Throw New InvalidOperationException(dialog.Name & " answer failed", err)
+    End Sub
+
+    ' 詳細な簡単設定 (名称の簡単設定): classes made for 2 years of 2 classes with a room each, then the
+    ' rooms of 特別教室.dat; the subjects of the 中学校 subject set; the teachers of the file that
+    ' gakuji.ini names, one the homeroom teacher of class 1-1. Names are set before any lesson.
+    <Fact>
+    Public Sub NameWizardMakesClassesSubjectsAndTeachers()
+        gintJyugyo = 0
+        Dim wiz As frmSetteiWZ = NordaLix.My.Forms.frmSetteiWZ
+        AnswerBoxes(DialogResult.No,
+            Sub() WhenShown(wiz, Sub()
+                                     wiz.OptClass(0).Checked = True
+                                     wiz.Text1(0).Text = "2" : wiz.Text1(1).Text = "2"
+                                     wiz.ComTUGI(0).PerformClick()
+                                     For i = 0 To 15 : wiz.CheckKamoku(i).Checked = (i = 1) : Next
+                                     wiz.ComTUGI(1).PerformClick()
+                                     Assert.True(wiz.OptTeach(2).Checked)
+                                     wiz.ComTUGI(2).PerformClick()
+                                 End Sub, Sub() main.menuKantan_Click(Nothing, EventArgs.Empty)))
+        Assert.Equal(4, gintClass)
+        Assert.Equal(6, gintRoom)
+        Assert.Equal("理科室", Room(5).strName)
+        Assert.Equal({"国語", "数学"}, {Lesson(1).strName, Lesson(2).strName})
+        Assert.Equal({"佐藤", "鈴木"}, {Teach(1).strName, Teach(2).strName})
+        Assert.Equal("佐藤", Class_Renamed(1).strZoku3)
+    End Sub
+
+    ' エクセル出力ファイルからの簡単設定: an empty class file name is refused; then classes (with their
+    ' rooms), rooms, subjects and teachers are read from text files.
+    <Fact>
+    Public Sub TextFileWizardReadsTheListsAfterRefusingAnEmptyName()
+        gintJyugyo = 0
+        Dim wiz As frmSetteiWZ1a = NordaLix.My.Forms.frmSetteiWZ1a
+        Dim stayed As Boolean
+        Dim boxes = AnswerBoxes(DialogResult.No,
+            Sub() WhenShown(wiz, Sub()
+                                     wiz.ChkClass.CheckState = CheckState.Checked
+                                     wiz.TextCSVFile(0).Text = ""
+                                     wiz.ComTUGI(2).PerformClick()
+                                     stayed = wiz.Visible
+                                     wiz.TextCSVFile(0).Text = DataFile("set_class.csv")
+                                     wiz.ChkRoom.CheckState = CheckState.Checked
+                                     wiz.chkRoomOP1.CheckState = CheckState.Checked
+                                     wiz.TextCSVFile(3).Text = DataFile("set_room.csv")
+                                     wiz.ChkLesson.CheckState = CheckState.Checked
+                                     wiz.TextCSVFile(1).Text = DataFile("set_lesson.csv")
+                                     wiz.ChkTeach.CheckState = CheckState.Checked
+                                     wiz.TextCSVFile(2).Text = DataFile("set_teach.csv")
+                                     wiz.ComTUGI(2).PerformClick()
+                                 End Sub, Sub() main.menuKantanE_Click(Nothing, EventArgs.Empty)))
+        Assert.True(stayed)
+        Assert.Equal("読み込むテキストファイルを指定してください。", boxes(0))
+        Assert.Equal({"1年1組", "1年2組"}, {Class_Renamed(1).strName, Class_Renamed(2).strName})
+        Assert.Equal("1年", Class_Renamed(2).strZoku2)
+        Assert.Equal(4, gintRoom)
+        Assert.Equal({"1年2組", "理科室"}, {Room(2).strName, Room(3).strName})
+        Assert.Equal({"国語", "理科"}, {Lesson(1).strName, Lesson(2).strName})
+        Assert.Equal(3, Lesson(2).intRoom)
+        Assert.Equal(2, Teach(1).intRoom)
+        Assert.Equal("田中", Class_Renamed(2).strZoku3)
+        Assert.True(main.Enabled)
+    End Sub
+
+    ' 既存の時間割ファイルからの簡単設定: a missing file is reported; another timetable's classes and
+    ' teachers replace the current ones, its rooms and subjects are left out.
+    <Fact>
+    Public Sub TimetableFileWizardTakesNamesOfAnotherTimetable()
+        gintJyugyo = 0
+        Dim wiz As frmSetteiWZ1b = NordaLix.My.Forms.frmSetteiWZ1b
+        Dim pick = Sub(file As String) WhenShown(wiz, Sub()
+                                                          wiz.ChkClass.CheckState = CheckState.Checked
+                                                          wiz.ChkTeach.CheckState = CheckState.Checked
+                                                          wiz.TextCSVFile(0).Text = DataFile(file)
+                                                          wiz.TextCSVFile(2).Text = DataFile(file)
+                                                          wiz.ComTUGI(2).PerformClick()
+                                                      End Sub, Sub() main.menuKantanJK_Click(Nothing, EventArgs.Empty))
+        Dim boxes = AnswerBoxes(DialogResult.No, Sub() pick("set_none.ide"))
+        Assert.Contains("指定されたファイルが見つかりません。", boxes)
+        AnswerBoxes(DialogResult.No, Sub() pick("set_names.ide"))
+        Assert.Equal({"3-1", "普通教室", "国語", "Kato"}, {Trim(Class_Renamed(1).strName), Trim(Room(1).strName), Trim(Lesson(1).strName), Trim(Teach(1).strName)})
+        Assert.Equal({1, 1, 1, 1}, {gintClass, gintRoom, gintLesson, gintTeach})
+        Assert.True(main.Enabled)
+    End Sub
+
+    ' 直接入力して設定: a class typed into a new row of the class grid is applied with the other grids.
+    <Fact>
+    Public Sub DirectEntryAppliesTheNamesTypedInTheGrids()
+        Dim grid As frmTsuika = Nothing
+        AnswerBoxes(DialogResult.OK, Sub()
+                                         CallHandler(main, "menuKantanDE_Click")
+                                         Application.DoEvents()
+                                         grid = main.MdiChildren.OfType(Of frmTsuika).Single()
+                                     End Sub)
+        ' [行追加] adds a row to the grid of the tab shown.
+        grid.gyoTsuika.PerformClick()
+        grid.DGVclass.Rows(1).Cells(1).Value = "1年2組"
+        Dim boxes = AnswerBoxes(DialogResult.OK, Sub() grid.BtnReplace.PerformClick())
+        Assert.Equal("正しく適用されました。", boxes.Last())
+        Assert.Equal({2, 1}, {gintClass, gintRoom})
+        Assert.Equal({"1年1組", "1年2組", "普通教室"}, {Class_Renamed(1).strName, Class_Renamed(2).strName, Room(1).strName})
+        ' The class count changed: the lesson loses its class and period, keeps its subject.
+        Assert.Equal({0, 1, 0}, {JUGYO(1).CRLT.intC, JUGYO(1).CRLT.intL, CInt(JUGYO(1).JYU.intDnum(1))})
+    End Sub
+
+    ' 行事の簡単設定 belongs to the SchoolPack edition: with gintUsers = 1 it stays hidden when the menu
+    ' opens.
+    <Fact>
+    Public Sub EventWizardStaysHiddenInThisEdition()
+        AnswerBoxes(DialogResult.OK, Sub() main.menuSettei.ShowDropDown())
+        Try
+            Assert.False(main.menuKantanG.Available)
+            Assert.True(main.menuKantanK.Available)
+        Finally
+            main.menuSettei.HideDropDown()
+        End Try
+    End Sub
+
+    ' 試験時間割の作成: each year gets an exam class and room, the file takes the exam name and the
+    ' exam view opens.
+    <Fact>
+    Public Sub ExamTimetableAddsAnExamClassForEachYear()
+        gintUpdateFlg = 0
+        Class_Renamed(1).strZoku1 = gstrNEN(1)
+        AnswerBoxes(DialogResult.OK, Sub()
+                                         main.menuKantanT_Click(Nothing, EventArgs.Empty)
+                                         NordaLix.My.Forms.frmsinki._Command1_0.PerformClick()
+                                         Application.DoEvents()
+                                     End Sub)
+        Assert.Equal("試験時間割.ide", gstrDataFileName)
+        Assert.Equal({2, 2}, {gintClass, gintRoom})
+        Assert.Equal({"１年試験時間割", "１年試験時間割"}, {Class_Renamed(2).strName, Room(2).strName})
+        ' Closing the exam view goes on to the choice of supervising teachers.
+        Dim exam As frmTestV = main.MdiChildren.OfType(Of frmTestV).Single()
+        Dim sel As frmTTeachSEL = NordaLix.My.Forms.frmTTeachSEL
+        Dim asked As Boolean
+        AnswerBoxes(DialogResult.OK, Sub() WhenShown(sel, Sub()
+                                                               asked = True
+                                                               sel.Close()
+                                                           End Sub, Sub() exam.Close()))
+        Assert.True(asked)
+    End Sub
+
+    ' 年度変更（持ち上がり）: the top year goes, the others move up with their names, and the asked
+    ' number of new first-year classes comes in front; the lessons follow their classes.
+    <Fact>
+    Public Sub YearChangeMovesTheClassesUpAYear()
+        main.menuClass_Click(Nothing, EventArgs.Empty)
+        NordaLix.My.Forms.frmClassA.Command2_Click(Nothing, EventArgs.Empty)
+        Class_Renamed(2).strName = "3年1組"
+        Class_Renamed(1).strZoku1 = gstrNEN(1)
+        Class_Renamed(2).strZoku1 = gstrNEN(3)
+        Dim boxes As List(Of String) = Nothing
+        AnswerInput("2", Sub() boxes = AnswerBoxes(DialogResult.No, Sub() main.menuKantanN_Click(Nothing, EventArgs.Empty)))
+        Assert.Equal("年度変更（持ち上がり）の設定を終わりました。", boxes.Last())
+        Assert.Equal(3, gintClass)
+        Assert.Equal({"1年１", "1年２", "2年1組"}, {Class_Renamed(1).strName, Class_Renamed(2).strName, Class_Renamed(3).strName})
+        Assert.Equal(gstrNEN(2), Class_Renamed(3).strZoku1)
+        Assert.Equal(3, JUGYO(1).CRLT.intC)
+    End Sub
+
+    ' 基本設定変更: a third day is added and the name changed; the placed lesson stays and every
+    ' class takes the new grid.
+    <Fact>
+    Public Sub BaseSettingsChangeAddsADay()
+        OpenAllPeriods()
+        AnswerBoxes(DialogResult.OK, Sub()
+                                         main.menuJName_Click(Nothing, EventArgs.Empty)
+                                         Dim f As frmsinki = NordaLix.My.Forms.frmsinki
+                                         f._Text1_1.Text = "変更後"
+                                         f._Text2_0.Text = "3"
+                                         GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f._Text2_0, New Object() {EventArgs.Empty})
+                                         f._Command1_0.PerformClick()
+                                         Application.DoEvents()
+                                     End Sub)
+        Assert.Equal(3, gintDay)
+        Assert.Equal("変更後", gstrJName)
+        ' The new day starts closed until its periods are clicked open; the classes follow the grid.
+        Assert.Equal({1, 0}, {gintKihon.iNM(2, 2), gintKihon.iNM(3, 1)})
+        Assert.Equal({1, 0}, {Class_Renamed(1).iOPT.iNM(2, 2), Class_Renamed(1).iOPT.iNM(3, 1)})
+        Assert.Equal({1, 1}, {CInt(JUGYO(1).JYU.intDnum(1)), CInt(JUGYO(1).JYU.intHnum(1))})
+    End Sub
+
+    ' 時間割名変更
+    <Fact>
+    Public Sub TimetableNameChanges()
+        main.menuJName2_Click(Nothing, EventArgs.Empty)
+        Dim f As frmJName = NordaLix.My.Forms.frmJName
+        Assert.Equal(gstrJName, f.Text1.Text)
+        f.Text1.Text = "二学期"
+        f._Command1_1.PerformClick()
+        Assert.Equal("二学期", gstrJName)
+    End Sub
+
+    ' 詳細表示の設定 and the display modes: an open subject view hides its top part and switches to
+    ' correction mode, and back.
+    <Fact>
+    Public Sub DisplayModesChangeTheOpenViews()
+        main.menuLesson_Click(Nothing, EventArgs.Empty)
+        NordaLix.My.Forms.frmLessonA.Picture1_DoubleClick(New PictureBox With {.Tag = 1}, EventArgs.Empty)
+        Dim view As frmLessonS = main.MdiChildren.OfType(Of frmLessonS).Single()
+        main.menuLock2_Click(Nothing, EventArgs.Empty)
+        Assert.Equal(10, Lesson(1).iLock)
+        Assert.False(view._txtName_0.Visible)
+        main.menuZen22_Click(Nothing, EventArgs.Empty)
+        Assert.Equal(11, Lesson(1).iLock)
+        Assert.True(view.Frame3.Visible)
+        main.menuUnlock_Click(Nothing, EventArgs.Empty)
+        Assert.True(view._txtName_0.Visible)
+        main.menuZen1_Click(Nothing, EventArgs.Empty)
+        Assert.Equal(0, Lesson(1).iLock)
+        Assert.True(view.Frame2.Visible)
+    End Sub
+
+    ' 授業の簡単設定 with lessons already there: 追加 keeps them, the list is read from a file (one of
+    ' another format is reported first) and its rows become lessons; an unknown subject and teacher
+    ' are added.
+    <Fact>
+    Public Sub LessonWizardAddsTheLessonsOfAFile()
+        Dim choice As frmSetteiWZ2a = NordaLix.My.Forms.frmSetteiWZ2a
+        Dim wiz As frmSetteiWZ2 = NordaLix.My.Forms.frmSetteiWZ2
+        Dim row As Object = Nothing
+        Dim boxes = AnswerBoxes(DialogResult.OK,
+            Sub() WhenShown(choice, Sub()
+                                        choice._Option1_1.Checked = True
+                                        WhenShown(wiz, Sub()
+                                                           ChooseFile(main.CmnDialogOpen, DataFile("set_wrong.idx"), Sub() wiz.Command3.PerformClick())
+                                                           ChooseFile(main.CmnDialogOpen, DataFile("set_lessons.idx"), Sub() wiz.Command3.PerformClick())
+                                                           row = wiz.grdJyu.Item(0, 1).Value
+                                                           wiz.Command1.PerformClick()
+                                                       End Sub, Sub() choice.Command1.PerformClick())
+                                    End Sub, Sub() main.menuKantanJ_Click(Nothing, EventArgs.Empty)))
+        Assert.Contains("授業設定データファイルが読み込めません。ファイルの内容が壊れているか、違う形式のファイルが指定されています", boxes)
+        Assert.Equal("数学", row)
+        Assert.Equal({"数学", "佐藤"}, {Lesson(2).strName, Teach(2).strName})
+        Assert.Equal(2, gintJyugyo)
+        Assert.Equal("国語", JUGYO(1).strName)
+        Assert.Equal({1, 2, 2, 2}, {JUGYO(2).CRLT.intC, JUGYO(2).CRLT.intL, JUGYO(2).CRLT.intT, JUGYO(2).JYU.numMAX})
+    End Sub
+
+    ' 会議の簡単設定: a meeting is added as a selective lesson, named in frmSName, with the teacher
+    ' chosen next; the steps after it make and tick a subject and a class of the meeting's name and
+    ' a meeting room.
+    <Fact>
+    Public Sub MeetingIsAddedAsASelectiveLesson()
+        Dim naming As frmSName = NordaLix.My.Forms.frmSName
+        Dim teach As frmSTeachSEL = NordaLix.My.Forms.frmSTeachSEL
+        Dim subj As frmSLessonSEL = NordaLix.My.Forms.frmSLessonSEL
+        Dim cls As frmSClassSEL = NordaLix.My.Forms.frmSClassSEL
+        ' Each step's Load ends by ticking what it made for the meeting.
+        Dim classStep = Sub() WhenReady(cls, Function() cls.chkSenPrn3 IsNot Nothing AndAlso cls.chkSenPrn3(gintClass).Checked,
+                                        Sub() cls._comSenPrn1_0.PerformClick(), Sub() subj._comSenPrn1_0.PerformClick())
+        Dim lessonStep = Sub() WhenReady(subj, Function() subj.chkSenPrn3 IsNot Nothing AndAlso subj.chkSenPrn3(gintLesson).Checked,
+                                         classStep, Sub() teach._comSenPrn1_0.PerformClick())
+        Dim teachStep = Sub() WhenReady(teach, Function() teach.chkSenPrn3 IsNot Nothing, Sub()
+                                                                                            teach.chkSenPrn3(1).CheckState = CheckState.Checked
+                                                                                            lessonStep()
+                                                                                        End Sub, Sub() naming._Command1_1.PerformClick())
+        Dim texts = AnswerBoxes(DialogResult.OK,
+            Sub() WhenReady(naming, Function() naming._Option1_0.Checked, Sub()
+                                                                             naming._TextName_0.Text = "職員会議"
+                                                                             teachStep()
+                                                                         End Sub, Sub() main.menuKantanK_Click(Nothing, EventArgs.Empty)))
+        Assert.Equal("会議を選択授業として登録します", texts(0))
+        Assert.StartsWith("会議を登録しました。", texts.Last())
+        Assert.Equal({"職員会議", "職員会議", "会議室"}, {Lesson(2).strName, Class_Renamed(2).strName, Room(2).strName})
+        Assert.Equal(1, gintSJyugyo)
+        With Sentaku(1)
+            Assert.Equal({"職員会議", "会議"}, {Trim(.strName), Trim(.JName(0))})
+            Assert.Equal({1, 2, 2, 2, 1}, {.CRLT(1).intT, .CRLT(1).intL, .CRLT(1).intC, .CRLT(1).intR, CInt(.JYU.numMAX)})
+        End With
+    End Sub
+
+    ' The class tiles' menu (popupClass): insert a blank class before the first, copy a class and
+    ' insert the copy, cut one, delete one, and open the details of one; the lessons follow the
+    ' renumbering.
+    <Fact>
+    Public Sub ClassTileMenuInsertsCopiesCutsDeletesAndOpens()
+        main.menuClass_Click(Nothing, EventArgs.Empty)
+        Dim tiles As frmClassA = NordaLix.My.Forms.frmClassA
+        Dim menu = Sub(index As Integer, item As ToolStripMenuItem)
+                       tiles.Picture1_MouseUp(tiles.Picture1(index), New MouseEventArgs(MouseButtons.Right, 1, 2, 2, 0))
+                       item.PerformClick()
+                       main.popupClass.Close()
+                   End Sub
+        menu(1, main.popCINS)
+        Assert.Equal({"新規", "1年1組"}, {Class_Renamed(1).strName, Class_Renamed(2).strName})
+        Assert.Equal(2, JUGYO(1).CRLT.intC)
+        menu(2, main.popCCOPY)
+        menu(1, main.popCINS)
+        Assert.Equal(3, gintClass)
+        Assert.Equal({"1年1組", "新規", "1年1組"}, {Class_Renamed(1).strName, Class_Renamed(2).strName, Class_Renamed(3).strName})
+        menu(2, main.popCCUT)
+        Assert.Equal(2, gintClass)
+        Assert.True(main.popCPASTE.Enabled)
+        menu(1, main.popCDEL)
+        Assert.Equal(1, gintClass)
+        Assert.Equal("1年1組", Class_Renamed(1).strName)
+        menu(1, main.popCOPEN)
+        Assert.Contains(main.MdiChildren, Function(f) f.Name = "frmClassS" AndAlso Val(CObj(f).lblClass.Text) = 1)
+    End Sub
+
+    ' Raises a box's Leave event, as moving the focus away does.
+    Private Shared Sub LeaveBox(ByVal box As Control)
+        GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, New Object() {EventArgs.Empty})
+    End Sub
+
+    ' Right-clicks tile index of a tile window and runs item of the menu that opens.
+    Private Sub TileMenu(ByVal tiles As Form, ByVal index As Integer, ByVal menu As ContextMenuStrip, ByVal item As ToolStripMenuItem)
+        Dim tile As PictureBox = CObj(tiles).Picture1(index)
+        tiles.GetType().GetMethod("Picture1_MouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(tiles, New Object() {tile, New MouseEventArgs(MouseButtons.Right, 1, 2, 2, 0)})
+        item.PerformClick()
+        menu.Close()
+    End Sub
+
+    ' 教室: a room added on the tiles is named in its details, sorted first, and the names of a text
+    ' file are added (an empty file name is refused first, a room already there is not doubled).
+    <Fact>
+    Public Sub RoomTilesAddRenameSortAndAddNamesOfAFile()
+        main.menuRoom_Click(Nothing, EventArgs.Empty)
+        Dim tiles As frmRoomA = NordaLix.My.Forms.frmRoomA
+        tiles.Command2_Click(Nothing, EventArgs.Empty)
+        tiles.Picture1_DoubleClick(tiles.Picture1(2), EventArgs.Empty)
+        Dim detail As frmRoomS = main.MdiChildren.OfType(Of frmRoomS).Single()
+        detail._txtName_0.Text = "理科室"
+        LeaveBox(detail._txtName_0)
+        Assert.Equal({"理科室", "理科室"}, {Room(2).strName, Room(2).strName1})
+        Dim sort As frmRSort = NordaLix.My.Forms.frmRSort
+        WhenShown(sort, Sub()
+                            sort.chkSenPrn3(2).CheckState = CheckState.Checked
+                            sort._comSenPrn3_0.PerformClick()
+                        End Sub, Sub() CallHandler(tiles, "Command4_Click"))
+        Assert.Equal({"理科室", "普通教室"}, {Room(1).strName, Room(2).strName})
+        Assert.Equal(2, JUGYO(1).CRLT.intR)
+        Dim names As frmMeisyoAdd = NordaLix.My.Forms.frmMeisyoAdd
+        Dim boxes = AnswerBoxes(DialogResult.OK, Sub() WhenShown(names, Sub()
+                                                                            names._OptClass_2.Checked = True
+                                                                            names._ComTUGI_0.PerformClick()
+                                                                            names.TextCSVFile.Text = DataFile("set_room.csv")
+                                                                            names._ComTUGI_0.PerformClick()
+                                                                        End Sub, Sub() CallHandler(tiles, "Command5_Click")))
+        Assert.Equal({"読み込むテキストファイルを指定してください。"}, boxes)
+        Assert.Equal(3, gintRoom)
+        Assert.Equal("音楽室", Room(3).strName)
+        Assert.True(main.Enabled)
+    End Sub
+
+    ' The room tiles' menu (popupRoom).
+    <Fact>
+    Public Sub RoomTileMenuInsertsCopiesPastesCutsDeletesAndOpens()
+        main.menuRoom_Click(Nothing, EventArgs.Empty)
+        Dim tiles As frmRoomA = NordaLix.My.Forms.frmRoomA
+        TileMenu(tiles, 1, main.popupRoom, main.popRINS)
+        Assert.Equal({"新規", "普通教室"}, {Room(1).strName, Room(2).strName})
+        Assert.Equal(2, JUGYO(1).CRLT.intR)
+        TileMenu(tiles, 2, main.popupRoom, main.popRCOPY)
+        TileMenu(tiles, 1, main.popupRoom, main.popRINS)
+        Assert.Equal({"普通教室", "新規", "普通教室"}, {Room(1).strName, Room(2).strName, Room(3).strName})
+        TileMenu(tiles, 2, main.popupRoom, main.popRCUT)
+        Assert.Equal({2, 1}, {gintRoom, If(main.popRPASTE.Enabled, 1, 0)})
+        TileMenu(tiles, 1, main.popupRoom, main.popRPASTE)
+        Assert.Equal("新規", Room(1).strName)
+        TileMenu(tiles, 1, main.popupRoom, main.popRDEL)
+        Assert.Equal(1, gintRoom)
+        Assert.Equal("普通教室", Room(1).strName)
+        TileMenu(tiles, 1, main.popupRoom, main.popROPEN)
+        Assert.Contains(main.MdiChildren, Function(f) f.Name = "frmRoomS" AndAlso Val(CObj(f).lblRoom.Text) = 1)
+    End Sub
+
+    ' 科目: a subject added on the tiles is named in its details, sorted first, given an option for
+    ' the ticked subjects, and found by name.
+    <Fact>
+    Public Sub SubjectTilesAddRenameSortSetAnOptionAndFind()
+        main.menuLesson_Click(Nothing, EventArgs.Empty)
+        Dim tiles As frmLessonA = NordaLix.My.Forms.frmLessonA
+        tiles.Command2_Click(Nothing, EventArgs.Empty)
+        tiles.Picture1_DoubleClick(tiles.Picture1(2), EventArgs.Empty)
+        Dim detail As frmLessonS = main.MdiChildren.OfType(Of frmLessonS).Single()
+        detail._txtName_0.Text = "数学"
+        LeaveBox(detail._txtName_0)
+        Assert.Equal("数学", Lesson(2).strName)
+        Dim sort As frmLSort = NordaLix.My.Forms.frmLSort
+        WhenShown(sort, Sub()
+                            sort.chkSenPrn3(2).CheckState = CheckState.Checked
+                            sort._comSenPrn3_0.PerformClick()
+                        End Sub, Sub() CallHandler(tiles, "Command4_Click"))
+        Assert.Equal({"数学", "国語"}, {Lesson(1).strName, Lesson(2).strName})
+        Assert.Equal(2, JUGYO(1).CRLT.intL)
+        Dim sel As frmLessonOPTSel = NordaLix.My.Forms.frmLessonOPTSel
+        Dim opt As frmLessonOPTSet = NordaLix.My.Forms.frmLessonOPTSet
+        WhenShown(sel, Sub()
+                           sel._selOpt_1.Checked = True
+                           WhenShown(opt, Sub()
+                                              opt.chkSenPrn1(2).CheckState = CheckState.Checked
+                                              opt._comSenPrn1_0.PerformClick()
+                                          End Sub, Sub() sel._comKekaNokori_0.PerformClick())
+                       End Sub, Sub() CallHandler(tiles, "Command7_Click"))
+        Assert.Equal({0, 1}, {Lesson(1).int2DayRun, Lesson(2).int2DayRun})
+        detail.Close()
+        AnswerInput("数", Sub() CallHandler(tiles, "Command6_Click"))
+        Assert.Contains(main.MdiChildren, Function(f) f.Name = "frmLessonS" AndAlso Val(CObj(f).lblLesson.Text) = 1)
+    End Sub
+
+    ' The subject tiles' menu (popupLesson).
+    <Fact>
+    Public Sub SubjectTileMenuInsertsCopiesPastesCutsDeletesAndOpens()
+        main.menuLesson_Click(Nothing, EventArgs.Empty)
+        Dim tiles As frmLessonA = NordaLix.My.Forms.frmLessonA
+        TileMenu(tiles, 1, main.popupLesson, main.popLINS)
+        Assert.Equal({"新規", "国語"}, {Lesson(1).strName, Lesson(2).strName})
+        Assert.Equal(2, JUGYO(1).CRLT.intL)
+        TileMenu(tiles, 2, main.popupLesson, main.popLCOPY)
+        TileMenu(tiles, 1, main.popupLesson, main.popLINS)
+        Assert.Equal({"国語", "新規", "国語"}, {Lesson(1).strName, Lesson(2).strName, Lesson(3).strName})
+        TileMenu(tiles, 2, main.popupLesson, main.popLCUT)
+        Assert.Equal(2, gintLesson)
+        TileMenu(tiles, 1, main.popupLesson, main.popLPASTE)
+        Assert.Equal("新規", Lesson(1).strName)
+        TileMenu(tiles, 1, main.popupLesson, main.popLDEL)
+        Assert.Equal(1, gintLesson)
+        Assert.Equal("国語", Lesson(1).strName)
+        TileMenu(tiles, 1, main.popupLesson, main.popLOPEN)
+        Assert.Contains(main.MdiChildren, Function(f) f.Name = "frmLessonS" AndAlso Val(CObj(f).lblLesson.Text) = 1)
+    End Sub
+
+    ' 先生: a teacher renamed in the details keeps the homeroom class, and the quick view of
+    ' unavailable times marks a day for the teacher, all but its placed lesson, and clears it again.
+    <Fact>
+    Public Sub TeacherRenameAndUnavailableDayOfTheQuickView()
+        Class_Renamed(1).strZoku3 = "山田"
+        main.menuTeach_Click(Nothing, EventArgs.Empty)
+        Dim tiles As frmTeachA = NordaLix.My.Forms.frmTeachA
+        tiles.Picture1_DoubleClick(tiles.Picture1(1), EventArgs.Empty)
+        Dim detail As frmTeachS = main.MdiChildren.OfType(Of frmTeachS).Single()
+        detail._txtName_0.Text = "山田太郎"
+        Assert.Equal({"山田太郎", "山田太郎"}, {Trim(Teach(1).strName), Class_Renamed(1).strZoku3})
+        tiles._Command3_4.PerformClick()
+        Dim quick As frmTeachKA = main.MdiChildren.OfType(Of frmTeachKA).Single()
+        Dim click = Sub() quick.GetType().GetMethod("Picture1_MouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(quick, New Object() {quick.Picture1(1), New MouseEventArgs(MouseButtons.Left, 1, 1, quick.Picture1(1).Height \ 2, 0)})
+        click()
+        Assert.Equal({0, 90}, {Teach(1).iOPT.iNM(1, 1), Teach(1).iOPT.iNM(1, 2)})
+        click()
+        Assert.Equal(0, Teach(1).iOPT.iNM(1, 2))
+    End Sub
+
+    ' The teacher tiles' menu (popupTeach).
+    <Fact>
+    Public Sub TeacherTileMenuInsertsCopiesPastesCutsDeletesAndOpens()
+        main.menuTeach_Click(Nothing, EventArgs.Empty)
+        Dim tiles As frmTeachA = NordaLix.My.Forms.frmTeachA
+        TileMenu(tiles, 1, main.popupTeach, main.popTINS)
+        Assert.Equal({"新規", "山田"}, {Teach(1).strName, Teach(2).strName})
+        Assert.Equal(2, JUGYO(1).CRLT.intT)
+        TileMenu(tiles, 2, main.popupTeach, main.popTCOPY)
+        TileMenu(tiles, 1, main.popupTeach, main.popTINS)
+        Assert.Equal({"山田", "新規", "山田"}, {Teach(1).strName, Teach(2).strName, Teach(3).strName})
+        TileMenu(tiles, 2, main.popupTeach, main.popTCUT)
+        Assert.Equal(2, gintTeach)
+        TileMenu(tiles, 1, main.popupTeach, main.popTPASTE)
+        Assert.Equal("新規", Teach(1).strName)
+        TileMenu(tiles, 1, main.popupTeach, main.popTDEL)
+        Assert.Equal(1, gintTeach)
+        Assert.Equal("山田", Teach(1).strName)
+        TileMenu(tiles, 1, main.popupTeach, main.popTOPEN)
+        Assert.Contains(main.MdiChildren, Function(f) f.Name = "frmTeachS" AndAlso Val(CObj(f).lblTeach.Text) = 1)
+    End Sub
+
+End Class

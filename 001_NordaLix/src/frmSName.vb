@@ -103,6 +103,7 @@ Friend Class frmSName
         Me.Width = 240 / GSngSysFntHRatio
         
         gintSansyo = 0
+        Check1.CheckState = CheckState.Unchecked
         iMODE = 1
         ' The main window stays disabled until one of the closing paths enables it again.
         mdi2019.Enabled = False

@@ -485,8 +485,8 @@ Partial Friend Class frmTenav2
         Hbar.Enabled = True
         Slider1.Enabled = True
 
-        ' When rows were removed and the view sits near the end, it jumps to the last full page.
-        If Vbar.Value + Vbar.LargeChange + 1 > Vbar.Maximum Then
+        ' When rows were removed and the view runs past the last row, it jumps to the last full page.
+        If Vbar.Value + Vbar.LargeChange - 1 > Vbar.Maximum Then
             If Vbar.Maximum - Vbar.LargeChange + 1 > Vbar.Minimum Then
                 Vbar_Scroll(Vbar, New System.Windows.Forms.ScrollEventArgs(System.Windows.Forms.ScrollEventType.SmallIncrement, Vbar.Maximum - Vbar.LargeChange + 1))
             End If

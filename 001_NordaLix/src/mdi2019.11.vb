@@ -173,6 +173,7 @@ Partial Friend Class mdi2019
         ReDim Preserve Teach(gintTeach)
         ReDim Preserve InTeach(gintTeach) '090413
         ReDim Preserve InTeach2(gintTeach) '200805
+        InitTbTeach(Teach) : InitTbIN(InTeach) : InitTbIN2(InTeach2)
 
         '教諭名称が挿入される場所に上書きコピー
         ' 用意したオブジェクトに要素をコピー

@@ -224,6 +224,17 @@ Public Class AIMenuTests
     End Sub
 
     <Fact>
+    Public Sub CancellingTheTimeDialogLeavesEveryPieceAndOpensNoList()
+        PlaceAll()
+        Dim ask = NordaLix.My.Forms.frmCName
+        Dim texts = AnswerBoxes(DialogResult.OK, Sub() WhenShown(ask, Sub() ask.comCancel.PerformClick(), Sub() Main.menuSMake.PerformClick()))
+        Assert.Equal({"時間割作成を中断しました"}, texts)
+        Assert.Equal(13, Placements().Count)
+        Assert.False(IsShown("frmTenall2"))
+        Assert.True(Main.MainMenu1.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub ContinueFillsTheRestWithinRules()
         Dim texts = AnswerBoxes(DialogResult.Yes, Sub() RunFor(5, Sub() Main.menuDMake.PerformClick()))
         AssertRulesHeld()
@@ -487,6 +498,26 @@ Public Class AIMenuTests
     End Sub
 
     <Fact>
+    Public Sub MoveProposalMovesThePieceToAnotherPeriod()
+        PlaceAll()
+        ShowList()
+        RightClick(1, 3, 1)
+        Main.pop1ido.PerformClick()
+        Dim teian = NordaLix.My.Forms.frmTEIAN
+        Try
+            Assert.Equal("移動提案", teian.Text)
+            Assert.True(teian.List1.Items.Count > 0, "no proposal: " & teian.Label2.Text)
+            teian.Command1.PerformClick()
+        Finally
+            If Not teian.IsDisposed Then teian.Close()
+        End Try
+        Assert.NotEqual({3, 1}, {JUGYO(2).JYU.intDnum(2), JUGYO(2).JYU.intHnum(2)})
+        Assert.True(JUGYO(2).JYU.intDnum(2) > 0)
+        AssertRulesHeld()
+        Assert.Equal(0, gintNOKORI)
+    End Sub
+
+    <Fact>
     Public Sub ContextMenuRemovesFixesAndBansOnTheClickedPeriod()
         PlaceAll()
         ShowList(teacherRows:=True)
@@ -576,9 +607,6 @@ Public Class AIMenuTests
         Dim teach = NordaLix.My.Forms.frmTenav2
         Assert.True(teach.Visible)
         teach.Option1(0).Checked = True
-        ' Scrolled to its first row through its bar, as the user does: it opens one row down here.
-        GetType(ScrollBar).GetMethod("OnScroll", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(teach.Vbar, New Object() {New ScrollEventArgs(ScrollEventType.First, teach.Vbar.Minimum)})
-        Application.DoEvents()
         RightClick(1, 3, 3, teach)
         Assert.True(Main.popITIRAN.Visible)
         Main.pop1Hazusi.PerformClick()
@@ -674,7 +702,7 @@ Public Class AIMenuTests
     End Sub
 
     <Fact>
-    Public Sub WindowMenuCascadesAndTiles()
+    Public Sub WindowMenuCascadesTilesAndArrangesIcons()
         ' Two windows that keep no size of their own: the remaining pieces and the check's log.
         Main.menuNOKORIKOMA.PerformClick()
         Main.menuchekSJ.PerformClick()
@@ -694,6 +722,16 @@ Public Class AIMenuTests
         Assert.Equal(area.Width, a.Width)
         Assert.Equal(area.Width, b.Width)
         Assert.False(a.Bounds.IntersectsWith(b.Bounds))
+        ' アイコンの整列: an icon moved out of its place goes back there (under Mono a minimized
+        ' child's RestoreBounds is its icon).
+        a.WindowState = FormWindowState.Minimized : b.WindowState = FormWindowState.Minimized
+        Application.DoEvents()
+        Dim iconAt = b.RestoreBounds.Location
+        b.Location = New Drawing.Point(300, 100)
+        Application.DoEvents()
+        Assert.NotEqual(iconAt, b.RestoreBounds.Location)
+        Main._windowitem_2.PerformClick()
+        Assert.Equal(iconAt, b.RestoreBounds.Location)
     End Sub
 
     <Fact>
@@ -709,7 +747,7 @@ Public Class AIMenuTests
             ' With the guide there, the viewer is started on it; a machine without a PDF viewer
             ' says so instead.
             IO.File.WriteAllBytes(IO.Path.Combine(app, "詳細ガイド.pdf"), New Byte() {})
-            GstrNameOfHelpP = ""
+            GstrNameOfHelpP = "" : PINFHelp = Nothing
             texts = AnswerBoxes(DialogResult.OK, Sub() Main.menuHelp.PerformClick())
             Assert.Equal(app & "\\詳細ガイド.pdf", PINFHelp.FileName)
             If texts.Count > 0 Then
@@ -721,6 +759,7 @@ Public Class AIMenuTests
         Finally
             gstrAplPath = before
             IO.Directory.Delete(app, True)
+            If GetSetting("nordaLixT", "USER", "NameOfHelp", "") <> "" Then DeleteSetting("nordaLixT", "USER", "NameOfHelp")
         End Try
     End Sub
 

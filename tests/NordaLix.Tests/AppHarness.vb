@@ -35,6 +35,30 @@ Friend Module AppHarness
         Application.DoEvents()
     End Sub
 
+    ' Takes the settings that GetSetting and SaveSetting keep (~/.mono/registry under Mono) and
+    ' returns what puts them back, so that no later test and no later run sees what a test left.
+    Friend Function KeepSettings() As Action
+        Const key As String = "Software\VB and VBA Program Settings"
+        Dim kept As New Dictionary(Of String, Dictionary(Of String, Object))
+        Using root = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(key)
+            For Each app In root.GetSubKeyNames()
+                For Each sec In root.OpenSubKey(app).GetSubKeyNames()
+                    Using s = root.OpenSubKey(app & "\" & sec)
+                        kept(app & "\" & sec) = s.GetValueNames().ToDictionary(Function(n) n, Function(n) s.GetValue(n))
+                    End Using
+                Next
+            Next
+        End Using
+        Return Sub()
+                   Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(key, False)
+                   For Each sec In kept
+                       Using k = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(key & "\" & sec.Key)
+                           For Each v In sec.Value : k.SetValue(v.Key, v.Value) : Next
+                       End Using
+                   Next
+               End Sub
+    End Function
+
     ' Opens Data/name as subMainStart does for a file given on the command line.
     Friend Sub OpenIde(ByVal name As String)
         StartBehindCheck()

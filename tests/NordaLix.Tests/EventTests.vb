@@ -4,6 +4,16 @@ Imports System.Reflection
 ' and teacher; lesson 1 fixed on 月1), behind the trial check (AppHarness); the forms made here
 ' put themselves in mdi2019 as they do in the program.
 Public Class EventTests
+    Implements IDisposable
+
+    Private ReadOnly putBack As Action = KeepSettings()
+    Private ReadOnly guide As Integer = gintGuideMSG
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseChildren()
+        putBack()
+        gintGuideMSG = guide
+    End Sub
 
     Private Shared Sub LoadStart()
         OpenIde("start.ide")

@@ -24,6 +24,7 @@ Public Class FileMenuTests
     End Function
 
     Private ReadOnly temp As String = Path.Combine(Path.GetTempPath(), "file_menu_" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly putBack As Action = KeepSettings()
 
     Private Function TempPath(ByVal name As String) As String
         Directory.CreateDirectory(temp)
@@ -31,18 +32,27 @@ Public Class FileMenuTests
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        CloseChildren()
+        putBack()
         If Directory.Exists(temp) Then Directory.Delete(temp, True)
     End Sub
 
-    ' Runs job while a timer answers the form that find returns once it is visible.
+    ' Runs job while a timer answers the form that find returns once it is visible; a failing
+    ' answer closes the form, so the job goes on, and is thrown again once the job returns.
     Private Shared Sub WhenOpen(ByVal find As Func(Of Form), ByVal answer As Action(Of Form), ByVal job As Action)
         Dim done As Boolean
+        Dim err As Exception = Nothing
         Dim tm As New Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
                                 Dim f As Form = find()
                                 If done OrElse f Is Nothing OrElse Not f.Visible Then Exit Sub
                                 done = True
-                                answer(f)
+                                Try
+                                    answer(f)
+                                Catch ex As Exception
+                                    err = ex
+                                    f.Close()
+                                End Try
                             End Sub
         tm.Start()
         Try
@@ -51,6 +61,7 @@ Public Class FileMenuTests
             tm.Dispose()
         End Try
         Assert.True(done, "no window to answer")
+        If err IsNot Nothing Then Throw New InvalidOperationException("answer failed", err)
     End Sub
 
     ' Lines of a text file the program wrote through FileOpen, which writes UTF-8 under Mono.
@@ -97,6 +108,7 @@ Public Class FileMenuTests
     Public Sub OpenReadsIdeAndOldIdd()
         OpenIde("start.ide")
         gintUpdateFlg = 0
+        Dim rendo As Integer = gintAIRENDO
         gintAIRENDO = 1
         Dim ide As String = DataFile("file_small.ide")
         AnswerBoxes(DialogResult.OK, Sub() ChooseFile(Main.CmnDialogOpen, ide, Sub() CallHandler(Main, "menuOpen_Click")))
@@ -133,6 +145,7 @@ Public Class FileMenuTests
             Assert.EndsWith("file_old.ide", Main.Text)
             Assert.True(IsOpen("frmTenall2"))
         Finally
+            gintAIRENDO = rendo
             gintUpdateFlg = 0
             CloseChildren()
         End Try
@@ -240,12 +253,11 @@ Public Class FileMenuTests
     Public Sub AutoBackupKeepsPathAndIntervalButTrialRefusesBackup()
         OpenIde("file_small.ide")
         Dim target As String = TempPath("自動バックアップ.ide")
-        Dim before As String = GetSetting("nordaLixT", "OPTION", "SAVEPATH", "")
         SaveSetting("nordaLixT", "OPTION", "SAVEPATH", TempPath("none/自動バックアップ.ide"))
         gintSaveAuto = 0
         Try
             Dim boxes = AnswerBoxes(DialogResult.OK, Sub() AnswerInput("5", Sub() WhenOpen(
-                Function() Application.OpenForms.OfType(Of frmOptionV).FirstOrDefault(),
+                Function() Application.OpenForms.OfType(Of frmOptionV).FirstOrDefault(Function(f) f.Visible),
                 Sub(opt) ChooseFile(Main.CmnDialogSave, target, Sub()
                                                                     CType(opt, frmOptionV).Command2.PerformClick()
                                                                     CType(opt, frmOptionV).Command1.PerformClick()
@@ -265,8 +277,6 @@ Public Class FileMenuTests
         Finally
             Main.Timer1.Enabled = False
             gintSaveAuto = 0
-            SaveSetting("nordaLixT", "OPTION", "SAVEAUTO", "0")
-            If before = "" Then DeleteSetting("nordaLixT", "OPTION", "SAVEPATH") Else SaveSetting("nordaLixT", "OPTION", "SAVEPATH", before)
             CloseChildren()
         End Try
     End Sub
@@ -329,6 +339,9 @@ Public Class FileMenuTests
             AnswerBoxes(DialogResult.OK, Sub() CallHandler(Main, "menuTEXTS_Click"))
             Dim settei = NordaLix.My.Forms.fmdcPrnSettei1
             Assert.True(settei.Visible)
+            ' No character put before each field: the default, one space, reads back empty once
+            ' Mono's registry has kept it, so the output would depend on what ran before.
+            settei.CheckMoji.CheckState = CheckState.Unchecked
             For Each job In {New With {.Type = settei._Option3_5, .File = table}, New With {.Type = settei._Option3_32, .File = names}}
                 Dim pick = NordaLix.My.Forms.fmdcPrnFrm2
                 Dim file As String = job.File

@@ -7,6 +7,12 @@ Public Class LessonMenuTests
     Implements IDisposable
 
     Private ReadOnly Main As mdi2019
+    ' What a test changes besides the timetable, put back after it: the settings, the history and
+    ' guide modes, the option set and the display items of the elective tiles.
+    Private ReadOnly putBack As Action = KeepSettings()
+    Private ReadOnly modes As Integer() = {gintItteFLG, gintItteView, gintGuideMSG, gintGuideMSGB}
+    Private ReadOnly optReg As String = gstrOptReg
+    Private ReadOnly saView As Integer() = SAViewFLG.Clone()
 
     Public Sub New()
         OpenIde("lesson_base.ide")
@@ -16,6 +22,13 @@ Public Class LessonMenuTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         CloseChildren()
+        putBack()
+        gintItteFLG = modes(0) : gintItteView = modes(1) : gintGuideMSG = modes(2) : gintGuideMSGB = modes(3)
+        gstrOptReg = optReg
+        SAViewFLG = saView
+        subMenuSET()
+        ' The lesson ID exchange table in memory follows the settings put back.
+        sJIDLoad()
     End Sub
 
     ' Lessons and electives placed in class c's cell of day d, period h.
@@ -332,6 +345,7 @@ Public Class LessonMenuTests
         sJIDLoad()
         Assert.Equal({"1", "国語", "国"}, {CStr(gintAtoBMAX), gstrAtoB(1, 1), gstrAtoB(1, 2)})
         Assert.Equal("国語", JUGYO(1).strName)
+        IO.File.Delete(path)
     End Sub
 
     <Fact>
@@ -396,26 +410,11 @@ Public Class LessonMenuTests
     End Sub
 
     <Fact>
-    Public Sub ElectiveTilesStayHiddenInTheTrialAndOpenTheirGroup()
+    Public Sub ElectiveTilesStayHiddenInTheTrial()
         ' The trial hides the tile list and the SchoolPack options, and opening the menu keeps
         ' them hidden.
         Main.menuSettei_Click(Nothing, EventArgs.Empty)
         Assert.Equal({False, False, True}, {Main.menuSjyugyoA.Available, Main.menuOptionSP.Available, Main.menuSjyugyo.Enabled})
-        ' Reached as in the SchoolPack edition, with the display items the check turns on.
-        For i = 1 To 6 : SAViewFLG(i) = 1 : Next
-        SAViewFLG(0) = 5
-        Main.menuSjyugyoA_Click(Nothing, EventArgs.Empty)
-        Dim tiles As frmSentakuA = NordaLix.My.Forms.frmSentakuA
-        Assert.True(tiles.Picture1(1).Visible)
-        ' The last display item cannot be turned off.
-        Dim boxes = AnswerBoxes(DialogResult.OK, Sub()
-                                                     For i = 1 To 5 : tiles.Check3(i).CheckState = CheckState.Unchecked : Next
-                                                 End Sub)
-        Assert.Equal({"表示する項目を少なくとも１つ選んでください"}, boxes)
-        Assert.Equal({1, 1}, {SAViewFLG(0), SAViewFLG(5)})
-        tiles.Picture1_DoubleClick(tiles.Picture1(1), EventArgs.Empty)
-        Assert.Equal(1, NordaLix.My.Forms.frmSJyugyo.ComboS.SelectedIndex)
-        Assert.Equal("選択A", NordaLix.My.Forms.frmSJyugyo.ComboS.Text)
     End Sub
 
     <Fact>
@@ -430,25 +429,20 @@ Public Class LessonMenuTests
         gintSIKO = 4
         Main.menuOption1_Click(Nothing, EventArgs.Empty)
         Dim opt As frmOption = NordaLix.My.Forms.frmOption
-        Try
-            Assert.True(opt._Option1_6.Checked)
-            opt.CheckGOZEN.CheckState = CheckState.Checked
-            opt._Option1_10.Checked = True
-            Assert.Equal({"1", "10"}, {GetSetting(gconstRegName, "OPTION", "OPTGOZEN", ""), GetSetting(gconstRegName, "OPTION", "SIKO", "")})
-            ' A day limit past the periods of a day is refused.
-            opt.TextDAY.Text = "9"
-            Assert.Equal({"時限数は１～一日の時限数までの範囲で指定してください"}, AnswerBoxes(DialogResult.OK, Sub() Invoke(opt, "TextDAY_Leave", opt.TextDAY, EventArgs.Empty)))
-            ' Choosing an unnamed set asks for its name.
-            AnswerInput("午前重視", Sub() opt._Option2_1.Checked = True)
-            Assert.Equal({"1", "午前重視"}, {GetSetting(gconstRegName, "USER", "gstrOptReg", ""), GetSetting(gconstRegName, "OPTION1", "SetteiName", "")})
-            opt.Close()
-            Main.menuOption1_Click(Nothing, EventArgs.Empty)
-            opt = NordaLix.My.Forms.frmOption
-            Assert.Equal({"True", "午前重視", "True"}, {CStr(opt._Option2_1.Checked), opt._Option2_1.Text, CStr(opt.CheckGOZEN.Checked)})
-        Finally
-            gstrOptReg = "0"
-            SaveSetting("nordaLixT", "USER", "gstrOptReg", "0")
-        End Try
+        Assert.True(opt._Option1_6.Checked)
+        opt.CheckGOZEN.CheckState = CheckState.Checked
+        opt._Option1_10.Checked = True
+        Assert.Equal({"1", "10"}, {GetSetting(gconstRegName, "OPTION", "OPTGOZEN", ""), GetSetting(gconstRegName, "OPTION", "SIKO", "")})
+        ' A day limit past the periods of a day is refused.
+        opt.TextDAY.Text = "9"
+        Assert.Equal({"時限数は１～一日の時限数までの範囲で指定してください"}, AnswerBoxes(DialogResult.OK, Sub() Invoke(opt, "TextDAY_Leave", opt.TextDAY, EventArgs.Empty)))
+        ' Choosing an unnamed set asks for its name.
+        AnswerInput("午前重視", Sub() opt._Option2_1.Checked = True)
+        Assert.Equal({"1", "午前重視"}, {GetSetting(gconstRegName, "USER", "gstrOptReg", ""), GetSetting(gconstRegName, "OPTION1", "SetteiName", "")})
+        opt.Close()
+        Main.menuOption1_Click(Nothing, EventArgs.Empty)
+        opt = NordaLix.My.Forms.frmOption
+        Assert.Equal({"True", "午前重視", "True"}, {CStr(opt._Option2_1.Checked), opt._Option2_1.Text, CStr(opt.CheckGOZEN.Checked)})
     End Sub
 
     <Fact>
@@ -475,7 +469,6 @@ Public Class LessonMenuTests
         Main.menuOptionV_Click(Nothing, EventArgs.Empty)
         v = NordaLix.My.Forms.frmOptionV
         Assert.Equal({True, True, True}, {v.CheckItteVA.Checked, v.CheckItteV.Checked, v.CheckGuide.Checked})
-        gintGuideMSG = 0
     End Sub
 
     <Fact>

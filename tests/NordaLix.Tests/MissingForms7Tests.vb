@@ -4,12 +4,15 @@
 Public Class MissingForms7Tests
     Implements IDisposable
 
+    Private ReadOnly putBack As Action = KeepSettings()
+
     Public Sub New()
         OpenIde("start.ide")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         CloseChildren()
+        putBack()
     End Sub
 
     ' Every period open and lesson 1 an ordinary lesson, so it can be moved or taken out.

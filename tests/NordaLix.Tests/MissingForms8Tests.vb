@@ -5,12 +5,15 @@ Imports System.Reflection
 Public Class MissingForms8Tests
     Implements IDisposable
 
+    Private ReadOnly putBack As Action = KeepSettings()
+
     Public Sub New()
         OpenIde("start.ide")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         CloseChildren()
+        putBack()
     End Sub
 
     Private Shared Sub AddSentaku(name As String, d As Integer, h As Integer)

@@ -4,6 +4,9 @@ Public Class SettingsMenuTests
     Implements IDisposable
 
     Private ReadOnly main As mdi2019
+    ' The base settings (frmsinki) and the name wizard (frmSetteiWZ) save their choices: put back.
+    Private ReadOnly restore As Action = KeepSettings()
+    Private ReadOnly before As Object() = {gstrAplPath, gintItteFLG}
 
     Public Sub New()
         OpenIde("start.ide")
@@ -15,17 +18,21 @@ Public Class SettingsMenuTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ' A window left with unapplied edits asks before it closes.
-        AnswerBoxes(DialogResult.Yes, AddressOf CloseChildren)
+        CloseChildren()
+        restore()
+        gstrAplPath = before(0) : gintItteFLG = before(1)
     End Sub
 
-    ' WhenShown, with the answer held back until ready says the dialog's Load has ended: a Load that
-    ' lets the message loop run (DoEvents) would otherwise be answered halfway.
-    Private Shared Sub WhenReady(ByVal dialog As Form, ByVal ready As Func(Of Boolean), ByVal answer As Action, ByVal job As Action)
-        Dim err As Exception = Nothing
+    ' WhenShown, with the answer held back until the dialog's Load has ended (or 5 s have passed): a
+    ' Load that lets the message loop run (DoEvents) would otherwise be answered halfway.
+    Private Shared Sub WhenReady(ByVal dialog As Form, ByVal answer As Action, ByVal job As Action)
+        Dim err As Exception = Nothing, ticks As Integer
+        Dim loaded As EventHandler = Sub() ticks = 100
+        AddHandler dialog.Load, loaded
         Dim tm As New Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
-                                If Not dialog.Visible OrElse Not ready() Then Exit Sub
+                                ticks += 1
+                                If Not dialog.Visible OrElse ticks < 100 Then Exit Sub
                                 tm.Stop()
                                 Try
                                     answer()
@@ -39,6 +46,7 @@ Public Class SettingsMenuTests
             job()
         Finally
             tm.Dispose()
+            RemoveHandler dialog.Load, loaded
         End Try
         If err IsNot Nothing Then Throw New InvalidOperationException(dialog.Name & " answer failed", err)
     End Sub
@@ -211,7 +219,7 @@ Public Class SettingsMenuTests
                                          Dim f As frmsinki = NordaLix.My.Forms.frmsinki
                                          f._Text1_1.Text = "変更後"
                                          f._Text2_0.Text = "3"
-                                         GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f._Text2_0, New Object() {EventArgs.Empty})
+                                         LeaveBox(f._Text2_0)
                                          f._Command1_0.PerformClick()
                                          Application.DoEvents()
                                      End Sub)
@@ -289,20 +297,20 @@ Public Class SettingsMenuTests
         Dim teach As frmSTeachSEL = NordaLix.My.Forms.frmSTeachSEL
         Dim subj As frmSLessonSEL = NordaLix.My.Forms.frmSLessonSEL
         Dim cls As frmSClassSEL = NordaLix.My.Forms.frmSClassSEL
+        ' 参照 left ticked by an earlier use of the naming dialog is not carried into the meeting.
+        naming.Check1.CheckState = CheckState.Checked
         ' Each step's Load ends by ticking what it made for the meeting.
-        Dim classStep = Sub() WhenReady(cls, Function() cls.chkSenPrn3 IsNot Nothing AndAlso cls.chkSenPrn3(gintClass).Checked,
-                                        Sub() cls._comSenPrn1_0.PerformClick(), Sub() subj._comSenPrn1_0.PerformClick())
-        Dim lessonStep = Sub() WhenReady(subj, Function() subj.chkSenPrn3 IsNot Nothing AndAlso subj.chkSenPrn3(gintLesson).Checked,
-                                         classStep, Sub() teach._comSenPrn1_0.PerformClick())
-        Dim teachStep = Sub() WhenReady(teach, Function() teach.chkSenPrn3 IsNot Nothing, Sub()
-                                                                                            teach.chkSenPrn3(1).CheckState = CheckState.Checked
-                                                                                            lessonStep()
-                                                                                        End Sub, Sub() naming._Command1_1.PerformClick())
+        Dim classStep = Sub() WhenReady(cls, Sub() cls._comSenPrn1_0.PerformClick(), Sub() subj._comSenPrn1_0.PerformClick())
+        Dim lessonStep = Sub() WhenReady(subj, classStep, Sub() teach._comSenPrn1_0.PerformClick())
+        Dim teachStep = Sub() WhenReady(teach, Sub()
+                                                   teach.chkSenPrn3(1).CheckState = CheckState.Checked
+                                                   lessonStep()
+                                               End Sub, Sub() naming._Command1_1.PerformClick())
         Dim texts = AnswerBoxes(DialogResult.OK,
-            Sub() WhenReady(naming, Function() naming._Option1_0.Checked, Sub()
-                                                                             naming._TextName_0.Text = "職員会議"
-                                                                             teachStep()
-                                                                         End Sub, Sub() main.menuKantanK_Click(Nothing, EventArgs.Empty)))
+            Sub() WhenReady(naming, Sub()
+                                        naming._TextName_0.Text = "職員会議"
+                                        teachStep()
+                                    End Sub, Sub() main.menuKantanK_Click(Nothing, EventArgs.Empty)))
         Assert.Equal("会議を選択授業として登録します", texts(0))
         Assert.StartsWith("会議を登録しました。", texts.Last())
         Assert.Equal({"職員会議", "職員会議", "会議室"}, {Lesson(2).strName, Class_Renamed(2).strName, Room(2).strName})
@@ -347,12 +355,14 @@ Public Class SettingsMenuTests
         GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, New Object() {EventArgs.Empty})
     End Sub
 
-    ' Right-clicks tile index of a tile window and runs item of the menu that opens.
+    ' Right-clicks tile index of a tile window and runs item of the menu that opens; the item asks
+    ' nothing (a failing undo record would ask about memory).
     Private Sub TileMenu(ByVal tiles As Form, ByVal index As Integer, ByVal menu As ContextMenuStrip, ByVal item As ToolStripMenuItem)
         Dim tile As PictureBox = CObj(tiles).Picture1(index)
         tiles.GetType().GetMethod("Picture1_MouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(tiles, New Object() {tile, New MouseEventArgs(MouseButtons.Right, 1, 2, 2, 0)})
-        item.PerformClick()
+        Dim boxes = AnswerBoxes(DialogResult.Cancel, Sub() item.PerformClick())
         menu.Close()
+        Assert.Empty(boxes)
     End Sub
 
     ' 教室: a room added on the tiles is named in its details, sorted first, and the names of a text

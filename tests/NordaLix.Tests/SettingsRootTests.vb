@@ -2,6 +2,14 @@
 ' timetable view (frmTenall2) and of its second view (frmTenav2), ticked, kept after the view is
 ' closed and opened again, with Data/start.ide loaded behind the trial check.
 Public Class SettingsRootTests
+    Implements IDisposable
+
+    Private ReadOnly putBack As Action = KeepSettings()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseChildren()
+        putBack()
+    End Sub
 
     <Fact>
     Public Sub TickedDisplayBoxIsTickedAgainWhenTheViewReopens()

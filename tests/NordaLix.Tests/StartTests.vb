@@ -1,6 +1,14 @@
 ' Sub Main's steps after fiRegCheck (subMainStart, through AppHarness); fiRegCheck itself is not
 ' called.
 Public Class StartTests
+    Implements IDisposable
+
+    Private ReadOnly putBack As Action = KeepSettings()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseChildren()
+        putBack()
+    End Sub
 
     <Fact>
     Public Sub StartLoadsResourcesTablesAndStartForm()
@@ -27,11 +35,17 @@ Public Class StartTests
         End Try
     End Sub
 
+    ' A quoted .ide path on the command line is opened at the start, with no start form.
     <Fact>
     Public Sub CommandLineIdeLoadsTimetable()
         Dim ide As String = AppHarness.DataFile("start.ide")
-        AppHarness.OpenIde("start.ide")
-        subPutRecentFiles(gstrDataPathName & gstrDataFileName)
+        AppHarness.StartBehindCheck()
+        AppHarness.CloseChildren()
+        gstrJName = ""
+        subMainStart("""" & ide & """")
+        Assert.EndsWith("start.ide", NordaLix.My.Forms.mdi2019.Text)
+        Assert.True(NordaLix.My.Forms.frmAutoReport.Visible)
+        Assert.False(Application.OpenForms.OfType(Of frmKidou).Any(Function(f) f.Visible))
 
         Assert.Equal("起動テスト", gstrJName)
         Assert.Equal(2, gintDay)

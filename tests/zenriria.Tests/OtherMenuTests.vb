@@ -32,6 +32,34 @@ Public Class OtherMenuTests
            End Sub)
     End Sub
 
+    ''' <summary>ヘルプ: 詳細ガイド.pdf がプログラムの場所に無ければそう言い、あれば開こうとする</summary>
+    <Fact>
+    Public Sub HelpOpensTheGuideOfTheProgramFolder()
+        Dim before = gstrAplPath
+        Dim dir = Path.Combine(WorkDir, "apl")
+        Directory.CreateDirectory(dir)
+        Try
+            gstrAplPath = dir & "\"
+            File.Delete(Path.Combine(dir, "詳細ガイド.pdf"))
+            Dim p = ClickMenu("ToolStripMenuItem33")
+            Assert.Equal("ヘルプ用のファイルが見つかりません。再インストールにより復旧してください。", Answer(DialogResult.OK))
+            p.Finish()
+            ' With the guide there, the program starts it with the machine's PDF viewer; where
+            ' there is none it reports its own error, which is answered.
+            File.WriteAllText(Path.Combine(dir, "詳細ガイド.pdf"), "%PDF-1.4")
+            p = ClickMenu("ToolStripMenuItem33")
+            Do Until p.Done.WaitOne(200)
+                If Ui(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)) Then
+                    Assert.Equal("ヘルプを開けませんでした。実行中にエラーが発生しました。", Answer(DialogResult.OK))
+                End If
+            Loop
+            p.Finish()
+            Assert.Equal(dir & "\\詳細ガイド.pdf", PINFHelp.FileName)
+        Finally
+            gstrAplPath = before
+        End Try
+    End Sub
+
     ''' <summary>バージョン: 版を知らせる</summary>
     <Fact>
     Public Sub ShowVersion()

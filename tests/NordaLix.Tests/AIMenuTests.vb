@@ -318,12 +318,16 @@ Public Class AIMenuTests
             For h = 1 To 3 : Teach(1).iOPT.iNM(d, h) = 90 : Next
         Next
         Dim log = NordaLix.My.Forms.fmLOG
-        Main.menuchekSJ.PerformClick()
-        Dim until = Now.AddSeconds(10)
-        Do Until log.Text1.Text.Contains("授業のチェックを終了しました") Or Now > until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
+        ' The check is queued by BeginInvoke; a box it would show is answered so nothing hangs.
+        Dim texts = AnswerBoxes(DialogResult.OK, Sub()
+                                                     Main.menuchekSJ.PerformClick()
+                                                     Dim until = Now.AddSeconds(10)
+                                                     Do Until log.Text1.Text.Contains("授業のチェックを終了しました") Or Now > until
+                                                         Application.DoEvents()
+                                                         Threading.Thread.Sleep(20)
+                                                     Loop
+                                                 End Sub)
+        Assert.Empty(texts)
         Assert.Contains("授業の多すぎる先生がいます。（山田）", log.Text1.Text)
         Assert.DoesNotContain("授業の多すぎるクラスがあります", log.Text1.Text)
         Assert.Contains("授業のチェックを終了しました", log.Text1.Text)

@@ -116,12 +116,19 @@ Friend Module AppHarness
     End Sub
 
     ' Runs job while a timer of the modal loop answers dialog once it shows; a failing answer
-    ' closes the dialog and is thrown again once the job returns.
-    Friend Sub WhenShown(ByVal dialog As Form, ByVal answer As Action, ByVal job As Action)
+    ' closes the dialog and is thrown again once the job returns. With afterLoad the answer waits
+    ' until the dialog's Load has ended (or 5 s have passed, for a dialog shown again without a
+    ' new Load): a Load that lets the message loop run (DoEvents) would otherwise be answered
+    ' halfway.
+    Friend Sub WhenShown(ByVal dialog As Form, ByVal answer As Action, ByVal job As Action, Optional ByVal afterLoad As Boolean = False)
         Dim err As Exception = Nothing
+        Dim ticks As Integer = If(afterLoad, 0, 100)
+        Dim loaded As EventHandler = Sub() ticks = 100
+        AddHandler dialog.Load, loaded
         Dim tm As New Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
-                                If Not dialog.Visible Then Exit Sub
+                                ticks += 1
+                                If Not dialog.Visible OrElse ticks < 100 Then Exit Sub
                                 tm.Stop()
                                 Try
                                     answer()
@@ -135,8 +142,14 @@ Friend Module AppHarness
             job()
         Finally
             tm.Dispose()
+            RemoveHandler dialog.Load, loaded
         End Try
         If err IsNot Nothing Then Throw New InvalidOperationException(dialog.Name & " answer failed", err)
+    End Sub
+
+    ' WhenShown with the answer held back until the dialog's Load has ended.
+    Friend Sub WhenLoaded(ByVal dialog As Form, ByVal answer As Action, ByVal job As Action)
+        WhenShown(dialog, answer, job, True)
     End Sub
 
     ' Runs job and answers each message box it shows with result; returns the boxes' texts.

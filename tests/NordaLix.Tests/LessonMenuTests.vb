@@ -63,34 +63,6 @@ Public Class LessonMenuTests
         Invoke(f, leave, editor, EventArgs.Empty)
     End Sub
 
-    ' As WhenShown, but answers only once dialog has been shown, after its Load: a Load that calls
-    ' DoEvents would otherwise let the answer run in the middle of that Load.
-    Private Shared Sub WhenLoaded(ByVal dialog As Form, ByVal answer As Action, ByVal job As Action)
-        Dim err As Exception = Nothing
-        Dim loaded As Boolean
-        Dim onShown As EventHandler = Sub() loaded = True
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                If Not loaded OrElse Not dialog.Visible Then Exit Sub
-                                tm.Stop()
-                                Try
-                                    answer()
-                                Catch ex As Exception
-                                    err = ex
-                                    dialog.Close()
-                                End Try
-                            End Sub
-        AddHandler dialog.Shown, onShown
-        tm.Start()
-        Try
-            job()
-        Finally
-            tm.Dispose()
-            RemoveHandler dialog.Shown, onShown
-        End Try
-        If err IsNot Nothing Then Throw New InvalidOperationException(dialog.Name & " answer failed", err)
-    End Sub
-
     <Fact>
     Public Sub DeleteLeftPiecesKeepsPlacedPeriods()
         AnswerBoxes(DialogResult.Yes, Sub() Main.menuJugyoDelNokori_Click(Nothing, EventArgs.Empty))

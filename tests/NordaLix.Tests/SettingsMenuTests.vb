@@ -23,34 +23,6 @@ Public Class SettingsMenuTests
         gstrAplPath = before(0) : gintItteFLG = before(1)
     End Sub
 
-    ' WhenShown, with the answer held back until the dialog's Load has ended (or 5 s have passed): a
-    ' Load that lets the message loop run (DoEvents) would otherwise be answered halfway.
-    Private Shared Sub WhenReady(ByVal dialog As Form, ByVal answer As Action, ByVal job As Action)
-        Dim err As Exception = Nothing, ticks As Integer
-        Dim loaded As EventHandler = Sub() ticks = 100
-        AddHandler dialog.Load, loaded
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                ticks += 1
-                                If Not dialog.Visible OrElse ticks < 100 Then Exit Sub
-                                tm.Stop()
-                                Try
-                                    answer()
-                                Catch ex As Exception
-                                    err = ex
-                                    dialog.Close()
-                                End Try
-                            End Sub
-        tm.Start()
-        Try
-            job()
-        Finally
-            tm.Dispose()
-            RemoveHandler dialog.Load, loaded
-        End Try
-        If err IsNot Nothing Then Throw New InvalidOperationException(dialog.Name & " answer failed", err)
-    End Sub
-
     ' 詳細な簡単設定 (名称の簡単設定): classes made for 2 years of 2 classes with a room each, then the
     ' rooms of 特別教室.dat; the subjects of the 中学校 subject set; the teachers of the file that
     ' gakuji.ini names, one the homeroom teacher of class 1-1. Names are set before any lesson.
@@ -300,14 +272,14 @@ Public Class SettingsMenuTests
         ' 参照 left ticked by an earlier use of the naming dialog is not carried into the meeting.
         naming.Check1.CheckState = CheckState.Checked
         ' Each step's Load ends by ticking what it made for the meeting.
-        Dim classStep = Sub() WhenReady(cls, Sub() cls._comSenPrn1_0.PerformClick(), Sub() subj._comSenPrn1_0.PerformClick())
-        Dim lessonStep = Sub() WhenReady(subj, classStep, Sub() teach._comSenPrn1_0.PerformClick())
-        Dim teachStep = Sub() WhenReady(teach, Sub()
+        Dim classStep = Sub() WhenLoaded(cls, Sub() cls._comSenPrn1_0.PerformClick(), Sub() subj._comSenPrn1_0.PerformClick())
+        Dim lessonStep = Sub() WhenLoaded(subj, classStep, Sub() teach._comSenPrn1_0.PerformClick())
+        Dim teachStep = Sub() WhenLoaded(teach, Sub()
                                                    teach.chkSenPrn3(1).CheckState = CheckState.Checked
                                                    lessonStep()
                                                End Sub, Sub() naming._Command1_1.PerformClick())
         Dim texts = AnswerBoxes(DialogResult.OK,
-            Sub() WhenReady(naming, Sub()
+            Sub() WhenLoaded(naming, Sub()
                                         naming._TextName_0.Text = "職員会議"
                                         teachStep()
                                     End Sub, Sub() main.menuKantanK_Click(Nothing, EventArgs.Empty)))

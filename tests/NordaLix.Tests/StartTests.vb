@@ -35,6 +35,23 @@ Public Class StartTests
         End Try
     End Sub
 
+    ' With no file on the command line the start form opens with its picture at the designed
+    ' 688 x 505 below the 66-pixel button bar, picture and buttons inside the window.
+    <Fact>
+    Public Sub StartFormOpensAtItsPictureSize()
+        AppHarness.StartBehindCheck()
+        AppHarness.CloseChildren()
+        subMainStart("")
+        Dim kidou As frmKidou = NordaLix.My.Forms.frmKidou
+        Assert.True(kidou.Visible)
+        Assert.Equal(New Drawing.Rectangle(4, 66, 688, 505), kidou.Picture1.Bounds)
+        Assert.True(kidou.ClientRectangle.Contains(kidou.Picture1.Bounds))
+        For Each b In {kidou._Command1_0, kidou._Command1_1, kidou._Command1_2, kidou._Command1_3}
+            Assert.True(b.Visible)
+            Assert.True(kidou.ClientRectangle.Contains(kidou.RectangleToClient(b.RectangleToScreen(b.ClientRectangle))), b.Text)
+        Next
+    End Sub
+
     ' A quoted .ide path on the command line is opened at the start, with no start form.
     <Fact>
     Public Sub CommandLineIdeLoadsTimetable()

@@ -23,27 +23,40 @@ Public Class SettingsMenuTests
         gstrAplPath = before(0) : gintItteFLG = before(1)
     End Sub
 
-    ' 詳細な簡単設定 (名称の簡単設定): classes made for 2 years of 2 classes with a room each, then the
-    ' rooms of 特別教室.dat; the subjects of the 中学校 subject set; the teachers of the file that
-    ' gakuji.ini names, one the homeroom teacher of class 1-1. Names are set before any lesson.
+    ' 詳細な簡単設定 (名称の簡単設定) in the program folder that the README's start gives, the output
+    ' folder with the shipped subject sets and 特別教室.dat, the school's gakuji.ini put beside them:
+    ' classes made for 2 years of 2 classes with a room each, then the rooms of 特別教室.dat; the
+    ' subjects of the 中学校 and 高校普通科 sets; the teachers of the file that gakuji.ini names, one
+    ' the homeroom teacher of class 1-1. No file is missing. Names are set before any lesson.
     <Fact>
     Public Sub NameWizardMakesClassesSubjectsAndTeachers()
         gintJyugyo = 0
+        Dim apl As String = AppDomain.CurrentDomain.BaseDirectory
+        ' The folder as the check leaves it, ending in "\".
+        gstrAplPath = apl.TrimEnd("/"c) & "\"
+        Dim school = {"gakuji.ini", "set_teach.csv"}
+        For Each f In school : IO.File.Copy(DataFile("set_apl/" & f), IO.Path.Combine(apl, f), True) : Next
         Dim wiz As frmSetteiWZ = NordaLix.My.Forms.frmSetteiWZ
-        AnswerBoxes(DialogResult.No,
-            Sub() WhenShown(wiz, Sub()
-                                     wiz.OptClass(0).Checked = True
-                                     wiz.Text1(0).Text = "2" : wiz.Text1(1).Text = "2"
-                                     wiz.ComTUGI(0).PerformClick()
-                                     For i = 0 To 15 : wiz.CheckKamoku(i).Checked = (i = 1) : Next
-                                     wiz.ComTUGI(1).PerformClick()
-                                     Assert.True(wiz.OptTeach(2).Checked)
-                                     wiz.ComTUGI(2).PerformClick()
-                                 End Sub, Sub() main.menuKantan_Click(Nothing, EventArgs.Empty)))
+        Dim boxes As List(Of String)
+        Try
+            boxes = AnswerBoxes(DialogResult.No,
+                Sub() WhenShown(wiz, Sub()
+                                         wiz.OptClass(0).Checked = True
+                                         wiz.Text1(0).Text = "2" : wiz.Text1(1).Text = "2"
+                                         wiz.ComTUGI(0).PerformClick()
+                                         For i = 0 To 15 : wiz.CheckKamoku(i).Checked = (i = 1 Or i = 2) : Next
+                                         wiz.ComTUGI(1).PerformClick()
+                                         Assert.True(wiz.OptTeach(2).Checked)
+                                         wiz.ComTUGI(2).PerformClick()
+                                     End Sub, Sub() main.menuKantan.PerformClick()))
+        Finally
+            For Each f In school : IO.File.Delete(IO.Path.Combine(apl, f)) : Next
+        End Try
+        Dim names = Function(file As String) IO.File.ReadAllLines(IO.Path.Combine(apl, file)).Select(Function(l) l.Split(","c)(1))
+        Assert.DoesNotContain(boxes, Function(b) b.Contains("ファイルが開けません"))
         Assert.Equal(4, gintClass)
-        Assert.Equal(6, gintRoom)
-        Assert.Equal("理科室", Room(5).strName)
-        Assert.Equal({"国語", "数学"}, {Lesson(1).strName, Lesson(2).strName})
+        Assert.Equal(names("特別教室.dat"), Enumerable.Range(5, gintRoom - 4).Select(Function(i) Room(i).strName))
+        Assert.Equal(names("中学校.dat").Concat(names("高校普通科.dat")), Enumerable.Range(1, gintLesson).Select(Function(i) Lesson(i).strName))
         Assert.Equal({"佐藤", "鈴木"}, {Teach(1).strName, Teach(2).strName})
         Assert.Equal("佐藤", Class_Renamed(1).strZoku3)
     End Sub

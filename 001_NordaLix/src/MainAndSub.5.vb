@@ -254,13 +254,13 @@ SkipJYU:
                 sItteT(0)
             End If
         End If
-        ' Old numbers map to new positions. The table is sized to gintClass + 1 because DELClass
-        ' lowers the count before calling here, so the highest old number can be one above it.
-        ' Example: after deleting class 2 of 4, classes 1, 3, 4 give TranTBL(3)=2 and
-        ' TranTBL(4)=3, and any number with no class left reads 0.
+        ' Old numbers map to new positions. The table starts at gintClass + 1 and grows to the
+        ' highest class number. Example: after deleting class 2 of 4, classes 1, 3, 4 give
+        ' TranTBL(3)=2 and TranTBL(4)=3, and any number with no class left reads 0, also one past
+        ' the table's end (a cut class's: a cut lowers the count without renumbering).
         ReDim TranTBL(gintClass + 1)
         For cnt = 1 To gintClass
-            If Class_Renamed(cnt).intNum > gintClass + 1 Then
+            If Class_Renamed(cnt).intNum > UBound(TranTBL) Then
                 ReDim Preserve TranTBL(Class_Renamed(cnt).intNum + 1)
             End If
             TranTBL(Class_Renamed(cnt).intNum) = cnt
@@ -268,14 +268,14 @@ SkipJYU:
         Next
         If gintJyugyo > 0 Then
             For cnt = 1 To gintJyugyo
-                JUGYO(cnt).CRLT.intC = TranTBL(JUGYO(cnt).CRLT.intC)
+                JUGYO(cnt).CRLT.intC = TranNum(JUGYO(cnt).CRLT.intC)
             Next
         End If
         If gintSJyugyo > 0 Then
             For cnt = 1 To gintSJyugyo
                 ii = Sentaku(cnt).intCRLTMAX
                 For dbi = 1 To ii
-                    Sentaku(cnt).CRLT(dbi).intC = TranTBL(Sentaku(cnt).CRLT(dbi).intC)
+                    Sentaku(cnt).CRLT(dbi).intC = TranNum(Sentaku(cnt).CRLT(dbi).intC)
                 Next
             Next
         End If
@@ -326,7 +326,7 @@ SkipJYU:
         End If
         ReDim TranTBL(gintRoom + 1)
         For cnt = 1 To gintRoom
-            If Room(cnt).intNum > gintRoom + 1 Then
+            If Room(cnt).intNum > UBound(TranTBL) Then
                 ReDim Preserve TranTBL(Room(cnt).intNum + 1)
             End If
             TranTBL(Room(cnt).intNum) = cnt
@@ -334,26 +334,26 @@ SkipJYU:
         Next
         If gintJyugyo > 0 Then
             For cnt = 1 To gintJyugyo
-                JUGYO(cnt).CRLT.intR = TranTBL(JUGYO(cnt).CRLT.intR)
+                JUGYO(cnt).CRLT.intR = TranNum(JUGYO(cnt).CRLT.intR)
             Next
         End If
         If gintSJyugyo > 0 Then
             For cnt = 1 To gintSJyugyo
                 ii = Sentaku(cnt).intCRLTMAX
                 For dbi = 1 To ii
-                    Sentaku(cnt).CRLT(dbi).intR = TranTBL(Sentaku(cnt).CRLT(dbi).intR)
+                    Sentaku(cnt).CRLT(dbi).intR = TranNum(Sentaku(cnt).CRLT(dbi).intR)
                 Next
             Next
         End If
         ' Classes and lessons also hold room numbers, so they are translated too.
         If gintClass > 0 Then
             For cnt = 1 To gintClass
-                Class_Renamed(cnt).intRoom = TranTBL(Class_Renamed(cnt).intRoom)
+                Class_Renamed(cnt).intRoom = TranNum(Class_Renamed(cnt).intRoom)
             Next
         End If
         If gintLesson > 0 Then
             For cnt = 1 To gintLesson
-                Lesson(cnt).intRoom = TranTBL(Lesson(cnt).intRoom)
+                Lesson(cnt).intRoom = TranNum(Lesson(cnt).intRoom)
             Next
         End If
         For Each frmTMP As Object In mdi2019.MdiChildren
@@ -384,7 +384,7 @@ SkipJYU:
         End If
         ReDim TranTBL(gintTeach + 1)
         For cnt = 1 To gintTeach
-            If Teach(cnt).intNum > gintTeach + 1 Then
+            If Teach(cnt).intNum > UBound(TranTBL) Then
                 ReDim Preserve TranTBL(Teach(cnt).intNum + 1)
             End If
             TranTBL(Teach(cnt).intNum) = cnt
@@ -392,14 +392,14 @@ SkipJYU:
         Next
         If gintJyugyo > 0 Then
             For cnt = 1 To gintJyugyo
-                JUGYO(cnt).CRLT.intT = TranTBL(JUGYO(cnt).CRLT.intT)
+                JUGYO(cnt).CRLT.intT = TranNum(JUGYO(cnt).CRLT.intT)
             Next
         End If
         If gintSJyugyo > 0 Then
             For cnt = 1 To gintSJyugyo
                 ii = Sentaku(cnt).intCRLTMAX
                 For dbi = 1 To ii
-                    Sentaku(cnt).CRLT(dbi).intT = TranTBL(Sentaku(cnt).CRLT(dbi).intT)
+                    Sentaku(cnt).CRLT(dbi).intT = TranNum(Sentaku(cnt).CRLT(dbi).intT)
                 Next
             Next
         End If
@@ -413,4 +413,8 @@ SkipJYU:
         gintDAME = wdm_gintDAME
         sJSSETALL(True)
     End Sub
+    ' The new number of old number N in TranTBL; 0 past its end, where no item is left.
+    Private Function TranNum(ByVal N As Integer) As Integer
+        Return If(N > UBound(TranTBL), 0, TranTBL(N))
+    End Function
 End Module

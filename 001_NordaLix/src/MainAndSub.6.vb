@@ -291,7 +291,7 @@ Partial Module MainAndSub
         ' After this loop every lesson number equals its position. TranTBL maps each old number to
         ' the new one.
         For i = 1 To gintLesson '単元
-            If Lesson(i).intNum > (gintLesson + 1) Then
+            If Lesson(i).intNum > UBound(TranTBL) Then
                 ReDim Preserve TranTBL(Lesson(i).intNum + 1)
             End If
             TranTBL(Lesson(i).intNum) = i : Lesson(i).intNum = i
@@ -299,16 +299,16 @@ Partial Module MainAndSub
         If gintJyugyo > 0 Then
             For i = 1 To gintJyugyo
                 ' The lesson references held by lessons and electives are moved to the new
-                ' numbers. A reference to a lesson that no longer exists becomes the value stored
-                ' at its old number, normally 0.
-                JUGYO(i).CRLT.intL = TranTBL(JUGYO(i).CRLT.intL)
+                ' numbers. A reference to a lesson that no longer exists becomes 0, also one past
+                ' the table's end (a cut lesson's: a cut lowers the count without renumbering).
+                JUGYO(i).CRLT.intL = TranNum(JUGYO(i).CRLT.intL)
             Next i
         End If
         If gintSJyugyo > 0 Then
             For i = 1 To gintSJyugyo
                 With Sentaku(i)
                     For N = 1 To .intCRLTMAX
-                        .CRLT(N).intL = TranTBL(.CRLT(N).intL)
+                        .CRLT(N).intL = TranNum(.CRLT(N).intL)
                     Next N
                 End With
             Next i
@@ -316,14 +316,14 @@ Partial Module MainAndSub
         If gintOPTKamMAX > 0 Then
             For i = 1 To gintOPTKamMAX
                 If gintOPTKam(1, i) >= 0 Then
-                    gintOPTKam(1, i) = TranTBL(gintOPTKam(1, i))
+                    gintOPTKam(1, i) = TranNum(gintOPTKam(1, i))
                 Else
                     ' A negative entry keeps its sign, and only its magnitude is remapped.
                     ' Example: -7 with TranTBL(7) = 3 becomes -3.
-                    gintOPTKam(1, i) = -TranTBL(Math.Abs(gintOPTKam(1, i)))
+                    gintOPTKam(1, i) = -TranNum(Math.Abs(gintOPTKam(1, i)))
                 End If
-                gintOPTKam(2, i) = TranTBL(gintOPTKam(2, i))
-                gintOPTKam(3, i) = TranTBL(gintOPTKam(3, i))
+                gintOPTKam(2, i) = TranNum(gintOPTKam(2, i))
+                gintOPTKam(3, i) = TranNum(gintOPTKam(3, i))
             Next i
         End If
         For Each sWF In mdi2019.MdiChildren

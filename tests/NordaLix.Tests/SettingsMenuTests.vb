@@ -322,6 +322,26 @@ Public Class SettingsMenuTests
         Assert.Contains(main.MdiChildren, Function(f) f.Name = "frmClassS" AndAlso Val(CObj(f).lblClass.Text) = 1)
     End Sub
 
+    ' The class tiles' menu on Data/class_tiles.ide (2年A組 with 国語, 2年B組 with 数学): insert
+    ' before 2年A組, copy it and paste it over the new class (a first paste after コピー brings the
+    ' class as it is), cut 2年B組, delete the pasted one. 数学 loses its cut class, 国語 keeps its own.
+    <Fact>
+    Public Sub ClassTileMenuPastesACopyThenCutsAndDeletesWithTheLessonsKept()
+        OpenIde("class_tiles.ide")
+        main.menuClass_Click(Nothing, EventArgs.Empty)
+        Dim tiles As frmClassA = NordaLix.My.Forms.frmClassA
+        Dim names = Function() Enumerable.Range(1, gintClass).Select(Function(i) Trim(Class_Renamed(i).strName)).ToArray()
+        TileMenu(tiles, 1, main.popupClass, main.popCINS)
+        TileMenu(tiles, 2, main.popupClass, main.popCCOPY)
+        TileMenu(tiles, 1, main.popupClass, main.popCPASTE)
+        Assert.Equal({"2年A組", "2年A組", "2年B組"}, names())
+        Assert.Equal({2, 3}, {JUGYO(1).CRLT.intC, JUGYO(2).CRLT.intC})
+        TileMenu(tiles, 3, main.popupClass, main.popCCUT)
+        TileMenu(tiles, 1, main.popupClass, main.popCDEL)
+        Assert.Equal({"2年A組"}, names())
+        Assert.Equal({1, 0}, {JUGYO(1).CRLT.intC, JUGYO(2).CRLT.intC})
+    End Sub
+
     ' Raises a box's Leave event, as moving the focus away does.
     Private Shared Sub LeaveBox(ByVal box As Control)
         GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, New Object() {EventArgs.Empty})

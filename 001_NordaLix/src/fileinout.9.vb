@@ -21,6 +21,7 @@ Partial Module fileinout
         Dim sChkClass, sChkRoom, sCheckLesson, sChecKTeach, sChkSJYUGYO, sChkJyugyo As Integer
         Dim sDATEC As String
         Dim sWorkDate As String
+        Dim sTmp As String
         funGetIdeFile2 = 1
         ' This is a reentry guard. A call made while another load is running returns 1 without
         ' touching the file.
@@ -37,7 +38,12 @@ Partial Module fileinout
         '2002/10/15
         funGetIdeFile2 = 0
         sFN = FreeFile()
-        FileOpen(sFN, FileName, OpenMode.Input)
+        ' The .ide is Shift-JIS (as funGetIdeFile reads it). FileOpen reads the ANSI code page on
+        ' Windows, UTF-8 under Mono: it reads a copy in Encoding.Default (UTF-8 with LANG=C.UTF-8).
+        strWork = System.IO.File.ReadAllText(FileName, System.Text.Encoding.GetEncoding("shift_jis"))
+        sTmp = System.IO.Path.GetTempFileName()
+        System.IO.File.WriteAllBytes(sTmp, System.Text.Encoding.Default.GetBytes(strWork))
+        FileOpen(sFN, sTmp, OpenMode.Input)
 
         Input(sFN, sNowF)
         Input(sFN, sNowS)
@@ -764,6 +770,7 @@ Partial Module fileinout
         Else
         End If
         FileClose(sFN)
+        Kill(sTmp)
         ' This runs after all sections, so every teacher, old or imported, is matched against
         ' the full class list. Names are trimmed and converted to narrow width, so full-width
         ' and half-width forms compare equal. The first matching class wins. The teacher's

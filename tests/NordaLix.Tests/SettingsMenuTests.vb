@@ -70,7 +70,7 @@ Public Class SettingsMenuTests
                                      wiz.ChkTeach.CheckState = CheckState.Checked
                                      wiz.TextCSVFile(2).Text = DataFile("set_teach.csv")
                                      wiz.ComTUGI(2).PerformClick()
-                                 End Sub, Sub() main.menuKantanE_Click(Nothing, EventArgs.Empty)))
+                                 End Sub, Sub() main.menuKantanE.PerformClick()))
         Assert.True(stayed)
         Assert.Equal("読み込むテキストファイルを指定してください。", boxes(0))
         Assert.Equal({"1年1組", "1年2組"}, {Class_Renamed(1).strName, Class_Renamed(2).strName})
@@ -85,7 +85,8 @@ Public Class SettingsMenuTests
     End Sub
 
     ' 既存の時間割ファイルからの簡単設定: a missing file is reported; another timetable's classes and
-    ' teachers replace the current ones, its rooms and subjects are left out.
+    ' teachers (Japanese names in Shift-JIS, as the program writes .ide) replace the current ones, its
+    ' rooms and subjects are left out.
     <Fact>
     Public Sub TimetableFileWizardTakesNamesOfAnotherTimetable()
         gintJyugyo = 0
@@ -96,12 +97,12 @@ Public Class SettingsMenuTests
                                                           wiz.TextCSVFile(0).Text = DataFile(file)
                                                           wiz.TextCSVFile(2).Text = DataFile(file)
                                                           wiz.ComTUGI(2).PerformClick()
-                                                      End Sub, Sub() main.menuKantanJK_Click(Nothing, EventArgs.Empty))
+                                                      End Sub, Sub() main.menuKantanJK.PerformClick())
         Dim boxes = AnswerBoxes(DialogResult.No, Sub() pick("set_none.ide"))
         Assert.Contains("指定されたファイルが見つかりません。", boxes)
         AnswerBoxes(DialogResult.No, Sub() pick("set_names.ide"))
-        Assert.Equal({"3-1", "普通教室", "国語", "Kato"}, {Trim(Class_Renamed(1).strName), Trim(Room(1).strName), Trim(Lesson(1).strName), Trim(Teach(1).strName)})
-        Assert.Equal({1, 1, 1, 1}, {gintClass, gintRoom, gintLesson, gintTeach})
+        Assert.Equal({"3年1組", "普通教室", "国語", "小林", "中村"}, {Trim(Class_Renamed(1).strName), Trim(Room(1).strName), Trim(Lesson(1).strName), Trim(Teach(1).strName), Trim(Teach(2).strName)})
+        Assert.Equal({1, 1, 1, 2}, {gintClass, gintRoom, gintLesson, gintTeach})
         Assert.True(main.Enabled)
     End Sub
 

@@ -374,7 +374,7 @@ Partial Friend Class frmSetteiWZ1a
                 ComCSVFile(1).Focus()
                 Exit Sub
             Else
-                TextCSVFile_Leave(TextCSVFile(Index), New System.EventArgs())
+                TextCSVFile_Leave(TextCSVFile(1), New System.EventArgs())
 	            If TextCSVFile(1).SelectionLength > 0 Then
 		            ComCSVFile(1).Focus()
          
@@ -403,7 +403,7 @@ Partial Friend Class frmSetteiWZ1a
                 ComCSVFile(3).Focus()
                 Exit Sub
             Else
-                TextCSVFile_Leave(TextCSVFile(0), New System.EventArgs())
+                TextCSVFile_Leave(TextCSVFile(3), New System.EventArgs())
 	            If TextCSVFile(3).SelectionLength > 0 Then
 		            ComCSVFile(3).Focus()
 
@@ -636,7 +636,7 @@ Partial Friend Class frmSetteiWZ1a
             '
             'テキストからデータを読み込むボタンが押されたときの処理
             '
-                If ChkClass.CheckState = CheckState.Checked And Me.ActiveControl.Name = "ComTUGI" Then
+                If ChkClass.CheckState = CheckState.Checked And Me.ActiveControl.Name = "_ComTUGI_2" Then
                     If FileExists(TextCSVFile(Index).Text) = False Then
                         MsgBox("指定されたテキストデータファイルは、存在しないか現在使用できません。参照ボタンを使って、別のファイルを指定してください。", MsgBoxStyle.OkOnly, "ファイルのエラー")
                         Text_Sel(TextCSVFile(Index))
@@ -646,7 +646,7 @@ Partial Friend Class frmSetteiWZ1a
             '科目のテキストデータファイルを確認する
             '
             Case 1
-                If ChkLesson.CheckState = CheckState.Checked And Me.ActiveControl.Name = "ComTUGI" Then
+                If ChkLesson.CheckState = CheckState.Checked And Me.ActiveControl.Name = "_ComTUGI_2" Then
                     If FileExists(TextCSVFile(Index).Text) = False Then
                         MsgBox("指定されたテキストデータファイルは、存在しないか現在使用できません。参照ボタンを使って、別のファイルを指定してください。", MsgBoxStyle.OkOnly, "ファイルのエラー")
                         Text_Sel(TextCSVFile(Index))
@@ -656,7 +656,7 @@ Partial Friend Class frmSetteiWZ1a
             '先生のテキストデータファイルを確認する
             '
             Case 2
-                If ChkTeach.CheckState = CheckState.Checked And Me.ActiveControl.Name = "ComTUGI" Then
+                If ChkTeach.CheckState = CheckState.Checked And Me.ActiveControl.Name = "_ComTUGI_2" Then
                     If FileExists(TextCSVFile(Index).Text) = False Then
                         MsgBox("指定されたテキストデータファイルは、存在しないか現在使用できません。参照ボタンを使って、別のファイルを指定してください。", MsgBoxStyle.OkOnly, "ファイルのエラー")
                         Text_Sel(TextCSVFile(Index))
@@ -665,7 +665,7 @@ Partial Friend Class frmSetteiWZ1a
 
             '教室のテキストデータファイルを確認する
             Case 3
-                If ChkRoom.CheckState = CheckState.Checked And Me.ActiveControl.Name = "ComTUGI" Then
+                If ChkRoom.CheckState = CheckState.Checked And Me.ActiveControl.Name = "_ComTUGI_2" Then
                     If FileExists(TextCSVFile(Index).Text) = False Then
                         MsgBox("指定されたテキストデータファイルは、存在しないか現在使用できません。参照ボタンを使って、別のファイルを指定してください。", MsgBoxStyle.OkOnly, "ファイルのエラー")
                         Text_Sel(TextCSVFile(Index))

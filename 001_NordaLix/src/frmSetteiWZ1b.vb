@@ -161,7 +161,7 @@ Friend Class frmSetteiWZ1b
                 ComCSVFile(1).Focus()
                 Return
             End If
-            TextCSVFile_Leave(TextCSVFile(Index), New System.EventArgs())
+            TextCSVFile_Leave(TextCSVFile(1), New System.EventArgs())
             If TextCSVFile(1).SelectionLength > 0 Then
                 ComCSVFile(1).Focus()
                 Return
@@ -187,7 +187,7 @@ Friend Class frmSetteiWZ1b
                 ComCSVFile(3).Focus()
                 Return
             End If
-            TextCSVFile_Leave(TextCSVFile(0), New System.EventArgs())
+            TextCSVFile_Leave(TextCSVFile(3), New System.EventArgs())
             If TextCSVFile(3).SelectionLength > 0 Then
                 ComCSVFile(3).Focus()
                 Return
@@ -380,7 +380,7 @@ Friend Class frmSetteiWZ1b
             Case 0
                 ' The file check runs only while the finish button is active, and only for a
                 ' checked category.
-                If ChkClass.CheckState = System.Windows.Forms.CheckState.Checked And Me.ActiveControl.Name = "ComTUGI" Then
+                If ChkClass.CheckState = System.Windows.Forms.CheckState.Checked And Me.ActiveControl.Name = "_ComTUGI_2" Then
                     If FileExists(TextCSVFile(Index).Text) = False Then
                         MsgBox("指定された時間割ファイルは、存在しないか現在使用できません。参照ボタンを使って、別のファイルを指定してください。", MsgBoxStyle.OkOnly, "ファイルのエラー")
                         MainAndSub.Text_Sel(TextCSVFile(Index))
@@ -388,7 +388,7 @@ Friend Class frmSetteiWZ1b
                 End If
 
             Case 1
-                If ChkLesson.CheckState = System.Windows.Forms.CheckState.Checked And Me.ActiveControl.Name = "ComTUGI" Then
+                If ChkLesson.CheckState = System.Windows.Forms.CheckState.Checked And Me.ActiveControl.Name = "_ComTUGI_2" Then
                     If FileExists(TextCSVFile(Index).Text) = False Then
                         MsgBox("指定された時間割ファイルは、存在しないか現在使用できません。参照ボタンを使って、別のファイルを指定してください。", MsgBoxStyle.OkOnly, "ファイルのエラー")
                         MainAndSub.Text_Sel(TextCSVFile(Index))
@@ -396,7 +396,7 @@ Friend Class frmSetteiWZ1b
                 End If
 
             Case 2
-                If ChkTeach.CheckState = System.Windows.Forms.CheckState.Checked And Me.ActiveControl.Name = "ComTUGI" Then
+                If ChkTeach.CheckState = System.Windows.Forms.CheckState.Checked And Me.ActiveControl.Name = "_ComTUGI_2" Then
                     If FileExists(TextCSVFile(Index).Text) = False Then
                         MsgBox("指定された時間割ファイルは、存在しないか現在使用できません。参照ボタンを使って、別のファイルを指定してください。", MsgBoxStyle.OkOnly, "ファイルのエラー")
                         MainAndSub.Text_Sel(TextCSVFile(Index))
@@ -404,7 +404,7 @@ Friend Class frmSetteiWZ1b
                 End If
 
             Case 3
-                If ChkRoom.CheckState = System.Windows.Forms.CheckState.Checked And Me.ActiveControl.Name = "ComTUGI" Then
+                If ChkRoom.CheckState = System.Windows.Forms.CheckState.Checked And Me.ActiveControl.Name = "_ComTUGI_2" Then
                     If FileExists(TextCSVFile(Index).Text) = False Then
                         MsgBox("指定された時間割ファイルは、存在しないか現在使用できません。参照ボタンを使って、別のファイルを指定してください。", MsgBoxStyle.OkOnly, "ファイルのエラー")
                         MainAndSub.Text_Sel(TextCSVFile(Index))

@@ -61,8 +61,8 @@ Public Class SettingsMenuTests
         Assert.Equal("佐藤", Class_Renamed(1).strZoku3)
     End Sub
 
-    ' エクセル出力ファイルからの簡単設定: an empty class file name is refused; then classes (with their
-    ' rooms), rooms, subjects and teachers are read from text files.
+    ' エクセル出力ファイルからの簡単設定: an empty or missing class file name is refused; then classes
+    ' (with their rooms), rooms, subjects and teachers are read from text files.
     <Fact>
     Public Sub TextFileWizardReadsTheListsAfterRefusingAnEmptyName()
         gintJyugyo = 0
@@ -74,6 +74,11 @@ Public Class SettingsMenuTests
                                      wiz.TextCSVFile(0).Text = ""
                                      wiz.ComTUGI(2).PerformClick()
                                      stayed = wiz.Visible
+                                     ' A click focuses the button, which the file check asks for.
+                                     wiz.TextCSVFile(0).Text = DataFile("set_none.csv")
+                                     wiz.ComTUGI(2).Select()
+                                     wiz.ComTUGI(2).PerformClick()
+                                     stayed = stayed And wiz.Visible
                                      wiz.TextCSVFile(0).Text = DataFile("set_class.csv")
                                      wiz.ChkRoom.CheckState = CheckState.Checked
                                      wiz.chkRoomOP1.CheckState = CheckState.Checked
@@ -82,10 +87,12 @@ Public Class SettingsMenuTests
                                      wiz.TextCSVFile(1).Text = DataFile("set_lesson.csv")
                                      wiz.ChkTeach.CheckState = CheckState.Checked
                                      wiz.TextCSVFile(2).Text = DataFile("set_teach.csv")
+                                     wiz.ComTUGI(2).Select()
                                      wiz.ComTUGI(2).PerformClick()
                                  End Sub, Sub() main.menuKantanE.PerformClick()))
         Assert.True(stayed)
         Assert.Equal("読み込むテキストファイルを指定してください。", boxes(0))
+        Assert.StartsWith("指定されたテキストデータファイルは、存在しないか", boxes(1))
         Assert.Equal({"1年1組", "1年2組"}, {Class_Renamed(1).strName, Class_Renamed(2).strName})
         Assert.Equal("1年", Class_Renamed(2).strZoku2)
         Assert.Equal(4, gintRoom)
@@ -109,10 +116,13 @@ Public Class SettingsMenuTests
                                                           wiz.ChkTeach.CheckState = CheckState.Checked
                                                           wiz.TextCSVFile(0).Text = DataFile(file)
                                                           wiz.TextCSVFile(2).Text = DataFile(file)
+                                                          wiz.ComTUGI(2).Select()
                                                           wiz.ComTUGI(2).PerformClick()
+                                                          If wiz.Visible Then wiz.ComMae(0).PerformClick()
                                                       End Sub, Sub() main.menuKantanJK.PerformClick())
         Dim boxes = AnswerBoxes(DialogResult.No, Sub() pick("set_none.ide"))
-        Assert.Contains("指定されたファイルが見つかりません。", boxes)
+        Assert.StartsWith("指定された時間割ファイルは、存在しないか", boxes(0))
+        Assert.DoesNotContain("指定されたファイルが見つかりません。", boxes)
         AnswerBoxes(DialogResult.No, Sub() pick("set_names.ide"))
         Assert.Equal({"3年1組", "普通教室", "国語", "小林", "中村"}, {Trim(Class_Renamed(1).strName), Trim(Room(1).strName), Trim(Lesson(1).strName), Trim(Teach(1).strName), Trim(Teach(2).strName)})
         Assert.Equal({1, 1, 1, 2}, {gintClass, gintRoom, gintLesson, gintTeach})

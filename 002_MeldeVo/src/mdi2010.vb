@@ -52,6 +52,7 @@ Partial Friend Class mdi2010
     ''' </summary>
     Public Sub OpenFile(ByVal strF As String)
         SeparatePathAndFile(strF, gstrDataPathName, gstrDataFileName)
+        subInitTBL()
         gintUpdateFlg = 0
         If InStr(1, VB.Right(gstrDataFileName, 3), "ide", CompareMethod.Text) > 0 Then
             If funGetIdeFile(strF) <> 0 Then

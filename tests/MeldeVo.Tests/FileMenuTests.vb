@@ -1,4 +1,4 @@
-''' <summary>Issue 15, jobs 1 and 3: open (menu, old .idd, recent files) and save as.</summary>
+''' <summary>Issue 15, jobs 1 and 3: open (menu, old .idd, recent files) and save as; issue 23: an open replaces the timetable.</summary>
 Public Class FileMenuTests
     <Fact>
     Sub OpenMenuLoadsTheTimetableAndListsItInRecentFiles()
@@ -20,6 +20,23 @@ Public Class FileMenuTests
         Forms.mdi2010.menuFile.DropDownItems(8).PerformClick()
         Assert.Equal(2, CInt(定義.gintClass))
         Assert.Equal(1, Forms.mdi2010.menuFile.DropDownItems.Count - 9)
+    End Sub
+
+    <Fact>
+    Sub AnIddOpenedAfterAnIdeReplacesIt()
+        StartBehindCheck("")
+        Dim ide As String = CopyData("small.ide")
+        Dim idd As String = CopyData("small.idd")
+        Dim tables As Func(Of String) = Function() String.Join(",", 定義.gintClass, 定義.gintLesson, 定義.gintTeach, 定義.gintJyugyo)
+        Answering(AddressOf Forms.mdi2010.menuOpen.PerformClick, idd, "OK")
+        Dim iddOnly As String = tables()
+        Answering(AddressOf Forms.mdi2010.menuOpen.PerformClick, "No", ide)
+        Answering(AddressOf Forms.mdi2010.menuOpen.PerformClick, idd, "OK")
+        Assert.Equal(iddOnly, tables())
+        ' The recent files are now the .idd and the .ide, each click moving its file to the top.
+        Forms.mdi2010.menuFile.DropDownItems(9).PerformClick()
+        Answering(AddressOf Forms.mdi2010.menuFile.DropDownItems(9).PerformClick, "OK")
+        Assert.Equal(iddOnly, tables())
     End Sub
 
     <Fact>

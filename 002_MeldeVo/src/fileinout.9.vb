@@ -93,7 +93,11 @@ Partial Module fileinout
 
         wfile = FreeFile()
 
-        FileOpen(wfile, FileName, OpenMode.Input)
+        ' FileOpen reads the host's code page (Encoding.Default; UTF-8 under Mono), while the .ide is
+        ' Shift-JIS as funPutIdeFile writes it, so the file is read through a copy in that code page.
+        Dim wTemp As String = System.IO.Path.GetTempFileName()
+        System.IO.File.WriteAllBytes(wTemp, System.Text.Encoding.Default.GetBytes(System.IO.File.ReadAllText(FileName, System.Text.Encoding.GetEncoding("shift_jis"))))
+        FileOpen(wfile, wTemp, OpenMode.Input)
 
         ' Input reads fields strictly in file order, so every skipped branch must take exactly the
         ' same fields as the loading branch. Dropping or adding one Input shifts every later read
@@ -270,11 +274,6 @@ Partial Module fileinout
 
         '***─────────────────────────────（V1.18.0.0④）
         'CLASS---------------------------------------------------------------
-        CheckRecordCount(wfile, iCnt)
-        ReDim Preserve Class_Renamed(gintClass + iCnt + 1)
-        For i = gintClass To gintClass + iCnt + 1
-            Class_Renamed(i).Initialize()
-        Next i
         '***─────────────────────────────（V1.18.0.0④）
 
         If Mid(sReadFLG, 2, 1) = "C" Then
@@ -287,10 +286,12 @@ Partial Module fileinout
             End If
 
             CheckRecordCount(wfile, iCnt)
+            ReDim Preserve Class_Renamed(gintClass + iCnt + 1)
             ReDim Preserve InClass(gintClass + iCnt + 1)
             ReDim Preserve InClass2(gintClass + iCnt + 1)
 
             For i = gintClass To gintClass + iCnt + 1
+                Class_Renamed(i).Initialize()
                 InClass(i).Initialize()
                 InClass2(i).Initialize()
             Next i
@@ -725,6 +726,7 @@ Partial Module fileinout
                         Input(wfile, wDummy2)
                         Input(wfile, wDummy3)
                         Input(wfile, work1)
+                        Input(wfile, work2)
                     Next j
 
                     Input(wfile, wrkClassKind)
@@ -887,6 +889,7 @@ Partial Module fileinout
 
         ' Without "J", reading stops after TEACH: and the rest of the file is never read.
         FileClose(wfile)
+        Kill(wTemp)
 
         ' This links every teacher, existing ones included, to the first class whose trimmed name
         ' equals the teacher's trimmed strZoku3. intRoom becomes the array index i, not intNum,

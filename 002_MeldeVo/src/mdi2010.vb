@@ -132,6 +132,25 @@ Partial Friend Class mdi2010
         frmsasikae.BringToFront()
     End Sub
 
+    ''' <summary>
+    ''' 結合出力: reads a second .ide onto the open timetable (funGetIdeFile2 numbers its classes,
+    ''' rooms, subjects, teachers and lessons after the ones there), rebuilds the placements and
+    ''' reports it; the combined timetable is written out with Save As.
+    ''' </summary>
+    Public Sub menuketuO_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menuketuO.Click
+        Dim wCHR As String
+        wCHR = fstrGetPathName(13, "")
+        If wCHR = "" Then Exit Sub
+        If funGetIdeFile2(wCHR, " CRLTJ") <> 0 Then Exit Sub
+        Call sJSSETALL()
+        gstrMDataFileName = gstrGetFile
+        gstrReport = "を結合"
+        gintUpdateFlg = 1
+        Call subMenuSET()
+        frmAutoReport.Show()
+        frmAutoReport.frmAutoReport_Paint(frmAutoReport)
+    End Sub
+
     Public Sub menuOption_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menuOption.Click
         frmMOption.Show()
         frmMOption.BringToFront()

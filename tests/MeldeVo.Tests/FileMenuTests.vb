@@ -1,4 +1,4 @@
-''' <summary>Issue 15, jobs 1 and 3: open (menu, old .idd, recent files) and save as; issue 23: an open replaces the timetable.</summary>
+''' <summary>Issue 15, jobs 1 and 3: open (menu, old .idd, recent files) and save as; issue 23: an open replaces the timetable; issue 24: 結合出力.</summary>
 Public Class FileMenuTests
     <Fact>
     Sub OpenMenuLoadsTheTimetableAndListsItInRecentFiles()
@@ -77,5 +77,34 @@ Public Class FileMenuTests
         ' Only the first line, the time of saving, may differ.
         Assert.Equal(File.ReadAllLines(saved).Skip(1), File.ReadAllLines(again).Skip(1))
         Assert.Equal(File.ReadAllLines(ide).Skip(1), File.ReadAllLines(saved).Skip(1))
+    End Sub
+
+    <Fact>
+    Sub CombineReadsASecondIdeOntoTheOpenOne()
+        Dim ide As String = CopyData("a.ide")
+        Dim second As String = CopyData("kanji.ide")
+        StartBehindCheck(ide)
+        Answering(AddressOf Forms.mdi2010.menuketuO.PerformClick, second)
+        ' The second file's lessons, after a.ide's four, keep their own class, room, subject and
+        ' teacher, and its first class's timetable holds its lesson on Monday, period 1.
+        Dim combined As Func(Of String) = Function() String.Join(",", 定義.gintClass, 定義.gintJyugyo, 定義.InClass(4).DDHH(1, 1).intNum(1)) &
+            String.Concat(From j In {5, 6, 7} Select "|" & String.Join(" ", Trim(定義.Class_Renamed(定義.JUGYO(j).CRLT.intC).strName),
+                Trim(定義.Room(定義.JUGYO(j).CRLT.intR).strName), Trim(定義.Lesson(定義.JUGYO(j).CRLT.intL).strName), Trim(定義.Teach(定義.JUGYO(j).CRLT.intT).strName)))
+        Dim expected As String = "5,7,5|１年１組 理科室 国語 山田|１年２組 音楽室 数学 佐藤|１年２組 音楽室 国語 佐藤"
+        Assert.Equal(expected, combined())
+        Assert.Equal("状況１： kanji.ideを結合しました", Forms.frmAutoReport.Label3(1).Text)
+        Dim saved As String = Path.Combine(Path.GetDirectoryName(ide), "combined.ide")
+        Answering(AddressOf Forms.mdi2010.menuSaveAs.PerformClick, saved)
+        Answering(AddressOf Forms.mdi2010.menuOpen.PerformClick, saved)
+        Assert.Equal(expected, combined())
+    End Sub
+
+    <Fact>
+    Sub CancelInTheCombineDialogChangesNothing()
+        Dim ide As String = CopyData("a.ide")
+        StartBehindCheck(ide)
+        Dim seen = Answering(AddressOf Forms.mdi2010.menuketuO.PerformClick, "Cancel")
+        Assert.Equal({"結合する時間割データファイル名を指定（入力）:"}, seen)
+        Assert.Equal("3,4,0", String.Join(",", 定義.gintClass, 定義.gintJyugyo, 定義.gintUpdateFlg))
     End Sub
 End Class

@@ -332,7 +332,7 @@ Friend Class frmKLessonSEL
 		Dim I, J As Integer
 		
 		intTjunMax = 0
-		ReDim gintSenLesson(定義.gintLesson + 1)
+		ReDim gintSenLesson(定義.gintLesson + 1) : ReDim Preserve gintKTANI(定義.gintLesson + 1)
 		comSenPrn1(5).Visible = False    '変更教科ボタン
 		On Error Resume Next
 		'フォントサイズの初期設定　MM24

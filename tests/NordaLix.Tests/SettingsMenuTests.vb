@@ -284,6 +284,50 @@ Public Class SettingsMenuTests
         Assert.Equal({1, 2, 2, 2}, {JUGYO(2).CRLT.intC, JUGYO(2).CRLT.intL, JUGYO(2).CRLT.intT, JUGYO(2).JYU.numMAX})
     End Sub
 
+    ' 授業の簡単設定 on a fresh start (nothing has sized the units per subject yet), on
+    ' Data/ai_small.ide with its lessons taken away: 追加 with 山田 and 佐藤, 国語 and 数学 with 4 and 2
+    ' units typed, both classes of 1年, then 完了; each class takes its own room. Then the wizard again
+    ' in the same session through 削除してやり直す: 鈴木 with 数学 of 5 units replaces them.
+    <Fact>
+    Public Sub LessonWizardMakesTheLessonsChosenAndAgainInTheSameSession()
+        OpenIde("ai_small.ide")
+        gintJyugyo = 0 : gintSJyugyo = 0
+        gintKTANI = Nothing   ' as the program starts
+        Dim choice As frmSetteiWZ2a = NordaLix.My.Forms.frmSetteiWZ2a
+        Dim wiz As frmSetteiWZ2 = NordaLix.My.Forms.frmSetteiWZ2
+        Dim teachSel As frmKTeachSEL = NordaLix.My.Forms.frmKTeachSEL
+        Dim subj As frmKLessonSEL = NordaLix.My.Forms.frmKLessonSEL
+        Dim cls As frmKClassSEL = NordaLix.My.Forms.frmKClassSEL
+        ' In the open wizard: 追加, the teachers, the subjects with their units, every class, 完了.
+        Dim add = Sub(teachers As Integer(), subjects As Integer(), units As String())
+                      WhenLoaded(teachSel, Sub()
+                                               For Each t In teachers : teachSel.chkSenPrn1(t).CheckState = CheckState.Checked : Next
+                                               WhenLoaded(subj, Sub()
+                                                                    For i = 0 To subjects.Length - 1
+                                                                        AnswerInput(units(i), Sub() subj.chkSenPrn1(subjects(i)).CheckState = CheckState.Checked)
+                                                                    Next
+                                                                    WhenLoaded(cls, Sub()
+                                                                                        For c = 1 To gintClass : cls.chkSenPrn1(c).CheckState = CheckState.Checked : Next
+                                                                                        cls._comSenPrn1_0.PerformClick()
+                                                                                    End Sub, Sub() subj._comSenPrn1_0.PerformClick())
+                                                                End Sub, Sub() teachSel._comSenPrn1_0.PerformClick())
+                                           End Sub, Sub() wiz.Command2.PerformClick())
+                      wiz.Command1.PerformClick()
+                  End Sub
+        ' Each lesson as class, room, subject, teacher and units.
+        Dim lessons = Function() Enumerable.Range(1, gintJyugyo).Select(Function(j) {Trim(Class_Renamed(JUGYO(j).CRLT.intC).strName), Trim(Room(JUGYO(j).CRLT.intR).strName),
+                                                                              Trim(Lesson(JUGYO(j).CRLT.intL).strName), Trim(Teach(JUGYO(j).CRLT.intT).strName), CStr(JUGYO(j).JYU.numMAX)}).ToArray()
+        AnswerBoxes(DialogResult.OK, Sub() WhenShown(wiz, Sub() add({1, 2}, {1, 2}, {"4", "2"}), Sub() main.menuKantanJ.PerformClick()))
+        Assert.Equal({({"1年1組", "1組教室", "国語", "山田", "4"}), ({"1年2組", "2組教室", "国語", "山田", "4"}), ({"1年1組", "1組教室", "数学", "佐藤", "2"}), ({"1年2組", "2組教室", "数学", "佐藤", "2"})}, lessons())
+        Dim boxes = AnswerBoxes(DialogResult.OK,
+            Sub() WhenShown(choice, Sub()
+                                        choice._Option1_0.Checked = True
+                                        WhenShown(wiz, Sub() add({3}, {2}, {"5"}), Sub() choice.Command1.PerformClick())
+                                    End Sub, Sub() main.menuKantanJ.PerformClick()))
+        Assert.Contains("授業と選択・合同・展開・ＴＴ授業の内容を削除しました", boxes)
+        Assert.Equal({({"1年1組", "1組教室", "数学", "鈴木", "5"}), ({"1年2組", "2組教室", "数学", "鈴木", "5"})}, lessons())
+    End Sub
+
     ' 会議の簡単設定: a meeting is added as a selective lesson, named in frmSName, with the teacher
     ' chosen next; the steps after it make and tick a subject and a class of the meeting's name and
     ' a meeting room.

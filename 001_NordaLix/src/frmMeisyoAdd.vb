@@ -407,7 +407,7 @@ Friend Class frmMeisyoAdd
     End Sub
 
     Private Sub TextCSVFile_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextCSVFile.Leave
-        If _OptClass_2.Checked And Me.ActiveControl.Name = "ComTUGI" Then
+        If _OptClass_2.Checked And Me.ActiveControl.Name = "_ComTUGI_0" Then
             If Not basCommon.FileExists(TextCSVFile.Text) Then
                 MsgBox("指定されたテキストデータファイルは、存在しないか現在使用できません。参照ボタンを使って、別のファイルを指定してください。", MsgBoxStyle.OkOnly, "ファイルのエラー")
                 Call MainAndSub.Text_Sel(TextCSVFile)
@@ -416,7 +416,7 @@ Friend Class frmMeisyoAdd
     End Sub
 
     Private Sub TextJikanFile_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextJikanFile.Leave
-        If _OptClass_1.Checked And Me.ActiveControl.Name = "ComTUGI" Then
+        If _OptClass_1.Checked And Me.ActiveControl.Name = "_ComTUGI_0" Then
             If Not basCommon.FileExists(TextJikanFile.Text) Then
                 MsgBox("指定された時間割データファイルは、存在しないか現在使用できません。参照ボタンを使って、別のファイルを指定してください。", MsgBoxStyle.OkOnly, "ファイルのエラー")
                 Call MainAndSub.Text_Sel(TextJikanFile)

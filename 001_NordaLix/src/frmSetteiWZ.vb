@@ -1205,14 +1205,14 @@ Friend Class frmSetteiWZ
         ' unchecked.
         Select Case i
             Case 0
-                If OptClass(2).Checked And Me.ActiveControl.Name = "ComTUGI" Then
+                If OptClass(2).Checked And Me.ActiveControl.Name = "_ComTUGI_0" Then
                     If FileExists(TextCSVFile(i).Text) = False Then
                         MsgBox("指定されたテキストデータファイルは、存在しないか現在使用できません。参照ボタンを使って、別のファイルを指定してください。", vbOKOnly, "ファイルのエラー")
                         Text_Sel(TextCSVFile(i))
                     End If
                 End If
             Case 1
-                If OptLesson(2).Checked And Me.ActiveControl.Name = "ComTUGI" Then
+                If OptLesson(2).Checked And Me.ActiveControl.Name = "_ComTUGI_1" Then
                     If FileExists(TextCSVFile(i).Text) = False Then
                         MsgBox("指定されたテキストデータファイルは、存在しないか現在使用できません。参照ボタンを使って、別のファイルを指定してください。", vbOKOnly, "ファイルのエラー")
                         Text_Sel(TextCSVFile(i))
@@ -1228,14 +1228,14 @@ Friend Class frmSetteiWZ
 		i = eventSender.Tag
 		Select Case i
 			Case 0
-                If OptClass(1).Checked And Me.ActiveControl.Name = "ComTUGI" Then
+                If OptClass(1).Checked And Me.ActiveControl.Name = "_ComTUGI_0" Then
                     If FileExists(TextJikanFile(i).Text) = False Then
                         MsgBox("指定された時間割データファイルは、存在しないか現在使用できません。参照ボタンを使って、別のファイルを指定してください。", vbOKOnly, "ファイルのエラー")
                         Text_Sel(TextJikanFile(i))
                     End If
                 End If
             Case 1
-                If OptLesson(1).Checked And Me.ActiveControl.Name = "ComTUGI" Then
+                If OptLesson(1).Checked And Me.ActiveControl.Name = "_ComTUGI_1" Then
                     If FileExists(TextJikanFile(i).Text) = False Then
                         MsgBox("指定された時間割データファイルは、存在しないか現在使用できません。参照ボタンを使って、別のファイルを指定してください。", vbOKOnly, "ファイルのエラー")
                         Text_Sel(TextJikanFile(i))

@@ -61,6 +61,30 @@ Public Class SettingsMenuTests
         Assert.Equal("佐藤", Class_Renamed(1).strZoku3)
     End Sub
 
+    ' 詳細な簡単設定: a class text file that is not there is refused on the class page (次へ stays),
+    ' and the wizard, closed there without applying, leaves the classes as they were.
+    <Fact>
+    Public Sub NameWizardRefusesAMissingClassFile()
+        gintJyugyo = 0
+        Dim classes = Enumerable.Range(1, gintClass).Select(Function(i) Class_Renamed(i).strName).ToArray()
+        Dim wiz As frmSetteiWZ = NordaLix.My.Forms.frmSetteiWZ
+        Dim onClassPage As Boolean
+        Dim boxes = AnswerBoxes(DialogResult.No,
+            Sub() WhenShown(wiz, Sub()
+                                     wiz.OptClass(2).Checked = True
+                                     wiz.TextCSVFile(0).Text = DataFile("set_none.csv")
+                                     ' A click focuses the button, which the file check asks for.
+                                     wiz.ComTUGI(0).Select()
+                                     wiz.ComTUGI(0).PerformClick()
+                                     onClassPage = wiz.FClass.Visible And Not wiz.FLesson.Visible
+                                     wiz.Close()
+                                 End Sub, Sub() main.menuKantan.PerformClick()))
+        Assert.StartsWith("指定されたテキストデータファイルは、存在しないか", boxes(0))
+        Assert.Equal({"簡単設定の内容を有効にして終了しますか"}, boxes.Skip(1))
+        Assert.True(onClassPage)
+        Assert.Equal(classes, Enumerable.Range(1, gintClass).Select(Function(i) Class_Renamed(i).strName))
+    End Sub
+
     ' エクセル出力ファイルからの簡単設定: an empty or missing class file name is refused; then classes
     ' (with their rooms), rooms, subjects and teachers are read from text files.
     <Fact>
@@ -382,7 +406,8 @@ Public Class SettingsMenuTests
     End Sub
 
     ' 教室: a room added on the tiles is named in its details, sorted first, and the names of a text
-    ' file are added (an empty file name is refused first, a room already there is not doubled).
+    ' file are added (an empty or missing file name is refused first, a room already there is not
+    ' doubled).
     <Fact>
     Public Sub RoomTilesAddRenameSortAndAddNamesOfAFile()
         main.menuRoom_Click(Nothing, EventArgs.Empty)
@@ -401,13 +426,21 @@ Public Class SettingsMenuTests
         Assert.Equal({"理科室", "普通教室"}, {Room(1).strName, Room(2).strName})
         Assert.Equal(2, JUGYO(1).CRLT.intR)
         Dim names As frmMeisyoAdd = NordaLix.My.Forms.frmMeisyoAdd
+        Dim stayed As Boolean
         Dim boxes = AnswerBoxes(DialogResult.OK, Sub() WhenShown(names, Sub()
                                                                             names._OptClass_2.Checked = True
                                                                             names._ComTUGI_0.PerformClick()
+                                                                            names.TextCSVFile.Text = DataFile("set_none.csv")
+                                                                            names._ComTUGI_0.Select()
+                                                                            names._ComTUGI_0.PerformClick()
+                                                                            stayed = names.Visible
                                                                             names.TextCSVFile.Text = DataFile("set_room.csv")
                                                                             names._ComTUGI_0.PerformClick()
                                                                         End Sub, Sub() CallHandler(tiles, "Command5_Click")))
-        Assert.Equal({"読み込むテキストファイルを指定してください。"}, boxes)
+        Assert.True(stayed)
+        Assert.Equal("読み込むテキストファイルを指定してください。", boxes(0))
+        Assert.StartsWith("指定されたテキストデータファイルは、存在しないか", boxes(1))
+        Assert.Equal(2, boxes.Count)
         Assert.Equal(3, gintRoom)
         Assert.Equal("音楽室", Room(3).strName)
         Assert.True(main.Enabled)

@@ -365,6 +365,7 @@ comebreak:
 			Case 0
 				' A part's option buttons are usable only while its checkbox is checked.
 				For Each obj In Optsc
+					If obj Is Nothing Then Continue For
 					With obj
 						
 						If chkS(Index).CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -376,6 +377,7 @@ comebreak:
 				Next obj
 			Case 1
 				For Each obj In Optsr
+					If obj Is Nothing Then Continue For
 					With obj
 						
 						If chkS(Index).CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -387,6 +389,7 @@ comebreak:
 				Next obj
 			Case 2
 				For Each obj In Optsl
+					If obj Is Nothing Then Continue For
 					With obj
 						
 						If chkS(Index).CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -398,6 +401,7 @@ comebreak:
 				Next obj
 			Case 3
 				For Each obj In Optst
+					If obj Is Nothing Then Continue For
 					With obj
 						
 						If chkS(Index).CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -515,6 +519,7 @@ comebreak:
 				Next obj
 			Case 1
 				For Each obj In Optjr
+					If obj Is Nothing Then Continue For
 					With obj
 						
 						If chkJ(Index).CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -526,6 +531,7 @@ comebreak:
 				Next obj
 			Case 2
 				For Each obj In Optjl
+					If obj Is Nothing Then Continue For
 					With obj
 						
 						If chkJ(Index).CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -537,6 +543,7 @@ comebreak:
 				Next obj
 			Case 3
 				For Each obj In Optjt
+					If obj Is Nothing Then Continue For
 					With obj
 						
 						If chkJ(Index).CheckState = System.Windows.Forms.CheckState.Checked Then

@@ -1785,9 +1785,9 @@ EndofError1:
                                         strARR(20) = Trim(bbbb)
                                         strARR(21) = Trim(Lesson(nn).strName1) & S51
                                         For ss = 1 To 21
-                                            ' Only positions 1 to 20 are filled; items mapped
-                                            ' anywhere else are left out.
-                                            If gintGakujiOpt(ss).iJUN > 0 And gintGakujiOpt(ss).iJUN < 21 Then
+                                            ' Positions 1 to 21 are filled; items not chosen
+                                            ' (position 0) are left out.
+                                            If gintGakujiOpt(ss).iJUN > 0 And gintGakujiOpt(ss).iJUN <= 21 Then
                                                 wkstrarray(gintGakujiOpt(ss).iJUN - 1) = strARR(ss)
                                             End If
                                         Next
@@ -1851,7 +1851,7 @@ EndofError1:
                                                 strARR(20) = Trim(bbbb)
                                                 strARR(21) = Trim(Lesson(nn).strName1) & S51
                                                 For uu = 1 To 21
-                                                    If gintGakujiOpt(uu).iJUN > 0 And gintGakujiOpt(uu).iJUN < 21 Then
+                                                    If gintGakujiOpt(uu).iJUN > 0 And gintGakujiOpt(uu).iJUN <= 21 Then
                                                         wkstrarray(gintGakujiOpt(uu).iJUN - 1) = strARR(uu)
                                                     End If
                                                 Next

@@ -20,7 +20,7 @@ Friend Class fmdcPrnSettei3
         If gintGakujiOpt(iTD).iJUN > Val(Me.txtSenPrin(iTD).Text) Then
             i = CInt(Val(txtSenPrin(iTD).Text))
             j = gintGakujiOpt(iTD).iJUN
-            For k = 1 To 19
+            For k = 1 To 21
                 If gintGakujiOpt(k).FLG = 1 Then
                     If gintGakujiOpt(k).iJUN >= i And gintGakujiOpt(k).iJUN < j Then
                         gintGakujiOpt(k).iJUN = gintGakujiOpt(k).iJUN + 1
@@ -32,7 +32,7 @@ Friend Class fmdcPrnSettei3
         ElseIf gintGakujiOpt(iTD).iJUN < Val(txtSenPrin(iTD).Text) Then
             i = gintGakujiOpt(iTD).iJUN
             j = CInt(Val(txtSenPrin(iTD).Text))
-            For k = 1 To 19
+            For k = 1 To 21
                 If gintGakujiOpt(k).FLG = 1 Then
                     If gintGakujiOpt(k).iJUN > i And gintGakujiOpt(k).iJUN <= j Then
                         gintGakujiOpt(k).iJUN = gintGakujiOpt(k).iJUN - 1

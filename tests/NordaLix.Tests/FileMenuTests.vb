@@ -367,6 +367,54 @@ Public Class FileMenuTests
         End Try
     End Sub
 
+    ' 学事システム用 on Data/lesson_base.ide for 1年1組: all 21 fields chosen, then 連続時限数
+    ' (field 20) typed to the last position and then to the first, the other fields shifting
+    ' each time; every line (国語 on 月1, 選択A on 火1) holds each field in its column, 21 too.
+    <Fact>
+    Public Sub GakujiOutputKeepsAllTwentyOneFieldsInTheirColumns()
+        OpenIde("lesson_base.ide")
+        Dim file As String = TempPath("gakuji.txt")
+        Try
+            Main.menuTEXTS.PerformClick()
+            Dim settei = NordaLix.My.Forms.fmdcPrnSettei1
+            settei._Option3_37.Checked = True
+            settei._comPrnSetOK_4.PerformClick()
+            Dim order = NordaLix.My.Forms.fmdcPrnSettei3
+            Assert.True(order.Visible)
+            order._comSenPrn2_3.PerformClick()
+            order._comSenPrn2_2.PerformClick()
+            Dim positions As Func(Of String()) = Function() Enumerable.Range(1, 21).Select(Function(k) order.txtSenPrin(k).Text).ToArray()
+            Assert.Equal(Enumerable.Range(1, 21).Select(Function(k) CStr(k)), positions())
+            Dim moveTwenty = Sub(typed As String)
+                                 order.txtSenPrin(20).Select()
+                                 order.txtSenPrin(20).Text = typed
+                                 order.chkSenPrn2(20).Select()
+                                 Application.DoEvents()
+                             End Sub
+            moveTwenty("21")
+            Assert.Equal(Enumerable.Range(1, 19).Select(Function(k) CStr(k)).Concat({"21", "20"}), positions())
+            moveTwenty("1")
+            Assert.Equal(Enumerable.Range(2, 19).Select(Function(k) CStr(k)).Concat({"1", "21"}), positions())
+
+            Dim pick = NordaLix.My.Forms.fmdcPrnFrm2
+            Dim boxes = AnswerBoxes(DialogResult.OK, Sub()
+                                                         order._comPrnSetOK_2.PerformClick()
+                                                         pick._comSenPrn2_3.PerformClick()
+                                                         pick.chkSenPrn2(1).CheckState = CheckState.Checked
+                                                         ChooseFile(Main.CmnDialogSave, file, Sub() pick._comSenPrn2_0.PerformClick())
+                                                     End Sub)
+            Assert.Contains("学事システム用データを書き出しました", boxes)
+            ' 連続時限数 first, then fields 1-19: day letter, day, period, lesson (the elective's
+            ' member name), class, room, subject, teacher, the last four by their short names 1 and
+            ' 2, the elective's three names; 科目略称１＋通番 last (国語's JUGYO row, then its
+            ' elective member).
+            Assert.Equal({"1,月,月曜日,1,国語,1年1組,普通教室,国語,山田,1年1組,普通教室,国語,山田,1,普,国,山,,,,国語01",
+                          "1,火,火曜日,1,選択,1年1組,普通教室,国語,山田,1年1組,普通教室,国語,山田,1,普,国,山,選択A,選択A,選択A,国語02"}, Lines(file))
+        Finally
+            CloseChildren()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub HtmlOutputWritesClassTimetablePages()
         OpenIde("file_small.ide")

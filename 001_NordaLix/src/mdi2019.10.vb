@@ -263,7 +263,6 @@ Partial Class mdi2019
     End Sub
 		
 	Sub popSJPASTE_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles popSJPASTE.Click
-		frmSJyugyo.grdSJyu_PASTE()
         If popupDEF1.PopJUGYOS Is Nothing OrElse popupDEF1.PopJUGYOS.Length = 0 Then
             MsgBox("行のデータが格納されていません。" &
                 "基本授業または選択授業で行のコピー操作を行ってください。", 0)
@@ -278,6 +277,7 @@ Partial Class mdi2019
         End If
         TesuCNT = TesuCNT + 1 : ItteCount = ItteCount + 1 : gintUpdateFlg = 1
         sItteS(popupDEF1.popSENNO)
+        frmSJyugyo.grdSJyu_PASTE()
         Sentaku(popupDEF1.popSENNO).ConvertFromJyugyo(popupDEF1.PopJUGYOS, popupDEF1.popSINDEX)
 		popSJCUT.Enabled = True 
 		sfrmPaintALL()

@@ -145,11 +145,14 @@ Partial Friend Class mdi2019
 
     ''' <summary>
     ''' sender is typed Object, so Owner and SourceControl are late-bound. This needs Option Strict
-    ''' Off. SourceControl is the control that was right-clicked.
+    ''' Off. SourceControl is the control that was right-clicked; Mono sets it only for a control's
+    ''' own ContextMenuStrip, so for popupJyugyo and popupSJyugyo, which their grids show
+    ''' themselves, the grid is that of the menu.
     ''' </summary>
     Private Sub CopyToClipB_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyToClipB.Click
-        If TypeOf sender.Owner.SourceControl Is DBDataGridView Then  'expected behavior - it is the DataGridView instance that owns this context menu
-            Dim dg As DBDataGridView = sender.Owner.SourceControl
+        Dim src As Object = If(sender.Owner.SourceControl, If(sender.Owner Is popupJyugyo, frmJyugyo.grdJyu, frmSJyugyo.grdSJyu))
+        If TypeOf src Is DBDataGridView Then  'expected behavior - it is the DataGridView instance that owns this context menu
+            Dim dg As DBDataGridView = src
             ' The clipboard is only replaced when cells are selected. With an empty selection its
             ' contents stay.
             If Not dg.SelectedCells Is Nothing AndAlso dg.SelectedCells.Count > 0 Then
@@ -159,15 +162,15 @@ Partial Friend Class mdi2019
     End Sub
 
     Private Sub PasteFromClipB_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PasteFromClipB.Click
-        If TypeOf sender.Owner.SourceControl Is DBDataGridView Then
-            Dim dg As DBDataGridView = sender.Owner.SourceControl
+        Dim src As Object = If(sender.Owner.SourceControl, If(sender.Owner Is popupJyugyo, frmJyugyo.grdJyu, frmSJyugyo.grdSJyu))
+        If TypeOf src Is DBDataGridView Then
+            Dim dg As DBDataGridView = src
             dg.PasteData(1)
         End If
     End Sub
 
     Private Sub POPJCelCOPY_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles POPJCelCOPY.Click
-        ' This reuses the grid handler. It does nothing unless this menu's SourceControl is a
-        ' DBDataGridView.
+        ' This reuses the grid handler, on frmJyugyo's grid.
         CopyToClipB_Click(sender, e)
     End Sub
 

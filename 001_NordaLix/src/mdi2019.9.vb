@@ -300,6 +300,11 @@ Partial Friend Class mdi2019
             ' Each clipboard row overwrites the row at popJINDEX plus its position, and nothing is
             ' shifted. With popJINDEX 10 and three rows, rows 10, 11 and 12 are replaced.
             Array.ForEach(popupDEF1.PopJUGYOS, Sub(x) JUGYO(popupDEF1.popJINDEX + Array.IndexOf(popupDEF1.PopJUGYOS, x)) = x.Clones)
+            ' Rows pasted past the last lesson become lessons, numbered as the insert items do.
+            If popupDEF1.popJINDEX + popupDEF1.PopJUGYOS.Length - 1 > gintJyugyo Then
+                gintJyugyo = popupDEF1.popJINDEX + popupDEF1.PopJUGYOS.Length - 1
+                ReNumJyugyo()
+            End If
 
             sJSSETALL(True)
 

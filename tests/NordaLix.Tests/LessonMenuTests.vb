@@ -364,6 +364,45 @@ Public Class LessonMenuTests
         Assert.Equal({1, 1}, {InC(1, 2, 1), InC(2, 2, 1)})
     End Sub
 
+    ' Selects rows f to t of column col of a lesson or elective grid, right-clicks the last (the
+    ' grid's own mouse handler opens its menu) and clicks item, as a user does.
+    Private Shared Sub GridMenu(ByVal grid As DataGridView, ByVal col As Integer, ByVal f As Integer, ByVal t As Integer, ByVal item As ToolStripItem)
+        grid.ClearSelection()
+        For r = f To t : grid(col, r).Selected = True : Next
+        GetType(DataGridView).GetMethod("OnCellMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, New Object() {New DataGridViewCellMouseEventArgs(col, t, 5, 5, New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))})
+        item.PerformClick()
+        CType(item.Owner, ToolStripDropDown).Close()
+    End Sub
+
+    <Fact>
+    Public Sub LessonGridMenuPastesCellsAndRows()
+        Main.menuJyugyo_Click(Nothing, EventArgs.Empty)
+        Dim f As frmJyugyo = NordaLix.My.Forms.frmJyugyo
+        Application.DoEvents()
+        ' Lesson 1's 担当 cell copied onto lesson 2's makes 山田 its teacher.
+        GridMenu(f.grdJyu, 2, 1, 1, Main.POPJCelCOPY)
+        GridMenu(f.grdJyu, 2, 2, 2, Main.POPJCelPASTE)
+        Assert.Equal({1, 1}, {JUGYO(2).CRLT.intT, InTeach(1).DDHH(1, 2).intNum(0)})
+        ' Both lessons copied and pasted on the blank row below them are lessons 3 and 4.
+        GridMenu(f.grdJyu, 1, 1, 2, Main.popJCOPY)
+        GridMenu(f.grdJyu, 1, 3, 3, Main.popJPASTE)
+        Assert.Equal({"4", "国語", "数学"}, {CStr(gintJyugyo), Trim(JUGYO(3).strName), Trim(JUGYO(4).strName)})
+        Assert.Equal({"国語", "数学"}, {Row(f.grdJyu, 3, 2)(1), Row(f.grdJyu, 4, 2)(1)})
+        Assert.Equal(6, f.grdJyu.RowCount)
+    End Sub
+
+    <Fact>
+    Public Sub ElectiveGridPasteOfNothingKeepsTheElectivePlaced()
+        Main.menuSjyugyo_Click(Nothing, EventArgs.Empty)
+        Dim f As frmSJyugyo = NordaLix.My.Forms.frmSJyugyo
+        Application.DoEvents()
+        ' Nothing copied yet, as after the program's start.
+        popupDEF1.PopJUGYOS = Nothing
+        Dim boxes = AnswerBoxes(DialogResult.OK, Sub() GridMenu(f.grdSJyu, 1, 1, 1, Main.popSJPASTE))
+        Assert.Equal({"行のデータが格納されていません。基本授業または選択授業で行のコピー操作を行ってください。"}, boxes)
+        Assert.Equal({1, 1, 2}, {InC(1, 2, 1), InC(2, 2, 1), Sentaku(1).JYU.intDnum(1)})
+    End Sub
+
     <Fact>
     Public Sub ChosenElectivesAreTakenOffTheTimetable()
         Dim sel As frmSChoicee = NordaLix.My.Forms.frmSChoicee

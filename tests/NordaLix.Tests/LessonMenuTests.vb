@@ -325,26 +325,22 @@ Public Class LessonMenuTests
         ' すべてに上書き, every part unticked, as on a first run.
         SaveSetting("nordaLixT", "JID", "Opt1", "0")
         For Each k In {"chkJ0", "chkJ2", "chkJ4", "chkS0", "chkS2", "chkS5"} : SaveSetting("nordaLixT", "JID", k, "0") : Next
-        Main.menuJyugyo_Click(Nothing, EventArgs.Empty)
         Dim ids As frmJID = NordaLix.My.Forms.frmJID
-        ' 科目名, then クラス名, then the text: the order they are ticked in.
-        WhenLoaded(ids, Sub()
-                           ids._chkJ_2.CheckState = CheckState.Checked
-                           ids._chkJ_0.CheckState = CheckState.Checked
-                           ids._chkJ_4.CheckState = CheckState.Checked
-                           ids.TextJ.Text = "Ａ"
-                           ids._comSenPrn3_0.PerformClick()
-                       End Sub, Sub() NordaLix.My.Forms.frmJyugyo.Command11.PerformClick())
+        ' 科目名, then クラス名, then the text (the order they are ticked in), then 設定, in the window
+        ' that the button opens.
+        Dim tick = Sub(parts As CheckBox(), text As TextBox, open As Button)
+                       WhenLoaded(ids, Sub()
+                                          For Each part In parts : part.CheckState = CheckState.Checked : Next
+                                          text.Text = "Ａ"
+                                          ids._comSenPrn3_0.PerformClick()
+                                      End Sub, Sub() open.PerformClick())
+                   End Sub
+        Main.menuJyugyo_Click(Nothing, EventArgs.Empty)
+        tick({ids._chkJ_2, ids._chkJ_0, ids._chkJ_4}, ids.TextJ, NordaLix.My.Forms.frmJyugyo.Command11)
         Assert.Equal({"国語1年1組Ａ", "数学2年1組Ａ"}, {JUGYO(1).strName, JUGYO(2).strName})
         ' The electives' window: its own boxes, handler and setting routine.
         Main.menuSjyugyo_Click(Nothing, EventArgs.Empty)
-        WhenLoaded(ids, Sub()
-                           ids._chkS_2.CheckState = CheckState.Checked
-                           ids._chkS_0.CheckState = CheckState.Checked
-                           ids._chkS_5.CheckState = CheckState.Checked
-                           ids.TextS.Text = "Ａ"
-                           ids._comSenPrn3_0.PerformClick()
-                       End Sub, Sub() NordaLix.My.Forms.frmSJyugyo.Command11.PerformClick())
+        tick({ids._chkS_2, ids._chkS_0, ids._chkS_5}, ids.TextS, NordaLix.My.Forms.frmSJyugyo.Command11)
         Assert.Equal({"国語1年1組Ａ", "数学2年1組Ａ"}, {Sentaku(1).JName(1), Sentaku(1).JName(2)})
     End Sub
 

@@ -147,10 +147,14 @@ Partial Friend Class mdi2019
     ''' sender is typed Object, so Owner and SourceControl are late-bound. This needs Option Strict
     ''' Off. SourceControl is the control that was right-clicked; Mono sets it only for a control's
     ''' own ContextMenuStrip, so for popupJyugyo and popupSJyugyo, which their grids show
-    ''' themselves, the grid is that of the menu.
+    ''' themselves, the grid is that of the menu. Both cell items take their grid from here.
     ''' </summary>
+    Private Function MenuGrid(ByVal sender As Object) As Object
+        Return If(sender.Owner.SourceControl, If(sender.Owner Is popupJyugyo, frmJyugyo.grdJyu, frmSJyugyo.grdSJyu))
+    End Function
+
     Private Sub CopyToClipB_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyToClipB.Click
-        Dim src As Object = If(sender.Owner.SourceControl, If(sender.Owner Is popupJyugyo, frmJyugyo.grdJyu, frmSJyugyo.grdSJyu))
+        Dim src As Object = MenuGrid(sender)
         If TypeOf src Is DBDataGridView Then  'expected behavior - it is the DataGridView instance that owns this context menu
             Dim dg As DBDataGridView = src
             ' The clipboard is only replaced when cells are selected. With an empty selection its
@@ -162,7 +166,7 @@ Partial Friend Class mdi2019
     End Sub
 
     Private Sub PasteFromClipB_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PasteFromClipB.Click
-        Dim src As Object = If(sender.Owner.SourceControl, If(sender.Owner Is popupJyugyo, frmJyugyo.grdJyu, frmSJyugyo.grdSJyu))
+        Dim src As Object = MenuGrid(sender)
         If TypeOf src Is DBDataGridView Then
             Dim dg As DBDataGridView = src
             dg.PasteData(1)

@@ -524,10 +524,10 @@ Partial Module MainAndSub
 		printErr2 = "ファイルの処理でエラーが発生しました。出力を中止します"
 		
 		gintGakujiOpt(0).iNum = 0
-		' Keys 1 to 18 each hold a display order. Any value above 0 turns that item on and is
+		' Keys 1 to 21 each hold a display order. Any value above 0 turns that item on and is
 		' counted in slot 0's iNum. Trim(I) turns the number into a key without the leading space
 		' that Str would add.
-		For I = 1 To 18
+		For I = 1 To 21
 			' The registry section depends on gstrCSVReg, so it must be set before this routine.
 			' Print options below depend on gstrPrtReg in the same way.
 			gintGakujiOpt(I).iJUN = GetSetting("nordaLixT", "GAKUJI" & gstrCSVReg, Trim(I), "0")
@@ -540,7 +540,7 @@ Partial Module MainAndSub
 			End If
 		Next I
 		' If nothing is stored, items 1 and 3 to 8 are turned on with orders 1 to 7, so iNum is 7.
-		' Item 2 and items 9 to 18 stay off.
+		' Item 2 and items 9 to 21 stay off.
 		If gintGakujiOpt(0).iNum = 0 Then
 			gintGakujiOpt(0).iNum = 7
 			gintGakujiOpt(1).iJUN = 1

@@ -370,17 +370,22 @@ Public Class FileMenuTests
     ' 学事システム用 on Data/lesson_base.ide for 1年1組: all 21 fields chosen, then 連続時限数
     ' (field 20) typed to the last position and then to the first, the other fields shifting
     ' each time; every line (国語 on 月1, 選択A on 火1) holds each field in its column, 21 too.
+    ' The timetable opened again reads the saved choice back: the same 21 fields and columns.
     <Fact>
     Public Sub GakujiOutputKeepsAllTwentyOneFieldsInTheirColumns()
         OpenIde("lesson_base.ide")
         Dim file As String = TempPath("gakuji.txt")
         Try
-            Main.menuTEXTS.PerformClick()
-            Dim settei = NordaLix.My.Forms.fmdcPrnSettei1
-            settei._Option3_37.Checked = True
-            settei._comPrnSetOK_4.PerformClick()
-            Dim order = NordaLix.My.Forms.fmdcPrnSettei3
-            Assert.True(order.Visible)
+            Dim order As NordaLix.fmdcPrnSettei3 = Nothing
+            Dim openOrder = Sub()
+                                Main.menuTEXTS.PerformClick()
+                                Dim settei = NordaLix.My.Forms.fmdcPrnSettei1
+                                settei._Option3_37.Checked = True
+                                settei._comPrnSetOK_4.PerformClick()
+                                order = NordaLix.My.Forms.fmdcPrnSettei3
+                                Assert.True(order.Visible)
+                            End Sub
+            openOrder()
             order._comSenPrn2_3.PerformClick()
             order._comSenPrn2_2.PerformClick()
             Dim positions As Func(Of String()) = Function() Enumerable.Range(1, 21).Select(Function(k) order.txtSenPrin(k).Text).ToArray()
@@ -396,20 +401,34 @@ Public Class FileMenuTests
             moveTwenty("1")
             Assert.Equal(Enumerable.Range(2, 19).Select(Function(k) CStr(k)).Concat({"1", "21"}), positions())
 
-            Dim pick = NordaLix.My.Forms.fmdcPrnFrm2
-            Dim boxes = AnswerBoxes(DialogResult.OK, Sub()
-                                                         order._comPrnSetOK_2.PerformClick()
-                                                         pick._comSenPrn2_3.PerformClick()
-                                                         pick.chkSenPrn2(1).CheckState = CheckState.Checked
-                                                         ChooseFile(Main.CmnDialogSave, file, Sub() pick._comSenPrn2_0.PerformClick())
-                                                     End Sub)
-            Assert.Contains("学事システム用データを書き出しました", boxes)
+            Dim export As Func(Of String()) = Function()
+                                                  Dim pick = NordaLix.My.Forms.fmdcPrnFrm2
+                                                  Dim boxes = AnswerBoxes(DialogResult.OK, Sub()
+                                                                                               order._comPrnSetOK_2.PerformClick()
+                                                                                               pick._comSenPrn2_3.PerformClick()
+                                                                                               pick.chkSenPrn2(1).CheckState = CheckState.Checked
+                                                                                               ChooseFile(Main.CmnDialogSave, file, Sub() pick._comSenPrn2_0.PerformClick())
+                                                                                           End Sub)
+                                                  Assert.Contains("学事システム用データを書き出しました", boxes)
+                                                  Return Lines(file)
+                                              End Function
+            Dim written = export()
             ' 連続時限数 first, then fields 1-19: day letter, day, period, lesson (the elective's
             ' member name), class, room, subject, teacher, the last four by their short names 1 and
             ' 2, the elective's three names; 科目略称１＋通番 last (国語's JUGYO row, then its
             ' elective member).
             Assert.Equal({"1,月,月曜日,1,国語,1年1組,普通教室,国語,山田,1年1組,普通教室,国語,山田,1,普,国,山,,,,国語01",
-                          "1,火,火曜日,1,選択,1年1組,普通教室,国語,山田,1年1組,普通教室,国語,山田,1,普,国,山,選択A,選択A,選択A,国語02"}, Lines(file))
+                          "1,火,火曜日,1,選択,1年1組,普通教室,国語,山田,1年1組,普通教室,国語,山田,1,普,国,山,選択A,選択A,選択A,国語02"}, written)
+            OpenIde("lesson_base.ide")
+            Assert.Equal(21, gintGakujiOpt(0).iNum)
+            openOrder()
+            Assert.Equal(Enumerable.Range(2, 19).Select(Function(k) CStr(k)).Concat({"1", "21"}), positions())
+            ' 科目略称１＋通番's serials are numbered only when its box is ticked (sLessonSQSet), which
+            ' this second export does not do: its columns up to 20 are compared, and the count.
+            Dim again = export()
+            Assert.All(again, Sub(l) Assert.Equal(21, l.Split(","c).Length))
+            Dim upToTwenty As Func(Of String(), String()) = Function(rows) rows.Select(Function(l) l.Substring(0, l.LastIndexOf(","c))).ToArray()
+            Assert.Equal(upToTwenty(written), upToTwenty(again))
         Finally
             CloseChildren()
         End Try

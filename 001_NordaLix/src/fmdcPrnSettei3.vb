@@ -241,6 +241,7 @@ Friend Class fmdcPrnSettei3
         Dim i As Integer
         ' sFin is still False here, so setting CheckState only shows the stored order and does not
         ' renumber it.
+        ' Once they are shown, the lessons' serials are numbered if field 21 is chosen, as ticking it does.
         Me.Enabled = False
         For i = 1 To 21
             If gintGakujiOpt(i).FLG = 1 Then
@@ -251,6 +252,9 @@ Friend Class fmdcPrnSettei3
                 chkSenPrn2(i).CheckState = System.Windows.Forms.CheckState.Unchecked
             End If
         Next
+        If gintGakujiOpt(21).FLG = 1 Then
+            sLessonSQSet()
+        End If
         Me.Enabled = True
 
         ' The guide texts are set only on the first open of this form.

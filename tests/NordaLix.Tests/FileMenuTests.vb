@@ -423,12 +423,7 @@ Public Class FileMenuTests
             Assert.Equal(21, gintGakujiOpt(0).iNum)
             openOrder()
             Assert.Equal(Enumerable.Range(2, 19).Select(Function(k) CStr(k)).Concat({"1", "21"}), positions())
-            ' 科目略称１＋通番's serials are numbered only when its box is ticked (sLessonSQSet), which
-            ' this second export does not do: its columns up to 20 are compared, and the count.
-            Dim again = export()
-            Assert.All(again, Sub(l) Assert.Equal(21, l.Split(","c).Length))
-            Dim upToTwenty As Func(Of String(), String()) = Function(rows) rows.Select(Function(l) l.Substring(0, l.LastIndexOf(","c))).ToArray()
-            Assert.Equal(upToTwenty(written), upToTwenty(again))
+            Assert.Equal(written, export())
         Finally
             CloseChildren()
         End Try

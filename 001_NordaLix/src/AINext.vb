@@ -274,10 +274,9 @@ Module AINext
                     Exit For
                 End If
 
-                ' The lesson option is read at the start period iHH2 only. Code 11 does not
-                ' leave the slot loop, so later slots can still overwrite it. The teacher code
-                ' 10 does leave the loop.
-                If 定義.Lesson(LL).iOPT.iNM(iDD, iHH2) > 89 Then
+                ' Code 11 does not leave the slot loop, so later slots can still overwrite it.
+                ' The teacher code 10 does leave the loop.
+                If 定義.Lesson(LL).iOPT.iNM(iDD, iHH3) > 89 Then
                     INM(iDD, iHH2) = 11
                 ElseIf 定義.Teach(TT).iOPT.iNM(iDD, iHH3) > 89 Then
                     INM(iDD, iHH2) = 10
@@ -761,12 +760,11 @@ Module AINext
                                                 End If
                                                 LL2 = iHH4
                                                 ' With gintOPTRENBRK 0 and a start after
-                                                ' gintHiruyasumi, reaching period gintHiruyasumi - 1
-                                                ' throws away the upward count and stops. For
+                                                ' gintHiruyasumi, the upward walk stops after
+                                                ' counting period gintHiruyasumi + 1. For
                                                 ' example, with gintHiruyasumi 4 and a start at 6,
-                                                ' the count drops to 0 at period 3.
-                                                If 定義.gintOPTRENBRK = 0 AndAlso iHH2 > 定義.gintHiruyasumi AndAlso iHH4 + 1 = 定義.gintHiruyasumi Then
-                                                    LL0 = 0
+                                                ' periods 6 and 5 are counted.
+                                                If 定義.gintOPTRENBRK = 0 AndAlso iHH2 > 定義.gintHiruyasumi AndAlso iHH4 = 定義.gintHiruyasumi + 1 Then
                                                     Exit For
                                                 End If
                                             Next
@@ -1305,9 +1303,7 @@ Module AINext
                     If 定義.gintMASK.iNM(0, 0) = 1 Then
                         If 定義.gintMASK.iNM(intSIME, intSIHO) = 1 Then
                             sTenaCopy(intSIME, intSIHO) = 51
-                            ' Exit For leaves the period loop. In that day, cells after the
-                            ' first masked period are neither re-masked nor counted.
-                            Exit For
+                            ' A masked cell is set to 51 and so is not counted.
                         End If
                     End If
                     If sTenaCopy(intSIME, intSIHO) = 0 Then fChkS2 = fChkS2 + 1
@@ -1351,7 +1347,7 @@ Module AINext
                     If 定義.gintKihon.iNM(iDD, iHH3) = 0 OrElse 定義.gintKihon.iNM(iDD, iHH3) = 17 _
                         OrElse 定義.gintKihon.iNM(iDD, iHH3) = 57 OrElse 定義.Class_Renamed(CC).iOPT.iNM(iDD, iHH3) = 0 Then
                         INM(iDD, iHH2) = 99
-                    ElseIf 定義.Lesson(LL).iOPT.iNM(iDD, iHH2) > 89 Then
+                    ElseIf 定義.Lesson(LL).iOPT.iNM(iDD, iHH3) > 89 Then
                         INM(iDD, iHH2) = 11
                     ElseIf 定義.Teach(TT).iOPT.iNM(iDD, iHH3) > 89 Then
                         INM(iDD, iHH2) = 10

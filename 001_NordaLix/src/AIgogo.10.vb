@@ -175,7 +175,7 @@ Partial Module AIgogo
                         If 定義.gintKihon.iNM(TOcolz, cc) = 0 OrElse 定義.gintKihon.iNM(TOcolz, cc) = 17 OrElse 定義.gintKihon.iNM(TOcolz, cc) = 57 Then Exit For
                         If 定義.Class_Renamed(wC).iOPT.iNM(TOcolz, cc) = 0 Then Exit For
                         '学年　専用
-                        If 定義.Lesson(wL).iOPT.iNM(TOcolz, TOcolu) > 89 Then
+                        If 定義.Lesson(wL).iOPT.iNM(TOcolz, cc) > 89 Then
                             ' An exclusive mark sets code 11 or 10 and ends this scan. The later
                             ' rules still run and may add to KKZ through fHyoukaADD.
                             KKZ = 11
@@ -448,13 +448,13 @@ wKUROkami:
                                 ' same strZoku2 as this lesson.
                                 If 定義.InClass(wC).DDHH(TOcolz, TOcolu - 1).intNum(0) > 0 Then
                                     Select Case 定義.InClass2(wC).DDHH(TOcolz, TOcolu - 1).intHOPT(1)
-                                        Case 10, 13, 20, 23
+                                        Case 10 To 13, 20 To 23
 
                                             If 定義.Lesson(定義.JUGYO(定義.InClass(wC).DDHH(TOcolz, TOcolu - 1).intNum(1)).CRLT.intL).strZoku2 = 定義.Lesson(wL).strZoku2 Then
                                                 Hyouka.StatFLG = fHyoukaADD(Hyouka.StatFLG, 7)
                                                 KKZ = fHyoukaADD(KKZ, 7)
                                             End If
-                                        Case 30, 33, 40, 43
+                                        Case 30 To 33, 40 To 43
                                             hh = 定義.InClass(wC).DDHH(TOcolz, TOcolu - 1).intNum(1)
                                             For tRenz = 1 To 定義.Sentaku(hh).intCRLTMAX
                                                 If 定義.Sentaku(hh).CRLT(tRenz).intC = wC Then

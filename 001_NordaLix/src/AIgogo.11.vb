@@ -138,10 +138,10 @@ Partial Module AIgogo
                                     intTENPEN = 0
                                     intPDEL = 0
                                     intI = 1
-                                    ' At most TenaTBL1(0).DDx - 1 candidates are tried, even when
+                                    ' At most TenaTBL1(0).DDx candidates are tried, even when
                                     ' they come from TenaTBL2. The loop stops once intTENPEN or
                                     ' intPDEL becomes nonzero.
-                                    Do While intTENPEN = 0 And intPDEL = 0 And intI < TenaTBL1(0).DDx And gintCHUDAN = 0
+                                    Do While intTENPEN = 0 And intPDEL = 0 And intI <= TenaTBL1(0).DDx And gintCHUDAN = 0
                                         ' With gintDay = 11 the slot remembered from an
                                         ' odd-numbered lesson is tried once on the mirrored day at
                                         ' the same period. For example, day 3 maps to 9 and day 8
@@ -220,7 +220,7 @@ Partial Module AIgogo
                                         ' Only odd-numbered lessons record their placed slot, so
                                         ' the following even-numbered block can try the mirrored
                                         ' day.
-                                        If gintDay = 11 Then
+                                        If gintDay = 11 Or gintDay = 10 Then
                                             If intTKNum Mod 2 = 1 Then
                                                 intDAYQ = intTDAY
                                                 intHOPQ = intTHH
@@ -270,9 +270,9 @@ Partial Module AIgogo
                                             If tNTEMP(i).intSDD > 0 And tNTEMP(i).intSHH > 0 Then
                                                 intCtrl = tNTEMP(i).intSHH + tNTEMP(i).intJnum - tNTEMP(i).intKnum
                                                 If tNTEMP(i).intSJ = 1 Then
-                                                    sJOutTujyo(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intSDD, tNTEMP(i).intSHH)
+                                                    sJOutTujyo(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intSDD, intCtrl)
                                                 ElseIf tNTEMP(i).intSJ = 2 Then
-                                                    sJOutTujyo2(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intSDD, tNTEMP(i).intSHH)
+                                                    sJOutTujyo2(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intSDD, intCtrl)
                                                 End If
                                             End If
                                             intX1 = tNTEMP(i).intJnum
@@ -292,9 +292,9 @@ Partial Module AIgogo
                                             If tNTEMP(i).intDDD > 0 And tNTEMP(i).intDHH > 0 Then
                                                 intCtrl = tNTEMP(i).intDHH + tNTEMP(i).intJnum - tNTEMP(i).intKnum
                                                 If tNTEMP(i).intSJ = 1 Then
-                                                    sJSetTujyo(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intDDD, tNTEMP(i).intDHH, tNTEMP(i).intKnum)
+                                                    sJSetTujyo(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intDDD, intCtrl, tNTEMP(i).intKnum)
                                                 ElseIf tNTEMP(i).intSJ = 2 Then
-                                                    sJSetTujyo2(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intDDD, tNTEMP(i).intDHH)
+                                                    sJSetTujyo2(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intDDD, intCtrl)
                                                 End If
                                             End If
                                         Next i
@@ -332,7 +332,7 @@ Partial Module AIgogo
                                     intTENPEN = 0
                                     intPDEL = 0
                                     intI = 1
-                                    Do While intTENPEN = 0 And intPDEL = 0 And intI < TenaTBL1(0).DDx And gintCHUDAN = 0
+                                    Do While intTENPEN = 0 And intPDEL = 0 And intI <= TenaTBL1(0).DDx And gintCHUDAN = 0
                                         If intTKOQ = 1 Then
                                             intTDAY = TenaTBL1(TIME1).DDx
                                             intTHH = TenaTBL1(TIME1).HHx
@@ -393,9 +393,9 @@ Partial Module AIgogo
                                             If tNTEMP(i).intSDD > 0 And tNTEMP(i).intSHH > 0 Then
                                                 intCtrl = tNTEMP(i).intSHH + tNTEMP(i).intJnum - tNTEMP(i).intKnum
                                                 If tNTEMP(i).intSJ = 1 Then
-                                                    sJOutTujyo(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intSDD, tNTEMP(i).intSHH)
+                                                    sJOutTujyo(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intSDD, intCtrl)
                                                 ElseIf tNTEMP(i).intSJ = 2 Then
-                                                    sJOutTujyo2(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intSDD, tNTEMP(i).intSHH)
+                                                    sJOutTujyo2(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intSDD, intCtrl)
                                                 End If
                                             End If
                                             intX1 = tNTEMP(i).intJnum
@@ -412,9 +412,9 @@ Partial Module AIgogo
                                             If tNTEMP(i).intDDD > 0 And tNTEMP(i).intDHH > 0 Then
                                                 intCtrl = tNTEMP(i).intDHH + tNTEMP(i).intJnum - tNTEMP(i).intKnum
                                                 If tNTEMP(i).intSJ = 1 Then
-                                                    sJSetTujyo(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intDDD, tNTEMP(i).intDHH, tNTEMP(i).intKnum)
+                                                    sJSetTujyo(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intDDD, intCtrl, tNTEMP(i).intKnum)
                                                 ElseIf tNTEMP(i).intSJ = 2 Then
-                                                    sJSetTujyo2(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intDDD, tNTEMP(i).intDHH)
+                                                    sJSetTujyo2(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intDDD, intCtrl)
                                                 End If
                                             End If
                                         Next i
@@ -505,7 +505,7 @@ Partial Module AIgogo
                                     intI = 1
                                     ' Unlike the first phase, intPDEL does not end the search
                                     ' here, only a proposal, the try limit or an interrupt.
-                                    Do While intTENPEN = 0 And intI < TenaTBL1(0).DDx And gintCHUDAN = 0
+                                    Do While intTENPEN = 0 And intI <= TenaTBL1(0).DDx And gintCHUDAN = 0
                                         If intTKOQ = 1 Then
                                             intTDAY = TenaTBL1(TIME1).DDx
                                             intTHH = TenaTBL1(TIME1).HHx
@@ -552,10 +552,10 @@ Partial Module AIgogo
 
                                     If intTENPEN > 0 Then
                                         If intTENPEN > 1 Then
-                                            ' This gives 1 or 2, so the first chain in TeNA is
-                                            ' always passed over when a later one exists. With a
-                                            ' single chain the fallback applies it anyway.
-                                            intRnd2 = 1 - (VB.Rnd() > 0.5)
+                                            ' True converts to -1, so this gives 1 or 0 at random.
+                                            ' Index 0 takes the first chain in TeNA and 1 the
+                                            ' second. With a single chain the fallback applies it.
+                                            intRnd2 = -(VB.Rnd() > 0.5)
                                         Else
                                             intRnd2 = 1
                                         End If
@@ -585,9 +585,9 @@ Partial Module AIgogo
                                             If tNTEMP(i).intSDD > 0 And tNTEMP(i).intSHH > 0 Then
                                                 intCtrl = tNTEMP(i).intSHH + tNTEMP(i).intJnum - tNTEMP(i).intKnum
                                                 If tNTEMP(i).intSJ = 1 Then
-                                                    sJOutTujyo(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intSDD, tNTEMP(i).intSHH)
+                                                    sJOutTujyo(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intSDD, intCtrl)
                                                 Else
-                                                    sJOutTujyo2(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intSDD, tNTEMP(i).intSHH)
+                                                    sJOutTujyo2(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intSDD, intCtrl)
                                                 End If
                                             End If
                                             intX1 = tNTEMP(i).intJnum
@@ -604,9 +604,9 @@ Partial Module AIgogo
                                             If tNTEMP(i).intDDD > 0 And tNTEMP(i).intDHH > 0 Then
                                                 intCtrl = tNTEMP(i).intDHH + tNTEMP(i).intJnum - tNTEMP(i).intKnum
                                                 If tNTEMP(i).intSJ = 1 Then
-                                                    sJSetTujyo(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intDDD, tNTEMP(i).intDHH, tNTEMP(i).intKnum)
+                                                    sJSetTujyo(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intDDD, intCtrl, tNTEMP(i).intKnum)
                                                 Else
-                                                    sJSetTujyo2(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intDDD, tNTEMP(i).intDHH)
+                                                    sJSetTujyo2(tNTEMP(i).intNum, tNTEMP(i).intJnum, tNTEMP(i).intLEN, tNTEMP(i).intDDD, intCtrl)
                                                 End If
                                             End If
                                         Next i

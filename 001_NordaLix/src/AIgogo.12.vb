@@ -48,6 +48,7 @@ Partial Module AIgogo
             Exit Function
         End If
         fSenDO = 0
+        Z = TeachTeNaMode
         TeachTeNaMode = 5
         JJ = 1
         y = 1
@@ -224,9 +225,9 @@ Partial Module AIgogo
                                     If TeianTbl(JK).intSDD > 0 And TeianTbl(JK).intSHH > 0 Then
                                         HHwk = TeianTbl(JK).intSHH + TeianTbl(JK).intJnum - TeianTbl(JK).intKnum
                                         If TeianTbl(JK).intSJ = 1 Then
-                                            Call sJOutTujyo(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intSDD, TeianTbl(JK).intSHH)
+                                            Call sJOutTujyo(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intSDD, HHwk)
                                         Else
-                                            Call sJOutTujyo2(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intSDD, TeianTbl(JK).intSHH)
+                                            Call sJOutTujyo2(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intSDD, HHwk)
                                         End If
                                     End If
                                     For DDwk = TeianTbl(JK).intJnum To TeianTbl(JK).intJnum + TeianTbl(JK).intLEN - 1
@@ -245,9 +246,9 @@ Partial Module AIgogo
                                     If TeianTbl(JK).intDDD > 0 And TeianTbl(JK).intDHH > 0 Then
                                         HHwk = TeianTbl(JK).intDHH + TeianTbl(JK).intJnum - TeianTbl(JK).intKnum
                                         If TeianTbl(JK).intSJ = 1 Then
-                                            Call sJSetTujyo(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intDDD, TeianTbl(JK).intDHH, TeianTbl(JK).intKnum)
+                                            Call sJSetTujyo(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intDDD, HHwk, TeianTbl(JK).intKnum)
                                         Else
-                                            Call sJSetTujyo2(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intDDD, TeianTbl(JK).intDHH)
+                                            Call sJSetTujyo2(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intDDD, HHwk)
                                         End If
                                     End If
                                 Next
@@ -294,7 +295,7 @@ Partial Module AIgogo
                                 ' also stops on gintCHUDAN. Running past the end of a table
                                 ' rebuilds both tables with TenaTBLMake and resets both cursors to
                                 ' 1.
-                                Do While TeianKAISUd = 0 AndAlso ir < TenaTBL1(0).DDx AndAlso gintCHUDAN = 0
+                                Do While TeianKAISUd = 0 AndAlso ir <= TenaTBL1(0).DDx AndAlso gintCHUDAN = 0
                                     If DDALL = 1 Then
                                         iNMDD = TenaTBL1(JJ).DDx
                                         iNMHH = TenaTBL1(JJ).HHx
@@ -305,6 +306,7 @@ Partial Module AIgogo
                                             y = 1
                                         End If
                                     Else
+                                        If y < 1 Then y = 1
                                         iNMDD = TenaTBL2(y).DDx
                                         iNMHH = TenaTBL2(y).HHx
                                         y = y + 1
@@ -319,9 +321,9 @@ Partial Module AIgogo
                                 Loop
                                 If TeianKAISUd > 0 Then
                                     If TeianKAISUd > 1 Then
-                                        ' Rnd() > 0.5 gives -1 when true, so TeianBUN is 1 or 2 at
+                                        ' Rnd() > 0.5 gives -1 when true, so TeianBUN is 0 or 1 at
                                         ' random. With a single proposal it is fixed at 1.
-                                        TeianBUN = 1 - (Rnd() > 0.5)
+                                        TeianBUN = 0 - (Rnd() > 0.5)
                                     Else
                                         TeianBUN = 1
                                     End If
@@ -354,9 +356,9 @@ Partial Module AIgogo
                                         If TeianTbl(JK).intSDD > 0 And TeianTbl(JK).intSHH > 0 Then
                                             HHwk = TeianTbl(JK).intSHH + TeianTbl(JK).intJnum - TeianTbl(JK).intKnum
                                             If TeianTbl(JK).intSJ = 1 Then
-                                                Call sJOutTujyo(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intSDD, TeianTbl(JK).intSHH)
+                                                Call sJOutTujyo(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intSDD, HHwk)
                                             Else
-                                                Call sJOutTujyo2(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intSDD, TeianTbl(JK).intSHH)
+                                                Call sJOutTujyo2(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intSDD, HHwk)
                                             End If
                                         End If
                                         For DDwk = TeianTbl(JK).intJnum To TeianTbl(JK).intJnum + TeianTbl(JK).intLEN - 1
@@ -371,9 +373,9 @@ Partial Module AIgogo
                                         If TeianTbl(JK).intDDD > 0 And TeianTbl(JK).intDHH > 0 Then
                                             HHwk = TeianTbl(JK).intDHH + TeianTbl(JK).intJnum - TeianTbl(JK).intKnum
                                             If TeianTbl(JK).intSJ = 1 Then
-                                                Call sJSetTujyo(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intDDD, TeianTbl(JK).intDHH, TeianTbl(JK).intKnum)
+                                                Call sJSetTujyo(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intDDD, HHwk, TeianTbl(JK).intKnum)
                                             Else
-                                                Call sJSetTujyo2(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intDDD, TeianTbl(JK).intDHH)
+                                                Call sJSetTujyo2(TeianTbl(JK).intNum, TeianTbl(JK).intJnum, TeianTbl(JK).intLEN, TeianTbl(JK).intDDD, HHwk)
                                             End If
                                         End If
                                     Next
@@ -606,7 +608,7 @@ Partial Module AIgogo
 
                                         Next
                                         If TeianTbl(gintBinm).intDDD > 0 And TeianTbl(gintBinm).intDHH > 0 Then
-                                            HHwk = TeianTbl(gintBinm).intDHH
+                                            HHwk = TeianTbl(gintBinm).intDHH + TeianTbl(gintBinm).intJnum - TeianTbl(gintBinm).intKnum
                                             If TeianTbl(gintBinm).intSJ = 1 Then
                                                 Call sJSetTujyo(TeianTbl(gintBinm).intNum, TeianTbl(gintBinm).intJnum, TeianTbl(gintBinm).intLEN, TeianTbl(gintBinm).intDDD, HHwk, TeianTbl(gintBinm).intKnum)
                                             Else
@@ -648,7 +650,7 @@ Partial Module AIgogo
                                         TeianKAISUd = 0
                                         wjkai = 0
                                         ir = 1
-                                        Do While TeianKAISUd = 0 AndAlso ir < TenaTBL1(0).DDx AndAlso gintCHUDAN = 0
+                                        Do While TeianKAISUd = 0 AndAlso ir <= TenaTBL1(0).DDx AndAlso gintCHUDAN = 0
                                             If DDALL = 1 Then
 
                                                 iNMDD = TenaTBL1(JJ).DDx
@@ -724,7 +726,7 @@ Partial Module AIgogo
                                                     End If
                                                 Next
                                                 If TeianTbl(gintBinm).intDDD > 0 And TeianTbl(gintBinm).intDHH > 0 Then
-                                                    HHwk = TeianTbl(gintBinm).intDHH
+                                                    HHwk = TeianTbl(gintBinm).intDHH + TeianTbl(gintBinm).intJnum - TeianTbl(gintBinm).intKnum
 
                                                     If TeianTbl(gintBinm).intSJ = 1 Then
                                                         Call sJSetTujyo(TeianTbl(gintBinm).intNum, TeianTbl(gintBinm).intJnum, TeianTbl(gintBinm).intLEN, TeianTbl(gintBinm).intDDD, HHwk, TeianTbl(gintBinm).intKnum)

@@ -140,7 +140,7 @@ Partial Module AIgogo
                                 ' The bound is the count in TenaTBL1(0).DDx even when candidates
                                 ' come from TenaTBL2. Stepping ii by 2 lets this pass try about
                                 ' half as many candidates as the final pass, which steps by 1.
-                                Do While [iS] = 0 AndAlso ii < TENAOSI.TenaTBL1(0).DDx AndAlso 定義.gintCHUDAN = 0
+                                Do While [iS] = 0 AndAlso ii <= TENAOSI.TenaTBL1(0).DDx AndAlso 定義.gintCHUDAN = 0
                                     ' Only when gintDay is 11: after an odd-numbered block was
                                     ' placed, the next block first tries the same period on the
                                     ' day six away, so 3 gives 9 and 8 gives 2. Day 6 is never
@@ -342,7 +342,7 @@ Partial Module AIgogo
                                     intMODE = 0
                                     'LOOP : 科目内
                                     ii = 1
-                                    Do While [iS] = 0 AndAlso ii < TENAOSI.TenaTBL1(0).DDx AndAlso 定義.gintCHUDAN = 0
+                                    Do While [iS] = 0 AndAlso ii <= TENAOSI.TenaTBL1(0).DDx AndAlso 定義.gintCHUDAN = 0
                                         If intCNT = 1 Then
                                             giW = TENAOSI.TenaTBL1(TYu).DDx
                                             iGOj = TENAOSI.TenaTBL1(TYu).HHx
@@ -503,7 +503,7 @@ Partial Module AIgogo
                             intMODE = 0
                             'LOOP : 科目内
                             ii = 1
-                            Do While [iS] = 0 AndAlso ii < TENAOSI.TenaTBL1(0).DDx AndAlso 定義.gintCHUDAN = 0
+                            Do While [iS] = 0 AndAlso ii <= TENAOSI.TenaTBL1(0).DDx AndAlso 定義.gintCHUDAN = 0
                                 If intCNT = 1 Then
                                     giW = TENAOSI.TenaTBL1(TYu).DDx
                                     iGOj = TENAOSI.TenaTBL1(TYu).HHx

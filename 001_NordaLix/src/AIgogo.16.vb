@@ -424,6 +424,7 @@ Partial Module AIgogo
 
             End If
             wkTA = fSenDO(2) '所有解除の場合，無制限にしないと次の駒の可能性の読み込みができない
+            gintSIKO = wkCk
 
             If gintShiteFLG < 2 Then
 

@@ -131,14 +131,16 @@ Partial Module AIgogo
             While gintCHUDAN = 0 And iEnd = 0 And i3 = 0
                 '再評価処理
                 intSIKO = gintSIKO   '元に戻す用に記憶
-                ' The first pass runs with gintSIKO at 3. The saved value is put back only after
-                ' the chained-piece check when gintShiteFLG is below 2.
+                ' The first pass runs with gintSIKO at 3. The saved value is put back after the
+                ' chained-piece check when gintShiteFLG is below 2, and straight after the pass otherwise.
                 gintSIKO = 3
                 j = fSenDO(2)
                 If gintShiteFLG < 2 Then
                     '連続駒チェック
                     i2 = fJYURGo(2)
                     i2 = fJYUDO(2)
+                    gintSIKO = intSIKO
+                Else
                     gintSIKO = intSIKO
                 End If
 

@@ -276,11 +276,9 @@ Partial Module AIgogo
         Dim intL As Integer
         Dim intT As Integer
 
-        ' Day 0 with period 0 or less means the lesson is not placed, so there is nothing to
+        ' A day or period of 0 or less means the lesson is not placed, so there is nothing to
         ' remove.
-        If iD = 0 Then
-            If iH <= 0 Then Exit Sub
-        End If
+        If iD <= 0 Or iH <= 0 Then Exit Sub
 
         ' Turns off any active error handler, so an index error here reaches the caller.
         On Error GoTo 0
@@ -381,9 +379,9 @@ Partial Module AIgogo
             'JyUGYOを入れてるのを除去
             For loopX = 1 To lenJnum
                 If InLesson(intL).DDHH(iD, IDH).intNum(loopX) = JyUGYO Then
-                    ' Subject-group and teacher entries match on number and jnum only, with no
-                    ' code check.
-                    If InLesson2(intL).DDHH(iD, IDH).intJnum(loopX) = jnum Then
+                    ' Subject-group and teacher entries match on number, jnum and a fixed-lesson
+                    ' code below 29.
+                    If InLesson2(intL).DDHH(iD, IDH).intJnum(loopX) = jnum AndAlso InLesson2(intL).DDHH(iD, IDH).intHOPT(loopX) < 29 Then
                         For j = loopX To lenJnum
                             If j < 10 Then
                                 'シフトさせる
@@ -413,7 +411,7 @@ Partial Module AIgogo
             'JyUGYOを入れてるのを除去
             For loopX = 1 To lenJnum
                 If InTeach(intT).DDHH(iD, IDH).intNum(loopX) = JyUGYO Then
-                    If InTeach2(intT).DDHH(iD, IDH).intJnum(loopX) = jnum Then
+                    If InTeach2(intT).DDHH(iD, IDH).intJnum(loopX) = jnum AndAlso InTeach2(intT).DDHH(iD, IDH).intHOPT(loopX) < 29 Then
                         For j = loopX To lenJnum
                             If j < 10 Then
                                 'シフトさせる

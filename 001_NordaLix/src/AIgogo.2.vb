@@ -231,7 +231,9 @@ Partial Module AIgogo
         strNGClassmsg = ""
 
         If 定義.gintJyugyo = 0 And 定義.gintSJyugyo = 0 Then
+            intReturn = 99
             MsgBox("授業が登録されていません", MsgBoxStyle.OkOnly, "作成チェック")
+            fChkSRT = intReturn
             Exit Function
         End If
 

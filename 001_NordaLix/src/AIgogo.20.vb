@@ -8,7 +8,7 @@ Partial Module AIgogo
         Dim i As Integer, j As Integer, o As Integer, s As Integer, x As Integer, y As Integer, c As Integer, b As Integer
         Dim HH As Integer, CC As Integer, DD As Integer, III As Integer
 
-        If iD = 0 And iH <= 0 Then Exit Sub
+        If iD <= 0 Or iH <= 0 Then Exit Sub
         ' Under On Error Resume Next, a failing statement, such as an index past an array bound,
         ' is skipped and the next one runs. A partial removal therefore raises no error.
         On Error Resume Next
@@ -58,8 +58,7 @@ Partial Module AIgogo
                             ' Class and room entries are removed only when their code is above 29,
                             ' which is the elective range 30 to 33 set by sJSetTujyo2. Ordinary
                             ' entries with codes 10 to 13 that carry the same number stay. Lesson
-                            ' and teacher entries below are removed on a number and jnum match
-                            ' alone.
+                            ' and teacher entries below are tested the same way.
                             If InClass2(j).DDHH(iD, y).intHOPT(x) > 29 Then
                                 ' Removal shifts every later slot down by one and clears the slot
                                 ' it vacates. Slot 10 has no successor, so it is only zeroed. x is
@@ -122,7 +121,7 @@ Partial Module AIgogo
                     DD = InLesson(i).DDHH(iD, y).intNum(0)
                     x = 1
                     Do While x <= DD
-                        If InLesson(i).DDHH(iD, y).intNum(x) = SNo And InLesson2(i).DDHH(iD, y).intJnum(x) = jnum Then
+                        If InLesson(i).DDHH(iD, y).intNum(x) = SNo And InLesson2(i).DDHH(iD, y).intJnum(x) = jnum And InLesson2(i).DDHH(iD, y).intHOPT(x) > 29 Then
                             For c = x To DD
                                 If c < 10 Then
                                     InLesson(i).DDHH(iD, y).intNum(c) = InLesson(i).DDHH(iD, y).intNum(c + 1)
@@ -149,7 +148,7 @@ Partial Module AIgogo
                     DD = InTeach(s).DDHH(iD, y).intNum(0)
                     x = 1
                     Do While x <= DD
-                        If InTeach(s).DDHH(iD, y).intNum(x) = SNo And InTeach2(s).DDHH(iD, y).intJnum(x) = jnum Then
+                        If InTeach(s).DDHH(iD, y).intNum(x) = SNo And InTeach2(s).DDHH(iD, y).intJnum(x) = jnum And InTeach2(s).DDHH(iD, y).intHOPT(x) > 29 Then
                             For c = x To DD
                                 If c < 10 Then
                                     InTeach(s).DDHH(iD, y).intNum(c) = InTeach(s).DDHH(iD, y).intNum(c + 1)

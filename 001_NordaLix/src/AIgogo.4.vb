@@ -192,9 +192,9 @@ Partial Module AIgogo
                  Or Class_Renamed(c).iOPT.iNM(iD, cb) = 0 Then Ps = 99 : Return Ps
                 If cb > gintHour Then Ps = 99 : Return Ps
 
-                If Lesson(p).iOPT.iNM(iD, iH) > 89 Then Ps = 11 : Return Ps '担当不可時間
+                If Lesson(p).iOPT.iNM(iD, cb) > 89 Then Ps = 11 : Return Ps '担当不可時間
 
-                ' Teacher or lesson option values above 89 mark the slot as unavailable.
+                ' Lesson or teacher option values above 89 mark the slot as unavailable.
                 If Teach(i).iOPT.iNM(iD, cb) > 89 Then
                     Ps = 10 : Return Ps
                 End If

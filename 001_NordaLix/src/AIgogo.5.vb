@@ -248,7 +248,7 @@ Partial Module AIgogo
                     End If
 
                     '20090830
-                    If Lesson(L01).iOPT.iNM(iD, iH) > 89 Then
+                    If Lesson(L01).iOPT.iNM(iD, dc) > 89 Then
                         aq = 11
                         GoTo ByeBye
                     End If
@@ -339,7 +339,7 @@ zzz:
                                 ' The slot is occupied by something else. Codes 20 to 23 and 40 to
                                 ' 43 reject with 25, while codes 30 to 33 only record 27 and
                                 ' continue.
-                                If InTeach(MT).DDHH(iD, dc).INumFind(bx) = False Then
+                                If InTeach(MT).DDHH(iD, dc).INumFind(pb) = False Then
                                     Select Case InTeach2(MT).DDHH(iD, dc).intHOPT(1)
                                         Case 20, 21, 22, 23, 40, 41, 42, 43
                                             aq = 25

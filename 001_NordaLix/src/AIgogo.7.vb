@@ -180,10 +180,10 @@ Partial Module AIgogo
 									s = 1
 								End If
 							End If
-							' Walk forward past cells whose gintKihon code is 0 or 17, wrapping
+							' Walk forward past cells whose gintKihon code is 0, 17 or 57, wrapping
 							' hour and day the same way. The grid must hold at least one cell that
 							' stops the walk, or this loop never ends.
-							Do While gintKihon.iNM(s, t) = 0 Or gintKihon.iNM(s, t) = 17 Or gintKihon.iNM(x, y) = 57
+							Do While gintKihon.iNM(s, t) = 0 Or gintKihon.iNM(s, t) = 17 Or gintKihon.iNM(s, t) = 57
 								t = t + 1
 								If t > gintHour Then
 									t = 1
@@ -254,7 +254,7 @@ Partial Module AIgogo
 									s = 1
 								End If
 							End If
-							Do While gintKihon.iNM(s, t) = 0 Or gintKihon.iNM(s, t) = 17 Or gintKihon.iNM(x, y) = 57
+							Do While gintKihon.iNM(s, t) = 0 Or gintKihon.iNM(s, t) = 17 Or gintKihon.iNM(s, t) = 57
 								t = t + 1
 								If t > gintHour Then
 									t = 1
@@ -333,7 +333,7 @@ Partial Module AIgogo
 											s = 1
 										End If
 									End If
-									Do While gintKihon.iNM(s, t) = 0 Or gintKihon.iNM(s, t) = 17 Or gintKihon.iNM(x, y) = 57
+									Do While gintKihon.iNM(s, t) = 0 Or gintKihon.iNM(s, t) = 17 Or gintKihon.iNM(s, t) = 57
 										t = t + 1
 										If t > gintHour Then
 											t = 1
@@ -408,7 +408,7 @@ NEXTJha:
 											s = 1
 										End If
 									End If
-									Do While gintKihon.iNM(s, t) = 0 Or gintKihon.iNM(s, t) = 17 Or gintKihon.iNM(x, y) = 57
+									Do While gintKihon.iNM(s, t) = 0 Or gintKihon.iNM(s, t) = 17 Or gintKihon.iNM(s, t) = 57
 										t = t + 1
 										If t > gintHour Then
 											t = 1
@@ -482,7 +482,7 @@ NEXTJha:
 												s = 1
 											End If
 										End If
-										Do While gintKihon.iNM(s, t) = 0 Or gintKihon.iNM(s, t) = 17 Or gintKihon.iNM(x, y) = 57
+										Do While gintKihon.iNM(s, t) = 0 Or gintKihon.iNM(s, t) = 17 Or gintKihon.iNM(s, t) = 57
 											t = t + 1
 											If t > gintHour Then
 												t = 1
@@ -560,7 +560,7 @@ NEXTJha:
 												s = 1
 											End If
 										End If
-										Do While gintKihon.iNM(s, t) = 0 Or gintKihon.iNM(s, t) = 17 Or gintKihon.iNM(x, y) = 57
+										Do While gintKihon.iNM(s, t) = 0 Or gintKihon.iNM(s, t) = 17 Or gintKihon.iNM(s, t) = 57
 											t = t + 1
 											If t > gintHour Then
 												t = 1

@@ -36,7 +36,7 @@ Partial Module AIgogo
             
             ' Each pass moves both cursors one counted slot, so on pass i they sit i counted
             ' periods after and before the proposed slot.
-            For i = 1 To gintOBIFLG
+            For i = 1 To gintOBIFLG - kyoka
                 '-------------------------------
                 hr2 = hr2 + 1
                 ' The week is treated as circular. With gintHour = 6 and gintDay = 5, stepping
@@ -112,7 +112,7 @@ Partial Module AIgogo
             hr2 = TenaTEIAN.intDHH
             hr2b = hr2
             
-            For i = 1 To gintOBIFLG
+            For i = 1 To gintOBIFLG - kyoka
                 hr2 = hr2 + 1
                 If hr2 > gintHour Then
                     hr2 = 1

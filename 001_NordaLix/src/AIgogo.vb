@@ -76,13 +76,13 @@ Partial Module AIgogo
         If gintClassMASK = 0 Or gintUsers <= 1 Then Return 0
         If iOPT < 30 Then
             If iNum <= gintJyugyo Then
-                If Lesson(JUGYO(iNum).CRLT.intC).optMASK = 1 Then tt = 1
+                If Class_Renamed(JUGYO(iNum).CRLT.intC).optMASK = 1 Then tt = 1
             End If
         Else
             If iNum <= gintSJyugyo Then
                 With Sentaku(iNum)
                     For j = 1 To .intCRLTMAX
-                        If Lesson(.CRLT(j).intC).optMASK = 1 And Mid(CStr(.CRLT(j).jFlg), jnum, 1) = "○" Then
+                        If Class_Renamed(.CRLT(j).intC).optMASK = 1 And Mid(CStr(.CRLT(j).jFlg), jnum, 1) = "○" Then
                             tt = 1 : Exit For
                         End If
                     Next

@@ -32,7 +32,7 @@ Public Class DBDataGridView : Inherits DataGridView
     Public Sub New()
         MyBase.New()
         Me.DoubleBuffered = True
-        Me.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableWithAutoHeaderText
+        Me.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableWithoutHeaderText
     End Sub
 #End Region
 
@@ -67,8 +67,8 @@ Public Class DBDataGridView : Inherits DataGridView
         ' Header clicks carry index -1 and stop here, after the base handler.
         If e.ColumnIndex < 0 OrElse e.RowIndex < 0 Then Exit Sub
         ' Clicking a cell already in the selection keeps the whole selection; any other cell
-        ' replaces it.
-        If Not Me(e.ColumnIndex, e.RowIndex).Selected Then
+        ' replaces it unless Ctrl is held.
+        If Not Me(e.ColumnIndex, e.RowIndex).Selected AndAlso (ModifierKeys And Keys.Control) <> Keys.Control Then
             ClearSelection()
             Me(e.ColumnIndex, e.RowIndex).Selected = True
         End If
@@ -150,7 +150,7 @@ Public Class DBDataGridView : Inherits DataGridView
                 Me.EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2 OrElse _
                 Me.EditMode = DataGridViewEditMode.EditOnF2) OrElse _
                (Me.EditMode = DataGridViewEditMode.EditProgrammatically AndAlso _
-                    (Me.Container Is My.Forms.m_frmSJyugyo OrElse Me.Container Is My.Forms.m_frmJyugyo)) Then
+                    (Me.FindForm() Is My.Forms.m_frmSJyugyo OrElse Me.FindForm() Is My.Forms.m_frmJyugyo)) Then
                 DeleteSelection()
                 ' Raised whatever DeleteSelection returned.
                 RaiseEvent Deleted()
@@ -269,8 +269,8 @@ Public Class DBDataGridView : Inherits DataGridView
 
             ' Rows split on CR only, and LF is removed, so LF-only text reads as one row.
             Dim ClipRows As String() = WCBoardtext.Replace(vbLf, "").Split(CChar(vbCr))
-            ' Tab and comma both separate fields, so a value holding a comma fills two cells.
-            Dim RowsDT As String()() = Array.ConvertAll(Of String, String())(ClipRows, Function(strs) strs.Split(CChar(vbTab), CChar(",")))
+            ' Only tabs separate fields, so a value holding a comma stays in one cell.
+            Dim RowsDT As String()() = Array.ConvertAll(Of String, String())(ClipRows, Function(strs) strs.Split(CChar(vbTab)))
             '選択範囲を取得
             Dim WEIndex As Integer = GetCellCount(DataGridViewElementStates.Selected) - 1
             If Not SColRowRange(WFRow, WFCol, WEndRow, WEndCol) Then
@@ -298,11 +298,11 @@ Public Class DBDataGridView : Inherits DataGridView
 
             Select Case PasteMode
                 Case 1
-                    ' Each row is cut to what fits between WFCol and DisplayedColumnCount(False).
-                    ' Example: 10 displayed, start 7 keeps 3 values.
-                    If (DisplayedColumnCount(False) - WFCol) < RowsDT(0).Length Then
+                    ' Each row is cut to what fits between WFCol and ColumnCount.
+                    ' Example: 10 columns, start 7 keeps 3 values.
+                    If (ColumnCount - WFCol) < RowsDT(0).Length Then
                         RowsDT = Array.ConvertAll(RowsDT, Function(strs As String())
-                                                              Array.Resize(strs, DisplayedColumnCount(False) - WFCol)
+                                                              Array.Resize(strs, ColumnCount - WFCol)
                                                               Return strs
                                                           End Function)
                     End If
@@ -326,12 +326,11 @@ Public Class DBDataGridView : Inherits DataGridView
                     ' Only cells that get a value are reselected, so the selection shows what was
                     ' pasted.
                     ClearSelection()
-                    ' Every target cell is blanked first, hidden and frozen-row ones too, but only
-                    ' visible cells in unfrozen rows are refilled. Unticked boxes stay Nothing,
-                    ' not False.
+                    ' Only visible target cells in unfrozen rows are blanked first and then
+                    ' refilled. Unticked boxes stay Nothing, not False.
                     For i = 0 To RowsDT.Length - 1
                         For j = 0 To RowsDT(i).Length - 1
-                            Me(WFCol + j, WFRow + i).Value = Nothing
+                            If Me(WFCol + j, WFRow + i).Visible AndAlso Not Rows(WFRow + i).Frozen Then Me(WFCol + j, WFRow + i).Value = Nothing
                         Next
                     Next
 
@@ -438,13 +437,13 @@ Public Class DBDataGridView : Inherits DataGridView
         Next
 
         For Each CCell As DataGridViewCell In SelectedCells
-            If TypeOf CCell Is DataGridViewCheckBoxCell Then
+            If TypeOf CCell Is DataGridViewCheckBoxCell AndAlso CCell.Visible Then
                 If TypeOf CCell.Value Is Boolean AndAlso CCell.Value = True Then
-                    WSDT(CCell.RowIndex - J_Pos)(CCell.ColumnIndex - I_Pos) = Me.Columns(CCell.ColumnIndex).HeaderText
+                    WSDT(CCell.RowIndex - J_Pos)(VisibleColumnsBetween(I_Pos, CCell.ColumnIndex)) = Me.Columns(CCell.ColumnIndex).HeaderText
                 ElseIf TypeOf CCell.Value Is String AndAlso CCell.Value = Me.Columns(CCell.ColumnIndex).HeaderText Then
-                    WSDT(CCell.RowIndex - J_Pos)(CCell.ColumnIndex - I_Pos) = Me.Columns(CCell.ColumnIndex).HeaderText
+                    WSDT(CCell.RowIndex - J_Pos)(VisibleColumnsBetween(I_Pos, CCell.ColumnIndex)) = Me.Columns(CCell.ColumnIndex).HeaderText
                 Else
-                    WSDT(CCell.RowIndex - J_Pos)(CCell.ColumnIndex - I_Pos) = ""
+                    WSDT(CCell.RowIndex - J_Pos)(VisibleColumnsBetween(I_Pos, CCell.ColumnIndex)) = ""
                 End If
             End If
         Next
@@ -479,6 +478,14 @@ Public Class DBDataGridView : Inherits DataGridView
         DOBJ.SetData(DataFormats.Text, SData.Remove(SData.Length - 2, 2))
 
         Me.ResumeLayout()
+    End Function
+
+    Private Function VisibleColumnsBetween(ByVal fromIndex As Integer, ByVal toIndex As Integer) As Integer
+        Dim n As Integer = 0
+        For k As Integer = fromIndex To toIndex - 1
+            If Columns(k).Visible Then n += 1
+        Next
+        Return n
     End Function
 #End Region
 

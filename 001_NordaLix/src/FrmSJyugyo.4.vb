@@ -385,7 +385,9 @@ Partial Friend Class frmSJyugyo
 
         ' The body runs only when the grid has rows and a group is selected.
         If grdSJyu.RowCount < 1 Then
+            Me.ResumeLayout(True)
         ElseIf SNo < 0 Then
+            Me.ResumeLayout(True)
         Else
             If SNo > 0 Then
                 _Command3_0.Enabled = True

@@ -494,7 +494,9 @@ Module ItteModosi
             ' One more element for the new entry at ItteKNUM + 1.
             ReDim Preserve ItteK(ItteKNUM + 1)
             For j = 0 To ItteK.Length - 1
-                ItteK(j).Initialize()
+                If ItteK(j).gintGakko Is Nothing Then
+                    ItteK(j).Initialize()
+                End If
             Next j
             If i = 1 Then
                 Call sItteCLEAR()
@@ -738,6 +740,7 @@ ErrItteK:
         ItteO(ItteONUM).gintOPTYOKO = gintOPTYOKO
         ItteO(ItteONUM).gintTCLSRen = gintTCLSRen
         ItteO(ItteONUM).gintOPTMASK = gintMASK
+        ItteO(ItteONUM).gintOPTMASK.iNM = CType(gintMASK.iNM.Clone, Integer(,))
         mdi2019.menuItteModosi.Enabled = True
         mdi2019.menuIttecls.Enabled = True
         ItteKNUMAX = ItteKNUM
@@ -1662,7 +1665,9 @@ ErrItteJ:
                     ItteKNUM = ItteKNUM - jk + 1
                     ReDim Preserve ItteK(ItteKNUM)
                     For j = 0 To ItteKNUM
-                        ItteK(j).Initialize()
+                        If ItteK(j).gintGakko Is Nothing Then
+                            ItteK(j).Initialize()
+                        End If
                     Next j
                     i = 0
                 End If
@@ -2632,6 +2637,17 @@ ErrItteJ:
                         InClass(gintClass + 1).Initialize()
                         ReDim Preserve InClass2(uVal + 1)
                         InClass2(gintClass + 1).Initialize()
+                        For m = gintClass + 1 To uVal + 1
+                            If Class_Renamed(m).iOPT.iNM Is Nothing Then
+                                Class_Renamed(m).Initialize()
+                            End If
+                            If InClass(m).DDHH Is Nothing Then
+                                InClass(m).Initialize()
+                            End If
+                            If InClass2(m).DDHH Is Nothing Then
+                                InClass2(m).Initialize()
+                            End If
+                        Next m
                     Else
                         i = gintClass
                         uVal = ItteC(ItteCNUM).gintClass

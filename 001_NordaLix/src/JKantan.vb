@@ -337,10 +337,10 @@ Module JKantan
                             ' or below the fraction of days left. On day 2 of 5 with a share of
                             ' 20, a teacher with 12 left is skipped and one with 13 left is kept.
                             While (fTChave(prin.WKintPrnOptTeach(qq).iNum, prin.WKintPrnOptClass(pp).iNum) = 0 And ll < 2) Or
-                                (prin.WKintPrnOptTeach(qq).iJUN = prin.WKintPrnOptClass(pp).iNum) Or
+                                (prin.WKintPrnOptTeach(qq).iJUN = prin.WKintPrnOptClass(pp).iNum And ll < 3) Or
                                 ((prin.WKintPrnOptTeach(qq).iCNT / prin.WKintPrnOptTeach(0).iCNT) <= ((gintDay - ii) / gintDay) And ll < 2)
                                 ' ll becomes 1 at once and 2 after one full lap back to mm. From
-                                ' then on only the same-class test applies.
+                                ' then on only the same-class test applies, until one more lap.
                                 If mm = qq Then ll = ll + 1
                                 qq = qq + 1
                                 If qq > prin.WKintPrnOptTeach(0).iNum Then qq = 1
@@ -999,12 +999,12 @@ Module JKantan
             ' Suu is the row count for this line: the longer of the subject and teacher lists, and
             ' at least 1.
             Suu = 1
-            If Sxxx(1) <> "" Then
+            If Soo > 0 AndAlso Sxxx(1) <> "" Then
                 Syyy = Split(Sxxx(1), ",", -1, CompareMethod.Text)
                 Stt = UBound(Syyy)
                 If Stt + 1 > Suu Then Suu = Stt + 1
             End If
-            If Sxxx(2) <> "" Then
+            If Soo > 1 AndAlso Sxxx(2) <> "" Then
                 Syyy = Split(Sxxx(2), ",", -1, CompareMethod.Text)
                 Stt = UBound(Syyy)
                 If Stt + 1 > Suu Then Suu = Stt + 1
@@ -1343,7 +1343,6 @@ EndofError2:
 
 
 EndofError1:
-        FileClose(Siii)
         subJyugyoPut = Err.Number
         ' These are the standard VB runtime file errors: 53 file not found, 55 already open, 57
         ' device I/O, 61 disk full, 68 device unavailable, 70 permission denied, 71 disk not
@@ -1395,6 +1394,7 @@ EndofError1:
                 gstrDESTPATH = gstrDataFileName
                 MsgBox("パスまたはフォルダが無効です。ディスクに書き込みできません。保存をやり直してください。", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly,
                     "エラー")
+                FileClose(Siii)
                 Err.Clear()
             Case Else
                 MsgBox("保存の作業中にエラーが起きました。エラー原因を取り除いて、保存をやり直してください。", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly,
@@ -1450,7 +1450,7 @@ EndofError1:
 
 
         On Error GoTo 0
-        On Error GoTo 0
+        On Error GoTo EndofError1
 
 
         S1 = r_path
@@ -1568,7 +1568,7 @@ EndofError1:
                             Select Case yachkmax
                                 Case 2
                                     sr = sr & "②"
-                                Case 3
+                                Case Is >= 3
                                     sr = sr & "③"
                                 Case Else
                             End Select
@@ -1623,7 +1623,6 @@ EndofError1:
         Exit Function
 
 EndofError1:
-        FileClose(Siii)
         subJyugyoPut2 = Err.Number
         Select Case Err.Number
             Case 53
@@ -1667,6 +1666,7 @@ EndofError1:
                 gstrDESTPATH = gstrDataFileName
                 Err.Clear()
         End Select
+        FileClose(Siii)
 
     End Function
 
@@ -1877,7 +1877,6 @@ EndofError1:
 
 
 EndofError1:
-        FileClose(Siii)
         subJyugyoPutG = Err.Number
         Select Case Err.Number
             Case 53
@@ -1921,6 +1920,7 @@ EndofError1:
                 gstrDESTPATH = gstrDataFileName
                 Err.Clear()
         End Select
+        FileClose(Siii)
         Exit Function
     End Function
 
@@ -2069,8 +2069,9 @@ EndofError1:
                 End If
             End If
             sInput = InputBox("年度変更（持ち上がり）の処理を行います。一手戻しの記憶はクリアされます。" & vbCrLf & gstrNEN(iNenMax) & "を削除し、一学年持ち上がります。新" & gstrNEN(iNenMin) & "のクラス数を入力してください。", "年度変更（クラス数の入力）", Str(iCnt))
-            ' Cancel or an empty entry stops before anything changes.
+            ' Cancel, an empty entry or a non-numeric entry stops before anything changes.
             If sInput = "" Then Exit Sub
+            If Not IsNumeric(sInput) Then Exit Sub
             ' The undo history is cleared before any data changes, as the prompt announces.
             ItteModosi.sItteCLEAR()
             iNewCls = CShort(sInput)

@@ -11,20 +11,23 @@ Public Class LinePControl : Inherits Panel
         ' Drawn at the default size and colours, so a later LineColor or LineWidth change shows
         ' only after a resize.
         BackgroundImage = New Bitmap(Width, Height)
-        With Graphics.FromImage(BackgroundImage)
-            .DrawRectangle(New Pen(LineColor, LineWidth), LineWidth, LineWidth, Width - LineWidth * 2, Height - LineWidth * 2)
-        End With
+        Using g As Graphics = Graphics.FromImage(BackgroundImage), p As New Pen(LineColor, LineWidth)
+            g.DrawRectangle(p, LineWidth, LineWidth, Width - LineWidth * 2, Height - LineWidth * 2)
+        End Using
     End Sub
 
     Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
         MyBase.OnSizeChanged(e)
 
+        If Width <= 0 OrElse Height <= 0 Then Return
+        Dim oldImage As Image = BackgroundImage
         BackgroundImage = New Bitmap(Width, Height)
-        With Graphics.FromImage(BackgroundImage)
-            ' Inset by LineWidth: width 100 with LineWidth 1 draws at x 1, 98 wide. New Bitmap
-            ' throws when Width or Height is 0.
-            .DrawRectangle(New Pen(LineColor, LineWidth), LineWidth, LineWidth, Width - LineWidth * 2, Height - LineWidth * 2)
-        End With
+        If oldImage IsNot Nothing Then oldImage.Dispose()
+        Using g As Graphics = Graphics.FromImage(BackgroundImage), p As New Pen(LineColor, LineWidth)
+            ' Inset by LineWidth: width 100 with LineWidth 1 draws at x 1, 98 wide. A zero
+            ' Width or Height keeps the previous image.
+            g.DrawRectangle(p, LineWidth, LineWidth, Width - LineWidth * 2, Height - LineWidth * 2)
+        End Using
 
     End Sub
 

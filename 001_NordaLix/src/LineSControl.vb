@@ -12,18 +12,27 @@ Public Class LineSControl : Inherits PictureBox
         ' only after a resize.
         BackgroundImage = New Bitmap(Width, Height)
         With Graphics.FromImage(BackgroundImage)
-            .DrawRectangle(New Pen(LineColor, LineWidth), LineWidth, LineWidth, Width - LineWidth * 2, Height - LineWidth * 2)
+            Using p As New Pen(LineColor, LineWidth)
+                .DrawRectangle(p, LineWidth, LineWidth, Width - LineWidth * 2, Height - LineWidth * 2)
+            End Using
+            .Dispose()
         End With
     End Sub
 
     Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
         MyBase.OnSizeChanged(e)
 
+        If Width <= 0 OrElse Height <= 0 Then Return
+        Dim oldImage As Image = BackgroundImage
         BackgroundImage = New Bitmap(Width, Height)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         With Graphics.FromImage(BackgroundImage)
-            ' Inset by LineWidth: width 100 with LineWidth 1 draws at x 1, 98 wide. New Bitmap
-            ' throws when Width or Height is 0.
-            .DrawRectangle(New Pen(LineColor, LineWidth), LineWidth, LineWidth, Width - LineWidth * 2, Height - LineWidth * 2)
+            ' Inset by LineWidth: width 100 with LineWidth 1 draws at x 1, 98 wide. Nothing is
+            ' redrawn when Width or Height is 0.
+            Using p As New Pen(LineColor, LineWidth)
+                .DrawRectangle(p, LineWidth, LineWidth, Width - LineWidth * 2, Height - LineWidth * 2)
+            End Using
+            .Dispose()
         End With
 
     End Sub

@@ -68,7 +68,7 @@ Partial Module MainAndSub
         comb1.Items.Insert(0, "")
 
         jj = 0
-        If Not (gintTeach > 0) Then Exit Sub
+        If Not (gintTeach > 0) Then comb1.Enabled = bAAA : Exit Sub
         For j = 1 To gintTeach
             ' The first teacher's value always takes index 1, even when it is blank. Later blanks
             ' and duplicates are skipped.
@@ -118,7 +118,7 @@ Partial Module MainAndSub
         comb1.Items.Insert(0, "")
 
         jj = 0
-        If Not (gintLesson > 0) Then Exit Sub
+        If Not (gintLesson > 0) Then comb1.Enabled = bAAA : Exit Sub
         For j = 1 To gintLesson
             If j = 1 Then
                 comb1.Items.Insert(1, Trim(Lesson(j).strZoku2))
@@ -277,7 +277,7 @@ Partial Module MainAndSub
         comb3.Items.Insert(0, "")
 
         jj = 0
-        If Not (gintTeach > 0) Then Exit Sub
+        If Not (gintTeach > 0) Then comb3.Enabled = bAAA : Exit Sub
         For j = 1 To gintTeach
             If j = 1 Then
                 comb3.Items.Insert(1, Trim(Teach(j).strZoku4))

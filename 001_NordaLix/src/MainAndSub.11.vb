@@ -44,12 +44,12 @@ Partial Module MainAndSub
             定義.JUGYO(定義.gintJyugyo).JYU.intHOPT(i) = 0
 
             If (KN = 定義.JUGYO(JJ).JYU.intKnum(i)) Then
-                定義.JUGYO(定義.gintJyugyo).JYU.numMAX = 1
+                定義.JUGYO(定義.gintJyugyo).JYU.numMAX = 定義.JUGYO(定義.gintJyugyo).JYU.numMAX + 1
                 定義.JUGYO(定義.gintJyugyo).JYU.intDnum(定義.JUGYO(定義.gintJyugyo).JYU.numMAX) = 定義.JUGYO(JJ).JYU.intDnum(i)
                 定義.JUGYO(定義.gintJyugyo).JYU.intHnum(定義.JUGYO(定義.gintJyugyo).JYU.numMAX) = 定義.JUGYO(JJ).JYU.intHnum(i)
                 定義.JUGYO(定義.gintJyugyo).JYU.intHOPT(定義.JUGYO(定義.gintJyugyo).JYU.numMAX) = 2 * 5            '１クラス分分割
-                定義.JUGYO(定義.gintJyugyo).JYU.intJnum(定義.JUGYO(定義.gintJyugyo).JYU.numMAX) = 1
-                定義.JUGYO(定義.gintJyugyo).JYU.intKnum(定義.JUGYO(定義.gintJyugyo).JYU.numMAX) = 1
+                定義.JUGYO(定義.gintJyugyo).JYU.intJnum(定義.JUGYO(定義.gintJyugyo).JYU.numMAX) = 定義.JUGYO(定義.gintJyugyo).JYU.numMAX
+                定義.JUGYO(定義.gintJyugyo).JYU.intKnum(定義.JUGYO(定義.gintJyugyo).JYU.numMAX) = 定義.JUGYO(定義.gintJyugyo).JYU.numMAX
             End If
             ' Entries at or after KN are shifted down by kj slots. Slots whose source would pass
             ' 32 are cleared instead, so the list holds at most 32 entries.

@@ -28,10 +28,11 @@ Partial Module MainAndSub
             PINFHelp = New ProcessStartInfo(gstrAplPath & "\詳細ガイド.pdf")
             PINFHelp.WindowStyle = ProcessWindowStyle.Normal
             PRCHelp.StartInfo = PINFHelp
-            PRCHelp.Start()
-            GstrNameOfHelpP = PRCHelp.ProcessName
-            ' The viewer's process name is stored so later runs can find its window.
-            SaveSetting("nordaLixT", "USER", "NameOfHelp", GstrNameOfHelpP)
+            If PRCHelp.Start() Then
+                GstrNameOfHelpP = PRCHelp.ProcessName
+                ' The viewer's process name is stored so later runs can find its window.
+                SaveSetting("nordaLixT", "USER", "NameOfHelp", GstrNameOfHelpP)
+            End If
         Catch ex As Exception
             PRCHelp = Nothing
             MsgBox("ヘルプを開けませんでした。実行中にエラーが発生しました。")

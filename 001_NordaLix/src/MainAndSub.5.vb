@@ -196,7 +196,7 @@ SkipJYU:
             wkIndex = AL.IndexOf(Sentaku(iCVAL))
             ' RemoveCRLT result: -2 leaves the entry, -1 reinitializes it, 0 drops it from the
             ' list, and a positive value keeps it after sItteS.
-            Select Case AL(iCVAL).RemoveCRLT(CRLT)
+            Select Case AL(wkIndex).RemoveCRLT(CRLT)
                 Case -2
                 Case -1
                     Sentaku(iCVAL).Initialize()
@@ -281,9 +281,9 @@ SkipJYU:
         End If
         If gintTeach > 0 Then
             For cnt = 1 To gintTeach
-                ' A room number beyond the class count is cleared to 0 first, so only numbers
-                ' within the class count are translated.
-                If Teach(cnt).intRoom > gintClass Then
+                ' A room number beyond the translation table is cleared to 0 first, so only
+                ' numbers the table covers are translated.
+                If Teach(cnt).intRoom > UBound(TranTBL) Then
                     sItteT(cnt)
                     Teach(cnt).intRoom = 0
                 End If

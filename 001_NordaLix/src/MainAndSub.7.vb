@@ -10,18 +10,19 @@ Partial Module MainAndSub
 	'
     Public Sub subMakeClassRoomTK(ByVal iNen As Integer, ByVal iCls As Integer, ByVal strH As String, ByVal istrN As Integer, ByVal istrC As Integer)
         
-        ' Any failing statement up to On Error GoTo 0 is skipped silently, so the loop goes on
-        ' with whatever state was reached.
-        On Error Resume Next
+        ' Errors are not trapped here, so a failing statement is passed on to the caller.
+        On Error GoTo 0
 
         Dim i As Integer, j As Integer
         Dim strTmp As String, s As String
 
-        ' The class side tables always restart from one element. Rooms are reset only when none
-        ' exist yet, so new rooms are appended after existing ones.
-        ReDim InClass(1)
-        ReDim InClass2(1)
-        InitTbINand2(InClass, InClass2)
+        ' The class side tables, like the rooms, are reset only when none exist yet, so new
+        ' classes and rooms are appended after existing ones.
+        If gintClass = 0 Then
+            ReDim InClass(1)
+            ReDim InClass2(1)
+            InitTbINand2(InClass, InClass2)
+        End If
         If gintRoom = 0 Then
             ReDim Room(1)
             InitTbClass(Room)
@@ -81,7 +82,7 @@ Partial Module MainAndSub
                 Class_Renamed(gintClass).strName = strTmp & strH & s
                 Class_Renamed(gintClass).strName1 = StrConv(Class_Renamed(gintClass).strName, VbStrConv.Narrow, 0)
                 Class_Renamed(gintClass).strName2 = StrConv(strTmp & s, VbStrConv.Narrow, 0)
-                Class_Renamed(gintClass).intRoom = gintClass
+                Class_Renamed(gintClass).intRoom = gintRoom + 1
                 Class_Renamed(gintClass).intLEN = 1
                 ' Middle grades take gstrNEN(7) to gstrNEN(9). The high block below uses
                 ' gstrNEN(10) to gstrNEN(12).
@@ -152,7 +153,7 @@ Partial Module MainAndSub
                 Class_Renamed(gintClass).strName = strTmp & strH & s
                 Class_Renamed(gintClass).strName1 = StrConv(Class_Renamed(gintClass).strName, VbStrConv.Narrow, 0)
                 Class_Renamed(gintClass).strName2 = StrConv(strTmp & s, VbStrConv.Narrow, 0)
-                Class_Renamed(gintClass).intRoom = gintClass
+                Class_Renamed(gintClass).intRoom = gintRoom + 1
                 Class_Renamed(gintClass).intLEN = 1
                 Class_Renamed(gintClass).strZoku1 = gstrNEN(9 + i)
                 Class_Renamed(gintClass).strZoku2 = ""

@@ -10,10 +10,10 @@ Public Class NPreviewPrintController : Inherits PreviewPrintController
     Private antiAliace As Boolean 
 
     ''' <summary>
-    ''' Without Overrides this shadows the base method, so it runs only when called through an
-    ''' NPreviewPrintController reference.
+    ''' Overrides the base method, so the framework calls it whenever printing starts through
+    ''' this controller.
     ''' </summary>
-    Public Sub OnStartPrint(ByVal document As PrintDocument, ByVal e As PrintEventArgs) 
+    Public Overrides Sub OnStartPrint(ByVal document As PrintDocument, ByVal e As PrintEventArgs) 
         MyBase.OnStartPrint(document, e) 
 
         Try

@@ -51,8 +51,8 @@ Partial Module prin
         On Error GoTo L0
         '---------------------------------------------------------------------------
         FileOpen(intFN, strFN, OpenMode.Output)
-        ' The error handler covers only FileOpen; from here on, write errors are not sent to L0.
-        On Error GoTo 0
+        ' From here on, write errors go to L1, which closes the file and passes the error on.
+        On Error GoTo L1
         '---------------------------------------------------------------------------
         PrintLine(intFN, "<html>")
         PrintLine(intFN, "<head>")
@@ -78,7 +78,7 @@ Partial Module prin
             End If
             kk = kk + 1
             WKstrOldZoku1 = Room(jj).strZoku1
-            Print(intFN, "<A href=""" & "!" & Trim$(Room(jj).strName) & """>" & Trim$(Room(jj).strName) & "</A>　")
+            Print(intFN, "<A href=""" & "#" & Trim$(Room(jj).strName) & """>" & Trim$(Room(jj).strName) & "</A>　")
         Next ii
         PrintLine(intFN, "<br>")
 
@@ -105,9 +105,9 @@ Partial Module prin
                 kk = 0
 
                 If gintRColorFlg = 1 Then
-                    PrintLine(intFN, "<p><A NAME=""" & Trim$(Room(jj).strName) & """>教室：　" & "<font color=" & fstrRGBbColor(Room(jj).lngColor) & ">" & Trim$(Room(jj).strName) & "</font></A> " & "　" & "<A href=""" & "!" & "TOP" & """>" & "TOPへ" & "</A>" & "<br>")
+                    PrintLine(intFN, "<p><A NAME=""" & Trim$(Room(jj).strName) & """>教室：　" & "<font color=" & fstrRGBbColor(Room(jj).lngColor) & ">" & Trim$(Room(jj).strName) & "</font></A> " & "　" & "<A href=""" & "#" & "TOP" & """>" & "TOPへ" & "</A>" & "<br>")
                 Else
-                    PrintLine(intFN, "<p><A NAME=""" & Trim$(Room(jj).strName) & """>教室：　" & Trim$(Room(jj).strName) & "</A> " & "　" & "<A href=""" & "!" & "TOP" & """>" & "TOPへ" & "</A>" & "<br>")
+                    PrintLine(intFN, "<p><A NAME=""" & Trim$(Room(jj).strName) & """>教室：　" & Trim$(Room(jj).strName) & "</A> " & "　" & "<A href=""" & "#" & "TOP" & """>" & "TOPへ" & "</A>" & "<br>")
                 End If
 
                 PrintLine(intFN, " ")
@@ -181,7 +181,7 @@ Partial Module prin
                     End If
                     kk = kk + 1
                     WKstrOldZoku1 = Room(jj).strZoku1
-                    Print(intFN, "<A href=""" & "!" & Trim$(Room(jj).strName) & """>" & Trim$(Room(jj).strName) & "</A>　")
+                    Print(intFN, "<A href=""" & "#" & Trim$(Room(jj).strName) & """>" & Trim$(Room(jj).strName) & "</A>　")
                 End If
             Next cc
             PrintLine(intFN, "<br>")
@@ -196,8 +196,12 @@ Partial Module prin
             MsgBox(printEnd, MsgBoxStyle.OkOnly, "終了")
         End If
         Exit Sub
+L1:
+        Dim exWrite As Exception = Err.GetException()
+        FileClose(intFN)
+        Throw exWrite
 ' This is reached only when FileOpen fails, so no file is open here. Every branch shows a message
-' and clears the error, and the sub then ends without writing anything.
+' and clears the error; unless Retry is chosen, the sub then ends without writing anything.
 L0:
         Select Case Err.Number
             Case 53
@@ -215,13 +219,13 @@ L0:
             Case 70
                 If MsgBox("ディスクに書き込みできません。", MsgBoxStyle.YesNo Or MsgBoxStyle.RetryCancel Or MsgBoxStyle.Exclamation, "エラー") = MsgBoxResult.Retry Then
                     Err.Clear()
-                    ' Resume
+                    Resume
                 End If
                 Err.Clear()    ' Err.Clear オブジェクトをクリアします。
             Case 68, 71
                 If MsgBox("ディスクの準備ができていません。", MsgBoxStyle.YesNo Or MsgBoxStyle.RetryCancel Or MsgBoxStyle.Exclamation, "エラー") = MsgBoxResult.Retry Then
                     Err.Clear()
-                    ' Resume
+                    Resume
                 End If
                 Err.Clear()    ' Err.Clear オブジェクトをクリアします。
             Case 75, 76  '  DIR の不正値

@@ -12,7 +12,6 @@ Partial Module prin
     ''' </summary>
     Public Sub prnClsKekaDisp(ByRef PPEV As Printing.PrintPageEventArgs, ByRef ViewPage As Integer)
         On Error GoTo L2
-        On Error GoTo 0
 
         Dim g As Graphics    '//2015/10/08 がビュアー超高速印刷の問題点一覧@5
 

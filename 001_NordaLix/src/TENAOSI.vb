@@ -381,6 +381,8 @@ Module TENAOSI
                         End If
                     End If
                 End If
+            Else
+                JUGYO(JJ).CRLT = WkJyugyo(2).CRLT.Clones()
             End If
         Next K
         WkJyugyo(2) = tJYUGYOClones(JUGYO(JJ))
@@ -1138,7 +1140,7 @@ Module TENAOSI
                                         '次の立案作成のため現在も情報を継続
                                     Else
                                         '同一授業ループ
-                                        TeNAMAX -= 1 : TeAnnEDA = TmpAnnEDA - 1
+                                        TeNAMAX -= 1 : TeAnnEDA -= 1
                                         ANN = 0 : Exit Sub
                                     End If
                                 Else
@@ -1320,9 +1322,10 @@ Module TENAOSI
                                                         TeNAMAX -= 1 : TeAnnEDA = TmpAnnEDA - 1
                                                     End If
                                                 Else
-                                                    ' Swaps back so that iC1 and iT1 belong to the first
-                                                    ' participant again for the batch attempts below.
-                                                    iSwap = iC1 : iC1 = iC2 : iC2 = iSwap
+                                                    ' Reloads the classes and swaps the teachers back so that iC1
+                                                    ' and iT1 belong to the first participant again for the batch
+                                                    ' attempts below.
+                                                    iC1 = Sentaku(TeDD.intNum).CRLT(iP1).intC : iC2 = Sentaku(TeDD.intNum).CRLT(iP2).intC
                                                     iSwap = iT1 : iT1 = iT2 : iT2 = iSwap
                                                     ' Both participants share one class that holds one
                                                     ' elective entered twice, with fTKHantei category 2
@@ -1352,7 +1355,7 @@ Module TENAOSI
                                                     ElseIf (InClass(iC1).DDHH(M, N).intNum(0) = 1 OrElse
                                                         (InClass(iC1).DDHH(M, N).intNum(0) = 2 AndAlso InClass(iC1).DDHH(M, N).intNum(1) = InClass(iC1).DDHH(M, N).intNum(2))) AndAlso
                                                         (InClass(iC2).DDHH(M, N).intNum(0) = 1 Or
-                                                        (InClass(iC1).DDHH(M, N).intNum(0) = 2 AndAlso InClass(iC2).DDHH(M, N).intNum(1) = InClass(iC2).DDHH(M, N).intNum(2))) AndAlso
+                                                        (InClass(iC2).DDHH(M, N).intNum(0) = 2 AndAlso InClass(iC2).DDHH(M, N).intNum(1) = InClass(iC2).DDHH(M, N).intNum(2))) AndAlso
                                                         TeDD.intLEN = 1 AndAlso
                                                         fTKHantei(InClass2(iC1).DDHH(M, N).intHOPT(1)) <= 2 AndAlso InClass2(iC2).DDHH(M, N).intHOPT(1) < 20 AndAlso
                                                         InTeach(iT1).DDHH(M, N).intNum(0) <= 1 AndAlso InTeach(iT2).DDHH(M, N).intNum(0) <= 1 AndAlso
@@ -2393,10 +2396,9 @@ Module TENAOSI
             For HH = 1 To gintHour
                 For i = 1 To gintTeach
                     For X = 1 To Sentaku(SS).intCRLTMAX
-                        ' Free teachers of the elective are added to tblINDD, the same table that
-                        ' counts its free classes.
+                        ' Free teachers of the elective are counted in tblINTHD.
                         If InTeach(i).DDHH(DD, HH).intNum(0) = 0 And i = Sentaku(SS).CRLT(X).intT Then
-                            tblINDD.iNM(DD, HH) = tblINDD.iNM(DD, HH) + 1
+                            tblINTHD.iNM(DD, HH) = tblINTHD.iNM(DD, HH) + 1
                             Exit For
                         End If
                     Next
@@ -2438,6 +2440,7 @@ Module TENAOSI
             Next
         Next
         TenaTBL1(0).DDx = AC2 : TenaTBL1(0).HHx = AC2
+        AC2 = 0
 
         Randomize()
         For HH = AC To AC2
@@ -2860,6 +2863,7 @@ Module TENAOSI
             Select Case InRoom2(i).DDHH(M, N).intHOPT(j)
                 Case 10 To 13, 30 To 33
                     gintTeTableMAX = gintTeTableMAX + 1
+                    If gintTeTableMAX > UBound(TeTable) Then ReDim Preserve TeTable(gintTeTableMAX)
                     TeTable(gintTeTableMAX).intNum = InRoom(i).DDHH(M, N).intNum(j)
                     ' Turns the code into 1 for a lesson or 2 for an elective. CShort(True) is -1,
                     ' so code 31 gives 1 - (-1) = 2 and code 12 gives 1 - 0 = 1. Only codes 10 to

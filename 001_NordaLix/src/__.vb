@@ -850,10 +850,11 @@ Module 定義
         Public Function JnumFind(ByVal num() As Short, Optional ByRef i As Integer = 0) As Boolean
 
             i = Array.FindLastIndex(Me.intJnum, Function(ii As Integer)
-                                                    Array.ForEach(num, Function(iii As Integer)
+                                                    Return Array.Exists(num, Function(iii As Integer)
                                                                            If ii = iii Then
                                                                                Return True
                                                                            Else
+                                                                               Return False
                                                                            End If
                                                                        End Function)
 
@@ -941,8 +942,8 @@ Module 定義
 
             Dim o As Object = Me.MemberwiseClone()
             Clones = CType(o, tblINDH2)
-            Array.Copy(Me.intJnum, Clones.intJnum, Me.intJnum.Length)
-            Array.Copy(Me.intHOPT, Clones.intHOPT, Me.intHOPT.Length)
+            Clones.intJnum = CType(Me.intJnum.Clone, Short())
+            Clones.intHOPT = CType(Me.intHOPT.Clone, Short())
 
         End Function
 
@@ -1113,10 +1114,10 @@ Module 定義
         Public Function Clones() As tblTest
             Dim o As Object = Me.MemberwiseClone()
             Clones = CType(o, tblTest)
-            Array.Copy(Me.LDDHH, Clones.LDDHH, Me.LDDHH.Length)
-            Array.Copy(Me.iCC, Clones.iCC, Me.iCC.Length)
-            Array.Copy(Me.iLL, Clones.iLL, Me.iLL.Length)
-            Array.Copy(Me.iTT, Clones.iTT, Me.iTT.Length)
+            Clones.LDDHH = CType(Me.LDDHH.Clone, Integer(,))
+            Clones.iCC = CType(Me.iCC.Clone, Integer())
+            Clones.iLL = CType(Me.iLL.Clone, Integer())
+            Clones.iTT = CType(Me.iTT.Clone, Integer())
         End Function
     End Structure
 

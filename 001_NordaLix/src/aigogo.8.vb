@@ -206,10 +206,10 @@ Public Function fChkS(ByRef TenaTEIAN As TENAOSI.tblTEIAN, ByRef sTenaARI As 定
                 If 定義.gintMASK.iNM(0, 0) = 1 Then
                     If 定義.gintMASK.iNM(y, s) = 1 Then
                         sTenaARI.iNM(y, s) = 51
-                        ' Exit For ends only the period loop, so once a day reaches a period with
-                        ' mask value 1, that period is set to 51 and it and the rest of that day
-                        ' are not counted as free.
-                        Exit For
+                        ' Continue For skips only this period, so a period with mask value 1 is
+                        ' set to 51 and not counted as free, while later periods of that day are
+                        ' still counted.
+                        Continue For
                     End If
                 End If
                 If sTenaARI.iNM(y, s) = 0 Then fChkS = fChkS + 1

@@ -159,7 +159,7 @@ ERR_MAIN_PRINTCLASS03:
         Dim cur As String
         cur = CurDir()
         ' Errors raised in subKamGetPP, such as a bad colour number, also come here. They show the
-        ' corrupted-file message and skip the resizing below.
+        ' corrupted-file message and then continue to the resizing below.
         On Error GoTo ERR_MAIN_READLESSON01
         Dim sFile As String
         sFile = sFilename
@@ -171,6 +171,7 @@ ERR_MAIN_PRINTCLASS03:
             wStrLine = LineInput(f)
             If wStrLine <> "" Then subKamGetPP(wStrLine)
         Loop
+ERR_MAIN_READLESSON04:
         FileClose(f)
         ChDir(cur)
         ' The two tables are sized one past the last lesson, and every slot gets an object, so no
@@ -187,7 +188,7 @@ ERR_MAIN_PRINTCLASS03:
 ERR_MAIN_READLESSON02:
         Err.Clear()
         MsgBox("科目データファイルが読み込めません。ファイルの内容が壊れています", MsgBoxStyle.Critical, "科目データファイル読み込みエラー")
-        Resume ERR_MAIN_READLESSON03
+        Resume ERR_MAIN_READLESSON04
 ERR_MAIN_READLESSON01:
         Err.Clear()
         MsgBox(sFile & "ファイルが開けません。", MsgBoxStyle.Critical, "科目ファイルオープンエラー")

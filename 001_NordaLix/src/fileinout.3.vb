@@ -297,7 +297,7 @@ ExitHandler:
             If MsgBox("教室に登録されていない以下のクラスを検出しました。教室に追加しますか？" & vbCrLf & "対象：" & sWkjcnt, MsgBoxStyle.YesNo, "追加の確認") = vbYes Then
                 ' Replace is set only on Yes; otherwise it keeps the caller's value.
                 Replace = True
-                NotIn_ClasssINRooms.AddRange(NotIn_Rooms)
+                NotIn_ClasssINRooms.InsertRange(gintRoom + 1, NotIn_Rooms)
                 gintRoom += NotIn_Rooms.Count
                 ' The blank entry follows the added classes, but gintRoom counts only the classes,
                 ' so the blank lies past gintRoom.
@@ -354,8 +354,8 @@ ExitHandler:
                 msarray(3) = Trim(Room(ii).strName2)
                 msarray(4) = Trim(Room(ii).strZoku1)
                 msarray(5) = Trim(CStr(Room(ii).intLEN))
-                msarray(6) = Trim(Room(ii).strZoku3)
-                msarray(7) = Trim(Room(ii).strZoku4)
+                msarray(6) = Trim(Room(ii).strZoku4)
+                msarray(7) = Trim(Room(ii).strZoku3)
                 msarray(8) = CStr(Room(ii).lngColor)
 
                 msg = Join(msarray, ",")

@@ -113,11 +113,12 @@ Partial Module fileinout
 
         intFileNo = FreeFile()
         FileOpen(intFileNo, file, VB.OpenMode.Input)
+        On Error GoTo ReadErr
 
         ' Only a full load, with every section flag set, records the file's saved date and time.
         If sReadFLG = "HCLTSJ" Then
             gSavedDate = Format(FileDateTime(file), "yyyy/MM/dd")
-            gSavedTime = Format(FileDateTime(file), "hh:mm:ss")
+            gSavedTime = Format(FileDateTime(file), "HH:mm:ss")
         End If
 
         Dim intClassX As Integer
@@ -135,9 +136,9 @@ Partial Module fileinout
         intTeachX = gintTeach
         intzSJyugyo = gintSJyugyo
 
-        ' With error handling turned off, read and format errors reach the caller as exceptions.
+        ' Read and format errors close the file and then reach the caller as exceptions.
         ' The return value is only ever set to 0.
-        On Error GoTo 0
+        On Error GoTo ReadErr
         'ファイルヘッダーデータを読込む
         Input(intFileNo, intD0)
         Input(intFileNo, intD1)
@@ -762,7 +763,7 @@ Partial Module fileinout
                             InRoom(intR).DDHH(iDD, iHH).intNum(0) = intR0
                         Else
 
-                            InRoom(intR).DDHH(iDD, iHH).intNum(0) = 0
+                            InRoom(intR).DDHH(iDD, iHH).intNum(0) = 10
                             intR0 = 10
 
                         End If
@@ -776,7 +777,7 @@ Partial Module fileinout
                             InLesson(intL).DDHH(iDD, iHH).intNum(0) = intL0
 
                         Else
-                            InLesson(intL).DDHH(iDD, iHH).intNum(0) = 0
+                            InLesson(intL).DDHH(iDD, iHH).intNum(0) = 10
                             intL0 = 10
                         End If
                         InLesson(intL).DDHH(iDD, iHH).intNum(intL0) = intjCLASS
@@ -965,6 +966,11 @@ Partial Module fileinout
         End If
 
         FileClose(intFileNo)
+        Exit Function
+
+ReadErr:
+        FileClose(intFileNo)
+        Throw Err.GetException()
 
     End Function
 

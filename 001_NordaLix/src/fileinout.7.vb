@@ -47,11 +47,12 @@ Partial Module fileinout
             Try
                 ' The file is always decoded as Shift-JIS with byte-order-mark detection off, so a
                 ' UTF-8 file is still read as Shift-JIS.
-                Dim myReader As New System.IO.StreamReader(FileName, System.Text.Encoding.GetEncoding("shift_jis"), False, 1)
+                Using myReader As New System.IO.StreamReader(FileName, System.Text.Encoding.GetEncoding("shift_jis"), False, 1)
 
                 gmyLoadData = myReader.ReadToEnd()
                 myReader.Close()
                 myReader.Dispose()
+                End Using
 
                 ' All double quotes are removed before splitting, so quoted CSV fields load. A
                 ' quote inside a name is lost, and commas inside quotes still split fields.
@@ -67,6 +68,7 @@ Partial Module fileinout
                 If TypeOf experr Is System.IO.FileNotFoundException Then
                     gstrDESTPATH = gstrDataFileName
                     MsgBox("指定されたファイルが見つかりません。", MsgBoxStyle.Exclamation, "エラー")
+                    myResult = Err.Number
                     Err.Clear()
                     Return myResult
 
@@ -100,8 +102,12 @@ Partial Module fileinout
                     End If
 
                 ElseIf TypeOf experr Is System.UnauthorizedAccessException Then
-                    Exit Do
+                    MsgBox("読み込み中にエラーが起きました。データを正しく読み込めませんでした。", MsgBoxStyle.Exclamation, "エラー")
+                    myResult = Err.Number
+                    Err.Clear()
+                    Return myResult
                 Else
+                    myResult = Err.Number
                     Select Case Err.Number
                         Case 61    'ディスク　空き　容量
                             gstrDESTPATH = gstrDataFileName
@@ -138,6 +144,7 @@ Partial Module fileinout
                             gstrDESTPATH = gstrDataFileName
                             Err.Clear()
                     End Select
+                    Return myResult
                 End If
             End Try
 

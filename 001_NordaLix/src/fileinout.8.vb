@@ -955,6 +955,9 @@ fHndErrorHandler:
 
                 Err.Clear()
         End Select
+        If wkIntHead > 0 Then
+            FileClose(wkIntHead)
+        End If
 
         fm = False
         Exit Function

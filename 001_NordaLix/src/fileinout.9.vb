@@ -259,7 +259,11 @@ Partial Module fileinout
                     Input(sFN, Class_Renamed(j).strZoku2)
                     Input(sFN, Class_Renamed(j).strZoku3)
                     Class_Renamed(j).strZoku4 = ""
-                    Class_Renamed(j).intRoom = sNowm + sChkRoom
+                    If Mid(sReadFLG, 3, 1) = "R" Then
+                        Class_Renamed(j).intRoom = sNowm + sChkRoom
+                    Else
+                        Class_Renamed(j).intRoom = 0
+                    End If
                     Input(sFN, Class_Renamed(j).iLock)
                     Input(sFN, sKeyWord)
                     ist1416 = fstriNMExpand(sKeyWord)
@@ -428,20 +432,20 @@ Partial Module fileinout
                     Lesson(j).int2PerDay = ist1416.iNM(0, 7) - 1
                     If Lesson(j).int2PerDay < 0 Or Lesson(j).int2PerDay > 1 Then _
                      Lesson(j).int2PerDay = 0
-                    Lesson(j).int2DayRun = Lesson(j).iOPT.iNM(0, 6) - 1
+                    Lesson(j).int2DayRun = ist1416.iNM(0, 6) - 1
                     If Lesson(j).int2DayRun < 0 Or Lesson(j).int2DayRun > 1 Then _
                      Lesson(j).int2DayRun = 0
-                    If Lesson(j).iOPT.iNM(0, 5) = 2 Then
+                    If ist1416.iNM(0, 5) = 2 Then
                         Lesson(j).optMASK = 1
                     Else
                         Lesson(j).optMASK = 0
                     End If
-                    Lesson(j).int2NoAFTN = Lesson(j).iOPT.iNM(0, 4) - 1
+                    Lesson(j).int2NoAFTN = ist1416.iNM(0, 4) - 1
                     If Lesson(j).int2NoAFTN < 0 Or Lesson(j).int2NoAFTN > 1 Then _
                      Lesson(j).int2NoAFTN = 0
                     Lesson(j).strsCHOOL = gstrGakkoFLG
-                    ' Replacing iOPT must stay after the three flags above, because they are
-                    ' derived from the record's previous iOPT.
+                    ' The three flags above are derived from the file's expanded option data,
+                    ' not from iOPT.
                     Lesson(j).iOPT.iNM = gintKihon.iNM.Clone
                 End If
             Next
@@ -614,6 +618,7 @@ Partial Module fileinout
                         Input(sFN, sNowX)
                         Input(sFN, sNowY)
                         Input(sFN, sNowD)
+                        Input(sFN, sNow3)
                         Input(sFN, sKeyWord)
                     Next
                     Input(sFN, sNowS)
@@ -861,6 +866,7 @@ sub_err:
                 Err.Clear()
         End Select
 
+        If sFN <> 0 Then FileClose(sFN)
         fn = False
     End Function
 

@@ -69,6 +69,7 @@ READ_START:
 			' Split keeps at most five parts, so a sixth "=" stays inside sa(4). Every name before
 			' the last part gets that last part as its partner: "A=B=C" stores the rows (A,C) and
 			' (B,C).
+			If tempRS = "" Then Continue Do
 			sa = Split(tempRS, "=", 5, CompareMethod.Text)
 			Select Case UBound(sa)
 				Case Is < 0    'bunkatuDAME
@@ -76,7 +77,7 @@ READ_START:
 				Case Else
 					' The cap is checked once per line, before that line is added. The notice is
 					' shown only once, using j.
-					If gintAtoBMAX >= 30 Then
+					If gintAtoBMAX + Math.Max(UBound(sa), 1) > 30 Then
 						If j = 0 Then
 							MsgBox("読み込める上限は３０です。これ以降は無視されます", MsgBoxStyle.Information, "上限を超えました")
 							j = 1

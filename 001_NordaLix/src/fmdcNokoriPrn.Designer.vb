@@ -208,7 +208,7 @@ Option Explicit On
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.AutoSize = True
         Me.BackColor = System.Drawing.SystemColors.Control
-        Me.CancelButton = Me._comKekaNokori_2
+        Me.CancelButton = Me._comKekaNokori_1
         Me.ClientSize = New System.Drawing.Size(241, 140)
         Me.Controls.Add(Me._comKekaNokori_3)
         Me.Controls.Add(Me._comKekaNokori_2)

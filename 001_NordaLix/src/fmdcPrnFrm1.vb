@@ -87,7 +87,7 @@ Friend Class fmdcPrnFrm1
         ' afterwards.
         On Error Resume Next
         For i = 1 To gintTeach
-            If ST <= prin.gintPrnOptTeach(i).iJUN Then
+            If ST > 0 And ST <= prin.gintPrnOptTeach(i).iJUN Then
                 If prin.gintPrnOptTeach(i).iJUN > 0 Then
                     prin.gintPrnOptTeach(i).iJUN = prin.gintPrnOptTeach(i).iJUN - 1
                     txtSenPrin(i).Text = Trim(Str(prin.gintPrnOptTeach(i).iJUN))
@@ -535,7 +535,7 @@ BANGO123:
         PageNow = 1
         ' Example: 45 teachers with a PagePer of 40 give a PageMax of 2. 表示頁切替 only shows when
         ' there is more than one page.
-        PageMax = Int(gintTeach / PagePer) + 1
+        PageMax = Int((gintTeach - 1) / PagePer) + 1
         If PageMax > 1 Then
             comSenPrn1(4).Visible = True
             comSenPrn1(4).Enabled = True
@@ -767,6 +767,8 @@ BANGO123:
             ' Numbers above the current maximum are cut to it before renumbering.
             If Val(Me.txtSenPrin(Index).Text) > prin.gintPrnTjunMax Then
                 txtSenPrin(Index).Text = Trim(Str(prin.gintPrnTjunMax))
+            ElseIf Val(Me.txtSenPrin(Index).Text) < 1 Then
+                txtSenPrin(Index).Text = Trim(Str(prin.gintPrnOptTeach(Index).iJUN))
             End If
             gintPrnOptTeachR(Index)
         End If
@@ -868,6 +870,7 @@ subJyunPut_Err:
                 Application.DoEvents()
                 Err.Clear()
         End Select
+        If I > 0 Then FileClose(I)
         EXECFLG = False
     End Function
 
@@ -972,6 +975,7 @@ subJyunGet_Err:
                 Application.DoEvents()
                 Err.Clear()
         End Select
+        If I > 0 Then FileClose(I)
         EXECFLG = False
     End Function
 

@@ -71,7 +71,7 @@ Partial Friend Class fmdcPrnFrm12
 		txtSenPrin2(iTD).Text = ""
 		cMax = 0
 		For ii = 1 To 定義.gintClass
-			If i <= prin.gintPrnOptClass2(ii).iJUN Then
+			If i > 0 And i <= prin.gintPrnOptClass2(ii).iJUN Then
 				If prin.gintPrnOptClass2(ii).iJUN > 0 Then
 					prin.gintPrnOptClass2(ii).iJUN = prin.gintPrnOptClass2(ii).iJUN - 1
 					txtSenPrin2(ii).Text = Trim(Str(prin.gintPrnOptClass2(ii).iJUN))
@@ -96,7 +96,7 @@ Partial Friend Class fmdcPrnFrm12
 		' numbered after every class. The offset is taken off the typed value before it is
 		' compared with iJUN.
 		If prin.gintPrnOptTeach2(iTD).iJUN > Val(txtSenPrin1(iTD).Text) - prin.gintPrnCjunMax Then
-			i = Val(txtSenPrin1(iTD).Text)
+			i = Val(txtSenPrin1(iTD).Text) - prin.gintPrnCjunMax
 			j = prin.gintPrnOptTeach2(iTD).iJUN
 			For ii = 1 To 定義.gintTeach
 				If prin.gintPrnOptTeach2(ii).FLG = 1 Then
@@ -109,7 +109,7 @@ Partial Friend Class fmdcPrnFrm12
 			prin.gintPrnOptTeach2(iTD).iJUN = i
 		ElseIf prin.gintPrnOptTeach2(iTD).iJUN < Val(txtSenPrin1(iTD).Text) - prin.gintPrnCjunMax Then 
 			i = prin.gintPrnOptTeach2(iTD).iJUN
-			j = Val(txtSenPrin1(iTD).Text)
+			j = Val(txtSenPrin1(iTD).Text) - prin.gintPrnCjunMax
 			For ii = 1 To 定義.gintTeach
 				If prin.gintPrnOptTeach2(ii).FLG = 1 Then
 					If prin.gintPrnOptTeach2(ii).iJUN > i And prin.gintPrnOptTeach2(ii).iJUN <= j Then
@@ -135,7 +135,7 @@ Partial Friend Class fmdcPrnFrm12
 		txtSenPrin1(iTD).Text = Trim("")
 		cMax = 0
 		For ii = 1 To 定義.gintTeach
-			If i <= prin.gintPrnOptTeach2(ii).iJUN Then
+			If i > 0 And i <= prin.gintPrnOptTeach2(ii).iJUN Then
 				If prin.gintPrnOptTeach2(ii).iJUN > 0 Then
 					prin.gintPrnOptTeach2(ii).iJUN = prin.gintPrnOptTeach2(ii).iJUN - 1
 					opQ = prin.gintPrnOptTeach2(ii).iJUN + prin.gintPrnCjunMax
@@ -484,6 +484,7 @@ Partial Friend Class fmdcPrnFrm12
 			prin.WKintPrnOptClass(prin.gintPrnOptClass2(i).iJUN).iNum = i
 			If prin.gintPrnOptClass2(i).iJUN > 0 Then prin.gintPrnCjunMax = prin.gintPrnCjunMax + 1
 		Next 
+		prin.gintPrnCjunMax = 0
 		prin.WKintPrnOptClass(0).iJUN = 0
 		' A saved order survives only as an unbroken run from 1. WKintPrnOptClass(0).iJUN becomes
 		' 1 at the first position no class claims, and every later position is cleared. Example:
@@ -494,7 +495,7 @@ Partial Friend Class fmdcPrnFrm12
 				prin.gintPrnOptClass2(prin.WKintPrnOptClass(i).iNum).iJUN = 0
 				prin.gintPrnOptClass2(prin.WKintPrnOptClass(i).iNum).FLG = 0
 			Else
-				prin.gintPrnTjunMax = i
+				prin.gintPrnCjunMax = i
 			End If
 		Next 
 
@@ -594,12 +595,12 @@ Partial Friend Class fmdcPrnFrm12
         PagePerC = PageLow * 6
         PagePerT = PageLow * 12
 
-        ' The page count is the larger of the two needs, Int(count / per page) + 1. Example: 30
-        ' classes at 24 per page need 2 pages, and exactly 24 also counts 2.
-        If (Int(定義.gintTeach / PagePerT) + 1) > (Int(定義.gintClass / PagePerC) + 1) Then
-			PageMax = Int(定義.gintTeach / PagePerT) + 1
+        ' The page count is the larger of the two needs, Int((count - 1) / per page) + 1. Example: 30
+        ' classes at 24 per page need 2 pages.
+        If (Int((定義.gintTeach - 1) / PagePerT) + 1) > (Int((定義.gintClass - 1) / PagePerC) + 1) Then
+			PageMax = Int((定義.gintTeach - 1) / PagePerT) + 1
         Else
-			PageMax = Int(定義.gintClass / PagePerC) + 1
+			PageMax = Int((定義.gintClass - 1) / PagePerC) + 1
         End If
         If PageMax > 1 Then
             comSenPrn1(4).Visible = True
@@ -683,7 +684,7 @@ Partial Friend Class fmdcPrnFrm12
 			txtSenPrin1(iT).Height = 15 / GSngSysFntHRatio
 			txtSenPrin1(iT).Width = 24 / GSngSysFntHRatio
 			If prin.gintPrnOptTeach2(iT).iJUN > 0 And prin.gintPrnOptTeach2(iT).iJUN <= 定義.gintTeach Then
-				txtSenPrin1(iT).Text = Trim(Str(prin.gintPrnOptTeach2(iT).iJUN))
+				txtSenPrin1(iT).Text = Trim(Str(prin.gintPrnOptTeach2(iT).iJUN + prin.gintPrnCjunMax))
 				prin.gintPrnOptTeach2(iT).FLG = 1
 			Else
 				prin.gintPrnOptTeach2(iT).iJUN = 0
@@ -852,7 +853,7 @@ Partial Friend Class fmdcPrnFrm12
             txtSenPrin1_Leave(txtSenPrin1(Index), New System.EventArgs())
             comSenPrn1(0).Focus()
         ElseIf KeyAscii = 27 Then 
-            txtSenPrin1(Index).Text = Trim(Str(prin.gintPrnOptTeach2(Index).iJUN))
+            txtSenPrin1(Index).Text = Trim(Str(prin.gintPrnOptTeach2(Index).iJUN + prin.gintPrnCjunMax))
             KeyAscii = 0
             txtSenPrin1_Leave(txtSenPrin1(Index), New System.EventArgs())
             comSenPrn1(0).Focus()
@@ -877,8 +878,8 @@ Partial Friend Class fmdcPrnFrm12
         Else
 
             ' The typed number is clamped into the teacher range before renumbering.
-            If Val(txtSenPrin1(Index).Text) > prin.gintPrnTjunMax Then
-                txtSenPrin1(Index).Text = Trim(Str(prin.gintPrnTjunMax))
+            If Val(txtSenPrin1(Index).Text) > prin.gintPrnTjunMax + prin.gintPrnCjunMax Then
+                txtSenPrin1(Index).Text = Trim(Str(prin.gintPrnTjunMax + prin.gintPrnCjunMax))
             ElseIf Val(txtSenPrin1(Index).Text) <= prin.gintPrnCjunMax Then
                 txtSenPrin1(Index).Text = Trim(Str(prin.gintPrnCjunMax + 1))
             End If
@@ -940,6 +941,8 @@ Partial Friend Class fmdcPrnFrm12
 				' Numbers above the last class position are pulled down to it.
 				If Val(txtSenPrin2(Index).Text) > prin.gintPrnCjunMax Then
 					txtSenPrin2(Index).Text = Trim(Str(prin.gintPrnCjunMax))
+				ElseIf Val(txtSenPrin2(Index).Text) < 1 Then
+					txtSenPrin2(Index).Text = Trim(Str(prin.gintPrnOptClass2(Index).iJUN))
 				End If
 				gintPrnOptClass2R(Index)
 

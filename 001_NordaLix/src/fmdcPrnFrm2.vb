@@ -76,7 +76,7 @@ Friend Class fmdcPrnFrm2
 		lngMAX = 0
 		On Error Resume Next
 		For i = 1 To gintClass
-			If lngMIN <= gintPrnOptClass(i).iJUN Then 
+			If lngMIN > 0 And lngMIN <= gintPrnOptClass(i).iJUN Then 
 				If gintPrnOptClass(i).iJUN > 0 Then
 					gintPrnOptClass(i).iJUN = gintPrnOptClass(i).iJUN - 1
 					txtSenPrin(i).Text = Trim(Str(gintPrnOptClass(i).iJUN))
@@ -302,7 +302,7 @@ Friend Class fmdcPrnFrm2
 		' ratio 1 gives Int(8400 / 1700) + 1 = 5 columns, so PagePer 50.
 		PageLow = Int((WidthMax - 600) * GSngSysFntHRatio / 1700) + 1
 		PagePer = PageLow * 10
-		PageMax = Int(gintClass / PagePer) + 1
+		PageMax = Int((gintClass + PagePer - 1) / PagePer)
 		PageNow = 1
 		
 		If PageMax > 1 Then
@@ -542,6 +542,8 @@ Friend Class fmdcPrnFrm2
             ' becomes 5.
             If Val(txtSenPrin(Index).Text) > gintPrnTjunMax Then
                 txtSenPrin(Index).Text = Trim(Str(gintPrnTjunMax))
+            ElseIf Val(txtSenPrin(Index).Text) < 1 Then
+                txtSenPrin(Index).Text = Trim(Str(gintPrnOptClass(Index).iJUN))
             End If
             Call gintPrnOptClassR(Index) '最後には正しく順序
         End If

@@ -129,7 +129,7 @@ Friend Class fmdcPrnFrm3
 		PagePer = PageLow * 20
 
 		' For example, 45 classes with PagePer 40 gives 2 pages.
-		PageMax = CInt(Int(gintSJyugyo / PagePer) + 1)
+		PageMax = CInt(Int((gintSJyugyo - 1) / PagePer) + 1)
 		PageNow = 1
 
 		If PageMax > 1 Then

@@ -193,7 +193,7 @@ Friend Class fmdcPrnFrm6
         PageLow = Int(((WidthMax - 600) * gSngSysFntHRatio) / 1500) + 1
         PagePer = PageLow * 20
 
-        PageMax = Int(gintLesson / (PagePer)) + 1
+        PageMax = Int((gintLesson - 1) / (PagePer)) + 1
         PageNow = 1
         If PageMax > 1 Then
             comSenPrn2(4).Visible = True

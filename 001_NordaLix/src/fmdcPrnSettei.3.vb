@@ -683,7 +683,9 @@ Partial Friend Class fmdcPrnSettei
                 If PicPreview.Zoom > 0.1 Then PicPreview.Zoom = PicPreview.Zoom - 0.1
                 gDblPrintVZoom = PicPreview.Zoom
             Case 6 '原寸大
-                ' This only scrolls back to the top-left corner and leaves Zoom as it is.
+                ' Returns Zoom to actual size and scrolls back to the top-left corner.
+                PicPreview.Zoom = 1.0
+                gDblPrintVZoom = PicPreview.Zoom
                 PicPreview.SetCurrentPosition(New System.Drawing.Point(0, 0))
         End Select
     End Sub

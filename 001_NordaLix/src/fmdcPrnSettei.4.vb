@@ -13,9 +13,12 @@ Partial Friend Class fmdcPrnSettei
 				mdi2019.CmnDialogPrint.ShowHelp = True 'ヘルプを押せるようにした
 				mdi2019.CmnDialogPrint.PrinterSettings.Collate = True
 				If mdi2019.CmnDialogPrint.ShowDialog(mdi2019) = System.Windows.Forms.DialogResult.Cancel Then
+					gintPrinter = bakgintPrinter '印刷区分を戻す
 					Exit Sub
 				End If
+				mdi2019.pdPrinter.PrintController = New System.Drawing.Printing.StandardPrintController
 				mdi2019.pdPrinter.Print()
+				mdi2019.pdPrinter.PrintController = New System.Drawing.Printing.PreviewPrintController
 				Me.BringToFront()
 				gintPrinter = bakgintPrinter '印刷区分を戻す
 				Err.Clear()
@@ -83,9 +86,9 @@ Partial Friend Class fmdcPrnSettei
 		gstrRFontStrike = mdi2019.CmnDialogFont.Font.Strikeout
 		gstrRFontLine = mdi2019.CmnDialogFont.Font.Underline
 		
-		' A size that is a multiple of 0.25 is passed through CInt, so 12 shows as "12 ポイント",
+		' A whole-number size is passed through CInt, so 12 shows as "12 ポイント",
 		' while other sizes keep their decimals.
-		If gintRFontSize Mod 0.25 = 0 Then
+		If gintRFontSize Mod 1 = 0 Then
 			'UPGRADE_WARNING: オブジェクト gintRFontSize の既定のプロパティを解決できません。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"' をクリックしてください。
 			lblFontSET(3).Text = CInt(gintRFontSize).ToString & " ポイント"
 		Else
@@ -161,7 +164,7 @@ Partial Friend Class fmdcPrnSettei
 		Else
 			Try 'KindでなくRAW値なので一致する値をさがさなければならない
 				For Each sps In mdi2019.CmnDialogPrint.PrinterSettings.PaperSizes
-					If sps.RawKind = gintRPaperSize Then
+					If sps.RawKind = mdi2019.CmnDialogPrint.PrinterSettings.DefaultPageSettings.PaperSize.RawKind Then
 						gintRPaperSize = sps.RawKind
 					End If
 				Next 
@@ -382,6 +385,7 @@ Partial Friend Class fmdcPrnSettei
         End If
 		'#################### 集計用講座の人数分　###################
 		ReDim Preserve gintPrnOptSentaku(gintSJyugyo + 1)
+		gintPrnOptSentaku(0) = 0
         For sjyun = 1 To gintSJyugyo
             If gintPrnOptSentaku(sjyun) = 1 Then
                 gintPrnOptSentaku(0) = gintPrnOptSentaku(0) + 1

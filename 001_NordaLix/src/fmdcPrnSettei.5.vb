@@ -29,7 +29,7 @@ Partial Friend Class fmdcPrnSettei
         cmbPrnSet3.SelectedIndex = prin.gintRPriterYokoyo
 
         lblFontSET(0).Text = prin.gstrRFontName
-        If prin.gintRFontSize Mod 0.25 = 0 Then
+        If prin.gintRFontSize Mod 1 = 0 Then
             lblFontSET(3).Text = CInt(prin.gintRFontSize).ToString & " ポイント"
         Else
             lblFontSET(3).Text = CStr(prin.gintRFontSize).ToString & " ポイント"
@@ -88,7 +88,7 @@ Partial Friend Class fmdcPrnSettei
             Me.OptsenM(0).Enabled = True
             Me.OptsenM(1).Enabled = True
         Else
-            Me.ChkScls.Enabled = True
+            Me.ChkScls.Enabled = False
             Me.OptsenM(0).Enabled = False
             Me.OptsenM(1).Enabled = False
         End If
@@ -496,9 +496,9 @@ Partial Friend Class fmdcPrnSettei
         ' The Narrow conversion turns full-width digits such as １２ into 12, so IsNumeric and
         ' CShort accept them.
         TextKeiMulti.Text = VB.Trim(VB.StrConv(TextKeiMulti.Text, VbStrConv.Narrow))
-        ' OrElse stops at the first failing test, so CShort only runs on non-empty numeric text.
+        ' OrElse stops at the first failing test, so the conversion only runs on non-empty numeric text.
         ' CShort rounds decimals, so 2.5 becomes 2.
-        If Len(TextKeiMulti.Text) = 0 OrElse Not IsNumeric(TextKeiMulti.Text) OrElse CShort(TextKeiMulti.Text) < 1 OrElse CShort(TextKeiMulti.Text) > 99 Then
+        If Len(TextKeiMulti.Text) = 0 OrElse Not IsNumeric(TextKeiMulti.Text) OrElse System.Math.Round(CDbl(TextKeiMulti.Text)) < 1 OrElse System.Math.Round(CDbl(TextKeiMulti.Text)) > 99 Then
             MsgBox("倍率は１～９９の範囲で指定してください", MsgBoxStyle.Exclamation, "入力エラー")
             TextKeiMulti.Focus()
         Else
@@ -533,8 +533,8 @@ Partial Friend Class fmdcPrnSettei
             Exit Sub
         End If
 
-        ' Prefixing "0" turns "5" into "05", which still converts to 5.
-        If TextLetter.Text = "" Or CShort("0" & TextLetter.Text) < 1 Or CShort("0" & TextLetter.Text) > 9 Then
+        ' The value is rounded the same way CShort rounds it before the range is checked.
+        If TextLetter.Text = "" Or System.Math.Round(CDbl(TextLetter.Text)) < 1 Or System.Math.Round(CDbl(TextLetter.Text)) > 9 Then
             MsgBox("文字数は１～９の範囲で指定してください", MsgBoxStyle.Exclamation, "入力エラー")
             TextLetter.Focus()
             Exit Sub

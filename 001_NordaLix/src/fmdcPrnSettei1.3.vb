@@ -345,6 +345,7 @@ Partial Friend Class fmdcPrnSettei1
         ReDim Preserve gintPrnOptSentaku(gintSJyugyo + 1)
 
         ' Slot 0 of gintPrnOptSentaku holds the number of selected items among 1 to gintSJyugyo.
+        gintPrnOptSentaku(0) = 0
         For Index = 1 To gintSJyugyo
             If gintPrnOptSentaku(Index) = 1 Then gintPrnOptSentaku(0) = gintPrnOptSentaku(0) + 1
         Next

@@ -196,7 +196,7 @@ Friend Class frmAIC
         ' ratio of 1, that gives 5 columns, 100 boxes per page, and 120 classes need PageMax=2.
         PageLow = Int((WidthMax - 600) * GSngSysFntHRatio / 1500) + 1
         PagePer = PageLow * 20
-        PageMax = Int(gintClass / PagePer) + 1
+        PageMax = Int((gintClass - 1) / PagePer) + 1
         PageNow = 1
 
         If PageMax > 1 Then

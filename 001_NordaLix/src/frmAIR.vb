@@ -232,7 +232,7 @@ Friend Class frmAIR
 		' of 9000 twips at ratio 1 gives Int(8400/1500)+1 = 6 columns, so PagePer is 120.
 		PageLow = Int((WidthMax - 600) * GSngSysFntHRatio / 1500) + 1
 		PagePer = PageLow * 20
-		PageMax = Int(gintRoom / PagePer) + 1
+		PageMax = Int((gintRoom - 1) / PagePer) + 1
 		PageNow = 1
         If PageMax > 1 Then
             _comSenPrn2_4.Visible = True

@@ -251,7 +251,7 @@ Friend Class frmAIT
         PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700) + 1
         PagePer = PageLow * 20
         ' For example, 150 teachers with PagePer 140 gives 2 pages.
-        PageMax = Int(gintTeach / PagePer) + 1
+        PageMax = Int((gintTeach - 1) / PagePer) + 1
 
         PageNow = 1
         If PageMax > 1 Then

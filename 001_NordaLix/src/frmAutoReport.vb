@@ -201,6 +201,8 @@ nextA:
 				Label2(6).Text = "マスク設定：　クラスマスクが有効"
 			ElseIf gintLessonMASK = 0 Then                 
 				Label2(6).Text = "マスク設定：　先生マスクとクラスマスクが有効"
+			ElseIf gintTeachMASK = 0 And gintClassMASK = 0 Then
+				Label2(6).Text = "マスク設定：　科目マスクが有効"
 			ElseIf gintClassMASK = 0 Then                 
 				Label2(6).Text = "マスク設定：　先生マスクと科目マスクが有効"
 			ElseIf gintTeachMASK = 0 Then
@@ -217,6 +219,8 @@ nextA:
 				Label2(6).Text = "マスク設定：　提案マスクとクラスマスクが有効"
 			ElseIf gintLessonMASK = 0 Then                 
 				Label2(6).Text = "マスク設定：　提案マスクと先生マスクとクラスマスクが有効"
+			ElseIf gintTeachMASK = 0 And gintClassMASK = 0 Then
+				Label2(6).Text = "マスク設定：　提案マスクと科目マスクが有効"
 			ElseIf gintClassMASK = 0 Then                 
 				Label2(6).Text = "マスク設定：　提案マスクと先生マスクと科目マスクが有効"
 			ElseIf gintTeachMASK = 0 Then

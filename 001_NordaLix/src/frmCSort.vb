@@ -192,7 +192,7 @@ Friend Class frmCSort
 		PagePer = PageLow * 20
 		'１ページ当たりの表示最大数
 		
-		PageMax = Int(gintClass / PagePer) + 1
+		PageMax = Int((gintClass - 1) / PagePer) + 1
 		PageNow = 1
 		If PageMax > 1 Then
 			_comSenPrn3_4.Visible = True
@@ -268,7 +268,7 @@ Friend Class frmCSort
 	Private Sub frmCSort_Paint(ByVal eventSender As System.Object)
 		Dim iCNT As Integer
 		
-		PageMax = Int((Int(gintClass / 20) * 1300 + 1600) / (15 * Me.Width) + 1)
+		PageMax = Int((gintClass - 1) / PagePer) + 1
 		If PageMax > 1 Then
 			_comSenPrn3_4.Visible = True
 			_comSenPrn3_4.Enabled = True

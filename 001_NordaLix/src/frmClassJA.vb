@@ -206,8 +206,8 @@ LoadIMG1_Err:
         Dim intPL As Integer
         If Pcount > 1 Then
             ' Moves CurPoint to the start of the page that holds it, because the page size may
-            ' have changed. For example, CurPoint 7 with Pcount 4 gives Int(1.75) * 4 + 1 = 5.
-            CurPoint = VB.Int(CurPoint / Pcount) * Pcount + 1
+            ' have changed. For example, CurPoint 7 with Pcount 4 gives Int(1.5) * 4 + 1 = 5.
+            CurPoint = VB.Int((CurPoint - 1) / Pcount) * Pcount + 1
         End If
         ' If the class count has shrunk below the current page, go back to the first page.
         If CurPoint > gintClass Then CurPoint = 1 '20130507
@@ -416,6 +416,7 @@ LoadIMG1_Err:
         XRatio = fonSZ * 1
         pXRatio = fonSZ * 1.333F * 1.2F
         Call PSTRMaker(XRatio, pXRatio, Picture1(index).Font, Picture1(index).ForeColor, g, "合計: " & CStr(tK) & " 時間")
+        g.Dispose()
 
 
     End Sub

@@ -289,10 +289,15 @@ Partial Friend Class frmClassJS
             KeyAscii = 0
             ComboL_Leave(comboL, New System.EventArgs())
         ElseIf KeyAscii = 27 Then
-            ' Esc puts back the lesson index stored in JUGYO(JNO) and commits through
+            ' Esc puts back the lesson index stored in JUGYO(JNO), or in Sentaku(SNo).CRLT(JNO)
+            ' for an elective row, and commits through
             ' ComboL_Leave. Setting KeyAscii to 0 marks the key as handled, so the combo does not
             ' process it.
-            comboL.SelectedIndex = 定義.JUGYO(JNO).CRLT.intL
+            If SNo = 0 Then
+                comboL.SelectedIndex = 定義.JUGYO(JNO).CRLT.intL
+            Else
+                comboL.SelectedIndex = 定義.Sentaku(SNo).CRLT(JNO).intL
+            End If
             KeyAscii = 0
             ComboL_Leave(comboL, New System.EventArgs())
         End If
@@ -321,8 +326,11 @@ Partial Friend Class frmClassJS
         If comboL.SelectedIndex > 0 Then
             If SNo = 0 Then
                 UWRITEFLG = 1
-                ' Returning here when nothing changed also skips hiding the combo at the end.
-                If comboL.SelectedIndex = 定義.JUGYO(JNO).CRLT.intL Then Exit Sub
+                ' Returning here when nothing changed hides the combo first.
+                If comboL.SelectedIndex = 定義.JUGYO(JNO).CRLT.intL Then
+                    comboL.Visible = False
+                    Exit Sub
+                End If
                 TesuCNT = TesuCNT + 1
                 ItteModosi.ItteCount = ItteModosi.ItteCount + 1
                 gintUpdateFlg = 1 '変更保存をチェック
@@ -351,7 +359,10 @@ Partial Friend Class frmClassJS
 
                 UWRITEFLG = 2
 
-                If comboL.SelectedIndex = Sentaku(SNo).CRLT(JNO).intL Then Exit Sub
+                If comboL.SelectedIndex = Sentaku(SNo).CRLT(JNO).intL Then
+                    comboL.Visible = False
+                    Exit Sub
+                End If
                 If comboL.SelectedIndex > 0 Then
 
                     TesuCNT = TesuCNT + 1
@@ -493,7 +504,11 @@ Partial Friend Class frmClassJS
             KeyAscii = 0
             comboR_Leave(comboR, New System.EventArgs())
         ElseIf KeyAscii = 27 Then
-            comboR.SelectedIndex = 定義.JUGYO(JNO).CRLT.intR
+            If SNo = 0 Then
+                comboR.SelectedIndex = 定義.JUGYO(JNO).CRLT.intR
+            Else
+                comboR.SelectedIndex = 定義.Sentaku(SNo).CRLT(JNO).intR
+            End If
             KeyAscii = 0
             comboR_Leave(comboR, New System.EventArgs())
         End If
@@ -509,7 +524,10 @@ Partial Friend Class frmClassJS
 
         If comboR.SelectedIndex > 0 Then
             If SNo = 0 Then
-                If comboR.SelectedIndex = 定義.JUGYO(JNO).CRLT.intR Then Exit Sub
+                If comboR.SelectedIndex = 定義.JUGYO(JNO).CRLT.intR Then
+                    comboR.Visible = False
+                    Exit Sub
+                End If
                 TesuCNT = TesuCNT + 1
                 ItteModosi.ItteCount = ItteModosi.ItteCount + 1
                 gintUpdateFlg = 1 '変更保存をチェック
@@ -524,7 +542,10 @@ Partial Friend Class frmClassJS
                 Call MainAndSub.sfrmPaintALL()
 
             Else
-                If comboR.SelectedIndex = 定義.Sentaku(SNo).CRLT(JNO).intR Then Exit Sub
+                If comboR.SelectedIndex = 定義.Sentaku(SNo).CRLT(JNO).intR Then
+                    comboR.Visible = False
+                    Exit Sub
+                End If
                 TesuCNT = TesuCNT + 1
                 ItteModosi.ItteCount = ItteModosi.ItteCount + 1
                 gintUpdateFlg = 1 '変更保存をチェック
@@ -560,7 +581,11 @@ Partial Friend Class frmClassJS
             KeyAscii = 0
             comboT_Leave(comboT, New System.EventArgs())
         ElseIf KeyAscii = 27 Then
-            comboT.SelectedIndex = 定義.JUGYO(JNO).CRLT.intT
+            If SNo = 0 Then
+                comboT.SelectedIndex = 定義.JUGYO(JNO).CRLT.intT
+            Else
+                comboT.SelectedIndex = 定義.Sentaku(SNo).CRLT(JNO).intT
+            End If
             KeyAscii = 0
             comboT_Leave(comboT, New System.EventArgs())
         End If
@@ -576,7 +601,10 @@ Partial Friend Class frmClassJS
 
         If comboT.SelectedIndex > 0 Then
             If SNo = 0 Then
-                If comboT.SelectedIndex = 定義.JUGYO(JNO).CRLT.intT Then Exit Sub
+                If comboT.SelectedIndex = 定義.JUGYO(JNO).CRLT.intT Then
+                    comboT.Visible = False
+                    Exit Sub
+                End If
                 TesuCNT = TesuCNT + 1
                 ItteModosi.ItteCount = ItteModosi.ItteCount + 1
                 gintUpdateFlg = 1 '変更保存をチェック
@@ -585,14 +613,17 @@ Partial Friend Class frmClassJS
                 TENAOSI.sJchange(JNO, 4, 定義.JUGYO(JNO).CRLT.intT, comboT.SelectedIndex)
                 If comboT.SelectedIndex > 0 Then ''以上ならば選択ｃｈｇ
                     定義.JUGYO(JNO).CRLT.intT = comboT.SelectedIndex
-                    grdJyu(2, rNO).Value = Trim(CMBGetItemString(comboT, comboT.SelectedIndex)) '先生
+                    grdJyu(2, CurRowin).Value = Trim(CMBGetItemString(comboT, comboT.SelectedIndex)) '先生
                 End If
 
                 Call MainAndSub.sJSSETALL(False) ''特別 点線表示さし関数
                 Call MainAndSub.sfrmPaintALL()
             Else
 
-                If comboT.SelectedIndex = 定義.Sentaku(SNo).CRLT(JNO).intT Then Exit Sub
+                If comboT.SelectedIndex = 定義.Sentaku(SNo).CRLT(JNO).intT Then
+                    comboT.Visible = False
+                    Exit Sub
+                End If
                 TesuCNT = TesuCNT + 1
                 ItteModosi.ItteCount = ItteModosi.ItteCount + 1
                 gintUpdateFlg = 1 '変更保存をチェック
@@ -940,6 +971,7 @@ Partial Friend Class frmClassJS
         System.Windows.Forms.Application.DoEvents()
 
         GrdFlg = 0
+        CurRowin = Rowin
 
         Dim k As Rectangle
         Dim jiko, GRDSJUGYO, GRDJUGYO As Integer
@@ -1122,6 +1154,11 @@ Partial Friend Class frmClassJS
             End Select
         End If
 
+    End Sub
+
+    Private Sub grdJyu_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdJyu.KeyDown
+        ' Enter keeps the current row selected so that KeyUp acts on it.
+        If e.KeyCode = Keys.Enter Then e.Handled = True
     End Sub
 
     Private Sub grdJyu_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)

@@ -420,6 +420,11 @@ NEXTIB:
         End If
     End Sub
 
+    Private Sub grdJyu_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdJyu.KeyDown
+        ' Enter keeps the current row selected so that KeyUp acts on it.
+        If e.KeyCode = Keys.Enter Then e.Handled = True
+    End Sub
+
     Private Sub grdJyu_CellMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grdJyu.CellMouseUp
         Dim pyy As Single
         Dim i As Integer

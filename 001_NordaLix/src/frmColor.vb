@@ -266,7 +266,7 @@ Friend Class frmColor
                             ' k stops at 32. After 32 groups, every further new group overwrites
                             ' slot 32 and takes colour 32.
                             If k < 32 Then k = k + 1
-                            定義.gstrColor(k) = Lesson(i).strZoku2
+                            定義.gstrColor(k) = Trim(Lesson(i).strZoku2)
                             Lesson(i).lngColor = 定義.glngColorTBL(k)
                         End If
                     End If
@@ -344,7 +344,7 @@ Friend Class frmColor
                         Next j
                         If Teach(i).lngColor = 0 Then '無ければ、新規作成
                             If k < 32 Then k = k + 1
-                            定義.gstrColor(k) = Teach(i).strZoku2
+                            定義.gstrColor(k) = Trim(Teach(i).strZoku2)
                             Teach(i).lngColor = 定義.glngColorTBL(k)
                         End If
                     End If
@@ -543,18 +543,22 @@ Friend Class frmColor
                 Case 1
                     If 定義.gintCColorFlg = 0 Then
                         Check1.CheckState = System.Windows.Forms.CheckState.Checked
+                        定義.gintCColorFlg = 1
                     End If
                 Case 2
                     If 定義.gintRColorFlg = 0 Then
                         Check2.CheckState = System.Windows.Forms.CheckState.Checked
+                        定義.gintRColorFlg = 1
                     End If
                 Case 3
                     If 定義.gintLColorFlg = 0 Then
                         Check3.CheckState = System.Windows.Forms.CheckState.Checked
+                        定義.gintLColorFlg = 1
                     End If
                 Case 4
                     If 定義.gintTColorFlg = 0 Then
                         Check4.CheckState = System.Windows.Forms.CheckState.Checked
+                        定義.gintTColorFlg = 1
                     End If
             End Select
             sfrmPaintALL()

@@ -331,11 +331,7 @@ Friend Class frmDateSet
     Private Sub Text4_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text4.Leave
         GridJigen(0, ActivRow).Value = Text4.Text
         Text4.Visible = False
-        If gintPCDateFlg = 0 Then
-            gstrPrintDATE(ActivRow) = Text4.Text
-        Else
-            gstrCSVDATE(ActivRow) = Text4.Text
-        End If
+        pstrDay(ActivRow) = Text4.Text
         Me.GridJigen.Enabled = True
 
     End Sub
@@ -350,14 +346,10 @@ Friend Class frmDateSet
 
     Private Sub GridJigen_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles GridJigen.CellValueChanged
         ' Row 0 holds the heading text. This also fires when Load and the quick-set buttons fill
-        ' cells. It writes to the saved array before any closing button is pressed.
+        ' cells. It keeps the working copy in step; FormClosing saves it unless Cancel is pressed.
         If e.RowIndex > 0 Then
             ActivRow = e.RowIndex
-            If gintPCDateFlg = 0 Then
-                gstrPrintDATE(ActivRow) = GridJigen.Item(e.ColumnIndex, e.RowIndex).Value.ToString
-            Else
-                gstrCSVDATE(ActivRow) = GridJigen.Item(e.ColumnIndex, e.RowIndex).Value.ToString
-            End If
+            pstrDay(ActivRow) = GridJigen.Item(e.ColumnIndex, e.RowIndex).Value.ToString
         End If
     End Sub
 End Class

@@ -319,7 +319,7 @@ Friend Class frmJClassDSEL
         ' then give PageMax 2.
         PageLow = Int((WidthMax - 1668) / 1700) + 1
         PagePer = PageLow * 20
-        PageMax = Int(gintClass / PagePer) + 1
+        PageMax = Int((gintClass - 1) / PagePer) + 1
         PageNow = 1
         If PageMax > 1 Then
             comSenPrn1(4).Visible = True
@@ -421,11 +421,13 @@ Friend Class frmJClassDSEL
             Exit Sub
         ElseIf closetype = 3 Then
             eventArgs.Cancel = True
+            closetype = 2
             Exit Sub
         End If
         If m = 0 Then
             MsgBox("何も選択されていません。対象のチェックボックスをクリックして選択してください。", MsgBoxStyle.OkOnly, "対象を選択してください")
             eventArgs.Cancel = True
+            closetype = 2
             Exit Sub
         End If
 
@@ -557,6 +559,8 @@ Friend Class frmJClassDSEL
         Else
             If Val(txtSenPrin(Index).Text) > intTjunMax Then
                 txtSenPrin(Index).Text = Trim(Str(intTjunMax))
+            ElseIf Val(txtSenPrin(Index).Text) < 1 Then
+                txtSenPrin(Index).Text = Trim(Str(gintSenClass(Index).iJUN))
             End If
 
             Call gintSenClassR(Index)

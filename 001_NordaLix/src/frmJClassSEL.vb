@@ -69,12 +69,13 @@ Friend Class frmJClassSEL
         Dim kk, ii As Integer
 
         ' WKintPrnOptClass(k) becomes the class whose rank is k, for at most 32 classes, and slot
-        ' 0 holds the count. intTjunMax itself is clamped to 32 here, which matches the 32-class
+        ' 0 holds the count. The count is limited to 32 here, which matches the 32-class
         ' limit on OK.
         ReDim WKintPrnOptClass(gintClass + 1)
-        If intTjunMax > 32 Then intTjunMax = 32
+        Dim iMax As Integer = intTjunMax
+        If iMax > 32 Then iMax = 32
         For kk = 1 To gintClass
-            If kk <= intTjunMax Then
+            If kk <= iMax Then
                 For ii = 1 To gintClass
                     '-----時限
                     If gintSenClass(ii).iJUN = kk Then
@@ -89,8 +90,8 @@ Friend Class frmJClassSEL
             End If
         Next kk
 
-        If intTjunMax > intTjunMaxMAX Then intTjunMaxMAX = intTjunMax
-        WKintPrnOptClass(0).iNum = intTjunMax
+        If iMax > intTjunMaxMAX Then intTjunMaxMAX = iMax
+        WKintPrnOptClass(0).iNum = iMax
 
     End Sub
 
@@ -140,7 +141,7 @@ Friend Class frmJClassSEL
         ' the highest rank left.
         intTjunMax = 0
         For ii = 1 To gintClass
-            If jj <= gintSenClass(ii).iJUN Then
+            If jj > 0 And jj <= gintSenClass(ii).iJUN Then
                 gintSenClass(ii).iJUN = gintSenClass(ii).iJUN - 1
             End If
             If gintSenClass(ii).iJUN > intTjunMax Then intTjunMax = gintSenClass(ii).iJUN
@@ -384,7 +385,7 @@ Friend Class frmJClassSEL
         ' per page, and 250 classes then need 3 pages.
         PageLow = Int((WidthMax - 1668) / 1700) + 1
         PagePer = PageLow * 20
-        PageMax = Int(gintClass / PagePer) + 1
+        PageMax = Int((gintClass - 1) / PagePer) + 1
         PageNow = 1
         If PageMax > 1 Then
             comSenPrn1(4).Visible = True
@@ -463,6 +464,7 @@ Friend Class frmJClassSEL
                 For jj = 1 To gintClass
                     If iBASYO = Trim(Class_Renamed(jj).strName) Then
                         chkSenPrn1(jj).CheckState = System.Windows.Forms.CheckState.Checked
+                        Call chkSenPrn1_CheckStateChanged(chkSenPrn1(jj), New System.EventArgs())
                         Exit For
                     End If
                 Next jj
@@ -508,12 +510,14 @@ Friend Class frmJClassSEL
             Exit Sub
         ElseIf closetype = 3 Then
             eventArgs.Cancel = True
+            closetype = 2
             Exit Sub
         End If
 
         If iSelCnt = 0 Then
             MsgBox("何も選択されていません。対象のチェックボックスをクリックして選択してください。", MsgBoxStyle.OkOnly, "対象を選択してください")
             eventArgs.Cancel = True
+            closetype = 2
             Exit Sub
         End If
         '空の印刷オプション
@@ -806,6 +810,8 @@ Friend Class frmJClassSEL
         Else
             If Val(txtSenPrin(Index).Text) > intTjunMax Then
                 txtSenPrin(Index).Text = Trim(Str(intTjunMax))
+            ElseIf Val(txtSenPrin(Index).Text) < 1 Then
+                txtSenPrin(Index).Text = Trim(Str(gintSenClass(Index).iJUN))
             End If
             Call gintSenClassR(Index)
         End If

@@ -198,6 +198,8 @@ Friend Class frmJDHHaz
             Call POLNMaker(gra, XOsize * (j - 1) + XGsize + Xsize, YOsize * (i - 1) + YGsize, XOsize * (j - 1) + XGsize, YOsize * (i - 1) + YGsize + Ysize, RGB(255, 0, 0), Linew)
         End If
 
+        gra.Dispose()
+
         Call Picture1_Paint(Picture1)
         Call sfrmPaintALLnMe(Me)
         System.Windows.Forms.Application.DoEvents()
@@ -237,5 +239,6 @@ Friend Class frmJDHHaz
                 End If
             Next
         Next
+        gra.Dispose()
     End Sub
 End Class

@@ -215,7 +215,7 @@ Partial Friend Class frmJID
 
         ' Grid row numbers match gstrAtoB indexes one to one. Rows past the last entry hold
         ' nothing to remove.
-        If i2 < 0 Then Exit Sub
+        If i2 < 1 Then Exit Sub
         If i2 > gintAtoBMAX Then Exit Sub
         ' Each later entry moves up one slot over the clicked one. The last slot is then blanked,
         ' so the table stays packed from index 1.
@@ -230,6 +230,7 @@ Partial Friend Class frmJID
         ' True converts to -1 in VB, so this lowers the count by one only while it is above zero.
         ' For example, 5 becomes 4 and 0 stays 0.
         gintAtoBMAX = gintAtoBMAX + CShort(gintAtoBMAX > 0)
+        sJIDSave()
 
         Call subgrdAtoB_Paint()
     End Sub

@@ -13,9 +13,8 @@ Partial Friend Class frmJID
 
         Select Case KeyAscii
             Case System.Windows.Forms.Keys.Return '文復帰
-                ' Return runs the same validation as leaving the box. The zero key code then
-                ' swallows the key.
-                TextLetter_Leave(TextLetter(Index), New System.EventArgs())
+                ' Return moves focus on, which runs the validation in the leave handler. The zero
+                ' key code then swallows the key.
                 KeyAscii = 0
                 Optss(Index).Focus()
             Case System.Windows.Forms.Keys.Escape 'エスケープ
@@ -37,7 +36,7 @@ Partial Friend Class frmJID
             Exit Sub
         End If
         ' Out-of-range counts such as 0 or 12 are rejected, and focus stays in the box.
-        If TextLetter(Index).Text = "" Or CShort("0" & TextLetter(Index).Text) < 1 Or CShort("0" & TextLetter(Index).Text) > 9 Then
+        If TextLetter(Index).Text = "" Or Val("0" & TextLetter(Index).Text) < 1 Or Val("0" & TextLetter(Index).Text) > 9 Then
             MsgBox("文字数は１～９の範囲で指定してください", MsgBoxStyle.Exclamation, "入力エラー")
             TextLetter(Index).Focus()
             Exit Sub

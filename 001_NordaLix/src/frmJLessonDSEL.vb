@@ -176,8 +176,8 @@ ERRSYORI:
                         closetype = 2
                         Me.Close()
                     Case MsgBoxResult.Cancel, MsgBoxResult.No
-                        ' There is no Close call here; closetype 3 makes FormClosing cancel any
-                        ' close that follows this click.
+                        ' There is no Close call here; closetype 3 makes FormClosing cancel the
+                        ' close that follows this click, once.
                         closetype = 3
                 End Select
             Case 2 '全選択ボタン
@@ -300,7 +300,7 @@ ERRSYORI:
 
         PagePer = PageLow * LowPer
         ' This replaces the PageMax worked out above.
-        PageMax = Int(gintLesson / PagePer) + 1
+        PageMax = Int((gintLesson - 1) / PagePer) + 1
 
         PageNow = 1
 
@@ -434,7 +434,7 @@ ERRSYORI:
         WidthMax = 15 * Me.Width
         PageLow = Int(((WidthMax - 1668) * GSngSysFntHRatio / 1700) * 10 / gintFontRatioL)
         PagePer = PageLow * LowPer
-        PageMax = Int(gintLesson / PagePer) + 1
+        PageMax = Int((gintLesson - 1) / PagePer) + 1
 
         ' The page count can shrink after a font change.
         If PageNow > PageMax Or PageNow <= 0 Then
@@ -453,10 +453,11 @@ ERRSYORI:
         ' Size and page count are updated even while hidden; the per-subject layout waits until
         ' the form is shown.
         If Not Me.Visible Then
+            ResumeLayout(True)
             Exit Sub
         End If
         For I = 1 To gintLesson
-            If gintTColorFlg = 0 Then
+            If gintLColorFlg = 0 Then
                 chkSenPrn1(I).ForeColor = System.Drawing.ColorTranslator.FromOle(&H80000012)
             Else
                 chkSenPrn1(I).ForeColor = System.Drawing.ColorTranslator.FromOle(Lesson(I).lngColor)
@@ -525,11 +526,13 @@ ERRSYORI:
                 mdi2019.Enabled = True
             ElseIf closetype = 3 Then
                 eventArgs.Cancel = True
+                closetype = 2
             Else
                 If no = 0 Then
                     Call MsgBox("何も選択されていません。対象のチェックボックスをクリックして選択してください。", _
                     MsgBoxStyle.OkOnly, "対象を選択してください")
                     eventArgs.Cancel = True
+                    closetype = 2
                 Else
                     'プリントオプション用一時テーブル
                     ReDim WKintPrnOptLesson(gintLesson + 1)
@@ -645,6 +648,9 @@ ERRSYORI:
             ' Numbers above the current maximum are pulled down to it, so the order keeps no gaps.
             If Val(txtSenPrin(Index).Text) > intTjunMax Then
                 txtSenPrin(Index).Text = Trim(Str(intTjunMax))
+            ElseIf Val(txtSenPrin(Index).Text) < 1 Then
+                ' Zero, negative or non-numeric entries keep the current number.
+                txtSenPrin(Index).Text = Trim(Str(gintSenLesson(Index).iJUN))
             End If
             Call gintSenlessonR(Index)
         End If

@@ -97,13 +97,14 @@ Partial Friend Class frmJLessonSEL
     ''' lesson's index.
     ''' </summary>
     Private Sub sworkSet()
-        Dim i, ik As Integer
+        Dim i, ik As Integer, iMax As Integer
 
         ReDim WKintPrnOptLesson(gintLesson + 1)
         ' 32 is the same ceiling the 次へ button enforces; slots past it are cleared.
-        If intTjunMax > 32 Then intTjunMax = 32
+        iMax = intTjunMax
+        If iMax > 32 Then iMax = 32
         For i = 1 To gintLesson
-            If i <= intTjunMax Then
+            If i <= iMax Then
                 For ik = 1 To gintLesson
                     If gintSenLesson(ik).iJUN = i Then WKintPrnOptLesson(i) = gintSenLesson(ik).Clones() : WKintPrnOptLesson(i).iNum = ik : Exit For
                 Next ik
@@ -111,9 +112,9 @@ Partial Friend Class frmJLessonSEL
                 WKintPrnOptLesson(i).FLG = 0 : WKintPrnOptLesson(i).iNum = 0
             End If
         Next i
-        If intTjunMax > intTjunMaxMAX Then intTjunMaxMAX = intTjunMax '1.3.41
+        If iMax > intTjunMaxMAX Then intTjunMaxMAX = iMax '1.3.41
         ' Slot 0 carries the count that lblPaint and later steps read.
-        WKintPrnOptLesson(0).iNum = intTjunMax
+        WKintPrnOptLesson(0).iNum = iMax
     End Sub
     Private Sub lblPaint()
         Dim i As Integer, KamokuC As String = ""
@@ -121,7 +122,7 @@ Partial Friend Class frmJLessonSEL
         LblTeach.Text = " "
         For i = 1 To WKintPrnOptTeach(0).iNum
             ' Teacher i is paired with the subject at order i.
-            If i <= WKintPrnOptLesson(0).iNum Then KamokuC = Trim(Lesson(WKintPrnOptLesson(i).iNum).strName)
+            If i <= WKintPrnOptLesson(0).iNum Then KamokuC = Trim(Lesson(WKintPrnOptLesson(i).iNum).strName) Else KamokuC = ""
             LblTeach.Text = LblTeach.Text & Trim(Teach(WKintPrnOptTeach(i).iNum).strName)
             If KamokuC <> "" Then LblTeach.Text = LblTeach.Text & "(" & KamokuC & ")"
             If i <> WKintPrnOptTeach(0).iNum Then LblTeach.Text = LblTeach.Text & "、"
@@ -160,6 +161,7 @@ Partial Friend Class frmJLessonSEL
             If tmp <> "" Then
                 gintKTANI(index) = i
             Else
+                gintSenLesson(index).FLG = 0
                 chkSenPrn1(index).CheckState = System.Windows.Forms.CheckState.Unchecked
                 ' go must be reset before leaving, or every later tick would be ignored.
                 go = False
@@ -359,7 +361,7 @@ Partial Friend Class frmJLessonSEL
         PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioL)
         PagePer = PageLow * LowPer
         ' This overrides the estimate above; PagePer 60 with 50 lessons gives one page.
-        PageMax = Int(CDbl(gintLesson) / CDbl(PagePer)) + 1
+        PageMax = Int(CDbl(gintLesson - 1) / CDbl(PagePer)) + 1
         PageNow = 1
         If PageMax > 1 Then
             comSenPrn1(4).Visible = True : comSenPrn1(4).Enabled = True
@@ -476,7 +478,7 @@ Partial Friend Class frmJLessonSEL
 
         PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioL)
         PagePer = PageLow * LowPer
-        PageMax = Int(CDbl(gintLesson) / CDbl(PagePer)) + 1
+        PageMax = Int(CDbl(gintLesson - 1) / CDbl(PagePer)) + 1
         ' Keeps the current page valid when the page count shrinks.
         If PageNow > PageMax Or PageNow <= 0 Then PageNow = 1
         If PageMax > 1 Then
@@ -487,9 +489,9 @@ Partial Friend Class frmJLessonSEL
         End If
         ' The page figures and paging button are always updated; the controls are only moved on a
         ' visible form.
-        If Me.Visible = False Then Exit Sub
+        If Me.Visible = False Then Me.ResumeLayout(True) : Exit Sub
         For i = 1 To gintLesson
-            If gintTColorFlg = 0 Then
+            If gintLColorFlg = 0 Then
                 chkSenPrn1(i).ForeColor = System.Drawing.ColorTranslator.FromOle(&H80000012)
             Else
                 chkSenPrn1(i).ForeColor = System.Drawing.ColorTranslator.FromOle(Lesson(i).lngColor)
@@ -552,11 +554,12 @@ Partial Friend Class frmJLessonSEL
             frmJyugyo.frmJyugyo_Paint(frmJyugyo, True)
             mdi2019.Enabled = True
         ElseIf closetype = 3 Then
-            eventArgs.Cancel = True
+            eventArgs.Cancel = True : closetype = 2
         Else
             If j = 0 Then
                 MsgBox("何も選択されていません。対象のチェックボックスをクリックして選択してください。", MsgBoxStyle.OkOnly, "対象を選択してください")
                 eventArgs.Cancel = True
+                closetype = 2
             Else
                 sworkSet()
                 frmJyugyo.grdJyu_ALL()
@@ -645,6 +648,7 @@ Partial Friend Class frmJLessonSEL
         If txtSenPrin(Index).Text = "" Then chkSenPrn1(Index).CheckState = System.Windows.Forms.CheckState.Unchecked : GoTo pendHandler
         ' Numbers above the highest one handed out are clamped to it.
         If Val(txtSenPrin(Index).Text) > intTjunMax Then txtSenPrin(Index).Text = Trim(Str(intTjunMax))
+        If Val(txtSenPrin(Index).Text) < 1 Then txtSenPrin(Index).Text = Trim(Str(gintSenLesson(Index).iJUN))
         gintSenlessonR(Index)
 
 pendHandler:

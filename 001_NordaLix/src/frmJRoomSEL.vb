@@ -12,8 +12,8 @@ Friend Class frmJRoomSEL
 	Public comSenPrn1() As System.Windows.Forms.Button
 	Public txtSenPrin() As System.Windows.Forms.TextBox
 	''' <summary>
-	''' 1 goes on to class choice, 2 closes as a cancel, 3 keeps the form open. It stays 3 after a
-	''' refused cancel, so FormClosing refuses any close until a button sets it again.
+	''' 1 goes on to class choice, 2 closes as a cancel, 3 keeps the form open. After a refused
+	''' cancel, FormClosing refuses the one close that the Cancel button starts and sets 2 again.
 	''' </summary>
 	Dim closetype As Integer = 2
 	Dim WidthMax As Integer
@@ -123,10 +123,11 @@ Friend Class frmJRoomSEL
 		ReDim WKintPrnOptRoom(gintRoom + 1)
 		Dim intJun As Integer
 		' The count is capped at 32, the same limit the Next button checks.
-		If intTjunMax > 32 Then intTjunMax = 32
+		Dim intCnt As Integer = intTjunMax
+		If intCnt > 32 Then intCnt = 32
 		Dim I As Integer '教室数
 		For intJun = 1 To gintRoom
-			If intJun <= intTjunMax Then
+			If intJun <= intCnt Then
 				For I = 1 To gintRoom
 					If gintSenRoom(I).iJUN = intJun Then
 						WKintPrnOptRoom(intJun) = gintSenRoom(I).Clones
@@ -140,8 +141,8 @@ Friend Class frmJRoomSEL
 			End If
 		Next
 
-		If intTjunMax > intTjunMaxMAX Then intTjunMaxMAX = intTjunMax
-		WKintPrnOptRoom(0).iNum = intTjunMax
+		If intCnt > intTjunMaxMAX Then intTjunMaxMAX = intCnt
+		WKintPrnOptRoom(0).iNum = intCnt
 	End Sub
 
 	''' <summary>
@@ -383,7 +384,7 @@ Friend Class frmJRoomSEL
 		PageLow = Int((WidthMax - (790 + 75 + 300)) / (1500 + 175)) + 1
 		PagePer = PageLow * 20
 		' Example: 45 rooms at 20 a page give 3 pages.
-		PageMax = Int(gintRoom / PagePer) + 1
+		PageMax = Int((gintRoom - 1) / PagePer) + 1
 
 		PageNow = 1
 
@@ -478,12 +479,14 @@ Friend Class frmJRoomSEL
 		Else
 			If closetype = 3 Then
 				eventArgs.Cancel = True
+				closetype = 2
 			Else
 
 				'入力チエック
 				If j = 0 Then
 					MsgBox("何も選択されていません。対象のチェックボックスをクリックして選択してください。", MsgBoxStyle.OkOnly, "対象を選択してください")
 					eventArgs.Cancel = True
+					closetype = 2
 					Exit Sub
 				End If
 
@@ -567,6 +570,8 @@ Friend Class frmJRoomSEL
 			' An order above the current highest is lowered to it, so it cannot leave a gap.
 			If Val(txtSenPrin(Index).Text) > intTjunMax Then
 				txtSenPrin(Index).Text = Trim(Str(intTjunMax))
+			ElseIf Val(txtSenPrin(Index).Text) < 1 Then
+				txtSenPrin(Index).Text = Trim(Str(gintSenRoom(Index).iJUN))
 			End If
 			gintSenRoomR(Index)
 

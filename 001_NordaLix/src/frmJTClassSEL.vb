@@ -68,11 +68,12 @@ Friend Class frmJTClassSEL
         Dim I As Integer
         Dim C As Integer
         ReDim prin.WKintPrnOptClass(定義.gintClass + 1)
-        If intTjunMax > 32 Then
-            intTjunMax = 32
+        Dim N As Integer = intTjunMax
+        If N > 32 Then
+            N = 32
         End If
         For I = 1 To 定義.gintClass
-            If I <= intTjunMax Then
+            If I <= N Then
                 For C = 1 To 定義.gintClass
                     If prin.gintSenClass(C).iJUN = I Then
                         prin.WKintPrnOptClass(I) = prin.gintSenClass(C).Clones()
@@ -85,10 +86,10 @@ Friend Class frmJTClassSEL
                 prin.WKintPrnOptClass(I).iNum = 0
             End If
         Next
-        If intTjunMax > 定義.intTjunMaxMAX Then
-            定義.intTjunMaxMAX = intTjunMax
+        If N > 定義.intTjunMaxMAX Then
+            定義.intTjunMaxMAX = N
         End If
-        prin.WKintPrnOptClass(0).iNum = intTjunMax
+        prin.WKintPrnOptClass(0).iNum = N
     End Sub
 	Private Sub chkSenPrn1_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		Dim Index As Integer = eventSender.Tag
@@ -382,6 +383,7 @@ Friend Class frmJTClassSEL
             If cnt = 0 Then
                 MsgBox("何も選択されていません。対象のチェックボックスをクリックして選択してください。", MsgBoxStyle.OkOnly, "対象を選択してください")
                 eventArgs.Cancel = True
+                closetype = 2
                 Exit Sub
             End If
             ' On completion the class list is rebuilt in class-number order, not in the order the

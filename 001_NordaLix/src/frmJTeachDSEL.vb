@@ -436,7 +436,7 @@ Friend Class frmJTeachDSEL
         ' 1700) = 3, so PagePer is 3 * LowPer.
         PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioT)
         PagePer = PageLow * LowPer
-        PageMax = Int(gintTeach / PagePer) + 1
+        PageMax = Int((gintTeach - 1) / PagePer) + 1
         PageNow = 1
 
         If PageMax > 1 Then
@@ -557,7 +557,7 @@ Friend Class frmJTeachDSEL
         WidthMax = Me.Width * 15
         PageLow = Int(((WidthMax - 1668) / 1700) * 10 * GSngSysFntHRatio / gintFontRatioT)
         PagePer = PageLow * LowPer
-        PageMax = Int(gintTeach / PagePer) + 1 'add (ver.2)
+        PageMax = Int((gintTeach - 1) / PagePer) + 1 'add (ver.2)
         ' Keeps the current page when it still exists after the column count changes.
         If PageNow > PageMax Or PageNow <= 0 Then
             PageNow = 1
@@ -574,6 +574,7 @@ Friend Class frmJTeachDSEL
 
         ' While the form is hidden, only the page values and the page button are updated.
         If Visible = False Then
+            Me.ResumeLayout(True)
             Exit Sub
         End If
 
@@ -668,6 +669,7 @@ Friend Class frmJTeachDSEL
             If TarNo = 0 Then
                 MsgBox("何も選択されていません。対象のチェックボックスをクリックして選択してください。", MsgBoxStyle.OkOnly, "対象を選択してください")
                 eventArgs.Cancel = True
+                closetype = 2
                 Exit Sub
             End If
 
@@ -791,6 +793,8 @@ Friend Class frmJTeachDSEL
             ' becomes 5.
             If Val(txtSenPrin(Index).Text) > intTjunMax Then
                 txtSenPrin(Index).Text = Trim(Str(intTjunMax))
+            ElseIf Val(txtSenPrin(Index).Text) < 1 Then
+                txtSenPrin(Index).Text = Trim(Str(gintSenTeach(Index).iJUN))
             End If
             Call gintSenTeachR(Index)
         End If

@@ -328,6 +328,7 @@ Friend Class frmJTeachSEL
         On Error Resume Next
 		'2009.11.28
 		Me.Width = CInt(0.06666666666666667 * (15 * mdi2019.Width - 300 / GSngSysFntHRatio))
+		WidthMax = 15 * Me.Width - 0
 		If gintTeach > 16 Then '24
             ' One column per LowPer teachers plus a 1668-twip margin. Example: 50 teachers at
             ' LowPer 20 need 3 columns, (5100 + 1668) / 15 = 451 px.
@@ -337,7 +338,6 @@ Friend Class frmJTeachSEL
             Me.Width = CInt(8300 / 15 / GSngSysFntHRatio)
             Me.Height = CInt(5600 / 15 / GSngSysFntHRatio)
 		End If
-		WidthMax = 15 * Me.Width - 0
 
         If 15 * Me.Width >= WidthMax Then
             '2000/07/18
@@ -358,7 +358,7 @@ Friend Class frmJTeachSEL
         '2000/02/23
         PageLow = Int((WidthMax - 1668 - 0) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioT)
         PagePer = PageLow * LowPer
-        PageMax = Int(gintTeach / PagePer) + 1
+        PageMax = Int((gintTeach - 1) / PagePer) + 1
         PageNow = 1
         If PageMax > 1 Then
             comSenPrn1(4).Visible = True
@@ -470,7 +470,7 @@ Friend Class frmJTeachSEL
         '2000/02/23
         PageLow = Int((WidthMax - 1668 - 0) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioT)
         PagePer = PageLow * LowPer
-        PageMax = Int(gintTeach / PagePer) + 1
+        PageMax = Int((gintTeach - 1) / PagePer) + 1
         ' Page size may have changed with the font, so an out-of-range current page falls back to
         ' 1.
         If PageNow > PageMax Or PageNow <= 0 Then
@@ -662,9 +662,12 @@ Friend Class frmJTeachSEL
             chkSenPrn1(Index).CheckState = 0
 
         Else
-            ' Numbers above the current highest are clamped to it before reordering.
+            ' Numbers above the current highest are clamped to it, and numbers below 1 keep the
+            ' current one, before reordering.
             If Val(txtSenPrin(Index).Text) > intTjunMax Then
                 txtSenPrin(Index).Text = Trim(Str(intTjunMax))
+            ElseIf Val(txtSenPrin(Index).Text) < 1 Then
+                txtSenPrin(Index).Text = Trim(Str(gintSenTeach(Index).iJUN))
             End If
             gintSenTeachR(Index)
         End If

@@ -85,7 +85,7 @@ Partial Friend Class frmJiTeachSEL
             ' InStr gives the match position, so any nonzero value is a hit and the
             ' lowest-numbered teacher wins. The page is not changed, so the match may be on a
             ' hidden page.
-            If InStr(Trim(Teach(x).strName), Trim(strTK_Name)) Then
+            If InStr(Trim(Teach(x).strName), Trim(strTK_Name)) > 0 AndAlso chkSenPrn1(x).Enabled Then
                 rc = 1
                 chkSenPrn1(x).Checked = True
                 Exit For
@@ -116,7 +116,7 @@ Err_Exit:
                         closetype = 2
                         Me.Close()
                     Case MsgBoxResult.Cancel, MsgBoxResult.No
-                        closetype = 3
+                        closetype = 2
                 End Select
 
             ' Hides the current page's range, advances with a wrap to page 1, then shows the new
@@ -202,7 +202,7 @@ Err_Exit:
         ' WidthMax 8300: Int(6632 / 1700) = 3 columns, so PagePer = 60.
         PageLow = Int(((WidthMax - 1668) * GSngSysFntHRatio) / 1700 * 10 / gintFontRatioT)
         PagePer = PageLow * LowPer
-        PageMax = Int(gintTeach / PagePer) + 1
+        PageMax = Int((gintTeach - 1) / PagePer) + 1
         PageNow = 1
         Dim i As Integer
         If PageMax > 1 Then
@@ -286,7 +286,7 @@ Err_Exit:
 
         PageLow = Int(((WidthMax - 1668) * GSngSysFntHRatio) / 1700 * 10 / gintFontRatioT)
         PagePer = PageLow * LowPer
-        PageMax = Int(gintTeach / PagePer) + 1
+        PageMax = Int((gintTeach - 1) / PagePer) + 1
         ' Keeps the current page valid when a size change lowers the page count.
         If PageNow > PageMax Or PageNow <= 0 Then
             PageNow = 1
@@ -371,9 +371,6 @@ NextTeachSEL:
 
 
         If closetype = 2 Then Exit Sub
-        ' Type 3 means the user declined the cancel prompt. The cancel button carries
-        ' DialogResult.Cancel, so the form tries to close anyway; cancelling the close here keeps
-        ' it open.
         If closetype = 3 Then eventArgs.Cancel = True  :  Exit Sub
 
         If JisyuTTH = 0 Then

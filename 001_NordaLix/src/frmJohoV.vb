@@ -47,8 +47,8 @@ Friend Class frmJohoV
         ' Command3 is indexed by this Tag.
         Select Case index
             Case 0
-                ' The view moves forward only while the new first tile is still within gintTeach.
-                If CurPoint + Pcount <= 定義.gintTeach Then
+                ' The view moves forward only while the new first tile is still within TenatblVCnt.
+                If CurPoint + Pcount <= TenatblVCnt Then
                     CurPoint = CurPoint + Pcount
                     frmJohoV_Paint(Me)
                     System.Windows.Forms.Application.DoEvents()
@@ -221,12 +221,12 @@ Friend Class frmJohoV
         pY = ((ViewYpV - 20) / 15 - fonSZW * 1.333) / gintHour * 0.8
         pYY = ((ViewYpV - 20) / 15 - fonSZW * 1.333) / gintHour
 
-        ' Pages are counted as Int(CurPoint / Pcount). With Pcount 6, 1 stays 1 and 7 stays 7,
-        ' while 5 becomes 1 and 12 becomes 13. With Pcount 1 every index is already a page start.
-        If Pcount > 1 Then CurPoint = Int(CurPoint / Pcount) * Pcount + 1                       'stepを明示する
+        ' Pages are counted as Int((CurPoint - 1) / Pcount). With Pcount 6, 1 stays 1 and 7 stays 7,
+        ' while 5 becomes 1 and 12 becomes 7. With Pcount 1 every index is already a page start.
+        If Pcount > 1 Then CurPoint = Int((CurPoint - 1) / Pcount) * Pcount + 1                       'stepを明示する
         ' Past the last page the view wraps to the first. The bound here and in the forward button
-        ' is gintTeach, not TenatblVCnt.
-        If CurPoint > 定義.gintTeach Then CurPoint = 1
+        ' is TenatblVCnt, the number of tiles.
+        If CurPoint > TenatblVCnt Then CurPoint = 1
 
         'ピクチャーボックスの削除
         Array.ForEach(Picture1, Sub(pic) If pic IsNot Nothing Then pic.Dispose())
@@ -379,13 +379,13 @@ Friend Class frmJohoV
         Err.Clear()
 
         '表示の大きさ、位置を保存
-        ViewXFV = Me.Width * 15
-        ViewYFV = Me.Height * 15
+        ViewXFV = Me.Width * 15 * GSngSysFntHRatio
+        ViewYFV = Me.Height * 15 * GSngSysFntHRatio
 
         SaveSetting("nordaLixT", "SIZE", "ViewXpV", ViewXpV)
         SaveSetting("nordaLixT", "SIZE", "ViewYpV", ViewYpV)
-        SaveSetting("nordaLixT", "SIZE", "ViewXFV", ViewXFV * GSngSysFntHRatio)
-        SaveSetting("nordaLixT", "SIZE", "ViewYFV", ViewYFV * GSngSysFntHRatio)
+        SaveSetting("nordaLixT", "SIZE", "ViewXFV", ViewXFV)
+        SaveSetting("nordaLixT", "SIZE", "ViewYFV", ViewYFV)
 
         ' Any Resize raised while closing must not rebuild tiles.
         XX = 0  '再表示を行わない様にフラグセット。
@@ -560,6 +560,7 @@ Friend Class frmJohoV
                 PRcaMaker(ClsO(KNO), objGraphicClass, wkX1, wkY2, pX, pY)    '基本図の表示
             Next
         Next
+        objGraphicClass.Dispose()
         isBusy = False                                'ビジー解除
         System.Windows.Forms.Application.DoEvents()
     End Sub
@@ -677,6 +678,7 @@ Friend Class frmJohoV
                 PRcaMaker(ClsO(KNO), objGraphicRoom, pXX * (ix - 1), pYY * (jx - 1) + fonSZW * 1.333F, pX, pY)       '基本図の表示
             Next
         Next
+        objGraphicRoom.Dispose()
 
         isBusy = False                                'ビジー解除
         System.Windows.Forms.Application.DoEvents()
@@ -716,6 +718,7 @@ Friend Class frmJohoV
         Exit Sub
 ' Any error in this handler ends with the low-resource message below.
 L0:
+        isBusy = False
         System.Windows.Forms.Application.DoEvents()
         Err.Clear()                                     'エラーをクリア
         Resume L1
@@ -836,6 +839,7 @@ L1:
                 PRcaMaker(ClsO(KNO), objGraphicTeach, pXX * (ix - 1), pYY * (jx - 1) + fonSZW * 1.333F, pX, pY)      '基本図の表示
             Next jx
         Next ix
+        objGraphicTeach.Dispose()
         isBusy = False                                'ビジー解除
         System.Windows.Forms.Application.DoEvents()
     End Sub
@@ -951,6 +955,7 @@ L1:
                 PRcaMaker(ClsO(KNO), objGraphiclesson, pXX * (ix - 1), pYY * (jx - 1) + fonSZW * 1.333F, pX, pY)       '基本図の表示
             Next jx
         Next ix
+        objGraphiclesson.Dispose()
         isBusy = False                                'ビジー解除
         System.Windows.Forms.Application.DoEvents()
     End Sub

@@ -461,8 +461,8 @@ Partial Friend Class frmJyugyo
             Case 0
                 Picture3.Visible = True
                 Picture3.Focus()
-                ' Resets the search position to row 1.
-                JNO = 1
+                ' Resets the search position to just before row 1.
+                JNO = 0
             Case 1
                 If iSerch > 0 And iSerch <= 定義.gintTeach And JNO < 定義.gintJyugyo Then
                     Dim i As Integer

@@ -528,7 +528,7 @@ Partial Friend Class frmJyugyo
                     If JUGYO(JNO).JYU.numMAX > 0 Then ComboN.SelectedIndex = JUGYO(JNO).JYU.numMAX
                     ComboN.Focus()
                 End If
-            Case 7 To 32
+            Case 7 To 38
                 If JNO > 0 Then
                     ' j is the period number: column 9 is period 3, which warns when numMAX is 2.
                     j = Colin - 6

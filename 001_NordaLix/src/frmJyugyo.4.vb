@@ -113,6 +113,9 @@ Partial Friend Class frmJyugyo
                 M2 = ROWSEL
             End If
 
+            If M1 < 1 Then M1 = 1
+            If M2 > gintJyugyo Then M2 = gintJyugyo
+
             kfrom = M1
             kto = M2
             For i = kfrom To kto

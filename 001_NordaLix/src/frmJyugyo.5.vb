@@ -52,10 +52,10 @@ Partial Friend Class frmJyugyo
         ' 3. A click in the last 2% gives a day past gintDay and is ignored.
         Dayx = VB.Int((X / pXX)) + 1
         HRx = VB.Int((Y / pYY)) + 1
-        If Dayx > gintDay Then Exit Sub
-        If HRx > gintHour Then Exit Sub
-        If Dayx <= 0 Then Exit Sub
-        If HRx <= 0 Then Exit Sub
+        If Dayx > gintDay Then Picture1.ResumeLayout() : Exit Sub
+        If HRx > gintHour Then Picture1.ResumeLayout() : Exit Sub
+        If Dayx <= 0 Then Picture1.ResumeLayout() : Exit Sub
+        If HRx <= 0 Then Picture1.ResumeLayout() : Exit Sub
 
         ' Class and lesson are always required. The room may be 0 when gSPFlg2 is 5 or more, and
         ' the teacher may be 0 when gSPFlg is 5 or more.
@@ -66,6 +66,7 @@ Partial Friend Class frmJyugyo
         GoTo Skip2
 Skip1:
         MsgBox("授業を駒入れするために必要な設定項目が不足しています。設定を確認してください。", MsgBoxStyle.OkOnly, "サンプルのＡＩ時間割 2019 Pro 体験版　")
+        Picture1.ResumeLayout()
         Exit Sub
 Skip2:
         '必要項目設定済み
@@ -277,7 +278,7 @@ Skip2:
                 For B = 1 To DDCnt
                     ' Subtracting 10 turns each fixed code 20-23 of the block into the matching
                     ' 10-13, in both the cell grid and the slot options.
-                    JUGYO(JNO).iOPT.iNM(Dayx, HRx + B - 1) = JUGYO(JNO).iOPT.iNM(Dayx, HRx + B - 1) - 10
+                    JUGYO(JNO).iOPT.iNM(JUGYO(JNO).JYU.intDnum(DDJ + B - 1), JUGYO(JNO).JYU.intHnum(DDJ + B - 1)) = JUGYO(JNO).iOPT.iNM(JUGYO(JNO).JYU.intDnum(DDJ + B - 1), JUGYO(JNO).JYU.intHnum(DDJ + B - 1)) - 10
                     JUGYO(JNO).JYU.intHOPT(DDJ + B - 1) = JUGYO(JNO).JYU.intHOPT(DDJ + B - 1) - 10
                 Next B
                 grdJyu.Item(0, JNO).Value = ""
@@ -459,14 +460,19 @@ Skip2:
                 g.DrawImage(ClsO(OPTSYMBOL), X, Y, XJ, YJ)
 
                 If tyu > 0 Then
-                    w1 = X : h1 = Y : g.DrawString(tyu, Picture1.Font, New SolidBrush(Picture1.ForeColor), w1, h1)
+                    Using br As New SolidBrush(Picture1.ForeColor)
+                        w1 = X : h1 = Y : g.DrawString(tyu, Picture1.Font, br, w1, h1)
+                    End Using
                     If JCNO - 6 = tyu Then
-                        g.DrawRectangle(New Pen(ColorTranslator.FromOle(RGB(0, 128, 255)), TSX), X, Y, XJ, YJ)
+                        Using pn As New Pen(ColorTranslator.FromOle(RGB(0, 128, 255)), TSX)
+                            g.DrawRectangle(pn, X, Y, XJ, YJ)
+                        End Using
                     End If
                 End If
 
             Next K
         Next J
+        g.Dispose()
         Picture1.ResumeLayout(False)
     End Sub
 
@@ -537,6 +543,7 @@ Skip2:
                 End If
             Next K
         Next J
+        g.Dispose()
 
     End Sub
 

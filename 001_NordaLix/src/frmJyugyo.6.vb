@@ -56,7 +56,11 @@ Partial Friend Class frmJyugyo
 
         ' Font size comes from the picture width split into TxX columns. Each name is cut to 6
         ' characters below.
+        Dim oldFont As System.Drawing.Font = Picture3.Font
         Picture3.Font = FandS.CFontSize(Picture3.Font, Picture3.Width / 7 / TxX * 0.75)
+        If oldFont IsNot Picture3.Font AndAlso (Picture3.Parent Is Nothing OrElse oldFont IsNot Picture3.Parent.Font) Then
+            oldFont.Dispose()
+        End If
 
         For iY = 1 To TyY
             iTy = (iY - 1) * TySize
@@ -71,6 +75,7 @@ Partial Friend Class frmJyugyo
                 End If
             Next iX
         Next iY
+        obj.Dispose()
     End Sub
     Private Sub TextName_KeyUp(sender As Object, e As KeyEventArgs) Handles TextName.KeyUp
         Dim KeyCode As Integer = e.KeyValue
@@ -245,6 +250,10 @@ Err_Renamed:
         End If
 
     End Sub
+    Private Sub grdJyu_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdJyu.KeyDown
+        ' Enter keeps the current row selected so that KeyUp acts on it.
+        If e.KeyCode = Keys.Enter Then e.Handled = True
+    End Sub
     Private Sub grdJyu_SelectionChanged(sender As Object, e As EventArgs) Handles grdJyu.SelectionChanged
         '   見出しは処理をしない
         If grdJyu.SelectedCells.Count > 0 Then
@@ -252,16 +261,16 @@ Err_Renamed:
             If grdJyu.SelectedCells(0).RowIndex < 1 Then Exit Sub
             If grdJyu.SelectedCells(0).RowIndex > gintJyugyo Then Exit Sub '-[2012/02/23]
             JNO = grdJyu.SelectedCells(0).RowIndex
+            ' This reads iq before it is updated. Moving to another row resets the remembered
+            ' column to 7.
+            If iq <> JNO Then JCNO = 7
+            iq = JNO
             If grdJyu.SelectedCells(0).Value <> "" Then
                 If JCNO <> grdJyu.SelectedCells(0).ColumnIndex Then
                     ' Columns from 7 on are remembered in JCNO only when the cell is not empty.
                     If grdJyu.SelectedCells(0).ColumnIndex >= 7 Then JCNO = grdJyu.SelectedCells(0).ColumnIndex
                 End If
             End If
-            ' This reads iq before it is updated. Moving to another row resets the remembered
-            ' column to 7.
-            If iq <> JNO Then JCNO = 7
-            iq = JNO
             frmJyugyo_Paint(Me, False)
         End If
     End Sub

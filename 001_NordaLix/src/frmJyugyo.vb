@@ -109,6 +109,7 @@ EventExitSub: 'サブ処理を終了
         'クラスコントロール
         On Error Resume Next
         Dim i, j, J1 As Integer
+        J1 = 定義.JUGYO(JNO).CRLT.intC
         If comboC.SelectedIndex >= 0 Then
             If comboC.SelectedIndex <> 定義.JUGYO(JNO).CRLT.intC Then
                 ' The undo history is recorded before any field changes, so it holds the lesson as
@@ -152,7 +153,7 @@ EventExitSub: 'サブ処理を終了
             End If
         End If
         comboC.Visible = False
-        If 定義.JUGYO(JNO).JYU.numMAX = 0 And 定義.JUGYO(JNO).CRLT.intC > 0 And GrdFlg = 0 And JNO = J1 Then
+        If 定義.JUGYO(JNO).JYU.numMAX = 0 And 定義.JUGYO(JNO).CRLT.intC > 0 And GrdFlg = 0 And J1 <> 定義.JUGYO(JNO).CRLT.intC Then
             ComboN.Top = grdJyu.Top + grdJyu.GetCellDisplayRectangle(6, JNO, False).Top
             ComboN.Left = grdJyu.Left + grdJyu.GetCellDisplayRectangle(6, JNO, False).Left
             ComboN.Visible = True

@@ -262,7 +262,7 @@ Partial Friend Class frmKClassSEL
         ' twips at ratio 1 gives 3 columns and 60 classes per page.
         PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700) + 1  '　最小表示ページ数
         PagePer = PageLow * 20
-        PageMax = Int(gintClass / PagePer) + 1
+        PageMax = Int((gintClass - 1) / PagePer) + 1
         PageNow = 1
         If PageMax > 1 Then
             comSenPrn1(4).Visible = True
@@ -490,10 +490,10 @@ Partial Friend Class frmKClassSEL
                             If (i < WKintPrnOptClass(0).iNum) And (n < work3(j)) Then
                                 WKCLASS(j + 1) = WKCLASS(j + 1) & ","
                             End If
-                            If n = work3(j) Then
+                            If n >= work3(j) Then
                                 n = 0
                                 j = j + 1
-                                If j > jj Then Exit For
+                                If j > jj Or j >= Slen Then Exit For
                             End If
                         Next
                     End If
@@ -694,6 +694,7 @@ Partial Friend Class frmKClassSEL
             chkSenPrn1(Index).CheckState = System.Windows.Forms.CheckState.Unchecked
         Else
 
+            If Val(txtSenPrin(Index).Text) < 1 Then txtSenPrin(Index).Text = Trim(Str(gintSenClass(Index).iJUN))
             If Val(txtSenPrin(Index).Text) > intTjunMax Then txtSenPrin(Index).Text = Trim(Str(intTjunMax))
             Call gintSenClassR(Index)
         End If

@@ -88,12 +88,13 @@ Friend Class frmKLessonSEL
 		ReDim WKintPrnOptLesson(定義.gintLesson + 1)  'まず全部クリアする
 		
 		' 32 matches the most subjects the Next button accepts.
-		If (intTjunMax > 32) Then
-			intTjunMax = 32
+		Dim iMax As Integer = intTjunMax
+		If (iMax > 32) Then
+			iMax = 32
 		End If
 		Dim I, J As Integer
 		For I = 1 To 定義.gintLesson
-			If (I <= intTjunMax) Then
+			If (I <= iMax) Then
 				For J = 1 To 定義.gintLesson
 					If (gintSenLesson(J).iJUN = I) Then
 						WKintPrnOptLesson(I) = gintSenLesson(J).Clones
@@ -106,11 +107,11 @@ Friend Class frmKLessonSEL
 				WKintPrnOptLesson(I).iNum = 0
 			End If
 		Next 
-		If (intTjunMaxMAX < intTjunMax) Then
-			intTjunMaxMAX = intTjunMax
+		If (intTjunMaxMAX < iMax) Then
+			intTjunMaxMAX = iMax
 		End If
 		' Slot 0 carries the count of filled slots instead of a subject.
-		WKintPrnOptLesson(0).iNum = intTjunMax
+		WKintPrnOptLesson(0).iNum = iMax
 	End Sub
 	
 	Private Sub lblPaint()
@@ -120,6 +121,7 @@ Friend Class frmKLessonSEL
 		STR1 = ""
 		Me.LblTeach.Text = " "
 		For I = 1 To WKintPrnOptTeach(0).iNum
+			STR1 = ""
 			If (I <= WKintPrnOptLesson(0).iNum) Then
 				STR1 = Trim(定義.Lesson(WKintPrnOptLesson(I).iNum).strName)
 			End If
@@ -174,6 +176,7 @@ Friend Class frmKLessonSEL
 				If (strTani <> "") Then
 					gintKTANI(Index) = w_Buf
 				Else
+					gintSenLesson(Index).FLG = 0
 					chkSenPrn1(Index).CheckState = System.Windows.Forms.CheckState.Unchecked
 					b2Flg = False
 					b4Flg = False
@@ -386,7 +389,7 @@ SYOKI:
 		' with 20 rows PagePer is 120, and 130 subjects need 2 pages.
 		PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioL)
 		PagePer = PageLow * LowPer
-		PageMax = Int(定義.gintLesson / PagePer) + 1
+		PageMax = Int((定義.gintLesson - 1) / PagePer) + 1
 		PageNow = 1
 		If (PageMax > 1) Then
 			Me.comSenPrn1(4).Visible = True    '表示頁切替ボタン
@@ -490,7 +493,7 @@ SYOKI:
 		WidthMax = 15 * Me.Width
 		PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioL)
 		PagePer = PageLow * LowPer
-		PageMax = Int(定義.gintLesson / PagePer) + 1
+		PageMax = Int((定義.gintLesson - 1) / PagePer) + 1
 		' The current page is kept while it still exists after the page count changes.
 		If (PageNow > PageMax Or PageNow <= 0) Then
 			PageNow = 1
@@ -677,6 +680,8 @@ SYOKI:
 			' 5.
 			If (Val(txtSenPrin(Index).Text) > intTjunMax) Then
 				txtSenPrin(Index).Text = Trim(Str(intTjunMax))
+			ElseIf (Val(txtSenPrin(Index).Text) < 1) Then
+				txtSenPrin(Index).Text = Trim(Str(gintSenLesson(Index).iJUN))
 			End If
 			Call gintSenlessonR(Index)
 		End If

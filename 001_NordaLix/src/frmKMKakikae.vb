@@ -171,6 +171,7 @@ Friend Class frmKMKakikae
 				TesuCNT = TesuCNT + 1
 				ItteCount = ItteCount + 1
 				
+				Dim KUpdFlg As Integer = gintUpdateFlg
 				gintUpdateFlg = 1
 				
 				JisyuTT = TeDDS.sTT
@@ -286,6 +287,9 @@ Friend Class frmKMKakikae
 						gintOPTMAX = Konaji
 						gintOPTREN = KOPTREN
 						gintOPT1JKN = K1jknSET
+						TesuCNT = TesuCNT - 1
+						ItteCount = ItteCount - 1
+						gintUpdateFlg = KUpdFlg
 						Return
 					Else
 						Call ItteModosi.sItteS(JisyuJJ)

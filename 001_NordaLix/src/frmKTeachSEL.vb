@@ -426,7 +426,7 @@ Partial Friend Class frmKTeachSEL
         '表示ページ当たりの先生数
         PagePer = PageLow * LowPer
         '表示ページ最大
-        PageMax = Int(定義.gintTeach / PagePer) + 1
+        PageMax = Int((定義.gintTeach - 1) / PagePer) + 1
         PageNow = 1
         ' The page switch button shows only when the teachers span more than one page, 200 twips
         ' from the right edge.
@@ -538,7 +538,7 @@ Partial Friend Class frmKTeachSEL
         '表示ページ当たりの先生数
         PagePer = PageLow * LowPer
         '表示ページ最大
-        PageMax = Int(定義.gintTeach / PagePer) + 1
+        PageMax = Int((定義.gintTeach - 1) / PagePer) + 1
         ' A size change can lower the page count, so an out-of-range page falls back to 1.
         If PageNow > PageMax Or PageNow <= 0 Then PageNow = 1
         If PageMax > 1 Then
@@ -751,6 +751,8 @@ Partial Friend Class frmKTeachSEL
             ' teachers, typing 9 gives 5.
             If Val(txtSenPrin(cProw).Text) > intTjunMax Then
                 txtSenPrin(cProw).Text = Trim(Str(intTjunMax))
+            ElseIf Val(txtSenPrin(cProw).Text) < 1 Then
+                txtSenPrin(cProw).Text = Trim(Str(prin.gintSenTeach(cProw).iJUN))
             End If
             Call gintSenTeachR((cProw))
         End If

@@ -225,7 +225,7 @@ Friend Class frmLSort
 		AddHandler _Option4_10.CheckedChanged, AddressOf Option4_CheckedChanged
 		AddHandler _Option4_13.CheckedChanged, AddressOf Option4_CheckedChanged
 
-		gintFontRatioL = CShort(GetSetting("nordaLixT", "SIZE", "FontRatioT", CStr(10)))
+		gintFontRatioL = CShort(GetSetting("nordaLixT", "SIZE", "FontRatioL", CStr(10)))
 
 
 		If gintFontRatioL = 13 Or gintFontRatioL = 10 Or gintFontRatioL = 7 Then
@@ -364,7 +364,7 @@ Friend Class frmLSort
 
 		Me.SuspendLayout()
 
-		If Not Me.Enabled Then Exit Sub
+		If Not Me.Enabled Then Me.ResumeLayout(True) : Exit Sub
 		gintFontRatioL = CShort(GetSetting("nordaLixT", "SIZE", "FontRatioL", CStr(10)))
 		If gintFontRatioL = 13 Or gintFontRatioL = 10 Or gintFontRatioL = 7 Then
 			Option4(gintFontRatioL).Checked = True
@@ -401,7 +401,7 @@ Friend Class frmLSort
 
 		PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioL)
 		PagePer = PageLow * LowPer
-		PageMax = Int(gintLesson / PagePer) + 1
+		PageMax = Int((gintLesson - 1) / PagePer) + 1
 		PageNow = 1
 
 		If PageMax > 1 Then
@@ -413,7 +413,7 @@ Friend Class frmLSort
 			_comSenPrn3_4.Enabled = False
 		End If
 
-		If Not Me.Visible Then Exit Sub
+		If Not Me.Visible Then Me.ResumeLayout(True) : Exit Sub
 
 		For iCNT = 1 To gintLesson
             ' After moves the slot index no longer identifies the subject, so the colour is keyed

@@ -86,7 +86,7 @@ Friend Class frmLessonA
                                     ' values, oi stays 32 and slot 32 is overwritten, so later
                                     ' groups share its colour.
                                     If oi < 32 Then oi = oi + 1
-                                    gstrColor(oi) = Lesson(i).strZoku2
+                                    gstrColor(oi) = Trim(Lesson(i).strZoku2)
                                     Lesson(i).lngColor = glngColorTBL(oi)
                                 End If
                             End If
@@ -251,7 +251,7 @@ Friend Class frmLessonA
             Dim r As Integer
             Dim i As Integer
             Dim ChildForm As Object
-            Dim frPTR As frmLessonS = New frmLessonS()
+            Dim frPTR As frmLessonS
             If gintLesson > 0 Then
                 r = 0
                 strFind = InputBox("検索する科目名称を入力してください" & vbCr & vbCr & "名称に検索文字列が含まれる科目の詳細設定ウインドウを開きます", "科目名称の検索", "")
@@ -273,6 +273,7 @@ Friend Class frmLessonA
                                     End If
                                 End If
                             Next ChildForm
+                            frPTR = New frmLessonS()
                             frPTR.Show()
                             frPTR.BringToFront()
                         End If
@@ -288,6 +289,7 @@ Friend Class frmLessonA
             Exit Sub
 ErrorHandler:
             Err.Clear()
+            jb = False
             Resume ResumePoint
 ResumePoint:
             MsgBox("メモリまたはディスク容量が不足してきました", MsgBoxStyle.OkOnly, "システムリソース不足")
@@ -297,10 +299,9 @@ ResumePoint:
     Public Sub frmLessonA_Paint(ByVal eventSender As System.Object)
         ' sFin stays False while sizes and check boxes are set. This stops Check2, CheckR, Check1
         ' and Resize from re-entering Paint when Width, Height or CheckState change. An early exit
-        ' leaves sFin False until a later full Paint.
-        sFin = False
-
+        ' leaves sFin as it was.
         If XX = 0 Or Me.WindowState = System.Windows.Forms.FormWindowState.Minimized Then Exit Sub
+        sFin = False
         ' sFin is False here, so Check2's handler does not run.
         Check2.CheckState = CType(gintLColorFlg, System.Windows.Forms.CheckState)
         If gintDAME = 0 Then gintDAME = 2
@@ -340,10 +341,10 @@ ResumePoint:
         pYY = CSng((ViewYpL - fonSZW - 80) / gintHour / 17)
 
         ' CurPoint is snapped to the start of a page, so page starts are always k*Pcount+1. For
-        ' example, with Pcount 6, CurPoint 7 stays 7 and CurPoint 6 becomes 7. If the page size
+        ' example, with Pcount 6, CurPoint 7 stays 7 and CurPoint 6 becomes 1. If the page size
         ' changes from 6 to 4, CurPoint 7 becomes 5. The slot arithmetic in the tile layout below
         ' depends on this.
-        If Pcount > 1 Then CurPoint = Int(CurPoint / Pcount) * Pcount + 1
+        If Pcount > 1 Then CurPoint = Int((CurPoint - 1) / Pcount) * Pcount + 1
         If CurPoint > gintLesson Then CurPoint = 1
 
         Dim i As Integer
@@ -791,6 +792,7 @@ ErrorHandler:
             Picture1(indexLNO).ForeColor = System.Drawing.ColorTranslator.FromOle(&H80000012)
 
         End If
+        g.Dispose()
     End Sub
     Private Sub frmLessonA_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         frmLessonA_Paint(Me)

@@ -73,7 +73,7 @@ Partial Friend Class frmLessonJA
         Dim i As Integer
         Dim x As String
         Dim frmX As Object
-        Dim actFm As New frmLessonJS
+        Dim actFm As frmLessonJS
         If gintLesson > 0 Then
             mns = 0
             x = InputBox("検索する科目名称を入力してください" & vbCr & vbCr & _
@@ -99,6 +99,7 @@ Partial Friend Class frmLessonJA
                                 End If
                             End If
                         Next
+                        actFm = New frmLessonJS
                         actFm.Show()
                         actFm.BringToFront()
                     End If
@@ -117,6 +118,7 @@ ERR_PROC:
         Resume ERR_EXIT
 ERR_EXIT:
         MsgBox("メモリまたはディスク容量が不足してきました", 0, "システムリソース不足")
+        jd = False
     End Sub
 
     Private Sub frmLessonJA_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -255,9 +257,9 @@ DimErrHand:
         pYY = (ViewYpL2 - fonSZW - 20) / 6
 
         ' Snaps CurPoint to the first tile of its page, since page starts are 1, 1+Pcount,
-        ' 1+2*Pcount and so on. With Pcount 10, CurPoint 15 becomes Int(1.5)*10+1 = 11. This
+        ' 1+2*Pcount and so on. With Pcount 10, CurPoint 15 becomes Int(1.4)*10+1 = 11. This
         ' matters when a resize changes Pcount.
-        If Pcount > 1 Then CurPoint = CInt(Int(CurPoint / Pcount) * Pcount + 1)
+        If Pcount > 1 Then CurPoint = CInt(Int((CurPoint - 1) / Pcount) * Pcount + 1)
         If CurPoint > gintLesson Then CurPoint = 1
 
 
@@ -446,6 +448,7 @@ ERR_PROCPOINT:
         y = fonSZ
         z = fonSZ * 1.333F * 1.2
         Call PSTRMaker(y, z, Picture1(i).Font, Picture1(i).ForeColor, fm, "合計: " & o & " 時間")
+        fm.Dispose()
 
 
     End Sub

@@ -222,7 +222,7 @@ Friend Class frmLessonOPTSet
 		' = 7 columns, so PagePer = 140.
 		PageLow = Int(((WidthMax - 1668) * 定義.GSngSysFntHRatio) / 1700 * 10 / 定義.gintFontRatioL)
 		PagePer = PageLow * LowPer
-		PageMax = Int(定義.gintLesson / (PagePer)) + 1
+		PageMax = Int((定義.gintLesson - 1) / (PagePer)) + 1
 		PageNow = 1
 		If PageMax > 1 Then
 			_comSenPrn1_4.Visible = True
@@ -324,7 +324,7 @@ Friend Class frmLessonOPTSet
 		WidthMax = 15 * Me.Width
 		PageLow = Int(((WidthMax - 1668) * 定義.GSngSysFntHRatio) / 1700 * 10 / 定義.gintFontRatioL)
 		PagePer = PageLow * LowPer
-		PageMax = Int(定義.gintLesson / (PagePer)) + 1
+		PageMax = Int((定義.gintLesson - 1) / (PagePer)) + 1
 		' Repaging after a size change can leave PageNow beyond PageMax.
 		If PageNow > PageMax Or PageNow <= 0 Then PageNow = 1
 		If PageMax > 1 Then
@@ -338,10 +338,13 @@ Friend Class frmLessonOPTSet
 		
 		' Setting an Option4 button in Load raises CheckedChanged and lands here before the form
 		' is visible; the box layout is skipped then.
-		If Not Me.Visible Then Exit Sub
+		If Not Me.Visible Then
+			Me.ResumeLayout(False)
+			Exit Sub
+		End If
 		
 		For i = 1 To 定義.gintLesson
-			If 定義.gintTColorFlg = 0 Then
+			If 定義.gintLColorFlg = 0 Then
 				chkSenPrn1(i).ForeColor = System.Drawing.ColorTranslator.FromOle(-2147483630)
 			Else
 				chkSenPrn1(i).ForeColor = System.Drawing.ColorTranslator.FromOle(定義.Lesson(i).lngColor)

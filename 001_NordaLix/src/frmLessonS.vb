@@ -169,7 +169,6 @@ Friend Class frmLessonS
 											Exit For
 										End If
 									Next 
-									Call sJchange(I, 2, JUGYO(I).CRLT.intR, C)
 									Call sSchange(J, 2, Sentaku(J).CRLT(L).intR, C, L)
 								Else
 									Call sSchange(J, 2, Sentaku(J).CRLT(L).intR, Kx, L)
@@ -415,7 +414,7 @@ Friend Class frmLessonS
 		' number, it is brought forward and this window closes. The number is read from that
 		' window's hidden lblLesson through late binding.
 		For	Each M In mdi2019.MdiChildren
-			If "frmLessonS" = M.Name Then
+			If "frmLessonS" = M.Name AndAlso M IsNot Me Then
 				If Val(M.lblLesson.Text) = lNO Then
 					M.Show()
 					M.WindowState = 0
@@ -449,7 +448,7 @@ Friend Class frmLessonS
 		Lesson(lNO).iLock = Lk
 		
 		For	Each M In mdi2019.MdiChildren
-			If "frmLessonS" = M.Name Then
+			If "frmLessonS" = M.Name AndAlso M IsNot Me Then
 				If Val(M.lblLesson.Text) = lNO Then
 					M.Show()
 					M.WindowState = 0
@@ -566,7 +565,7 @@ Friend Class frmLessonS
 							j = 0
 							' The global mask is in force only while gintMASK.iNM(0, 0) is
 							' non-zero. After that, a positive cell value masks that slot.
-							If gintMASK.iNM(0, 0) <> 0 And gintMASK.iNM(Sentaku(n).JYU.intDnum(m), Sentaku(n).JYU.intHnum(m)) > 0 Then j = 1
+							If gintMASK.iNM(0, 0) <> 0 And Sentaku(n).JYU.intDnum(m) > 0 And Sentaku(n).JYU.intHnum(m) > 0 And gintMASK.iNM(Sentaku(n).JYU.intDnum(m), Sentaku(n).JYU.intHnum(m)) > 0 Then j = 1
 							
 							For l = 1 To Sentaku(n).intCRLTMAX
 								
@@ -632,7 +631,7 @@ Friend Class frmLessonS
                     Case 5
                         For m = 1 To JUGYO(n).JYU.numMAX
                             j = 0
-                            If gintMASK.iNM(0, 0) <> 0 And gintMASK.iNM(CInt(JUGYO(n).JYU.intDnum(m)), CInt(JUGYO(n).JYU.intHnum(m))) > 0 Then j = 1
+                            If gintMASK.iNM(0, 0) <> 0 And JUGYO(n).JYU.intDnum(m) > 0 And JUGYO(n).JYU.intHnum(m) > 0 And gintMASK.iNM(CInt(JUGYO(n).JYU.intDnum(m)), CInt(JUGYO(n).JYU.intHnum(m))) > 0 Then j = 1
                             If gintTeachMASK = 1 Then
                                 ' A JUGYO entry has a single CRLT, so there is no per-slot "○"
                                 ' check here.
@@ -910,7 +909,7 @@ Friend Class frmLessonS
 			_OptGaku_1.Checked = True
 		ElseIf Mid(Lesson(lNO).strsCHOOL, 3, 1) = "高" Then 
 			_OptGaku_2.Checked = True
-		ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 1) = "高専" Then 
+		ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 2) = "高専" Then 
 			_OptGaku_3.Checked = True
 		ElseIf Mid(Lesson(lNO).strsCHOOL, 5, 1) = "大" Then 
 			_OptGaku_4.Checked = True
@@ -1137,7 +1136,7 @@ Friend Class frmLessonS
             _OptGaku_1.Checked = True
         ElseIf Mid(Lesson(lNO).strsCHOOL, 3, 1) = "高" Then
             _OptGaku_2.Checked = True
-        ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 1) = "高専" Then
+        ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 2) = "高専" Then
             _OptGaku_3.Checked = True
         ElseIf Mid(Lesson(lNO).strsCHOOL, 5, 1) = "大" Then
             _OptGaku_4.Checked = True
@@ -1192,8 +1191,8 @@ Friend Class frmLessonS
             Combo2.Enabled = True
             Check1.Visible = True
             Check2.Visible = True
-            Check3.Visible = True
-            Check4.Visible = True
+            Check3.Visible = Not (gintOBIFLG > 0)
+            Check4.Visible = Not (gintOBIFLG > 0)
             _Text1_2.Visible = True
             Frame1.Visible = True
             _Label1_0.Visible = True
@@ -1485,6 +1484,7 @@ Friend Class frmLessonS
             ' Only the clicked cell is redrawn, at the same offsets Picture1_Paint uses.
             Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(Picture1.Image)
             Call PRcaMaker(ClsO(i1), g, pXX * (intX - 1) + pXX * 0.05, pYY * (intY - 1) + pYY * 0.05, pX, pY)
+            g.Dispose()
 
             Picture1.Refresh()
 
@@ -1712,6 +1712,7 @@ Friend Class frmLessonS
                 End If
 			Next 
 		Next 
+		g.Dispose()
 
 	End Sub
 	
@@ -1726,6 +1727,7 @@ Friend Class frmLessonS
         Call ClsP(eventSender)
         g = System.Drawing.Graphics.FromImage(eventSender.Image)
         Call PRcaMaker(ClsO(i), g, 0, 0, eventSender.ClientRectangle.Width, eventSender.ClientRectangle.Height)
+        g.Dispose()
 	End Sub
 	
 	Private Sub PicY_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles PicY.MouseDown
@@ -1903,6 +1905,7 @@ Friend Class frmLessonS
                 ' With a height of 167 and 6 hours, each row is 27.83 high, so y = 60 gives Int(59
                 ' / 27.83) + 1, which is hour 3.
                 i = Int(((y - 1) / (PicJ.Height / gintHour))) + 1
+                If i < 1 Then i = 1
                 Call sKinseiCHGH(lNO, i)
             End If
 
@@ -1928,6 +1931,7 @@ Friend Class frmLessonS
                 ' Days are laid out across the header, so X picks the day column in the same way y
                 ' picks the hour.
                 i = Int(((X - 1) / (PicY.ClientRectangle.Width() / gintDay))) + 1
+                If i < 1 Then i = 1
 
                 Call sKinseiCHGY(lNO, i)
             End If

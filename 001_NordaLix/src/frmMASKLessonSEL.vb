@@ -235,7 +235,7 @@ Friend Class frmMASKLessonSEL
         End If
         ' This replaces the PageMax set above. For example, 300 subjects at 140 per page give 3
         ' pages.
-        PageMax = (Int(gintLesson / PagePer) + 1)
+        PageMax = (Int((gintLesson - 1) / PagePer) + 1)
         If 15 * Me.Width < 8300 / GSngSysFntHRatio Then
             Me.Width = 8300 / 15 / GSngSysFntHRatio
         End If
@@ -251,7 +251,7 @@ Friend Class frmMASKLessonSEL
         End If
         For i = 1 To gintLesson
             Call subControlSet(Lesson(i).strName)
-            If gintTColorFlg = 0 Then
+            If gintLColorFlg = 0 Then
                 chkSenPrn3(i).ForeColor = System.Drawing.ColorTranslator.FromOle(&H80000012)
             Else
                 chkSenPrn3(i).ForeColor = System.Drawing.ColorTranslator.FromOle(Lesson(i).lngColor)
@@ -324,7 +324,7 @@ Friend Class frmMASKLessonSEL
         WidthMax = 15 * Me.Width
         PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioL)
         PagePer = PageLow * LowPer
-        PageMax = (Int(gintLesson / PagePer) + 1)
+        PageMax = (Int((gintLesson - 1) / PagePer) + 1)
         ' This keeps the current page in range when a size change leaves fewer pages.
         If PageNow > PageMax Or PageNow <= 0 Then PageNow = 1
 
@@ -345,7 +345,7 @@ Friend Class frmMASKLessonSEL
 
         For i = 1 To gintLesson
 
-            If gintTColorFlg = 0 Then
+            If gintLColorFlg = 0 Then
                 chkSenPrn3(i).ForeColor = System.Drawing.ColorTranslator.FromOle(&H80000012)
             Else
                 chkSenPrn3(i).ForeColor = System.Drawing.ColorTranslator.FromOle(Lesson(i).lngColor)

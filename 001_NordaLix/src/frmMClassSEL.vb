@@ -170,6 +170,7 @@ Friend Class frmMClassSEL
         ' Int(6632 / 1700) + 1 = 4 columns, so PagePer is 80.
         PageLow = Int((WidthMax - 1668) * 定義.GSngSysFntHRatio / 1700) + 1
         PagePer = PageLow * 20
+        PageMax = Int((定義.gintClass - 1) / PagePer) + 1
         PageNow = 1
         If PageMax > 1 Then
             _comSenPrn1_4.Visible = True

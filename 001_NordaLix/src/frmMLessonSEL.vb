@@ -290,7 +290,7 @@ Friend Class frmMLessonSEL
         If Me.Visible = False Then Exit Sub
 
         For tNum = 1 To gintLesson
-            If gintTColorFlg = 0 Then
+            If gintLColorFlg = 0 Then
                 OptionLL(tNum).ForeColor = System.Drawing.ColorTranslator.FromOle(&H80000012)
             Else
                 OptionLL(tNum).ForeColor = System.Drawing.ColorTranslator.FromOle(Lesson(tNum).lngColor)

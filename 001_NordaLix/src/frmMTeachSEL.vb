@@ -199,7 +199,7 @@ Friend Class frmMTeachSEL
             Me.Height = 1 / 15 * 5600 / GSngSysFntHRatio
         End If
 
-        WidthMax = Me.Width * 15
+        WidthMax = 15 * mdi2019.Width - 300
         ' Size 7 gives 18 columns, size 10 gives 15 and size 13 gives 12. PagePer is then 468, 300
         ' or 168 teachers per page.
         PageLow = Int((LowPer - 10) / 2 + 10)
@@ -208,13 +208,13 @@ Friend Class frmMTeachSEL
         If 15 * Me.Width >= WidthMax Or gintTeach > PagePer Then
             ' The width is cut to as many 1600-twip columns as fit in WidthMax.
             Me.Width = 1 / 15 * (Int((WidthMax - 1668) / 1600) * 1700 / LowPer * 20 + 1668)
-            PageMax = Int(gintTeach / PagePer) + 1
+            PageMax = Int((gintTeach - 1) / PagePer) + 1
 
             Me.Top = 0
             Me.Left = 0
 
         Else
-            PageMax = Int(gintLesson / PagePer) + 1
+            PageMax = Int((gintTeach - 1) / PagePer) + 1
         End If
         If 15 * Me.Width < 8300 / GSngSysFntHRatio Then Me.Width = 1 / 15 * 8300 / GSngSysFntHRatio
         WidthMax = 15 * Me.Width
@@ -303,13 +303,13 @@ Friend Class frmMTeachSEL
         PagePer = PageLow * LowPer  ''1行最高26人まで表示可能
         If 15 * Me.Width >= WidthMax Then
             Me.Width = 1 / 15 * (Int((WidthMax - 1668) / 1600) * 1700 / LowPer * 20 + 1668)
-            PageMax = Int(gintTeach / PagePer) + 1
+            PageMax = Int((gintTeach - 1) / PagePer) + 1
 
             Me.Top = 0
             Me.Left = 0
 
         Else
-            PageMax = Int(gintLesson / PagePer) + 1
+            PageMax = Int((gintTeach - 1) / PagePer) + 1
         End If
         If 15 * Me.Width < 8300 / GSngSysFntHRatio Then Me.Width = 1 / 15 * 8300 / GSngSysFntHRatio
 

@@ -65,6 +65,7 @@ Friend Class frmMark
         Picture2_Paint(Picture2(59))
         Picture2_Paint(Picture2(60))
         Picture2_Paint(Picture2(62))
+        Me.Frame1.ResumeLayout()
         ' This check stays set only while the form is open; FormClosing clears it.
         mdi2019.menuMKHelp.Checked = True
     End Sub
@@ -84,6 +85,7 @@ Friend Class frmMark
         G = System.Drawing.Graphics.FromImage(Picture2(Index).Image)
 
         FandS.PRcaMaker(定義.ClsO(Index), G, 0.0!, 0.0!, Picture2(Index).ClientRectangle.Width, Picture2(Index).ClientRectangle.Height)
+        G.Dispose()
 
     End Sub
 

@@ -121,7 +121,7 @@ Friend Class frmOClassSEL
         PageLow = CInt(Int((WidthMax - 1668) * GSngSysFntHRatio / 1700) + 1) ' 21-06-12 1600→1700
         PagePer = PageLow * 20
         ' Replaces the PageMax set above, using the final width.
-        PageMax = Int(CDbl(gintClass) / CDbl(PagePer)) + 1
+        PageMax = Int(CDbl(gintClass - 1) / CDbl(PagePer)) + 1
         PageNow = 1
         If PageMax > 1 Then
             comSenPrn1(4).Visible = True
@@ -196,6 +196,7 @@ Friend Class frmOClassSEL
         If sjCRLT.intC = 0 Then ' 12/27
             MsgBox("何も選択されていません。対象のクラスをクリックして選択してください。", MsgBoxStyle.OkOnly, "対象を選択してください")
             eventArgs.Cancel = True
+            closetype = 2
             Exit Sub
         Else
             If sjEditFlg.iSJFlg = 0 Then

@@ -126,8 +126,8 @@ Friend Class frmOLessonSEL
         ' 10 fits 3 columns, so 60 per page.
         PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioL)
         PagePer = PageLow * LowPer
-        ' Int(n/PagePer)+1, so 60 lessons at 60 per page count as 2 pages.
-        PageMax = VB.Int(gintLesson / PagePer) + 1
+        ' Int((n-1)/PagePer)+1, so 60 lessons at 60 per page count as 1 page.
+        PageMax = VB.Int((gintLesson - 1) / PagePer) + 1
         PageNow = 1
         If PageMax > 1 Then
             comSenPrn1(4).Visible = True
@@ -203,7 +203,7 @@ Friend Class frmOLessonSEL
         WidthMax = 15 * Me.Width
         PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioL)
         PagePer = PageLow * LowPer
-        PageMax = Int(gintLesson / PagePer) + 1
+        PageMax = Int((gintLesson - 1) / PagePer) + 1
         If PageNow > PageMax Or PageNow <= 0 Then PageNow = 1
         If PageMax > 1 Then
             comSenPrn1(4).Visible = True
@@ -217,7 +217,7 @@ Friend Class frmOLessonSEL
         ' Page fields are always refreshed; the per-button pass runs only while the form is shown.
         If Me.Visible = False Then Exit Sub
         For i = 1 To gintLesson
-            If gintTColorFlg = 0 Then
+            If gintLColorFlg = 0 Then
                 chkSenPrn1(i).ForeColor = System.Drawing.ColorTranslator.FromOle(&H80000012)
             Else
                 chkSenPrn1(i).ForeColor = System.Drawing.ColorTranslator.FromOle(Lesson(i).lngColor)
@@ -280,6 +280,7 @@ Friend Class frmOLessonSEL
             If sjCRLT.intL = 0 Then
                 MsgBox("何も選択されていません。対象の科目をクリックして選択してください。", MsgBoxStyle.OkOnly, "対象を選択してください")
                 eventArgs.Cancel = True
+                closetype = 2
                 Exit Sub
             Else
                 ' クラスを選択している場合

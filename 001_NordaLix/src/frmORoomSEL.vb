@@ -108,7 +108,7 @@ Friend Class frmORoomSEL
 		PageLow = Int(((WidthMax - 1668) * 定義.GSngSysFntHRatio) / 1700) + 1
 		PagePer = PageLow * 20
 		' This replaces the PageMax worked out above.
-		PageMax = Int(定義.gintRoom / PagePer) + 1
+		PageMax = Int((定義.gintRoom - 1) / PagePer) + 1
 		PageNow = 1
 		If PageMax > 1 Then
 			comSenPrn1(4).Visible = True
@@ -169,6 +169,7 @@ Friend Class frmORoomSEL
                 'UPGRADE_WARNING: MsgBox に新しい既定のプロパティ値が割り当てられました。 詳細については、'ms-help://MS.VSCC.v100/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"' をクリックしてください。
                 MsgBox("何も選択されていません。対象の教室をクリックして選択してください。", MsgBoxStyle.OkOnly, "対象を選択してください")
                 eventArgs.Cancel = True
+                closetype = 2
                 Exit Sub
             End If
             If 定義.sjEditFlg.iSJFlg = 0 Then

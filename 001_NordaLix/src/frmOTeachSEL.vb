@@ -134,7 +134,7 @@ End If
     ' columns and PagePer = 60.
     PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioT)
     PagePer = PageLow * LowPer
-    PageMax = Int(gintTeach / PagePer) + 1
+    PageMax = Int((gintTeach - 1) / PagePer) + 1
     PageNow = 1
     If PageMax > 1 Then
         comSenPrn1(4).Visible = True
@@ -178,8 +178,8 @@ End If
     Next i
     Me.Controls.AddRange(chkSenPrn1)
 
-    comSenPrn1(4).Visible = True
-    comSenPrn1(4).Enabled = True
+    comSenPrn1(4).Visible = PageMax > 1
+    comSenPrn1(4).Enabled = PageMax > 1
 End Sub
 
 Private Sub frmOTeachSEL_Paint(ByVal eventSender As Object)
@@ -211,7 +211,7 @@ Private Sub frmOTeachSEL_Paint(ByVal eventSender As Object)
     WidthMax = 15 * Me.Width
     PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioT)
     PagePer = PageLow * LowPer
-    PageMax = Int(gintTeach / PagePer) + 1
+    PageMax = Int((gintTeach - 1) / PagePer) + 1
     ' A size change can reduce the page count, so the current page is clamped back into range.
     If PageNow > PageMax Or PageNow <= 0 Then PageNow = 1
     If PageMax > 1 Then
@@ -288,6 +288,7 @@ Private Sub frmOTeachSEL_FormClosing(ByVal eventSender As System.Object, ByVal e
     If sjCRLT.intT = 0 Then
         MsgBox("何も選択されていません。対象の先生をクリックして選択してください。", MsgBoxStyle.OkOnly, "対象を選択してください")
         eventArgs.Cancel = True
+        closetype = 2
         Exit Sub
     End If
     If sjEditFlg.iSJFlg = 0 Then

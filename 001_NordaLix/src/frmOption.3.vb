@@ -515,7 +515,7 @@ Partial Friend Class frmOption
 		Dim uaa As Integer
 		Dim Seihou As Single
 		Seihou = 2
-		With System.Drawing.Graphics.FromImage(Picture1.Image)
+		Using grpM As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(Picture1.Image)
 			
 			' Only the values 0 and 1 are toggled; any other mask value is left as it is.
 			Select Case gintMASK.iNM(Xno, Yno)
@@ -527,7 +527,7 @@ Partial Friend Class frmOption
 					gintMASK.iNM(Xno, Yno) = 0
 			End Select
 			Picture1_Paint(Picture1)
-		End With
+		End Using
 		
 		sfrmPaintALLnMe(Me)
 	End Sub
@@ -568,6 +568,7 @@ Partial Friend Class frmOption
 				End If
 			Next 
 		Next 
+		grp.Dispose()
 	End Sub
 	
 	Sub Picture2_Paint(ByVal eventSender As System.Object)

@@ -253,6 +253,10 @@ Friend Class frmOptionV
             _Option3_3.Enabled = False
         Else
             gintSSName = System.Math.Abs(gintSSName)
+            If gintSSName = 0 Then
+                gintSSName = 1
+                _Option3_1.Checked = True
+            End If
             _Option3_1.Enabled = True
             _Option3_2.Enabled = True
             _Option3_3.Enabled = True
@@ -476,6 +480,7 @@ Friend Class frmOptionV
                 Else
                     gintSINTYOK = 2
                 End If
+                Call SaveSetting("nordaLixT", "OPTION", "SINTYOK", CStr(gintSINTYOK))
             End If
         End If
     End Sub
@@ -486,7 +491,11 @@ Friend Class frmOptionV
             ' Tag 1 is the subject name, 2 is abbreviation 1 and 3 is abbreviation 2. Only the
             ' button becoming checked acts, so the one being cleared does not overwrite the value.
             If Integer.TryParse(eventSender.Tag(), index) Then
-                gintSSName = index
+                If gintSSName < 0 Then
+                    gintSSName = -index
+                Else
+                    gintSSName = index
+                End If
                 Call SaveSetting("nordaLixT", "OPTION", "SSName", CStr(gintSSName))
                 Call sfrmPaintALLnMe((Me))
             End If
@@ -494,8 +503,10 @@ Friend Class frmOptionV
     End Sub
 
 	Private Sub TextSavePath_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextSavePath.TextChanged
-        ' The check and save run on every edit, not only when focus leaves the box.
-        TextSavePath_Leave(TextSavePath, New System.EventArgs())
+        ' The check and save run on changes made while the box is not focused; typed edits are handled when focus leaves the box.
+        If Not TextSavePath.Focused Then
+            TextSavePath_Leave(TextSavePath, New System.EventArgs())
+        End If
 	End Sub
 	
     Private Sub TextSavePath_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextSavePath.Leave
@@ -503,7 +514,7 @@ Friend Class frmOptionV
             Call filechk(Trim(TextSavePath.Text))
         End If
         ' Empty text keeps the previous gstrSavePath and setting.
-        If TextSavePath.Text <> "" Then
+        If Trim(TextSavePath.Text) <> "" Then
             gstrSavePath = Trim(TextSavePath.Text)
             Call SaveSetting("nordaLixT", "OPTION", "SAVEPATH", gstrSavePath)
         End If

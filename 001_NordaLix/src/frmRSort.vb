@@ -320,7 +320,7 @@ Friend Class frmRSort
         Me.Controls.AddRange(chkSenPrn3)
         Me.Controls.AddRange(txtSenPrin)
 
-        Array.ForEach(txtSenPrin, Sub() Me.BringToFront())
+        Array.ForEach(txtSenPrin, Sub(tBX) tBX.BringToFront())
 
         Me.Enabled = True
 

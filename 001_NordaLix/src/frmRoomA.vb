@@ -233,6 +233,7 @@ Friend Class frmRoomA
         Check1.CheckState = MojFLGR
         Check2.CheckState = gintRColorFlg
         CheckR.CheckState = RyakFLGR
+        CheckR.Enabled = (Check1.CheckState <> System.Windows.Forms.CheckState.Checked)
 
         On Error GoTo L0
         ' ViewXFR is saved in twips on close, and 0 means no saved size, so the default 386 × 271
@@ -343,9 +344,9 @@ L0:
         If Pcount > 1 Then
             ' Snaps CurPoint to the first room of its page so tiles always start on a page
             ' boundary, including after a resize changes Pcount. For example, with Pcount = 6,
-            ' CurPoint 7 gives Int(7 / 6) * 6 + 1 = 7 and CurPoint 1 gives 1. With Pcount = 1
+            ' CurPoint 7 gives Int((7 - 1) / 6) * 6 + 1 = 7 and CurPoint 1 gives 1. With Pcount = 1
             ' every index already starts a page, so the step is skipped.
-            CurPoint = Int(CurPoint / Pcount) * Pcount + 1
+            CurPoint = Int((CurPoint - 1) / Pcount) * Pcount + 1
         End If
         ' Past the last room, for example after rooms are removed or the page grows, the view
         ' returns to page 1.
@@ -599,6 +600,7 @@ L0:
                 PSTRMaker(gX, gY, Picture1(Index).Font, Picture1(Index).ForeColor, G, Str(dCOL) & " H")
                 Picture1(Index).ForeColor = System.Drawing.ColorTranslator.FromOle(&H80000012)
             End If
+            G.Dispose()
         End If
     End Sub
 

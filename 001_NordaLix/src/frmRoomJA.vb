@@ -148,9 +148,9 @@ FormLoadERR:
 
     Public Sub frmRoomJA_Paint(ByVal eventSender As System.Object)
 
-        Me.SuspendLayout()
         ' XX is 0 before Load and after closing, so Paint does nothing then.
         If XX = 0 Or Me.WindowState = FormWindowState.Minimized Then Exit Sub
+        Me.SuspendLayout()
         If gintDAME = 0 Then gintDAME = 2
 
         XX = Int((15 * Me.Width - 100 / GSngSysFntHRatio) / (ViewXpR2 * 1.05))
@@ -179,7 +179,7 @@ FormLoadERR:
 
         ' Snaps CurPoint to a page start so tile positions below line up, e.g. Pcount 6 and
         ' CurPoint 8 gives 7.
-        If Pcount > 1 Then CurPoint = CInt(Int((CurPoint) / Pcount) * Pcount + 1)
+        If Pcount > 1 Then CurPoint = CInt(Int((CurPoint - 1) / Pcount) * Pcount + 1)
         ' Past the last room, paging goes back to the first page.
         If CurPoint > gintRoom Then CurPoint = 1
 
@@ -372,6 +372,7 @@ PictureBox1_ERR:
         MScale = fonSZ
         Ys = (fonSZ * 1.333!) * 1.2
         PSTRMaker(MScale, Ys, Picture1(I).Font, Picture1(I).ForeColor, PicGraphics, "合計: " & Max1Time_4Bukatu & " 時間")
+        PicGraphics.Dispose()
 
     End Sub
 

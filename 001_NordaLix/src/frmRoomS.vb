@@ -215,7 +215,7 @@ Partial Friend Class frmRoomS
         ' Only one window per room: if another frmRoomS already shows rNO, that window comes
         ' forward and this one closes instead of switching.
         For Each frm As Object In mdi2019.MdiChildren
-            If "frmRoomS" = frm.Name Then
+            If "frmRoomS" = frm.Name AndAlso frm IsNot Me Then
                 '既に開かれているフォーム
                 If Val(frm.lblRoom.Text) = rNO Then
                     frm.Show()
@@ -251,7 +251,7 @@ Partial Friend Class frmRoomS
 		Room(rNO).iLock = myLock
 
         For Each frm As Object In mdi2019.MdiChildren
-            If "frmRoomS" = frm.Name Then
+            If "frmRoomS" = frm.Name AndAlso frm IsNot Me Then
                 '既に開かれているフォーム
                 If Val(frm.lblRoom.Text) = rNO Then
                     frm.Show()
@@ -395,7 +395,7 @@ Partial Friend Class frmRoomS
 							' Element (0, 0) of gintMASK switches the whole mask. Only when it is
 							' non-zero does the mask cell at this slot's day and hour count. A
 							' masked slot is never removed.
-							If gintMASK.iNM(0, 0) <> 0 And gintMASK.iNM(Sentaku(nn).JYU.intDnum(i), Sentaku(nn).JYU.intHnum(i)) > 0 Then
+							If gintMASK.iNM(0, 0) <> 0 And Sentaku(nn).JYU.intDnum(i) > 0 And Sentaku(nn).JYU.intHnum(i) > 0 And gintMASK.iNM(Sentaku(nn).JYU.intDnum(i), Sentaku(nn).JYU.intHnum(i)) > 0 Then
 								'マスクの場合
 								nn9 = 1
 							End If
@@ -480,7 +480,7 @@ Partial Friend Class frmRoomS
 						For i = 1 To intNumMAX
 							'マスクの設定を確認してから駒はずしをおこなう
 							nn9 = 0
-							If gintMASK.iNM(0, 0) <> 0 And gintMASK.iNM(JUGYO(nn).JYU.intDnum(i), JUGYO(nn).JYU.intHnum(i)) > 0 Then
+							If gintMASK.iNM(0, 0) <> 0 And JUGYO(nn).JYU.intDnum(i) > 0 And JUGYO(nn).JYU.intHnum(i) > 0 And gintMASK.iNM(JUGYO(nn).JYU.intDnum(i), JUGYO(nn).JYU.intHnum(i)) > 0 Then
 								'マスクの場合
 								nn9 = 1
 							End If
@@ -1161,6 +1161,7 @@ Partial Friend Class frmRoomS
 
             ' Only the clicked cell is drawn here; the whole form is repainted at the end.
             PRcaMaker(ClsO(Room(iRR).iOPT.iNM(iD, iH)), GPicture1, CSng(pXX * (iD - 1) + pXX * 0.05F), CSng(pYY * (iH - 1) + pYY * 0.05F), pX, pY)
+            GPicture1.Dispose()
 
             iKKK = iRR
             If gRoomAFLG = 1 Then
@@ -1474,6 +1475,7 @@ Partial Friend Class frmRoomS
 
             Next iH
         Next iD
+        GPicture1.Dispose()
     End Sub
 
     Private Sub Picture2_Paint(ByVal eventSender As System.Object)
@@ -1485,6 +1487,7 @@ Partial Friend Class frmRoomS
         GPicture1 = Graphics.FromImage(eventSender.Image)
 
         Call FandS.PRcaMaker(ClsO(Index), GPicture1, 0, 0, eventSender.ClientRectangle.Width, eventSender.ClientRectangle.Height)
+        GPicture1.Dispose()
 
 
     End Sub
@@ -1767,6 +1770,7 @@ Partial Friend Class frmRoomS
 				' Converts Y to a period: a strip 180 high with 6 periods gives rows of 30, and Y
 				' = 61 gives Int(60 / 30) + 1 = 3.
 				iH = Int((Y - 1) / (PicJ.Height / gintHour)) + 1
+				If iH < 1 Then iH = 1
 				sJyugyoCHGH(rNO, iH)
 			End If
 		End If
@@ -1797,6 +1801,7 @@ Partial Friend Class frmRoomS
 
 				' Converts X to a day the same way as the period strip.
 				iD = Int((X - 1) / (PicY.Width / gintDay)) + 1
+				If iD < 1 Then iD = 1
 				sJyugyoCHGY(rNO, iD)
 
 			End If

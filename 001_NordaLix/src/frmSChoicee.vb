@@ -224,7 +224,7 @@ Friend Class frmSChoicee
         ' columns, so PagePer = 3*20 = 60 entries.
         PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioS)
         PagePer = PageLow * LowPer
-        PageMax = Int(gintSJyugyo / PagePer) + 1
+        PageMax = Int((gintSJyugyo - 1) / PagePer) + 1
         PageNow = 1
         If PageMax > 1 Then
             comSenPrn3(4).Visible = True
@@ -333,7 +333,7 @@ Friend Class frmSChoicee
             Me.Height = 480 / 定義.GSngSysFntHRatio
         End If
         If 15 * Me.Width >= WidthMax Then
-            Me.Width = (Int((WidthMax - 1668) / (1600)) * 1700 / LowPer * 20 + 1668) / 15 / GSngSysFntHRatio / GSngSysFntHRatio
+            Me.Width = (Int((WidthMax - 1668) / (1600)) * 1700 / LowPer * 20 + 1668) / 15 / GSngSysFntHRatio
             PageMax = Int(((Int(定義.gintSJyugyo / LowPer) + 1) * 1700 / LowPer * 20 + 1668) / (15 * Me.Width) + 1)
             Me.Top = 0
             Me.Left = 0
@@ -344,6 +344,7 @@ Friend Class frmSChoicee
         WidthMax = 15 * Me.Width
         PageLow = Int((WidthMax - 1668) * 定義.GSngSysFntHRatio / 1700 * 10 / 定義.gintFontRatioS)
         PagePer = PageLow * LowPer
+        PageMax = Int((定義.gintSJyugyo - 1) / PagePer) + 1
         ' A smaller PageMax after resizing may leave PageNow past the end; reset to the first
         ' page.
         If PageNow > PageMax Or PageNow <= 0 Then PageNow = 1
@@ -356,7 +357,7 @@ Friend Class frmSChoicee
             comSenPrn3(4).Enabled = False
         End If
         ' A hidden form gets only the size and paging update.
-        If Me.Visible = False Then Exit Sub
+        If Me.Visible = False Then Me.ResumeLayout(True) : Exit Sub
         Dim ii, st_Renamed, jj, KaAtive, iii As Integer
         For ii = 1 To 定義.gintSJyugyo
             Call prin.prnSColorSet(chkSenPrn3(ii), 定義.Sentaku(ii).intNum)
@@ -436,9 +437,9 @@ Friend Class frmSChoicee
                     closetype = 2
                 Else
                     eventArgs.Cancel = True
+                    closetype = 2
                 End If
-            End If
-            If MsgBoxResult.Cancel = MsgBox("指定の選択合同展開ＴＴ授業を処理します", MsgBoxStyle.OkCancel, "確認") Then
+            ElseIf MsgBoxResult.Cancel = MsgBox("指定の選択合同展開ＴＴ授業を処理します", MsgBoxStyle.OkCancel, "確認") Then
                 closetype = 2
             End If
         End If

@@ -208,7 +208,7 @@ Friend Class frmSClassSEL
 						Me.Close()
 					Case MsgBoxResult.No
 						' No leaves the dialog open, and closetype 3 makes FormClosing cancel
-						' later close requests until it changes.
+						' the close that follows this click, once.
 						closetype = 3
 				End Select
 			Case 2 '全て選択
@@ -410,6 +410,7 @@ Friend Class frmSClassSEL
         ' classes.
         PageLow = Int((WidthMax - 1668) * 定義.GSngSysFntHRatio / 1700) + 1
         PagePer = PageLow * 20
+        PageMax = Int((定義.gintClass - 1) / PagePer) + 1
         PageNow = 1
         If PageMax > 1 Then
             _comSenPrn1_4.Visible = True
@@ -498,13 +499,16 @@ Friend Class frmSClassSEL
         ' it writes JName(0) again through ComboZ_TextChanged.
         If ComboZ.Items.Contains(Trim(定義.Sentaku(MainAndSub.gintSNameSS).JName(0))) = True Then
             ComboZ.SelectedIndex = ComboZ.Items.IndexOf(Trim(定義.Sentaku(MainAndSub.gintSNameSS).JName(0)))
+            i = ComboZ.SelectedIndex
             If gintSNameSFlg = 0 Then
                 Select Case i '新規選択授業・クラス
-                    Case 0, 1, 4, 5, 6, 7, 8, 9, 10, 12
+                    Case 0, 1, 5, 6, 7, 8, 9, 10, 12
                         _Option1_0.Checked = True
                     Case 2
-                        _Option1_3.Checked = True
+                        _Option1_5.Checked = True
                     Case 3
+                        _Option1_3.Checked = True
+                    Case 4
                         _Option1_6.Checked = True
                 End Select
             Else
@@ -549,6 +553,7 @@ Friend Class frmSClassSEL
             MDI2019.Enabled = True
         ElseIf closetype = 3 Then
             eventArgs.Cancel = True
+            closetype = 2
             Exit Sub
         Else
 
@@ -979,6 +984,7 @@ Friend Class frmSClassSEL
 			chkSenPrn3(i).CheckState = System.Windows.Forms.CheckState.Unchecked
 		Else 
 			If VB.Val(txtSenPrin(i).Text) > intTjunMax Then txtSenPrin(i).Text = Trim(Str(intTjunMax))
+			If VB.Val(txtSenPrin(i).Text) < 1 Then txtSenPrin(i).Text = Trim(Str(prin.gintSenClass(i).iJUN))
             Call gintSenClassR(i)
 		End If
 		

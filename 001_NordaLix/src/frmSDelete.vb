@@ -145,7 +145,7 @@ Label_2S01:
 
         PageNow = 1
         ' Replaces the PageMax set above. Example: 81 classes with PagePer 80 give 2 pages.
-        PageMax = (Int(gintSJyugyo / PagePer)) + 1
+        PageMax = (Int((gintSJyugyo - 1) / PagePer)) + 1
         If PageMax > 1 Then
             _comSenPrn3_4.Visible = True
             _comSenPrn3_4.Enabled = True
@@ -238,7 +238,7 @@ Label_S02C:
         PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioS) '指定文字サイズでの１頁あたりの最小文字数
         PagePer = PageLow * LowPer  '指定文字サイズでの１頁あたりの文字数
 
-        PageMax = (Int(gintSJyugyo / PagePer)) + 1
+        PageMax = (Int((gintSJyugyo - 1) / PagePer)) + 1
         ' A text size change can reduce the page count, so PageNow is pulled back into range.
         If PageNow > PageMax Or PageNow <= 0 Then PageNow = 1
         If PageMax > 1 Then
@@ -262,7 +262,7 @@ Label_S02C:
             prnSColorSet(chkSenPrn3(intY), Sentaku(intY).intNum)
             chkSenPrn3(intY).Top = (0.06666666666666667 * ((((((intY - 1) Mod PagePer) Mod LowPer) * 280) / LowPer * 20 + 1400)) / GSngSysFntHRatio)
             chkSenPrn3(intY).Left = (0.06666666666666667 * (Int(((intY - 1) Mod PagePer) / LowPer) * 1700 / (LowPer + (gintFontRatioS = 7)) * 20 + 700) / GSngSysFntHRatio) '7で2列、10で4列、 13で6列
-            chkSenPrn3(intY).Text = Trim(Strings.Left(Sentaku(intY).strName, 6))
+            chkSenPrn3(intY).Text = Trim(Strings.Left(Sentaku(intY).strName, 12))
             chkSenPrn3(intY).Visible = (Int((intY - 1) / PagePer)) + 1 = PageNow
 
             chkSenPrn3(intY).TabIndex = intY

@@ -324,7 +324,7 @@ Partial Class frmSJyugyo
         ' still runs.
         On Error Resume Next
 
-        If comboC.SelectedIndex <> Sentaku(SNo).CRLT(JNO).intC Then
+        If comboC.SelectedIndex <> Sentaku(SNo).CRLT(JNO).intC And comboC.SelectedIndex >= 0 Then
 
             TesuCNT += 1
             ItteCount += 1

@@ -409,10 +409,10 @@ End Sub
         
 Private Sub ComboZ_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ComboZ.Leave
     If Not (sFin) Then Exit Sub
-    ' The same selected item is stored as entry 0 of JName, JName1 and JName2.
-    Sentaku(SNo).JName(0) = ComboZ.SelectedItem.ToString
-    Sentaku(SNo).JName1(0) = ComboZ.SelectedItem.ToString '選択項目
-    Sentaku(SNo).JName2(0) = ComboZ.SelectedItem.ToString '選択項目'20050517追加
+    ' The same combo text is stored as entry 0 of JName, JName1 and JName2.
+    Sentaku(SNo).JName(0) = ComboZ.Text
+    Sentaku(SNo).JName1(0) = ComboZ.Text '選択項目
+    Sentaku(SNo).JName2(0) = ComboZ.Text '選択項目'20050517追加
 End Sub
 Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
     On Error Resume Next

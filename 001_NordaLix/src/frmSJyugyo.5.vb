@@ -30,6 +30,7 @@ Partial Friend Class frmSJyugyo
 
 		On Error Resume Next 'ゼロ除算が起こることを想定
 
+		i = Colin - 6
 		If i > Sentaku(SNo).JYU.numMAX Then
 			MsgBox("指定した単位数を超えています", vbOKOnly + vbCritical + vbDefaultButton1, "警告")
 		Else
@@ -109,7 +110,7 @@ Partial Friend Class frmSJyugyo
 				grdSJyu(0, Rowin).Value = ""
 				' The grid gets the header row, JNO lesson rows and one blank row to click into.
 				' For JNO 5 that is 7 rows.
-				grdSJyu.RowCount = JNO + 2 + If(JNO = 40, 1, 0)
+				grdSJyu.RowCount = JNO + 2
 			Else
 				Nd = Sentaku(SNo).JYU.numMAX
 				For j = 1 To Nd

@@ -112,13 +112,13 @@ Partial Friend Class frmSJyugyo
                     End If
                 End If
             Next
-            ' A blocked room after a blocked class (n = 100) gives 210; otherwise it sets 200 and
-            ' overwrites n.
+            ' A blocked room after a blocked class (n = 100 or 210) gives 210; otherwise it sets 200
+            ' and overwrites n.
             For CRLF = 1 To Sentaku(SNo).intCRLTMAX
                 If Mid$(Sentaku(SNo).CRLT(CRLF).jFlg, W1, 1) = "○" Then
                     Select Case Room(Sentaku(SNo).CRLT(CRLF).intR).iOPT.iNM(D, H)
                         Case 0, 90, 99
-                            If n = 100 Then
+                            If n = 100 Or n = 210 Then
                                 n = 210
                                 MSG = "ここには授業が配置できません"
 
@@ -129,21 +129,21 @@ Partial Friend Class frmSJyugyo
                     End Select
                 End If
             Next
-            ' Subject blocks combine with earlier codes: 100 gives 410, 210 gives 430, 200 gives
-            ' 420, anything else gives 400.
+            ' Subject blocks combine with earlier codes: 100 or 410 gives 410, 210 or 430 gives 430,
+            ' 200 or 420 gives 420, anything else gives 400.
             For CRLF = 1 To Sentaku(SNo).intCRLTMAX
                 If Mid$(Sentaku(SNo).CRLT(CRLF).jFlg, W1, 1) = "○" Then
                     Select Case Lesson(Sentaku(SNo).CRLT(CRLF).intL).iOPT.iNM(D, H)
                         Case 0, 90, 99
-                            If n = 100 Then
+                            If n = 100 Or n = 410 Then
                                 n = 410
                                 MSG = "ここには授業が配置できません"
                             Else
-                                If n = 210 Then
+                                If n = 210 Or n = 430 Then
                                     n = 430
                                     MSG = "ここには授業が配置できません"
                                 Else
-                                    If n = 200 Then
+                                    If n = 200 Or n = 420 Then
                                         n = 420
                                         MSG = "指定された教室が使用できません"
                                     Else
@@ -155,25 +155,26 @@ Partial Friend Class frmSJyugyo
                     End Select
                 End If
             Next
-            ' Teacher blocks combine with earlier codes: 100 gives 810; 210, 410 and 430 gain 800
-            ' (for example 410 gives 1210); 200 gives 820; 400 gives 840; anything else gives 800.
+            ' Teacher blocks combine with earlier codes: 100 or 810 gives 810; 210, 410 and 430 gain
+            ' 800 once (for example 410 gives 1210); 200 or 820 gives 820; 400 or 840 gives 840;
+            ' anything else gives 800.
             For CRLF = 1 To Sentaku(SNo).intCRLTMAX
                 If Mid$(Sentaku(SNo).CRLT(CRLF).jFlg, W1, 1) = "○" Then
                     Select Case Teach(Sentaku(SNo).CRLT(CRLF).intT).iOPT.iNM(D, H)
                         Case 0, 90, 99
-                            If n = 100 Then
+                            If n = 100 Or n = 810 Then
                                 n = 810
                                 MSG = "ここには授業が配置できません"
                             Else
-                                If n = 210 Or n = 410 Or n = 430 Then
-                                    n = n + 800
+                                If n = 210 Or n = 410 Or n = 430 Or n = 1010 Or n = 1210 Or n = 1230 Then
+                                    If n < 1000 Then n = n + 800
                                     MSG = "ここには授業が配置できません"
                                 Else
-                                    If n = 200 Then
+                                    If n = 200 Or n = 820 Then
                                         n = 820
                                         MSG = "指定された教室が使用できません"
                                     Else
-                                        If n = 400 Then
+                                        If n = 400 Or n = 840 Then
                                             n = 840
                                             MSG = "先生と科目の禁制時間です"
                                         Else

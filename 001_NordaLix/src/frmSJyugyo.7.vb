@@ -334,10 +334,10 @@ Partial Friend Class frmSJyugyo
                 ItteCount = ItteCount + 1
                 Call sItteS(SNo)
                 For kk2 = 1 To JCNUM
-                    ' Each of the JCNUM periods from kk onward loses 10 in both the slot code and
-                    ' the lesson's intHOPT, so 41 becomes 31. Those periods must lie within iOPT's
-                    ' bounds.
-                    Sentaku(SNo).iOPT.iNM(jj, kk + kk2 - 1) = Sentaku(SNo).iOPT.iNM(jj, kk + kk2 - 1) - 10
+                    ' Each of the JCNUM periods from the block's first period onward loses 10 in both
+                    ' the slot code and the lesson's intHOPT, so 41 becomes 31. Those periods must lie
+                    ' within iOPT's bounds.
+                    Sentaku(SNo).iOPT.iNM(jj, Sentaku(SNo).JYU.intHnum(JCNOS) + kk2 - 1) = Sentaku(SNo).iOPT.iNM(jj, Sentaku(SNo).JYU.intHnum(JCNOS) + kk2 - 1) - 10
                     Sentaku(SNo).JYU.intHOPT(JCNOS + kk2 - 1) = Sentaku(SNo).JYU.intHOPT(JCNOS + kk2 - 1) - 10
                 Next kk2
 

@@ -24,7 +24,6 @@ Partial Friend Class frmSJyugyo
         ClsP(Picture1)
 
         'DIBGRAPHICの設定
-        Dim G As Graphics = Graphics.FromImage(Picture1.Image)
 
 
         ' With no group selected the picture stays cleared.
@@ -34,6 +33,7 @@ Partial Friend Class frmSJyugyo
         If gintDay = 0 Or gintHour = 0 Then Exit Sub
         '予定数が未設定の場合ははじく
         If Sentaku(SNo).intCRLTMAX = 0 Then Exit Sub
+        Dim G As Graphics = Graphics.FromImage(Picture1.Image)
         ' s is the group number of the selected slot column; y and x become the first and last of
         ' the 32 slots carrying that same number.
         s = Sentaku(SNo).JYU.intJnum(JCNO - 6)
@@ -193,6 +193,7 @@ Partial Friend Class frmSJyugyo
                                     End Select
                                 Next
                             End If
+                            Exit For
                         End If
                     Next k
                 Next s
@@ -211,6 +212,7 @@ Partial Friend Class frmSJyugyo
                 End If
             Next o
         Next j
+        G.Dispose()
         Picture1.Visible = True
         Picture1.Refresh()
     End Sub
@@ -454,8 +456,8 @@ Partial Friend Class frmSJyugyo
             grdSJyu.RowCount = 52
         End If
 
-        If grdSJyu.SelectedCells Is Nothing Then Exit Sub
-        If grdSJyu.SelectedCells.Count <= 0 Then Exit Sub
+        If grdSJyu.SelectedCells Is Nothing Then sFin = True : Exit Sub
+        If grdSJyu.SelectedCells.Count <= 0 Then sFin = True : Exit Sub
         For Each cel As DataGridViewCell In grdSJyu.SelectedCells
             W1 = cel.ColumnIndex
             JNO = cel.RowIndex

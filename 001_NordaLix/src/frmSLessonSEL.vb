@@ -129,6 +129,7 @@ Friend Class frmSLessonSEL
 		LblTeach.Text = " "
 		
 		For i = 1 To intTjunMaxMAX
+			ss = ""
 			If i <= WKintPrnOptLesson(0).iNum Then
 				ss = VB.Trim(Lesson(WKintPrnOptLesson(i).iNum).strName)
 			End If
@@ -235,8 +236,8 @@ Friend Class frmSLessonSEL
 						closetype = 2
 						Me.Close()
 					Case vbNo, vbCancel
-						' This stays 3 after the dialog is answered No, so any later close is
-						' refused until Next or Yes sets closetype again.
+						' The Cancel button carries DialogResult.Cancel, so the form closes after this
+						' click anyway; 3 makes FormClosing refuse that close, once.
 						closetype = 3
 				End Select
 				'全選択
@@ -426,7 +427,7 @@ Friend Class frmSLessonSEL
 		PagePer = PageLow * LowPer
 		
 		' Example: 45 subjects with PagePer 40 give 2 pages.
-		PageMax = Int(gintLesson / PagePer) + 1
+		PageMax = Int((gintLesson - 1) / PagePer) + 1
 		PageNow = 1
 		If PageMax > 1 Then
 			_comSenPrn1_4.Visible = True
@@ -552,7 +553,7 @@ Friend Class frmSLessonSEL
 		WidthMax = 15 * Me.Width
 		PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioL)
 		PagePer = PageLow * LowPer
-		PageMax = Int(gintLesson / PagePer) + 1
+		PageMax = Int((gintLesson - 1) / PagePer) + 1
 		If PageNow > PageMax Or PageNow <= 0 Then PageNow = 1
 		If PageMax > 1 Then
 			_comSenPrn1_4.Visible = True
@@ -564,10 +565,10 @@ Friend Class frmSLessonSEL
 		End If
 		' While hidden, only the form size and paging are recomputed; the rows are left as they
 		' are.
-		If Me.Visible = False Then Exit Sub
+		If Me.Visible = False Then Me.ResumeLayout(True) : Exit Sub
 		Dim Res As Integer
 		For Res = 1 To gintLesson
-			If gintTColorFlg = 0 Then
+			If gintLColorFlg = 0 Then
 				chkSenPrn3(Res).ForeColor = System.Drawing.ColorTranslator.FromOle(&H80000012)
 			Else
 				chkSenPrn3(Res).ForeColor = System.Drawing.ColorTranslator.FromOle(Lesson(Res).lngColor)
@@ -634,6 +635,7 @@ Friend Class frmSLessonSEL
 			Exit Sub
 		ElseIf closetype = 3 Then
 			eventArgs.Cancel = True
+			closetype = 2
 			Exit Sub
 		End If
 		' Keep: same rebuild as sworkSet, but first limited to 50 subjects.
@@ -756,6 +758,8 @@ Friend Class frmSLessonSEL
 			' Numbers above the last position are cut to it, which gintSenlessonR relies on.
 			If Val(txtSenPrin(Index).Text) > intTjunMax Then
 				txtSenPrin(Index).Text = Trim(Str(intTjunMax))
+			ElseIf Val(txtSenPrin(Index).Text) < 1 Then
+				txtSenPrin(Index).Text = Trim(Str(gintSenLesson(Index).iJUN))
 			End If
 			Call gintSenlessonR(Index)
 		End If

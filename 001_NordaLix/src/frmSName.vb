@@ -232,6 +232,7 @@ Friend Class frmSName
                 Case MsgBoxResult.Cancel
                     eventArgs.Cancel = True
                     iMODE = 0
+                    Me.Visible = True
                     Exit Sub
                 Case MsgBoxResult.Yes
                     iMODE = 2
@@ -270,7 +271,7 @@ Friend Class frmSName
                 ' selects index 5. Anything else falls back to gintSTANI.
                 If ComboN.SelectedIndex < 0 Then
                     If ComboN.Text <> "" Then
-                        If CShort(ComboN.Text) > 0 And CShort(ComboN.Text) < 33 Then
+                        If IsNumeric(ComboN.Text) AndAlso Math.Abs(CDbl(ComboN.Text)) < 32767 AndAlso CShort(ComboN.Text) > 0 AndAlso CShort(ComboN.Text) < 33 Then
                             ComboN.SelectedIndex = CShort(ComboN.Text)
                         Else
                             ComboN.SelectedIndex = gintSTANI '単位数初期設定

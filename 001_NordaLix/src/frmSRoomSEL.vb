@@ -205,8 +205,8 @@ Friend Class frmSRoomSEL
 						closetype = 2
 						Me.Close()
 					Case MsgBoxResult.Cancel, MsgBoxResult.No 
-						' closetype stays 3 afterwards, so FormClosing cancels any later close
-						' except 次へ or a Yes here.
+						' closetype 3 makes FormClosing cancel the close that the DialogResult.Cancel
+						' of this button starts, once.
 						closetype = 3
 				End Select
 			Case 2 '全選択
@@ -398,6 +398,7 @@ Friend Class frmSRoomSEL
 		' The handler is attached from here on, so each check appends the room to the order: the
 		' meeting room first, then the referenced lesson's rooms in their saved sequence.
 		If gintSNameSFlg = 8 Then
+			If intWK1 = 0 Then intWK1 = intWK3
 			chkSenPrn3(intWK1).CheckState = System.Windows.Forms.CheckState.Checked
 		End If
 
@@ -449,6 +450,7 @@ Friend Class frmSRoomSEL
 		Else
 			If closetype = 3 Then
 				eventArgs.Cancel = True
+				closetype = 2
 			Else
 				
 				
@@ -573,9 +575,11 @@ Friend Class frmSRoomSEL
 		If txtSenPrin(intwk).Text = "" Then
 			chkSenPrn3(intwk).CheckState = System.Windows.Forms.CheckState.Unchecked
 		Else
-			' A number above the highest is clamped to the last position.
+			' A number above the highest is clamped to the last position, and one below 1 keeps the room's own number.
 			If Val(txtSenPrin(intwk).Text) > intTjunMax Then
 				txtSenPrin(intwk).Text = Trim(Str(intTjunMax))
+			ElseIf Val(txtSenPrin(intwk).Text) < 1 Then
+				txtSenPrin(intwk).Text = Trim(Str(gintSenRoom(intwk).iJUN))
 			End If
 			gintSenRoomR(intwk)
 		End If

@@ -314,7 +314,7 @@ SKIP_SERCH:
 			Call prnSColorSet(chkSenPrn3(intHour), Sentaku(intHour).intNum)
 			chkSenPrn3(intHour).Top = (((intHour - 1) Mod PagePer Mod LowPer) * 280 / LowPer * 20 + 1400) * 20 / 300 / GSngSysFntHRatio
 			chkSenPrn3(intHour).Left = (VB.Int(((intHour - 1) Mod PagePer) / LowPer) * 1800 / (LowPer + (gintFontRatioS = 7)) * 20 + 700) * 20 / 300 / GSngSysFntHRatio
-			chkSenPrn3(intHour).Text = Trim(VB.Left(Sentaku(intHour).strName, 6))
+			chkSenPrn3(intHour).Text = Trim(VB.Left(Sentaku(intHour).strName, 12))
 			chkSenPrn3(intHour).Visible = VB.Int((intHour - 1) / PagePer) + 1 = PageNow
 			chkSenPrn3(intHour).TabIndex = intHour
 			chkSenPrn3(intHour).Height = 15 * gintFontRatioS / 10

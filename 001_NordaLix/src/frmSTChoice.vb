@@ -292,7 +292,7 @@ Friend Class frmSTChoice
 		PagePer = PageLow * LowPer
 		
 		
-		PageMax = (VB.Int(gintSJyugyo / PagePer) + 1)
+		PageMax = (VB.Int((gintSJyugyo - 1) / PagePer) + 1)
 		
 		PageNow = 1
 		
@@ -431,7 +431,7 @@ Friend Class frmSTChoice
 		PageLow = VB.Int(((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioS))
 		PagePer = PageLow * LowPer
 		
-		PageMax = (VB.Int(gintSJyugyo / PagePer) + 1)
+		PageMax = (VB.Int((gintSJyugyo - 1) / PagePer) + 1)
 		' Keeps the current page in range when a larger size reduces the page count.
 		If PageNow > PageMax Or PageNow <= 0 Then PageNow = 1
 		
@@ -501,9 +501,9 @@ Friend Class frmSTChoice
 					chkSenPrn3(SJcount).Font = CFontStrike(chkSenPrn3(SJcount).Font, False)
 				End If
 			End If
-			If Len(Trim(chkSenPrn3(SJcount).Text)) >= 6 Then
+			If Len(Trim(chkSenPrn3(SJcount).Text)) > 6 Then
 				chkSenPrn3(SJcount).Font = NFontSize(chkSenPrn3(SJcount).Font, chkSenPrn3(SJcount).Font.SizeInPoints - 2)
-				If Len(Trim(chkSenPrn3(SJcount).Text)) >= 9 Then
+				If Len(Trim(chkSenPrn3(SJcount).Text)) > 9 Then
 					chkSenPrn3(SJcount).Font = NFontSize(chkSenPrn3(SJcount).Font, chkSenPrn3(SJcount).Font.SizeInPoints - 1.5)
 				End If
 			End If
@@ -532,10 +532,12 @@ Friend Class frmSTChoice
 				If MsgBoxResult.Cancel = MsgBox("選択合同展開ＴＴ授業が選択されていません。指定し直すときはＯＫをクリックしてください。", MsgBoxStyle.OkCancel, "確認") Then
 					closetype = 2
 				Else
+					closetype = 2
 					eventArgs.Cancel = True
 				End If
+			ElseIf MsgBoxResult.Cancel = MsgBox("指定の選択合同展開ＴＴ授業を処理します", MsgBoxStyle.OkCancel, "確認") Then
+				closetype = 2
 			End If
-			If MsgBoxResult.Cancel = MsgBox("指定の選択合同展開ＴＴ授業を処理します", MsgBoxStyle.OkCancel, "確認") Then closetype = 2
 		End If
 		If closetype = 2 Then
 			gintPrnOptSen(0).iNum = 0

@@ -406,7 +406,7 @@ Friend Class frmSTeachSEL
 		PagePer = PageLow * LowPer
 		
 		' Example: 50 teachers with 40 per page gives 2 pages.
-		PageMax = Int(gintTeach / PagePer) + 1
+		PageMax = Int((gintTeach - 1) / PagePer) + 1
 		PageNow = 1
 		
 		If PageMax > 1 Then
@@ -552,7 +552,7 @@ Friend Class frmSTeachSEL
 		PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioT)
 		PagePer = PageLow * LowPer
 		
-		PageMax = Int(gintTeach / PagePer) + 1
+		PageMax = Int((gintTeach - 1) / PagePer) + 1
 		' A change of font size can lower PageMax, so an out-of-range page falls back to 1.
 		If PageNow > PageMax Or PageNow <= 0 Then
 			PageNow = 1
@@ -570,6 +570,7 @@ Friend Class frmSTeachSEL
 		' While hidden, for example during Load, only the sizes are worked out and the boxes are
 		' not touched.
 		If Me.Visible = False Then
+			Me.ResumeLayout(True)
 			Exit Sub
 		End If
 		
@@ -646,6 +647,7 @@ Friend Class frmSTeachSEL
 			' A button whose DialogResult is Cancel closes a modal form after its click, so
 			' answering No still reaches here and the close has to be stopped.
 			eventArgs.Cancel = True
+			closetype = 2
 			
 		Else 
 			ReDim WKintPrnOptTeach(gintTeach + 1)
@@ -792,6 +794,8 @@ Friend Class frmSTeachSEL
 			' An order above the current highest is cut to the highest.
 			If Val(txtSenPrin(Index).Text) > intTjunMax Then
 				txtSenPrin(Index).Text = Trim(Str(intTjunMax))
+			ElseIf Val(txtSenPrin(Index).Text) < 1 Then
+				txtSenPrin(Index).Text = Trim(Str(gintSenTeach(Index).iJUN))
 			End If
 			' Leave also runs when focus moves after Enter or Esc; once the order matches the
 			' text, a second pass changes nothing.

@@ -97,7 +97,7 @@ Friend Class frmSentakuA
                                 ' Padding with three spaces keeps the comparison at three
                                 ' characters for short names.
                                 If Strings.Left(Sentaku(j).strName + "   ", 3) <> chkSTR Then
-                                    chkSTR = Strings.Left(Sentaku(j).strName, 3)
+                                    chkSTR = Strings.Left(Sentaku(j).strName + "   ", 3)
                                     k = k + 1
                                     ' Colours cycle through table entries 1 to 32.
                                     If k > 32 Then k = 1
@@ -531,8 +531,8 @@ cmdFORM_Load1_Error:
             If Pcount > 1 Then
                 ' Snaps CurPoint to a page start of the form k*Pcount+1. With Pcount 6 the starts
                 ' 1, 7 and 13 stay put; if a resize drops Pcount to 4, CurPoint 7 becomes
-                ' Int(7/4)*4+1 = 5.
-                CurPoint = Int(CurPoint / Pcount) * Pcount + 1
+                ' Int(6/4)*4+1 = 5.
+                CurPoint = Int((CurPoint - 1) / Pcount) * Pcount + 1
             End If
             ' After deletions the page start can lie past the last lesson; fall back to the first
             ' page.
@@ -775,6 +775,7 @@ error_END:
                 Next
             Next
 
+            g.Dispose()
             Exit Sub
 
         End If
@@ -896,6 +897,7 @@ error_END:
             End If
 
         Next
+        g.Dispose()
     End Sub
 
 End Class

@@ -276,7 +276,7 @@ Friend Class frmSetteiWZ
 					If pintWK < 32 Then
 						pintWK = pintWK + 1
 					End If
-					gstrColor(pintWK) = Lesson(i).strZoku2
+					gstrColor(pintWK) = Trim(Lesson(i).strZoku2)
 					Lesson(i).lngColor = glngColorTBL(pintWK)
 				End If
 			End If
@@ -324,7 +324,7 @@ Friend Class frmSetteiWZ
 					If pintWK < 32 Then
 						pintWK = pintWK + 1
 					End If
-					gstrColor(pintWK) = Teach(i).strZoku2
+					gstrColor(pintWK) = Trim(Teach(i).strZoku2)
 					Teach(i).lngColor = glngColorTBL(pintWK)
 				End If
 			End If
@@ -594,7 +594,6 @@ Friend Class frmSetteiWZ
                         End If
                     Next i
                     If pintCNT = 0 Then
-                        CheckCLS(0).CheckState = 1
                         MsgBox("読み込む科目名セットをクリックして、チェックをつけてください。", 0, "ファイル名が未入力")
                         CheckKamoku(0).Focus()
                         Exit Sub

@@ -323,9 +323,13 @@ Friend Class frmSetteiWZ3
                     End If
                 Next L1
             End If
-            ' Slots are written into the last Sentaku entry, which is the one appended above when
-            ' Option1(0) is checked.
-            L1 = 定義.gintSJyugyo
+            ' Slots are written into the Sentaku entry set up above: the one appended when
+            ' Option1(0) is checked, otherwise the one chosen in ComboS (iGYFlg).
+            If Option1(0).Checked = True Then
+                L1 = 定義.gintSJyugyo
+            Else
+                L1 = iGYFlg
+            End If
             定義.Sentaku(L1).JName(0) = "行事"
             定義.Sentaku(L1).JName1(0) = "行事"
             定義.Sentaku(L1).JName2(0) = "行事"
@@ -533,6 +537,7 @@ Friend Class frmSetteiWZ3
             GG.DrawLine(System.Drawing.Pens.Red, XOsize * (L0 - 1) + XGsize + Xsize, YOsize * (l1 - 1) + YGsize, XOsize * (L0 - 1) + XGsize, _
             YOsize * (l1 - 1) + YGsize + Ysize)
         End If
+        GG.Dispose()
         MainAndSub.sfrmPaintALLnMe(Me)
         Picture1.Refresh()
         System.Windows.Forms.Application.DoEvents()
@@ -580,6 +585,7 @@ Friend Class frmSetteiWZ3
                 End If
             Next L3
         Next L0
+        gg.Dispose()
     End Sub
 
     Private Sub Picture2_Paint(ByVal eventSender As System.Object)
@@ -594,6 +600,7 @@ Friend Class frmSetteiWZ3
             gg.DrawLine(System.Drawing.Pens.Red, 0, 0, Picture2(Index).ClientRectangle.Width, Picture2(Index).ClientRectangle.Height)
             gg.DrawLine(System.Drawing.Pens.Red, 0, Picture2(Index).ClientRectangle.Height, Picture2(Index).ClientRectangle.Width, 0)
         End If
+        gg.Dispose()
     End Sub
 
 
@@ -633,6 +640,7 @@ Friend Class frmSetteiWZ3
                 ' The row comes from Y. A height of 268 with 6 hours gives about 44.7 px per row,
                 ' so Y = 100 gives hour 3.
                 l1 = CShort(VB.Int((Y - 1) / (PicJ.Height / 定義.gintHour)) + 1)
+                If l1 < 1 Then l1 = 1
                 sGYOJICHGH(l1)
             End If
         End If
@@ -676,6 +684,7 @@ Friend Class frmSetteiWZ3
                     If gintOBIFLG <= 0 Then gg.DrawString(VB.Left(定義.gstrHour(LP), 1), PicJ.Font, System.Drawing.Brushes.Black, NICHK, NENP) Else gg.DrawString(VB.Trim(Str(LP)), PicJ.Font, System.Drawing.Brushes.Black, NICHK, NENP)
                 End If
             Next LP
+            gg.Dispose()
         End If
         System.Windows.Forms.Application.DoEvents()
     End Sub
@@ -711,6 +720,7 @@ Friend Class frmSetteiWZ3
             If X >= 0 And X <= PicY.Width And iMBDown = 1 Then
                 ' A width of 442 with 5 days gives 88.4 px per column, so X = 200 gives day 3.
                 iD = CShort(VB.Int((X - 1) / (PicY.Width / 定義.gintDay)) + 1)
+                If iD < 1 Then iD = 1
                 sGYOJICHGY(iD)
             End If
         End If
@@ -760,6 +770,7 @@ Friend Class frmSetteiWZ3
                 End Select
             End If
         Next LP
+        gg.Dispose()
     End Sub
 
 ''' <summary>
@@ -782,6 +793,7 @@ Private Sub sGYOJICHGY(ByRef iD As Short)
             End If
         Next
         If Picture1.Image Is Nothing Then ClsP(Picture1)
+        Dim gg As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(Picture1.Image)
     For l0 = 1 To 定義.gintHour
                 Select Case iFLG
                     Case 0
@@ -793,15 +805,16 @@ Private Sub sGYOJICHGY(ByRef iD As Short)
                 End Select
             nn = 定義.gintKihon.iNM(iD, l0)
             If gintJDEL.iNM(iD, l0) = 1 Then nn = 7 Else If gintJDEL.iNM(iD, l0) = 2 Then nn = 24
-            System.Drawing.Graphics.FromImage(Picture1.Image).DrawImage(定義.ClsO(nn), XOsize * (iD - 1) + XGsize, YOsize * (l0 - 1) + YGsize, Xsize, Ysize)
+            gg.DrawImage(定義.ClsO(nn), XOsize * (iD - 1) + XGsize, YOsize * (l0 - 1) + YGsize, Xsize, Ysize)
             If nn = 24 Then
-                System.Drawing.Graphics.FromImage(Picture1.Image).DrawLine(System.Drawing.Pens.Red, XOsize * (iD - 1) + XGsize + 10, YOsize * (l0 - 1) + YGsize + 11, XOsize * (iD - 1) + XGsize + Xsize - 10, _
+                gg.DrawLine(System.Drawing.Pens.Red, XOsize * (iD - 1) + XGsize + 10, YOsize * (l0 - 1) + YGsize + 11, XOsize * (iD - 1) + XGsize + Xsize - 10, _
                 YOsize * (l0 - 1) + YGsize + Ysize - 10)
-                System.Drawing.Graphics.FromImage(Picture1.Image). _
+                gg. _
                 DrawLine(System.Drawing.Pens.Red, XOsize * (iD - 1) + XGsize + Xsize - 10, YOsize * (l0 - 1) + YGsize + 11, XOsize * (iD - 1) + XGsize + 10, _
                 YOsize * (l0 - 1) + YGsize + Ysize - 10)
             End If
         Next
+        gg.Dispose()
 End Sub
     ''' <summary>
     ''' Same rule as sGYOJICHGY, applied to one hour across all days.
@@ -821,6 +834,7 @@ End Sub
             End If
         Next
         If Picture1.Image Is Nothing Then ClsP(Picture1)
+        Dim gg As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(Picture1.Image)
         For l0 = 1 To 定義.gintDay
             Select Case iFLG
                 Case 0
@@ -832,14 +846,15 @@ End Sub
             End Select
             nn = 定義.gintKihon.iNM(l0, iH)
             If gintJDEL.iNM(l0, iH) = 1 Then nn = 7 Else If gintJDEL.iNM(l0, iH) = 2 Then nn = 24
-            System.Drawing.Graphics.FromImage(Picture1.Image).DrawImage(定義.ClsO(nn), XOsize * (l0 - 1) + XGsize, YOsize * (iH - 1) + YGsize, Xsize, Ysize)
+            gg.DrawImage(定義.ClsO(nn), XOsize * (l0 - 1) + XGsize, YOsize * (iH - 1) + YGsize, Xsize, Ysize)
             If nn = 24 Then
-                System.Drawing.Graphics.FromImage(Picture1.Image).DrawLine(System.Drawing.Pens.Red, XOsize * (l0 - 1) + XGsize + 10, YOsize * (iH - 1) + YGsize + 11, XOsize * (l0 - 1) + XGsize + Xsize - 10, _
+                gg.DrawLine(System.Drawing.Pens.Red, XOsize * (l0 - 1) + XGsize + 10, YOsize * (iH - 1) + YGsize + 11, XOsize * (l0 - 1) + XGsize + Xsize - 10, _
                 YOsize * (iH - 1) + YGsize + Ysize - 10)
-                System.Drawing.Graphics.FromImage(Picture1.Image). _
+                gg. _
                 DrawLine(System.Drawing.Pens.Red, XOsize * (l0 - 1) + XGsize + Xsize - 10, YOsize * (iH - 1) + YGsize + 10, XOsize * (l0 - 1) + XGsize + 11, _
                 YOsize * (iH - 1) + YGsize + Ysize - 10)
             End If
         Next
+        gg.Dispose()
     End Sub
 End Class

@@ -140,7 +140,7 @@ Partial Friend Class frmTClassSEL
                         Me.Close()
                     Case Is = MsgBoxResult.No
                         ' The Cancel button also carries DialogResult.Cancel; closetype 3 makes
-                        ' FormClosing cancel any close that follows, so the dialog stays open.
+                        ' FormClosing refuse the one close that follows, so the dialog stays open.
                         closetype = 3
                 End Select
             Case 2
@@ -298,7 +298,7 @@ Partial Friend Class frmTClassSEL
                 chkSenPrn3(jcnt).Visible = False
                 txtSenPrin(jcnt).Visible = False
             End If
-            txtSenPrin(jcnt).Text = Trim(Str(prin.gintSenClass(jcnt).iJUN))
+            If prin.gintSenClass(jcnt).FLG = 1 Then txtSenPrin(jcnt).Text = Trim(Str(prin.gintSenClass(jcnt).iJUN))
             chkSenPrn3(jcnt).CheckState = prin.gintSenClass(jcnt).FLG
             RemoveHandler txtSenPrin(jcnt).Enter, AddressOf txtSenPrin_Enter
             RemoveHandler txtSenPrin(jcnt).KeyPress, AddressOf txtSenPrin_KeyPress
@@ -338,6 +338,7 @@ Partial Friend Class frmTClassSEL
             frmAutoReport.frmAutoReport_Paint(frmAutoReport)
         ElseIf closetype = 3 Then
             eventArgs.Cancel = True
+            closetype = 2
             Exit Sub
         Else
 
@@ -450,6 +451,8 @@ Partial Friend Class frmTClassSEL
         Else
             ' Orders above the current count are capped to the last place.
             If Val(txtSenPrin(Index).Text) > intTjunMax Then txtSenPrin(Index).Text = Trim(Str(intTjunMax))
+            ' Orders below 1 keep the stored order.
+            If Val(txtSenPrin(Index).Text) < 1 Then txtSenPrin(Index).Text = Trim(Str(prin.gintSenClass(Index).iJUN))
             gintSenClassR(Index)
 
         End If

@@ -328,7 +328,7 @@ Friend Class frmTSLessonSEL
         PagePer = (PageLow * LowPer)
 
         'ページ数の計算
-        PageMax = Int(定義.gintLesson / PagePer) + 1
+        PageMax = Int((定義.gintLesson - 1) / PagePer) + 1
         'ページの設定
         PageNow = 1
 
@@ -496,7 +496,7 @@ Friend Class frmTSLessonSEL
         PagePer = (PageLow * LowPer)
 
         'ページ数の計算
-        PageMax = Int(定義.gintLesson / PagePer) + 1
+        PageMax = Int((定義.gintLesson - 1) / PagePer) + 1
         '超えていた時１を代入
         If (PageNow > PageMax) Or (PageNow <= 0) Then PageNow = 1
 
@@ -513,7 +513,7 @@ Friend Class frmTSLessonSEL
         If Not Me.Visible Then Exit Sub
         'フォームに配置されたコントロールの配置
         For i = 1 To 定義.gintLesson
-            If 定義.gintTColorFlg = 0 Then
+            If 定義.gintLColorFlg = 0 Then
                 chkSenPrn1(i).ForeColor = System.Drawing.ColorTranslator.FromOle(&H80000012) ':チェックボックスの通常の色に戻す
             Else
                 chkSenPrn1(i).ForeColor = System.Drawing.ColorTranslator.FromOle(定義.Lesson(i).lngColor)
@@ -569,6 +569,7 @@ Friend Class frmTSLessonSEL
 
         If closetype = 3 Then
             eventArgs.Cancel = True    ':フォームを閉じない
+            closetype = 2
         Else
             If frmSJyugyo.Visible = False Then frmSJyugyo.Show()
             My.Application.DoEvents()
@@ -776,6 +777,8 @@ Friend Class frmTSLessonSEL
             ' becomes 5. An emptied box unticks its subject and renumbers the rest.
             If Val(txtSenPrin(Index).Text) > intTjunMax Then
                 txtSenPrin(Index).Text = Trim(Str(intTjunMax))
+            ElseIf Val(txtSenPrin(Index).Text) < 1 Then
+                txtSenPrin(Index).Text = Trim(Str(prin.gintSenLesson(Index).iJUN))
             End If
             Call gintSenlessonR(Index)
         End If

@@ -339,10 +339,10 @@ Command6_Click_Rte:
 		WidthMax = 15 * Width
 
 		PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioT)
-		' PagePer is PageLow columns of LowPer rows. PageMax = Int(n / PagePer) + 1, so 50
+		' PagePer is PageLow columns of LowPer rows. PageMax = Int((n - 1) / PagePer) + 1, so 50
 		' teachers at 40 per page give 2 pages.
 		PagePer = PageLow * LowPer
-		PageMax = Int(定義.gintTeach / PagePer) + 1
+		PageMax = Int((定義.gintTeach - 1) / PagePer) + 1
 		PageNow = 1
 		If PageMax > 1 Then
 			_comSenPrn1_4.Visible = True
@@ -449,7 +449,7 @@ Command6_Click_Rte:
 
 		PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioT)
 		PagePer = PageLow * LowPer
-		PageMax = Int(定義.gintTeach / PagePer) + 1
+		PageMax = Int((定義.gintTeach - 1) / PagePer) + 1
 		' A size change can lower PageMax, so the current page falls back to 1 if it no longer
 		' exists.
 		If PageNow > PageMax Or PageNow <= 0 Then PageNow = 1

@@ -89,7 +89,7 @@ Friend Class frmTeachA
                                 Next
                                 If Teach(i).lngColor = 0 Then
                                     If CC < 32 Then CC = CC + 1
-                                    gstrColor(CC) = Teach(i).strZoku2
+                                    gstrColor(CC) = Trim(Teach(i).strZoku2)
                                     Teach(i).lngColor = glngColorTBL(CC)
                                 End If
                             End If
@@ -256,7 +256,7 @@ Friend Class frmTeachA
         Dim I As Integer
         Dim frm As Object
         flg = 0
-        Dim ff As New frmTeachS
+        Dim ff As frmTeachS
         If gintTeach > 0 Then
             flg = 0
             word = InputBox("検索する先生名称を入力してください" & vbCr & vbCr & "名称に検索文字列が含まれる先生の詳細設定ウインドウを開きます", "先生名称の検索")
@@ -282,6 +282,7 @@ Friend Class frmTeachA
                             End If
                         Next
 
+                        ff = New frmTeachS
                         ff.Show()
                         ff.BringToFront()
                     End If
@@ -297,6 +298,7 @@ Friend Class frmTeachA
         On Error Resume Next
         Exit Sub
 Cerr:
+        busy = False
         System.Windows.Forms.Application.DoEvents()
         Err.Clear()
         Resume Cont
@@ -427,7 +429,11 @@ FormLODERR:
         ' Width/Height changes further down (which raise Resize) do not re-enter the change
         ' handlers or this method.
         sFin = False
-        If XX = 0 Or Me.WindowState = FormWindowState.Minimized Then Exit Sub
+        If XX = 0 Or Me.WindowState = FormWindowState.Minimized Then
+            Me.ResumeLayout(False)
+            sFin = True
+            Exit Sub
+        End If
         Check2.CheckState = gintTColorFlg
         ' gintDAME is raised to 2 only when it was 0, and it is reset only if it is still 2. A
         ' value set by another caller is therefore left alone.
@@ -460,8 +466,8 @@ FormLODERR:
         pYY = (ViewYpT - fonSZW - 80) / gintHour / 17
         If Pcount > 1 Then
             ' Snaps CurPoint to the start of a page for the current Pcount. With CurPoint 7 and
-            ' Pcount shrinking from 6 to 4, Int(7/4)*4+1 = 5, so the page shown is tiles 5–8.
-            CurPoint = Int((CurPoint) / Pcount) * Pcount + 1
+            ' Pcount shrinking from 6 to 4, Int(6/4)*4+1 = 5, so the page shown is tiles 5–8.
+            CurPoint = Int((CurPoint - 1) / Pcount) * Pcount + 1
         End If
         ' When teachers were removed and CurPoint points past the last one, the view goes back to
         ' the first page.
@@ -605,6 +611,7 @@ Cerr:
         System.Windows.Forms.Application.DoEvents()
         Exit Sub
 Cerr:
+        busy = False
         System.Windows.Forms.Application.DoEvents()
         Err.Clear()
         Resume Cont
@@ -824,6 +831,7 @@ Cont:
             End If
         End If
 
+        g.Dispose()
         busy = False
         System.Windows.Forms.Application.DoEvents()
     End Sub

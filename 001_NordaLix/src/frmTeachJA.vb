@@ -99,8 +99,6 @@ Partial Friend Class frmTeachJA
         Dim jj As Object
         Dim lf2019 As frmTeachJS
 
-        lf2019 = New frmTeachJS
-
         If gintTeach > 0 Then
             SFND = 0
             ss = InputBox("検索する先生名称を入力してください" & vbCr & vbCr & "名称に検索文字列が含まれる先生の詳細ウインドウを開きます", "先生名称の検索")
@@ -126,6 +124,7 @@ Partial Friend Class frmTeachJA
                         End If
                     Next jj
 
+                    lf2019 = New frmTeachJS
                     lf2019.Show()
                     lf2019.BringToFront()
 
@@ -261,8 +260,8 @@ ErrorHandler: 'エラー処理 ----------------------------------
 		pY = (ViewYpT2 - fonSZW) / 5
 		pYY = (ViewYpT2 - fonSZW - 20) / 6
 		' This snaps CurPoint to the first index of a page. With Pcount 10 and CurPoint 36,
-		' Int(3.6) * 10 + 1 = 31.
-		If Pcount > 1 Then CurPoint = Int(CurPoint / Pcount) * Pcount + 1
+		' Int(3.5) * 10 + 1 = 31.
+		If Pcount > 1 Then CurPoint = Int((CurPoint - 1) / Pcount) * Pcount + 1
 		If CurPoint > gintTeach Then CurPoint = 1
 
 		'ｺﾝﾄﾛｰﾙ配列
@@ -475,6 +474,7 @@ ErrorHandler: 'エラー処理 ----------------------------------
         xx1 = fonSZ * 20 * 0.8 / 15
         yy1 = fonSZ * 1.333F * 1.2
         PSTRMaker(xx1, yy1, Picture1(ii).Font, Picture1(ii).ForeColor, XO, "合計: " & kk & " 時間")
+        XO.Dispose()
     End Sub
 
 End Class

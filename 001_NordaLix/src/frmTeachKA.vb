@@ -108,7 +108,7 @@ Friend Class frmTeachKA
             Case 2 '拡大
                 ' Zooming in stops once a tile would reach the width of the MDI parent, also
                 ' counted at 15 units per pixel.
-                If ViewXpTK + gintDay * 20 < 15 * mdi2019.Width Then
+                If gintDay * 20 * (fonSZ + 2) < 15 * mdi2019.Width Then
                     If gintTeach > 0 And gintTeach > Pcount Then
                         For Each pp In Picture1
                         Next
@@ -267,7 +267,7 @@ ERR_Renamed:
         Pcount = (XX * yy)
         ' Tile rows are placed by (i - 1) Mod Pcount, so CurPoint must start a page. Example:
         ' Pcount changes to 4 with CurPoint 7, and it snaps to 5.
-        If Pcount > 1 Then CurPoint = Int(CurPoint / Pcount) * Pcount + 1
+        If Pcount > 1 Then CurPoint = Int((CurPoint - 1) / Pcount) * Pcount + 1
         ' Past the last teacher, the view wraps to the first page.
         If CurPoint > gintTeach Then CurPoint = 1
         If gintTeach > 0 Then
@@ -323,7 +323,7 @@ ERR_Renamed:
             End If
             Pcount = (XX * yy)
             If Pcount > 1 Then
-                CurPoint = Int(CurPoint / Pcount) * Pcount + 1
+                CurPoint = Int((CurPoint - 1) / Pcount) * Pcount + 1
             End If
             If CurPoint > gintTeach Then CurPoint = 1
             If gintTeach > 0 Then
@@ -407,6 +407,7 @@ ERR_Renamed:
             Call PRcaMaker(ClsO(42), myG, 4.333333333333333 / GSngSysFntHRatio + kEIphb * 17, kEIphb * 1.1, kEIphb, kEIphb)
             Call PRcaMaker(ClsO(46), myG, 5.866666666666666 / GSngSysFntHRatio + kEIphb * 18, kEIphb * 1.1, kEIphb, kEIphb)
             Call PRcaMaker(ClsO(4), myG, 11.333333333333334 / GSngSysFntHRatio + kEIphb * 24, kEIphb * 1.1, kEIphb, kEIphb)
+            myG.Dispose()
         End With
     End Sub
 
@@ -450,6 +451,7 @@ ERR_Renamed:
         Err.Clear()
         Resume L1
 L1:
+        busy = False
         MsgBox("メモリまたはディスク容量が不足してきました", MsgBoxStyle.OkOnly, "システムリソース不足")
     End Sub
 
@@ -618,6 +620,7 @@ L1:
                 If ic = 41 And cykPM = 1 Then ic = 42
                 Call PRcaMaker(ClsO(ic), myG, pX, pY, Me.pX, Me.pY)
             Next j
+            myG.Dispose()
         End With
         updateFLG = 0
         sBusy = False

@@ -86,6 +86,7 @@ Partial Friend Class frmTeachS
                 ' Turns the release position into a period row. With PicJ 120 px high and gintHour
                 ' 6, each band is 20 px: y = 45 gives Int(44 / 20) + 1 = 3, and y = 120 gives 6.
                 iY = Int((y - 1) / (PicJ.Height / gintHour)) + 1
+                If iY < 1 Then iY = 1
                 sKinseiCHGH(tNO, iY)
             End If
         End If
@@ -122,6 +123,7 @@ Partial Friend Class frmTeachS
                 ' Same mapping across gintDay columns. A width of 250 with 5 days gives 50 px
                 ' bands, so x = 120 gives Int(119 / 50) + 1 = 3.
                 iY = Int((x - 1) / (PicY.Width / gintDay)) + 1
+                If iY < 1 Then iY = 1
                 sKinseiCHGY(tNO, iY)
             End If
         End If
@@ -151,21 +153,26 @@ Partial Friend Class frmTeachS
     End Sub
 
     ''' <summary>
-    ''' Despite its name this handles TextChanged, so it runs on every keystroke and on every Text
-    ''' assignment; the sFin guard keeps it quiet during repaint. The accepted range is 1 to
-    ''' gintHour - 1, stricter than TextDAY: with 6 periods, 1 to 5. Unlike TextDAY, it does not
-    ''' bump TesuCNT or call sItteT.
+    ''' This handles Leave and is also called on Enter; the sFin guard keeps it quiet during
+    ''' repaint. The accepted range is 1 to
+    ''' gintHour - 1, stricter than TextDAY: with 6 periods, 1 to 5. Like TextDAY, a changed value
+    ''' bumps TesuCNT and calls sItteT.
     ''' </summary>
     Private Sub Text1JKN_Leave(eventSender As Object, _
                                eventArgs As System.EventArgs) _
-            Handles Text1JKN.TextChanged
+            Handles Text1JKN.Leave
         If sFin = False Then Exit Sub
         ' StrConv Narrow turns full-width digits into half-width ones so that IsNumeric and Val
         ' accept them.
         Text1JKN.Text = StrConv(Text1JKN.Text, VbStrConv.Narrow)
         If IsNumeric(Text1JKN.Text) Then
             If Val(Text1JKN.Text) > 0 And Val(Text1JKN.Text) < gintHour Then
-                Teach(tNO).optNJKN = Val(Text1JKN.Text)
+                If Teach(tNO).optNJKN <> Val(Text1JKN.Text) Then
+                    TesuCNT = TesuCNT + 1
+                    ItteCount = ItteCount + 1
+                    sItteT(tNO)
+                    Teach(tNO).optNJKN = Val(Text1JKN.Text)
+                End If
             Else
                 MsgBox("時限数は１日の時限数より少ない範囲で指定してください", , "入力エラー")
                 Text_Sel(Text1JKN) : Exit Sub
@@ -465,7 +472,7 @@ Partial Friend Class frmTeachS
         ' loop. A window already showing tNO is raised and this one closes, so this button does
         ' not open the same teacher in a second window.
         For Each Frm In mdi2019.MdiChildren
-            If Frm.Name = "frmTeachS" Then
+            If Frm.Name = "frmTeachS" AndAlso Frm IsNot Me Then
                 If Val(Frm.LblTeach.Text) = tNO Or Val(Frm.LblTeach.Text) > gintTeach Then
                     Frm.Show()
                     Frm.WindowState = FormWindowState.Normal
@@ -504,7 +511,7 @@ Partial Friend Class frmTeachS
         Teach(tNO).iLock = K
 
         For Each Frm In mdi2019.MdiChildren
-            If Frm.Name = "frmTeachS" Then
+            If Frm.Name = "frmTeachS" AndAlso Frm IsNot Me Then
                 If Val(Frm.LblTeach.Text) = tNO Then
                     Frm.Show()
                     Frm.WindowState = FormWindowState.Normal

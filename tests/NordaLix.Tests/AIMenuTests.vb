@@ -224,6 +224,16 @@ Public Class AIMenuTests
     End Sub
 
     <Fact>
+    Public Sub DoublePeriodKeepsOffABannedLaterPeriodOfItsSubject()
+        ' 数学 is banned in period 2 of every day, the second period of any double period on a
+        ' three-period day, so 2組数学's double period cannot go in; nothing of 数学 sits there.
+        For d = 1 To 3 : Lesson(JUGYO(4).CRLT.intL).iOPT.iNM(d, 2) = 90 : Next
+        AnswerBoxes(DialogResult.Yes, Sub() RunFor(5, Sub() Main._menuSMake2_3.PerformClick()))
+        Assert.Equal(0, Placed(4))
+        Assert.DoesNotContain(Placements(), Function(p) p(4) = 2)
+    End Sub
+
+    <Fact>
     Public Sub CancellingTheTimeDialogLeavesEveryPieceAndOpensNoList()
         PlaceAll()
         Dim ask = NordaLix.My.Forms.frmCName
@@ -309,6 +319,8 @@ Public Class AIMenuTests
         Assert.True(Sentaku(1).JYU.intDnum(1) > 0)
         Assert.Equal(3, Placements().Count)
         Assert.Equal(9, gintNOKORI)
+        ' The run sets gintSIKO to 3 for its passes and gives the user's 4 back.
+        Assert.Equal(4, gintSIKO)
     End Sub
 
     <Fact>
@@ -589,7 +601,7 @@ Public Class AIMenuTests
         ShowList()
         RightClick(1, 3, 3)
         Dim rewrite = NordaLix.My.Forms.frmKMKakikae
-        AnswerBoxes(DialogResult.OK, Sub() WhenShown(rewrite, Sub()
+        AnswerBoxes(DialogResult.OK, Sub() WhenLoaded(rewrite, Sub()
                                                                    rewrite.comboT.SelectedIndex = 2
                                                                    rewrite._Command1_1.PerformClick()
                                                                End Sub, Sub() Main.pop1Kakikae.PerformClick()))

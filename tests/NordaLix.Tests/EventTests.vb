@@ -68,6 +68,26 @@ Public Class EventTests
         End Try
     End Sub
 
+    ' A pasted name holding a comma stays one value: the lesson takes it whole and its teacher
+    ' column is left alone.
+    <Fact>
+    Public Sub JyugyoPasteKeepsACommaInOneCell()
+        LoadStart()
+        Dim f = NordaLix.My.Forms.frmJyugyo
+        f.Show()
+        Application.DoEvents()
+        Try
+            f.grdJyu.ClearSelection()
+            f.grdJyu(1, 1).Selected = True
+            Clipboard.SetText("国語,数学")
+            f.grdJyu.PasteData(1)
+            Assert.Equal("国語,数学", JUGYO(1).strName)
+            Assert.Equal(1, JUGYO(1).CRLT.intT)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub TenallFullViewButtonShowsAllRowsAndColumns()
         LoadStart()

@@ -367,6 +367,31 @@ Public Class FileMenuTests
         End Try
     End Sub
 
+    ' 教室名 text output: each room line holds the room's person in charge (担当) in field 7, the
+    ' column the room reader and the room grid take it from.
+    <Fact>
+    Public Sub RoomNameOutputWritesThePersonInChargeWhereTheReaderTakesIt()
+        OpenIde("file_small.ide")
+        Room(2).strZoku3 = "佐藤"
+        Dim names As String = TempPath("rooms.txt")
+        Try
+            AnswerBoxes(DialogResult.OK, Sub() CallHandler(Main, "menuTEXTS_Click"))
+            Dim settei = NordaLix.My.Forms.fmdcPrnSettei1
+            Dim pick = NordaLix.My.Forms.fmdcPrnFrm5
+            Dim boxes = AnswerBoxes(DialogResult.OK, Sub()
+                                                         settei._Option3_33.Checked = True
+                                                         settei._comPrnSetOK_2.PerformClick()
+                                                         pick._comSenPrn5_2.PerformClick()
+                                                         ChooseFile(Main.CmnDialogSave, names, Sub() pick._comSenPrn5_0.PerformClick())
+                                                     End Sub)
+            Assert.Contains("教室名などのデータを書き出しました", boxes)
+            Dim fields = Lines(names).Single(Function(l) l.Split(","c)(1) = "理科室").Split(","c)
+            Assert.Equal({"", "佐藤"}, {fields(6), fields(7)})
+        Finally
+            CloseChildren()
+        End Try
+    End Sub
+
     ' 学事システム用 on Data/lesson_base.ide for 1年1組: all 21 fields chosen, then 連続時限数
     ' (field 20) typed to the last position and then to the first, the other fields shifting
     ' each time; every line (国語 on 月1, 選択A on 火1) holds each field in its column, 21 too.

@@ -240,6 +240,22 @@ Public Class LessonMenuTests
     End Sub
 
     <Fact>
+    Public Sub EscInTheRoomEditorOfAnElectiveRowKeepsItsRoom()
+        Main.menuCJyugyo_Click(Nothing, EventArgs.Empty)
+        Dim classes As frmClassJA = NordaLix.My.Forms.frmClassJA
+        RightClick(classes, classes.Picture1(2))
+        Main._menuClassJM_7.PerformClick()
+        Dim cls = Child(Of frmClassJS)("2年1組")
+        ' Row 1 is 2年1組's member of 選択A, in 理科室; its own lesson 数学 is in 普通教室.
+        Assert.Equal({"選択", "選択A", "佐藤", "数学", "理科室"}, Row(cls.grdJyu, 1, 5))
+        Invoke(cls, "grdJyu_DblClick", 4, 1)
+        Assert.True(cls.comboR.Visible)
+        Invoke(cls, "comboR_KeyPress", cls.comboR, New KeyPressEventArgs(ChrW(27)))
+        Assert.Equal({2, 1}, {Sentaku(1).CRLT(2).intR, JUGYO(2).CRLT.intR})
+        Assert.False(cls.comboR.Visible)
+    End Sub
+
+    <Fact>
     Public Sub LessonListAddsChangesAndRemovesLessons()
         Main.menuJyugyo_Click(Nothing, EventArgs.Empty)
         Dim f As frmJyugyo = NordaLix.My.Forms.frmJyugyo
@@ -318,6 +334,21 @@ Public Class LessonMenuTests
         Assert.Equal({"1", "国語", "国"}, {CStr(gintAtoBMAX), gstrAtoB(1, 1), gstrAtoB(1, 2)})
         Assert.Equal("国語", JUGYO(1).strName)
         IO.File.Delete(path)
+    End Sub
+
+    <Fact>
+    Public Sub LetterCountTooLargeForANumberIsRefused()
+        Dim ids As frmJID = NordaLix.My.Forms.frmJID
+        Dim boxes As New List(Of String)
+        Main.menuJyugyo_Click(Nothing, EventArgs.Empty)
+        WhenLoaded(ids, Sub()
+                           boxes = AnswerBoxes(DialogResult.OK, Sub()
+                                                                    ids._TextLetter_0.Text = "123456"
+                                                                    ids._comSenPrn3_1.PerformClick()
+                                                                End Sub)
+                       End Sub, Sub() NordaLix.My.Forms.frmJyugyo.Command11.PerformClick())
+        Assert.Contains("文字数は１～９の範囲で指定してください", boxes)
+        Assert.False(ids.Visible)
     End Sub
 
     <Fact>
@@ -504,6 +535,25 @@ Public Class LessonMenuTests
         Main.menuOptionV_Click(Nothing, EventArgs.Empty)
         v = NordaLix.My.Forms.frmOptionV
         Assert.Equal({True, True, True}, {v.CheckItteVA.Checked, v.CheckItteV.Checked, v.CheckGuide.Checked})
+    End Sub
+
+    ' A subject name column kept while its display is off stays off when the window loads, and
+    ' the list chosen for the live display is kept for the next start.
+    <Fact>
+    Public Sub HiddenNameColumnAndLiveListChoiceAreKept()
+        Dim kept As Integer() = {gintSSName, gintSINTYOK}
+        gintSSName = -2
+        gintSINTYOK = 1
+        Try
+            Main.menuOptionV_Click(Nothing, EventArgs.Empty)
+            Dim v As frmOptionV = NordaLix.My.Forms.frmOptionV
+            Assert.Equal({"True", "False", "-2"}, {CStr(v._Option3_2.Checked), CStr(v.CheckSSName.Checked), CStr(gintSSName)})
+            v._Option2_0.Checked = True
+            Assert.Equal({"2", "2"}, {CStr(gintSINTYOK), GetSetting(gconstRegName, "OPTION", "SINTYOK", "")})
+            v.Close()
+        Finally
+            gintSSName = kept(0) : gintSINTYOK = kept(1)
+        End Try
     End Sub
 
     <Fact>

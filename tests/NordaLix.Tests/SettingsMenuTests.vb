@@ -128,6 +128,32 @@ Public Class SettingsMenuTests
         Assert.True(main.Enabled)
     End Sub
 
+    ' エクセル出力ファイルからの簡単設定 with a subject file whose second line has a colour that is
+    ' not a number: the broken file is reported, and the subject tables still reach every subject
+    ' read.
+    <Fact>
+    Public Sub TextFileWizardSizesTheSubjectTablesAfterABrokenLine()
+        gintJyugyo = 0
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "set_lesson_" & Guid.NewGuid().ToString("N") & ".csv")
+        IO.File.WriteAllText(file, "国語,国語" & vbCrLf & "理科,理科,,,,理科室,,赤" & vbCrLf)
+        Dim wiz As frmSetteiWZ1a = NordaLix.My.Forms.frmSetteiWZ1a
+        Dim boxes As List(Of String)
+        Try
+            boxes = AnswerBoxes(DialogResult.No,
+                Sub() WhenShown(wiz, Sub()
+                                         wiz.ChkLesson.CheckState = CheckState.Checked
+                                         wiz.TextCSVFile(1).Text = file
+                                         wiz.ComTUGI(2).Select()
+                                         wiz.ComTUGI(2).PerformClick()
+                                     End Sub, Sub() main.menuKantanE.PerformClick()))
+        Finally
+            IO.File.Delete(file)
+        End Try
+        Assert.Contains(boxes, Function(b) b.Contains("ファイルの内容が壊れています"))
+        Assert.Equal({"国語", "理科"}, {Lesson(1).strName, Lesson(2).strName})
+        Assert.True(UBound(InLesson) > gintLesson AndAlso UBound(InLesson2) > gintLesson)
+    End Sub
+
     ' 既存の時間割ファイルからの簡単設定: a missing file is reported; another timetable's classes and
     ' teachers (Japanese names in Shift-JIS, as the program writes .ide) replace the current ones, its
     ' rooms and subjects are left out.
@@ -282,9 +308,9 @@ Public Class SettingsMenuTests
         Assert.True(view.Frame2.Visible)
     End Sub
 
-    ' 授業の簡単設定 with lessons already there: 追加 keeps them, the list is read from a file (one of
-    ' another format is reported first) and its rows become lessons; an unknown subject and teacher
-    ' are added.
+    ' 授業の簡単設定 with lessons already there: 追加 keeps them, the list is read from a file (one
+    ' with a blank line and a line of one field is read first, not reported as corrupt) and its rows
+    ' become lessons; an unknown subject and teacher are added.
     <Fact>
     Public Sub LessonWizardAddsTheLessonsOfAFile()
         Dim choice As frmSetteiWZ2a = NordaLix.My.Forms.frmSetteiWZ2a
@@ -300,7 +326,7 @@ Public Class SettingsMenuTests
                                                            wiz.Command1.PerformClick()
                                                        End Sub, Sub() choice.Command1.PerformClick())
                                     End Sub, Sub() main.menuKantanJ_Click(Nothing, EventArgs.Empty)))
-        Assert.Contains("授業設定データファイルが読み込めません。ファイルの内容が壊れているか、違う形式のファイルが指定されています", boxes)
+        Assert.DoesNotContain("授業設定データファイルが読み込めません。ファイルの内容が壊れているか、違う形式のファイルが指定されています", boxes)
         Assert.Equal("数学", row)
         Assert.Equal({"数学", "佐藤"}, {Lesson(2).strName, Teach(2).strName})
         Assert.Equal(2, gintJyugyo)
@@ -432,6 +458,17 @@ Public Class SettingsMenuTests
         TileMenu(tiles, 1, main.popupClass, main.popCDEL)
         Assert.Equal({"2年A組"}, names())
         Assert.Equal({1, 0}, {JUGYO(1).CRLT.intC, JUGYO(2).CRLT.intC})
+    End Sub
+
+    ' Deleting 2年A組 on Data/class_tiles.ide renumbers 2年B組 to 1; a teacher whose homeroom it is
+    ' follows it to 1.
+    <Fact>
+    Public Sub ClassTileDeleteKeepsTheHomeroomOfTheLastClass()
+        OpenIde("class_tiles.ide")
+        Teach(1).intRoom = 2
+        main.menuClass_Click(Nothing, EventArgs.Empty)
+        TileMenu(NordaLix.My.Forms.frmClassA, 1, main.popupClass, main.popCDEL)
+        Assert.Equal({1, 1}, {gintClass, Teach(1).intRoom})
     End Sub
 
     ' Raises a box's Leave event, as moving the focus away does.
@@ -586,6 +623,21 @@ Public Class SettingsMenuTests
         Assert.Equal({0, 90}, {Teach(1).iOPT.iNM(1, 1), Teach(1).iOPT.iNM(1, 2)})
         click()
         Assert.Equal(0, Teach(1).iOPT.iNM(1, 2))
+    End Sub
+
+    ' 先生の詳細 with a single teacher: 前へ wraps round to that same teacher, and the window the
+    ' user works in stays open.
+    <Fact>
+    Public Sub TeacherDetailsBackWithOneTeacherKeepsTheWindowOpen()
+        main.menuTeach_Click(Nothing, EventArgs.Empty)
+        Dim tiles As frmTeachA = NordaLix.My.Forms.frmTeachA
+        While gintTeach > 1 : TileMenu(tiles, gintTeach, main.popupTeach, main.popTDEL) : End While
+        tiles.Picture1_DoubleClick(tiles.Picture1(1), EventArgs.Empty)
+        Dim detail As frmTeachS = main.MdiChildren.OfType(Of frmTeachS).Single()
+        detail.Command5.PerformClick()
+        Application.DoEvents()
+        Assert.False(detail.IsDisposed)
+        Assert.Equal(1, CInt(Val(detail.LblTeach.Text)))
     End Sub
 
     ' The teacher tiles' menu (popupTeach).

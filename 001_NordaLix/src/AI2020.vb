@@ -268,9 +268,9 @@ Module AI2020
 					Exit For
 				End If
 
-				' The lesson option is read at the start period, while the teacher option is read
-				' at every covered period. Only the teacher case ends the walk.
-				If Lesson(LL).iOPT.iNM(iDD, HHs) > 89 Then
+				' The lesson and teacher options are read at every covered period. Only the
+				' teacher case ends the walk.
+				If Lesson(LL).iOPT.iNM(iDD, HH) > 89 Then
 					INM(iDD)(HHs).Add(11)
 				ElseIf Teach(TT).iOPT.iNM(iDD, HH) > 89 Then
 					INM(iDD)(HHs).Add(10)

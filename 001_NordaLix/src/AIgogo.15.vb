@@ -97,10 +97,10 @@ Partial Module AIgogo
                                 bKD = 0
                                 bDHK = 0
                                 y = 1
-                                ' TenaTBL2(0).DDx holds the entry count, so fewer tries than
-                                ' entries are made. The loop also ends once sMakeGO leaves bKD
+                                ' TenaTBL2(0).DDx holds the entry count, and at most that many
+                                ' tries are made. The loop also ends once sMakeGO leaves bKD
                                 ' nonzero, or when gintCHUDAN is set.
-                                Do While bKD = 0 And y < TenaTBL2(0).DDx And 定義.gintCHUDAN = 0
+                                Do While bKD = 0 And y <= TenaTBL2(0).DDx And 定義.gintCHUDAN = 0
                                     ' With 11 days, a remembered day 3 is retried as day 9 and day
                                     ' 8 as day 2, and day 6 has no partner. With 10 days, days 2
                                     ' and 7 pair up. The hint is cleared after one use.
@@ -148,10 +148,10 @@ Partial Module AIgogo
                                         bHHJI = CHKHH
                                     End If
                                     If bKD > 1 Then
-                                        ' Rnd() > 0.5 gives True (-1) or False (0), so CHKZ is 1 -
-                                        ' (-1) = 2 or 1 - 0 = 1. When bKD is above 1, one of two
+                                        ' Rnd() > 0.5 gives True (-1) or False (0), so CHKZ is 0 -
+                                        ' (-1) = 1 or 0 - 0 = 0. When bKD is above 1, one of two
                                         ' proposal chains is picked at random.
-                                        CHKZ = 1 - ((Rnd() > 0.5) * 1)
+                                        CHKZ = 0 - ((Rnd() > 0.5) * 1)
                                     Else
                                         CHKZ = 1
                                     End If
@@ -276,7 +276,7 @@ Partial Module AIgogo
                             bKD = 0
                             bDHK = 0
                             y = 1
-                            Do While bKD = 0 And y < TenaTBL1(0).DDx And 定義.gintCHUDAN = 0
+                            Do While bKD = 0 And y <= TenaTBL1(0).DDx And 定義.gintCHUDAN = 0
                                 If bJHL = 1 Then
                                     CHKDD = TenaTBL1(CHKJID).DDx
                                     CHKHH = TenaTBL1(CHKJID).HHx
@@ -305,7 +305,7 @@ Partial Module AIgogo
                             Loop
                             If bKD > 0 Then
                                 If bKD > 1 Then
-                                    CHKZ = 1 - ((Rnd() > 0.5) * 1)
+                                    CHKZ = 0 - ((Rnd() > 0.5) * 1)
                                 Else
                                     CHKZ = 1
                                 End If

@@ -383,16 +383,16 @@ Partial Module AIgogo
                 If intTEIHHH > 1 Then
                     If intTEIHHH - 1 <> gintHiruyasumi Then
                         If InClass(intCRLTC1).DDHH(intTEIDDD, intTEIHHH - 1).intNum(0) > 0 Then
-                            ' On this side only codes 10, 13, 20, 23 and 30, 33, 40, 43 are
-                            ' matched. Other codes pass without a penalty.
+                            ' On this side codes 10 to 13, 20 to 23 and 30 to 33, 40 to 43 are
+                            ' matched, as after the block. Other codes pass without a penalty.
                             Select Case InClass2(intCRLTC1).DDHH(intTEIDDD, intTEIHHH - 1).intHOPT(1)
-                                Case 10, 13, 20, 23
+                                Case 10 To 13, 20 To 23
                                     intLesTLN = JUGYO(InClass(intCRLTC1).DDHH(intTEIDDD, intTEIHHH - 1).intNum(1)).CRLT.intL
                                     If Lesson(intLesTLN).strZoku2 = Lesson(intCRLTL1).strZoku2 Then
                                         Hyouka.StatFLG = fHyoukaADD(Hyouka.StatFLG, 7)
                                         name = fHyoukaADD(name, 7)
                                     End If
-                                Case 30, 33, 40, 43
+                                Case 30 To 33, 40 To 43
                                     intSooCRLTNO = InClass(intCRLTC1).DDHH(intTEIDDD, intTEIHHH - 1).intNum(1)
                                     intSooCTCHML = Sentaku(intSooCRLTNO).intCRLTMAX
                                     For intCRLTNO = 1 To intSooCTCHML

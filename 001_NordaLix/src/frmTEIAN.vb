@@ -100,7 +100,7 @@ Friend Class frmTEIAN
 				If Te(k).intSDD > 0 AndAlso Te(k).intSHH > 0 Then sJOutTujyo(Te(k).intNum, Te(k).intJnum, Te(k).intLEN, Te(k).intSDD, Te(k).intSHH + Te(k).intJnum - Te(k).intKnum)
 			Else
 				sItteS(Te(k).intNum)
-				If Te(k).intSDD > 0 AndAlso Te(k).intSHH > 0 Then sJOutTujyo2(Te(k).intNum, Te(k).intJnum, Te(k).intLEN, Te(k).intSDD, Te(k).intSHH)
+				If Te(k).intSDD > 0 AndAlso Te(k).intSHH > 0 Then sJOutTujyo2(Te(k).intNum, Te(k).intJnum, Te(k).intLEN, Te(k).intSDD, Te(k).intSHH + Te(k).intJnum - Te(k).intKnum)
 			End If
 		Next
 		For k = 1 To UBound(Te)
@@ -117,7 +117,7 @@ Friend Class frmTEIAN
 				If Te(k).intSJ = 1 Then
 					sJSetTujyo(Te(k).intNum, Te(k).intJnum, Te(k).intLEN, Te(k).intDDD, Te(k).intDHH + Te(k).intJnum - Te(k).intKnum, Te(k).intKnum)
 				Else
-					sJSetTujyo2(Te(k).intNum, Te(k).intJnum, Te(k).intLEN, Te(k).intDDD, Te(k).intDHH)
+					sJSetTujyo2(Te(k).intNum, Te(k).intJnum, Te(k).intLEN, Te(k).intDDD, Te(k).intDHH + Te(k).intJnum - Te(k).intKnum)
 				End If
 			End If
 		Next

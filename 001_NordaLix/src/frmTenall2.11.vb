@@ -115,7 +115,7 @@ Partial Friend Class frmTenall2
                                 ItteModosi.sItteS(.intNum)
                                 If .intSDD > 0 And .intSHH > 0 Then
                                     NJN = .intSHH + .intJnum - .intKnum
-                                    Call sJOutTujyo2(.intNum, .intJnum, .intLEN, .intSDD, .intSHH)
+                                    Call sJOutTujyo2(.intNum, .intJnum, .intLEN, .intSDD, NJN)
                                 End If
 
                                 For J = .intJnum To .intJnum + .intLEN - 1
@@ -124,7 +124,7 @@ Partial Friend Class frmTenall2
                                 Next
                                 If .intDDD > 0 And .intDHH > 0 Then
                                     NJN = .intDHH + .intJnum - .intKnum
-                                    Call sJSetTujyo2(.intNum, .intJnum, .intLEN, .intDDD, .intDHH)
+                                    Call sJSetTujyo2(.intNum, .intJnum, .intLEN, .intDDD, NJN)
                                 End If
 
                             End If

@@ -1015,7 +1015,7 @@ Partial Friend Class frmTenall2
                         'クリアー（旧枠）
                         If TeOSI(fxm).intSDD > 0 AndAlso TeOSI(fxm).intSHH > 0 Then
                             w2 = TeOSI(fxm).intSHH + TeOSI(fxm).intJnum - TeOSI(fxm).intKnum
-                            sJOutTujyo2(TeOSI(fxm).intNum, TeOSI(fxm).intJnum, TeOSI(fxm).intLEN, TeOSI(fxm).intSDD, TeOSI(fxm).intSHH)
+                            sJOutTujyo2(TeOSI(fxm).intNum, TeOSI(fxm).intJnum, TeOSI(fxm).intLEN, TeOSI(fxm).intSDD, w2)
                         End If
 
                         For ix = TeOSI(fxm).intJnum To TeOSI(fxm).intJnum + TeOSI(fxm).intLEN - 1 '1個は入っているのでマイナス１
@@ -1025,7 +1025,7 @@ Partial Friend Class frmTenall2
                         '配置（新枠）
                         If TeOSI(fxm).intDDD > 0 AndAlso TeOSI(fxm).intDHH > 0 Then
                             w2 = TeOSI(fxm).intDHH + TeOSI(fxm).intJnum - TeOSI(fxm).intKnum
-                            sJSetTujyo2(TeOSI(fxm).intNum, TeOSI(fxm).intJnum, TeOSI(fxm).intLEN, TeOSI(fxm).intDDD, TeOSI(fxm).intDHH)
+                            sJSetTujyo2(TeOSI(fxm).intNum, TeOSI(fxm).intJnum, TeOSI(fxm).intLEN, TeOSI(fxm).intDDD, w2)
                         End If
                     End If
                 Next
@@ -1059,7 +1059,7 @@ Partial Friend Class frmTenall2
                             sItteS(TeOSI(fxm).intNum) '回数書き出し
                             If TeOSI(fxm).intDDD > 0 AndAlso TeOSI(fxm).intDHH > 0 Then
                                 w2 = TeOSI(fxm).intDHH + TeOSI(fxm).intJnum - TeOSI(fxm).intKnum
-                                Call sSetKakutei2(2, TeOSI(fxm).intNum, TeOSI(fxm).intJnum, TeOSI(fxm).intLEN, TeOSI(fxm).intDDD, TeOSI(fxm).intDHH)
+                                Call sSetKakutei2(2, TeOSI(fxm).intNum, TeOSI(fxm).intJnum, TeOSI(fxm).intLEN, TeOSI(fxm).intDDD, w2)
                             End If
                         End If
                     Next
@@ -1107,7 +1107,7 @@ Partial Friend Class frmTenall2
                             'クリアー（旧枠）
                             If TeOSI(fxm).intSDD > 0 AndAlso TeOSI(fxm).intSHH > 0 Then
                                 w2 = TeOSI(fxm).intSHH + TeOSI(fxm).intJnum - TeOSI(fxm).intKnum
-                                sJOutTujyo2(TeOSI(fxm).intNum, TeOSI(fxm).intJnum, TeOSI(fxm).intLEN, TeOSI(fxm).intSDD, TeOSI(fxm).intSHH)
+                                sJOutTujyo2(TeOSI(fxm).intNum, TeOSI(fxm).intJnum, TeOSI(fxm).intLEN, TeOSI(fxm).intSDD, w2)
                             End If
 
                             For ix = TeOSI(fxm).intJnum To TeOSI(fxm).intJnum + TeOSI(fxm).intLEN - 1 '1個は入っているのでマイナス１
@@ -1117,7 +1117,7 @@ Partial Friend Class frmTenall2
                             '配置（新枠）
                             If TeOSI(fxm).intDDD > 0 AndAlso TeOSI(fxm).intDHH > 0 Then
                                 w2 = TeOSI(fxm).intDHH + TeOSI(fxm).intJnum - TeOSI(fxm).intKnum
-                                sJSetTujyo2(TeOSI(fxm).intNum, TeOSI(fxm).intJnum, TeOSI(fxm).intLEN, TeOSI(fxm).intDDD, TeOSI(fxm).intDHH)
+                                sJSetTujyo2(TeOSI(fxm).intNum, TeOSI(fxm).intJnum, TeOSI(fxm).intLEN, TeOSI(fxm).intDDD, w2)
                             End If
                         End If
                     Next

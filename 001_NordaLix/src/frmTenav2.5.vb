@@ -790,11 +790,10 @@ Partial Friend Class frmTenav2
                         End If
                     ElseIf TeOSI(YYY).intSJ = 2 Then
                         Call sItteS((TeOSI(YYY).intNum))
-                        ' sJOutTujyo2 and sJSetTujyo2 take the raw period. The JUGYO calls instead
-                        ' take the computed start period and, when setting, intKnum.
+                        ' The elective calls take the computed start period, as the JUGYO calls do.
                         If TeOSI(YYY).intSDD > 0 And TeOSI(YYY).intSHH > 0 Then
                             wC = TeOSI(YYY).intSHH + TeOSI(YYY).intJnum - TeOSI(YYY).intKnum
-                            Call sJOutTujyo2((TeOSI(YYY).intNum), (TeOSI(YYY).intJnum), TeOSI(YYY).intLEN, (TeOSI(YYY).intSDD), (TeOSI(YYY).intSHH))
+                            Call sJOutTujyo2((TeOSI(YYY).intNum), (TeOSI(YYY).intJnum), TeOSI(YYY).intLEN, (TeOSI(YYY).intSDD), (wC))
                         End If
                         For wKK = TeOSI(YYY).intJnum To TeOSI(YYY).intJnum + TeOSI(YYY).intLEN - 1
                             Sentaku(TeOSI(YYY).intNum).JYU.intDnum(wKK) = CShort(TeOSI(YYY).intDDD)
@@ -802,7 +801,7 @@ Partial Friend Class frmTenav2
                         Next wKK
                         If TeOSI(YYY).intDDD > 0 And TeOSI(YYY).intDHH > 0 Then
                             wC = TeOSI(YYY).intDHH + TeOSI(YYY).intJnum - TeOSI(YYY).intKnum
-                            Call sJSetTujyo2((TeOSI(YYY).intNum), (TeOSI(YYY).intJnum), TeOSI(YYY).intLEN, (TeOSI(YYY).intDDD), (TeOSI(YYY).intDHH))
+                            Call sJSetTujyo2((TeOSI(YYY).intNum), (TeOSI(YYY).intJnum), TeOSI(YYY).intLEN, (TeOSI(YYY).intDDD), (wC))
                         End If
                     End If
                 Next YYY
@@ -832,7 +831,7 @@ Partial Friend Class frmTenav2
                             Call sItteS((TeOSI(YYY).intNum))
                             If TeOSI(YYY).intDDD > 0 And TeOSI(YYY).intDHH > 0 Then
                                 wC = TeOSI(YYY).intDHH + TeOSI(YYY).intJnum - TeOSI(YYY).intKnum
-                                Call sSetKakutei2((2), ((TeOSI(YYY).intNum)), TeOSI(YYY).intJnum, TeOSI(YYY).intLEN, TeOSI(YYY).intDDD, TeOSI(YYY).intDHH)
+                                Call sSetKakutei2((2), ((TeOSI(YYY).intNum)), TeOSI(YYY).intJnum, TeOSI(YYY).intLEN, TeOSI(YYY).intDDD, wC)
                             End If
                         End If
                     Next YYY
@@ -872,7 +871,7 @@ Partial Friend Class frmTenav2
                             '元の場所が自由授業の場合
                             If TeOSI(YYY).intSDD > 0 And TeOSI(YYY).intSHH > 0 Then
                                 wC = TeOSI(YYY).intSHH + TeOSI(YYY).intJnum - TeOSI(YYY).intKnum
-                                Call sJOutTujyo2((TeOSI(YYY).intNum), (TeOSI(YYY).intJnum), TeOSI(YYY).intLEN, (TeOSI(YYY).intSDD), (TeOSI(YYY).intSHH))
+                                Call sJOutTujyo2((TeOSI(YYY).intNum), (TeOSI(YYY).intJnum), TeOSI(YYY).intLEN, (TeOSI(YYY).intSDD), (wC))
                             End If
                             For wKK = TeOSI(YYY).intJnum To TeOSI(YYY).intJnum + TeOSI(YYY).intLEN - 1
                                 Sentaku(TeOSI(YYY).intNum).JYU.intDnum(wKK) = CShort(TeOSI(YYY).intDDD)
@@ -880,7 +879,7 @@ Partial Friend Class frmTenav2
                             Next wKK
                             If TeOSI(YYY).intDDD > 0 And TeOSI(YYY).intDHH > 0 Then
                                 wC = TeOSI(YYY).intDHH + TeOSI(YYY).intJnum - TeOSI(YYY).intKnum
-                                Call sJSetTujyo2((TeOSI(YYY).intNum), (TeOSI(YYY).intJnum), TeOSI(YYY).intLEN, (TeOSI(YYY).intDDD), (TeOSI(YYY).intDHH))
+                                Call sJSetTujyo2((TeOSI(YYY).intNum), (TeOSI(YYY).intJnum), TeOSI(YYY).intLEN, (TeOSI(YYY).intDDD), (wC))
                             End If
                         End If
                     Next YYY

@@ -895,7 +895,7 @@ Step2:
                         If TeOSI(kkk).intSDD > 0 And TeOSI(kkk).intSHH > 0 Then
                             ' Regular lessons are taken out and set using the hour shifted to the
                             ' entry's place in its block: intSHH 3 with intJnum 7 and intKnum 6
-                            ' gives 4. The elective calls below receive the stored hour unshifted.
+                            ' gives 4. Electives below are taken out and set the same way.
                             iZ = TeOSI(kkk).intSHH + TeOSI(kkk).intJnum - TeOSI(kkk).intKnum
                             Call sJOutTujyo(TeOSI(kkk).intNum, TeOSI(kkk).intJnum, TeOSI(kkk).intLEN, TeOSI(kkk).intSDD, iZ)
                         End If
@@ -913,7 +913,7 @@ Step2:
                         sItteS(TeOSI(kkk).intNum)
                         If TeOSI(kkk).intSDD > 0 And TeOSI(kkk).intSHH > 0 Then
                             iZ = TeOSI(kkk).intSHH + TeOSI(kkk).intJnum - TeOSI(kkk).intKnum
-                            Call sJOutTujyo2(TeOSI(kkk).intNum, TeOSI(kkk).intJnum, TeOSI(kkk).intLEN, TeOSI(kkk).intSDD, TeOSI(kkk).intSHH)
+                            Call sJOutTujyo2(TeOSI(kkk).intNum, TeOSI(kkk).intJnum, TeOSI(kkk).intLEN, TeOSI(kkk).intSDD, iZ)
                         End If
                         For j = TeOSI(kkk).intJnum To TeOSI(kkk).intJnum + TeOSI(kkk).intLEN - 1
                             Sentaku(TeOSI(kkk).intNum).JYU.intDnum(j) = TeOSI(kkk).intDDD
@@ -921,7 +921,7 @@ Step2:
                         Next j
                         If TeOSI(kkk).intDDD > 0 And TeOSI(kkk).intDHH > 0 Then
                             iZ = TeOSI(kkk).intDHH + TeOSI(kkk).intJnum - TeOSI(kkk).intKnum
-                            Call sJSetTujyo2(TeOSI(kkk).intNum, TeOSI(kkk).intJnum, TeOSI(kkk).intLEN, TeOSI(kkk).intDDD, TeOSI(kkk).intDHH)
+                            Call sJSetTujyo2(TeOSI(kkk).intNum, TeOSI(kkk).intJnum, TeOSI(kkk).intLEN, TeOSI(kkk).intDDD, iZ)
                         End If
                     End If
                 Next kkk
@@ -951,7 +951,7 @@ Step2:
                             sItteS(TeOSI(kkk).intNum)
                             If TeOSI(kkk).intDDD > 0 And TeOSI(kkk).intDHH > 0 Then
                                 iZ = TeOSI(kkk).intDHH + TeOSI(kkk).intJnum - TeOSI(kkk).intKnum
-                                Call sSetKakutei2(2, TeOSI(kkk).intNum, TeOSI(kkk).intJnum, TeOSI(kkk).intLEN, TeOSI(kkk).intDDD, TeOSI(kkk).intDHH)
+                                Call sSetKakutei2(2, TeOSI(kkk).intNum, TeOSI(kkk).intJnum, TeOSI(kkk).intLEN, TeOSI(kkk).intDDD, iZ)
                             End If
                         End If
                     Next kkk
@@ -988,7 +988,7 @@ Step2:
                             sItteS(TeOSI(kkk).intNum)
                             If TeOSI(kkk).intSDD > 0 And TeOSI(kkk).intSHH > 0 Then
                                 iZ = TeOSI(kkk).intSHH + TeOSI(kkk).intJnum - TeOSI(kkk).intKnum
-                                Call sJOutTujyo2(TeOSI(kkk).intNum, TeOSI(kkk).intJnum, TeOSI(kkk).intLEN, TeOSI(kkk).intSDD, TeOSI(kkk).intSHH)
+                                Call sJOutTujyo2(TeOSI(kkk).intNum, TeOSI(kkk).intJnum, TeOSI(kkk).intLEN, TeOSI(kkk).intSDD, iZ)
                             End If
                             For j = TeOSI(kkk).intJnum To TeOSI(kkk).intJnum + TeOSI(kkk).intLEN - 1
                                 Sentaku(TeOSI(kkk).intNum).JYU.intDnum(j) = TeOSI(kkk).intDDD
@@ -996,7 +996,7 @@ Step2:
                             Next j
                             If TeOSI(kkk).intDDD > 0 And TeOSI(kkk).intDHH > 0 Then
                                 iZ = TeOSI(kkk).intDHH + TeOSI(kkk).intJnum - TeOSI(kkk).intKnum
-                                Call sJSetTujyo2(TeOSI(kkk).intNum, TeOSI(kkk).intJnum, TeOSI(kkk).intLEN, TeOSI(kkk).intDDD, TeOSI(kkk).intDHH)
+                                Call sJSetTujyo2(TeOSI(kkk).intNum, TeOSI(kkk).intJnum, TeOSI(kkk).intLEN, TeOSI(kkk).intDDD, iZ)
                             End If
                         End If
                     Next kkk

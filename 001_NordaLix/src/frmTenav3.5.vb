@@ -1209,7 +1209,7 @@ Partial Friend Class frmTenav3
                             Call sItteS(TeOSI(Ten1).intNum)
                             If TeOSI(Ten1).intSDD > 0 And TeOSI(Ten1).intSHH > 0 Then
                                 TeD = TeOSI(Ten1).intSHH + TeOSI(Ten1).intJnum - TeOSI(Ten1).intKnum
-                                Call sJOutTujyo2(TeOSI(Ten1).intNum, TeOSI(Ten1).intJnum, TeOSI(Ten1).intLEN, TeOSI(Ten1).intSDD, TeOSI(Ten1).intSHH)
+                                Call sJOutTujyo2(TeOSI(Ten1).intNum, TeOSI(Ten1).intJnum, TeOSI(Ten1).intLEN, TeOSI(Ten1).intSDD, TeD)
                             End If
 
                             For TeanMOD = TeOSI(Ten1).intJnum To TeOSI(Ten1).intJnum + TeOSI(Ten1).intLEN - 1
@@ -1221,7 +1221,7 @@ Partial Friend Class frmTenav3
 
                             If TeOSI(Ten1).intDDD > 0 And TeOSI(Ten1).intDHH > 0 Then
                                 TeD = TeOSI(Ten1).intDHH + TeOSI(Ten1).intJnum - TeOSI(Ten1).intKnum
-                                Call sJSetTujyo2(TeOSI(Ten1).intNum, TeOSI(Ten1).intJnum, TeOSI(Ten1).intLEN, TeOSI(Ten1).intDDD, TeOSI(Ten1).intDHH)
+                                Call sJSetTujyo2(TeOSI(Ten1).intNum, TeOSI(Ten1).intJnum, TeOSI(Ten1).intLEN, TeOSI(Ten1).intDDD, TeD)
 
                             End If
                         End If
@@ -1259,7 +1259,7 @@ Partial Friend Class frmTenav3
                                 Call sItteS(TeOSI(Ten1).intNum)
                                 If TeOSI(Ten1).intDDD > 0 And TeOSI(Ten1).intDHH > 0 Then
                                     TeD = TeOSI(Ten1).intDHH + TeOSI(Ten1).intJnum - TeOSI(Ten1).intKnum
-                                    Call sSetKakutei2(2, TeOSI(Ten1).intNum, TeOSI(Ten1).intJnum, TeOSI(Ten1).intLEN, TeOSI(Ten1).intDDD, TeOSI(Ten1).intDHH)
+                                    Call sSetKakutei2(2, TeOSI(Ten1).intNum, TeOSI(Ten1).intJnum, TeOSI(Ten1).intLEN, TeOSI(Ten1).intDDD, TeD)
                                 End If
                             End If
                         Next Ten1
@@ -1309,7 +1309,7 @@ Partial Friend Class frmTenav3
                                 Call sItteS(TeOSI(Ten1).intNum)
                                 If TeOSI(Ten1).intSDD > 0 And TeOSI(Ten1).intSHH > 0 Then
                                     TeD = TeOSI(Ten1).intSHH + TeOSI(Ten1).intJnum - TeOSI(Ten1).intKnum
-                                    Call sJOutTujyo2(TeOSI(Ten1).intNum, TeOSI(Ten1).intJnum, TeOSI(Ten1).intLEN, TeOSI(Ten1).intSDD, TeOSI(Ten1).intSHH)
+                                    Call sJOutTujyo2(TeOSI(Ten1).intNum, TeOSI(Ten1).intJnum, TeOSI(Ten1).intLEN, TeOSI(Ten1).intSDD, TeD)
                                 End If
 
                                 For TeanMOD = TeOSI(Ten1).intJnum To TeOSI(Ten1).intJnum + TeOSI(Ten1).intLEN - 1
@@ -1321,7 +1321,7 @@ Partial Friend Class frmTenav3
 
                                 If TeOSI(Ten1).intDDD > 0 And TeOSI(Ten1).intDHH > 0 Then
                                     TeD = TeOSI(Ten1).intDHH + TeOSI(Ten1).intJnum - TeOSI(Ten1).intKnum
-                                    Call sJSetTujyo2(TeOSI(Ten1).intNum, TeOSI(Ten1).intJnum, TeOSI(Ten1).intLEN, TeOSI(Ten1).intDDD, TeOSI(Ten1).intDHH)
+                                    Call sJSetTujyo2(TeOSI(Ten1).intNum, TeOSI(Ten1).intJnum, TeOSI(Ten1).intLEN, TeOSI(Ten1).intDDD, TeD)
 
                                 End If
                             End If

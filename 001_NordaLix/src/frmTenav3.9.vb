@@ -1287,9 +1287,7 @@ Partial Friend Class frmTenav3
                         '-------------------------------------------------------
                         If TeOSI(xx).intSDD > 0 And TeOSI(xx).intSHH > 0 Then
                             i = TeOSI(xx).intSHH + TeOSI(xx).intJnum - TeOSI(xx).intKnum
-                            ' The Sentaku variant receives the unshifted intSHH, unlike the JUGYO
-                            ' branch above.
-                            Call sJOutTujyo2(TeOSI(xx).intNum, TeOSI(xx).intJnum, TeOSI(xx).intLEN, TeOSI(xx).intSDD, TeOSI(xx).intSHH)
+                            Call sJOutTujyo2(TeOSI(xx).intNum, TeOSI(xx).intJnum, TeOSI(xx).intLEN, TeOSI(xx).intSDD, i)
                         End If
 
                         For i = TeOSI(xx).intJnum To TeOSI(xx).intJnum + TeOSI(xx).intLEN - 1
@@ -1299,8 +1297,7 @@ Partial Friend Class frmTenav3
                         Next i
                         If TeOSI(xx).intDDD > 0 And TeOSI(xx).intDHH > 0 Then
                             i = TeOSI(xx).intDHH + TeOSI(xx).intJnum - TeOSI(xx).intKnum       '20170412 iHH
-                            ' The Sentaku variant receives the unshifted intDHH.
-                            Call sJSetTujyo2(TeOSI(xx).intNum, TeOSI(xx).intJnum, TeOSI(xx).intLEN, TeOSI(xx).intDDD, TeOSI(xx).intDHH)
+                            Call sJSetTujyo2(TeOSI(xx).intNum, TeOSI(xx).intJnum, TeOSI(xx).intLEN, TeOSI(xx).intDDD, i)
                         End If
                     End If
                 Next xx
@@ -1331,7 +1328,7 @@ Partial Friend Class frmTenav3
                             Call sItteS(TeOSI(xx).intNum)
                             If TeOSI(xx).intDDD > 0 And TeOSI(xx).intDHH > 0 Then
                                 i = TeOSI(xx).intDHH + TeOSI(xx).intJnum - TeOSI(xx).intKnum
-                                Call sSetKakutei2(2, TeOSI(xx).intNum, TeOSI(xx).intJnum, TeOSI(xx).intLEN, TeOSI(xx).intDDD, TeOSI(xx).intDHH)
+                                Call sSetKakutei2(2, TeOSI(xx).intNum, TeOSI(xx).intJnum, TeOSI(xx).intLEN, TeOSI(xx).intDDD, i)
                             End If
                         End If
                     Next xx
@@ -1379,7 +1376,7 @@ Partial Friend Class frmTenav3
                             '-------------------------------------------------------
                             If TeOSI(xx).intSDD > 0 And TeOSI(xx).intSHH > 0 Then
                                 i = TeOSI(xx).intSHH + TeOSI(xx).intJnum - TeOSI(xx).intKnum
-                                Call sJOutTujyo2(TeOSI(xx).intNum, TeOSI(xx).intJnum, TeOSI(xx).intLEN, TeOSI(xx).intSDD, TeOSI(xx).intSHH)
+                                Call sJOutTujyo2(TeOSI(xx).intNum, TeOSI(xx).intJnum, TeOSI(xx).intLEN, TeOSI(xx).intSDD, i)
                             End If
 
                             For i = TeOSI(xx).intJnum To TeOSI(xx).intJnum + TeOSI(xx).intLEN - 1
@@ -1388,7 +1385,7 @@ Partial Friend Class frmTenav3
                             Next i
                             If TeOSI(xx).intDDD > 0 And TeOSI(xx).intDHH > 0 Then
                                 i = TeOSI(xx).intDHH + TeOSI(xx).intJnum - TeOSI(xx).intKnum       '20170412 iHH
-                                Call sJSetTujyo2(TeOSI(xx).intNum, TeOSI(xx).intJnum, TeOSI(xx).intLEN, TeOSI(xx).intDDD, TeOSI(xx).intDHH)
+                                Call sJSetTujyo2(TeOSI(xx).intNum, TeOSI(xx).intJnum, TeOSI(xx).intLEN, TeOSI(xx).intDDD, i)
                             End If
                         End If
                     Next xx

@@ -415,7 +415,7 @@ Partial Module MainAndSub
                 ' separator strH.
                 Class_Renamed(gintClass).strName1 = StrConv(Class_Renamed(gintClass).strName, vbNarrow)
                 Class_Renamed(gintClass).strName2 = StrConv(s1 & s2, vbNarrow)
-                Class_Renamed(gintClass).intRoom = gintClass
+                Class_Renamed(gintClass).intRoom = gintRoom + 1
                 Class_Renamed(gintClass).intLEN = 1
                 ' Grades from 20 upward all take the attribute gstrNEN(16).
                 If z1 < 20 Then

@@ -233,7 +233,7 @@
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.AutoSize = True
         Me.BackColor = System.Drawing.SystemColors.Control
-        Me.CancelButton = Me._comSenPrn2_6
+        Me.CancelButton = Me._comSenPrn2_1
         Me.ClientSize = New System.Drawing.Size(474, 222)
         Me.Controls.Add(Me._comSenPrn2_6)
         Me.Controls.Add(Me._txtSenPrin_0)

@@ -73,7 +73,7 @@ Friend Class fmdcPrnFrm5
 		txtSenPrin(iTD).Text = ""
 		lngMAX = 0
 		For i = 1 To gintRoom
-			If lngMIN <= gintPrnOptRoom(i).iJUN Then
+			If lngMIN > 0 And lngMIN <= gintPrnOptRoom(i).iJUN Then
 				If gintPrnOptRoom(i).iJUN > 0 Then
 					gintPrnOptRoom(i).iJUN = gintPrnOptRoom(i).iJUN - 1
 					txtSenPrin(i).Text = Trim(Str(gintPrnOptRoom(i).iJUN))
@@ -197,7 +197,7 @@ Friend Class fmdcPrnFrm5
 
 		PageLow = Int((WidthMax - 600) * GSngSysFntHRatio / 1700) + 1
 		PagePer = PageLow * 10
-		PageMax = Int(gintRoom / PagePer) + 1
+		PageMax = Int((gintRoom - 1) / PagePer) + 1
 		PageNow = 1
 		comSenPrn5(4).Visible = PageMax > 1
 		comSenPrn5(4).Enabled = PageMax > 1
@@ -372,6 +372,8 @@ Friend Class fmdcPrnFrm5
 			' A number past the last one in use becomes the last one.
 			If Val(txtSenPrin(Index).Text) > gintPrnTjunMax Then
 				txtSenPrin(Index).Text = Trim(Str(gintPrnTjunMax))
+			ElseIf Val(txtSenPrin(Index).Text) < 1 Then
+				txtSenPrin(Index).Text = Trim(Str(gintPrnOptRoom(Index).iJUN))
 			End If
 			Call gintPrnOptRoomR(Index)
 		End If

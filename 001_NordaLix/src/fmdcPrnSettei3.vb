@@ -55,7 +55,7 @@ Friend Class fmdcPrnSettei3
         iMAX = 0
         For ii = 1 To 21
             ' Removing position 3 from 1..5 turns 4 and 5 into 3 and 4, and iNum becomes 4.
-            If i <= gintGakujiOpt(ii).iJUN Then
+            If i > 0 And i <= gintGakujiOpt(ii).iJUN Then
                 If gintGakujiOpt(ii).iJUN > 0 Then
                     gintGakujiOpt(ii).iJUN = gintGakujiOpt(ii).iJUN - 1
                     txtSenPrin(ii).Text = Trim(Str(gintGakujiOpt(ii).iJUN))
@@ -339,6 +339,8 @@ Friend Class fmdcPrnSettei3
             ' A position above iNum is clamped to iNum: with 7 fields, typing 12 gives 7.
             If Val(txtSenPrin(i).Text) > gintGakujiOpt(0).iNum Then
                 txtSenPrin(i).Text = Trim(Str(gintGakujiOpt(0).iNum))
+            ElseIf Val(txtSenPrin(i).Text) < 1 Then
+                txtSenPrin(i).Text = Trim(Str(gintGakujiOpt(i).iJUN))
             End If
             gintGakujiOptR(i)
         End If

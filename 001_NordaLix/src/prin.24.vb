@@ -47,7 +47,7 @@ Partial Module prin
         ' A Retry in PrintErr resumes at FileOpen.
         On Error GoTo PrintErr
         Call FileOpen(intFile, strENT, OpenMode.Output)
-        On Error GoTo 0
+        On Error GoTo L1
         ' WriteLine quotes strings and separates fields with commas, so the file is
         ' comma-separated text.
         Call WriteLine(intFile, "＜クラスの授業時間割＞")                               'UPDATE 2010/04/07
@@ -182,6 +182,10 @@ Partial Module prin
             Call MsgBox(printEnd, MsgBoxStyle.ApplicationModal, "終了")
         End If
         Exit Sub
+L1:
+        Dim exWrite As Exception = Err.GetException()
+        FileClose(intFile)
+        Throw exWrite
 
 ' This is reached only from FileOpen, so no file is open here. After the message the procedure
 ' ends without writing anything.
@@ -261,10 +265,10 @@ PrintErr:
 
         strENT = i
         intFile = FreeFile()
-        ' As in the text export, only FileOpen is covered, and Retry re-runs FileOpen.
+        ' As in the text export, only FileOpen goes to PrintErr, and Retry re-runs FileOpen.
         On Error GoTo PrintErr
         Call FileOpen(intFile, strENT, OpenMode.Output)
-        On Error GoTo 0
+        On Error GoTo L1
         '表題の印字
         Call PrintLine(intFile, "<html>")
         Call PrintLine(intFile, "<head>")
@@ -300,7 +304,7 @@ PrintErr:
                 End If
                 係数 = 係数 + 1
                 改行判定 = Class_Renamed(j).strZoku1
-                Call Print(intFile, "<A href=""!" & Trim(Class_Renamed(j).strName) & """>" & Trim(Class_Renamed(j).strName) & "</A>　")
+                Call Print(intFile, "<A href=""#" & Trim(Class_Renamed(j).strName) & """>" & Trim(Class_Renamed(j).strName) & "</A>　")
             Next
         End If
         Call PrintLine(intFile, "<br>")
@@ -342,10 +346,10 @@ PrintErr:
                     If 定義.gintCColorFlg = 1 Then
                         ' This branch uses Print, so the blank PrintLine that follows ends the
                         ' same line.
-                        Call Print(intFile, "<p><A NAME=""" & Trim(Class_Renamed(j).strName) & """>クラス：　<font color=" & fstrRGBbColor(定義.Class_Renamed(j).lngColor) & ">" & Trim(Class_Renamed(j).strName) & "</font></A> 　<A href=""!TOP"">TOPへ</A><br>　")
+                        Call Print(intFile, "<p><A NAME=""" & Trim(Class_Renamed(j).strName) & """>クラス：　<font color=" & fstrRGBbColor(定義.Class_Renamed(j).lngColor) & ">" & Trim(Class_Renamed(j).strName) & "</font></A> 　<A href=""#TOP"">TOPへ</A><br>　")
                     Else
                         'UPDATE 2010/02/14s
-                        Call PrintLine(intFile, "<p><A NAME=""" & Trim(Class_Renamed(j).strName) & """>クラス：　" & Trim(Class_Renamed(j).strName) & "</A> 　<A href=""!TOP"">TOPへ</A><br>")  'UPDATE 2010/04/07
+                        Call PrintLine(intFile, "<p><A NAME=""" & Trim(Class_Renamed(j).strName) & """>クラス：　" & Trim(Class_Renamed(j).strName) & "</A> 　<A href=""#TOP"">TOPへ</A><br>")  'UPDATE 2010/04/07
                     End If
                     Call PrintLine(intFile, " ")
                     Call PrintLine(intFile, "<table border width=""95%""; cellpadding = ""4"" > ")
@@ -427,7 +431,7 @@ PrintErr:
                         End If
                         係数 = 係数 + 1
                         改行判定 = Class_Renamed(j).strZoku1
-                        Call Print(intFile, "<A href=""!" & Trim(Class_Renamed(j).strName) & """>" & Trim(Class_Renamed(j).strName) & "</A>　")
+                        Call Print(intFile, "<A href=""#" & Trim(Class_Renamed(j).strName) & """>" & Trim(Class_Renamed(j).strName) & "</A>　")
                     End If
                 Next
                 Call PrintLine(intFile, "<br>")
@@ -444,6 +448,10 @@ PrintErr:
             Call MsgBox(printEnd, MsgBoxStyle.ApplicationModal, "終了")
         End If
         Exit Sub
+L1:
+        Dim exWrite As Exception = Err.GetException()
+        FileClose(intFile)
+        Throw exWrite
 
 PrintErr:
         '------------------------- ERR -----------------------------

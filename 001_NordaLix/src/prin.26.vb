@@ -62,12 +62,12 @@ Partial Module prin
         ' Each file is closed before the next one opens, so a fresh number is taken for every
         ' file.
         intFl = FreeFile()
-        ' Only the FileOpen call is covered. After On Error GoTo 0, a failed write raises an
-        ' exception instead of showing a message box.
+        ' Only the FileOpen call is covered. A failed write goes to L1, which closes the file and
+        ' raises the error again instead of showing a message box.
         On Error GoTo errPrnRomKekaDispHFr
         FileOpen(intFl, strFilePathF, OpenMode.Output)
 
-        On Error GoTo 0
+        On Error GoTo L1
 
         PrintLine(intFl, "<html>")
         PrintLine(intFl, "<head>")
@@ -94,7 +94,7 @@ Partial Module prin
         On Error GoTo errPrnRomKekaDispHFr
         FileOpen(intFl, strFilePathF, OpenMode.Output)
 
-        On Error GoTo 0
+        On Error GoTo L1
 
         PrintLine(intFl, "<html>")
         PrintLine(intFl, "<head>")
@@ -171,7 +171,7 @@ Partial Module prin
             On Error GoTo errPrnRomKekaDispHFr
             FileOpen(intFl, strFilePathF, OpenMode.Output)
 
-            On Error GoTo 0
+            On Error GoTo L1
 
             PrintLine(intFl, "<html>")
             PrintLine(intFl, "<head>")
@@ -265,6 +265,10 @@ nextWKintRecx:
         End If
 ' This keeps the normal path from running into the error handler.
 Exit Sub
+L1:
+        Dim exWrite As Exception = Err.GetException()
+        FileClose(intFl)
+        Throw exWrite
 
 ' Apart from Retry, each case clears the error and ends the method, so the remaining pages are not
 ' written.

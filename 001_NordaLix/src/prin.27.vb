@@ -49,11 +49,11 @@ Partial Module prin
 
         '文字色変更による印刷２３年１０月１９日より
         kfn = FreeFile()
-        ' Only the FileOpen call is routed to SAVE_ERROR. Errors while writing later lines are not
-        ' handled here. A Retry in the handler resumes at this open.
+        ' Only the FileOpen call is routed to SAVE_ERROR. Errors while writing later lines go to L1,
+        ' which closes the file and passes them on. A Retry in the handler resumes at this open.
         On Error GoTo SAVE_ERROR
         FileOpen(kfn, strFileName, OpenMode.Output)
-        On Error GoTo 0
+        On Error GoTo L1
 
         PrintLine(kfn, "<html>")
         PrintLine(kfn, "<head>")
@@ -77,7 +77,7 @@ Partial Module prin
                 s = 0
             End If
             s = s + 1
-            Print(kfn, "<A href=" & Chr(34) & "!" & VB.Trim(定義.Teach(Retu).strName) & Chr(34) & ">" & VB.Trim(定義.Teach(Retu).strName) & "</A>" & "　")
+            Print(kfn, "<A href=" & Chr(34) & "#" & VB.Trim(定義.Teach(Retu).strName) & Chr(34) & ">" & VB.Trim(定義.Teach(Retu).strName) & "</A>" & "　")
         Next cnt
         PrintLine(kfn, "<br>")
         ' Slots 0 to 14, with slot 0 unused. The day count must not exceed 14.
@@ -103,9 +103,9 @@ Partial Module prin
             ' The teacher's name is drawn in the teacher's own colour only when the colour flag is
             ' 1.
             If 定義.gintTColorFlg = 1 Then
-                PrintLine(kfn, "<p>" & "<A NAME=" & Chr(34) & VB.Trim(定義.Teach(Retu).strName) & Chr(34) & ">" & "先生：" & "　" & "<font color=" & fstrRGBbColor(定義.Teach(Retu).lngColor) & ">" & VB.Trim(定義.Teach(Retu).strName) & "</font></A>" & " 　" & "<A href=" & Chr(34) & "!" & "TOP" & Chr(34) & ">TOPへ</A>" & "<br>")
+                PrintLine(kfn, "<p>" & "<A NAME=" & Chr(34) & VB.Trim(定義.Teach(Retu).strName) & Chr(34) & ">" & "先生：" & "　" & "<font color=" & fstrRGBbColor(定義.Teach(Retu).lngColor) & ">" & VB.Trim(定義.Teach(Retu).strName) & "</font></A>" & " 　" & "<A href=" & Chr(34) & "#" & "TOP" & Chr(34) & ">TOPへ</A>" & "<br>")
             Else
-                PrintLine(kfn, "<p>" & "<A NAME=" & Chr(34) & VB.Trim(定義.Teach(Retu).strName) & Chr(34) & ">" & "先生：" & "　" & VB.Trim(定義.Teach(Retu).strName) & "</A>" & " 　" & "<A href=" & Chr(34) & "!" & "TOP" & Chr(34) & ">TOPへ</A>" & "<br>")
+                PrintLine(kfn, "<p>" & "<A NAME=" & Chr(34) & VB.Trim(定義.Teach(Retu).strName) & Chr(34) & ">" & "先生：" & "　" & VB.Trim(定義.Teach(Retu).strName) & "</A>" & " 　" & "<A href=" & Chr(34) & "#" & "TOP" & Chr(34) & ">TOPへ</A>" & "<br>")
             End If
             PrintLine(kfn, " ")
 
@@ -179,7 +179,7 @@ Partial Module prin
                 End If
                 s = s + 1
 
-                Print(kfn, "<A href=" & Chr(34) & "!" & VB.Trim(定義.Teach(Retu).strName) & Chr(34) & ">" & VB.Trim(定義.Teach(Retu).strName) & "</A>" & "　")
+                Print(kfn, "<A href=" & Chr(34) & "#" & VB.Trim(定義.Teach(Retu).strName) & Chr(34) & ">" & VB.Trim(定義.Teach(Retu).strName) & "</A>" & "　")
             Next cnt
             PrintLine(kfn, "<br>")
         End If
@@ -194,6 +194,10 @@ Partial Module prin
             MsgBox(printEnd, MsgBoxStyle.OkOnly, "終了")
         End If
         Exit Sub
+L1:
+        Dim exWrite As Exception = Err.GetException()
+        FileClose(kfn)
+        Throw exWrite
 
 SAVE_ERROR:
         ' Only 70, 68 and 71 offer Retry. Every other code shows a message and ends the Sub with

@@ -343,10 +343,10 @@ ErrExit:
 		strLineText = wstrPath
 		i = FreeFile
 		On Error GoTo ErrP
-		' The error handler covers only FileOpen. After On Error GoTo 0, errors from the writes
-		' below go to the caller.
+		' The error handler covers only FileOpen. Errors from the writes below go to L1, which
+		' closes the file and passes them to the caller.
 		FileOpen(i, strLineText, OpenMode.Output)
-		On Error GoTo 0
+		On Error GoTo L1
 		WriteLine(i, "＜先生毎の授業設定＞")
 
 		If WKintPrnOptTeach(0).iNum > 0 Then
@@ -426,6 +426,10 @@ ErrExit:
 		End If
 
 		Exit Sub
+L1:
+		Dim exWrite As Exception = Err.GetException()
+		FileClose(i)
+		Throw exWrite
 
 ErrP:
 		Select Case (Err.Number)

@@ -113,7 +113,7 @@ Friend Class SubjectSelectionForm
         PageNow = 1
         ' This overrides the PageMax set above. For example, 45 subjects at PagePer 40 give 2
         ' pages.
-        PageMax = Int(LessonNameCount / PagePer) + 1
+        PageMax = Int((LessonNameCount - 1) / PagePer) + 1
         If PageMax > 1 Then
             PageSwitchButton.Visible = True
             PageSwitchButton.Left = 1 / 15 * ((WidthMax - 280) - (15 * PageSwitchButton.Width))

@@ -226,7 +226,7 @@ Friend Class fmdcPrnFrm3
         PageLow = CShort(Int((WidthMax - 1668) * GSngSysFntHRatio / 1500) + 1) '  740/Width
         PagePer = PageLow * 20
         PageNow = 1
-        PageMax = Int(gintTMAX / PagePer) + 1
+        PageMax = Int((gintTMAX - 1) / PagePer) + 1
         If PageMax > 1 Then
             _comSenPrn1_4.Visible = True
             _comSenPrn1_4.Enabled = True

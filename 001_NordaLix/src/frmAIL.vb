@@ -236,7 +236,7 @@ Friend Class frmAIL
 		' example, WidthMax 9000 at ratio 1 gives Int(8400/1500)+1 = 6 columns, so PagePer is 120.
 		PageLow = CInt(Int((WidthMax - 600) * 定義.GSngSysFntHRatio / 1500) + 1)
 		PagePer = PageLow * 20
-		PageMax = CInt(Int(定義.gintLesson / PagePer) + 1)
+		PageMax = CInt(Int((定義.gintLesson - 1) / PagePer) + 1)
 		
 		PageNow = 1
 		If PageMax > 1 Then

@@ -176,6 +176,7 @@ Friend Class frmJSNenDSEL
             If chkCnt = 0 Then
                 MsgBox("何も選択されていません。対象のチェックボックスをクリックして選択してください。", 0, "対象を選択してください")
                 eventArgs.Cancel = True
+                closetype = 2
                 Exit Sub
             End If
 

@@ -356,7 +356,7 @@ Friend Class frmTSTeachSEL
         ' ratio 1 and size 10 gives Int(7332/1700) = 4 columns, so 80 teachers per page.
         PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioT)
         PagePer = PageLow * LowPer
-        PageMax = Int(定義.gintTeach / PagePer) + 1
+        PageMax = Int((定義.gintTeach - 1) / PagePer) + 1
         PageNow = 1
         If PageMax > 1 Then
             _comSenPrn1_4.Visible = True
@@ -488,7 +488,7 @@ Friend Class frmTSTeachSEL
         WidthMax = 15 * Me.Width
         PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1700 * 10 / gintFontRatioT)
         PagePer = PageLow * LowPer
-        PageMax = Int(定義.gintTeach / PagePer) + 1
+        PageMax = Int((定義.gintTeach - 1) / PagePer) + 1
         ' Keeps the current page in range after the page count changes.
         If PageNow > PageMax Or PageNow <= 0 Then PageNow = 1
         If PageMax > 1 Then
@@ -561,6 +561,7 @@ Friend Class frmTSTeachSEL
         ' initial 2, a close from the title bar is handled as a cancel.
         If closetype = 3 Then
             eventArgs.Cancel = True
+            closetype = 2
             Exit Sub
         End If
         ' FLG is taken from the boxes again, so the stored selection matches what is ticked.

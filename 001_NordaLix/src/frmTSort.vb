@@ -171,7 +171,7 @@ Friend Class frmTSort
 		PagePer = PageLow * 20
 		'１ページ当たりの表示最大数
 		
-		PageMax = Int(gintTeach / PagePer) + 1
+		PageMax = Int((gintTeach - 1) / PagePer) + 1
 		PageNow = 1
 		If PageMax > 1 Then
 			_comSenPrn3_4.Visible = True

@@ -200,7 +200,7 @@ Friend Class frmTeachOPTSet
 		WidthMax = 15 * Me.Width
 		PageLow = Int(((WidthMax - 1668) * 定義.GSngSysFntHRatio) / 1700 * 10 / 定義.gintFontRatioT)
 		PagePer = PageLow * LowPer
-		PageMax = Int(定義.gintTeach / (PagePer)) + 1
+		PageMax = Int((定義.gintTeach - 1) / (PagePer)) + 1
 		PageNow = 1
 		If PageMax > 1 Then
 			_comSenPrn1_4.Visible = True
@@ -285,7 +285,7 @@ Friend Class frmTeachOPTSet
 		WidthMax = 15 * Me.Width
 		PageLow = Int(((WidthMax - 1668) * 定義.GSngSysFntHRatio) / 1700 * 10 / 定義.gintFontRatioT)
 		PagePer = PageLow * LowPer
-		PageMax = Int(定義.gintTeach / (PagePer)) + 1
+		PageMax = Int((定義.gintTeach - 1) / (PagePer)) + 1
 		If PageNow > PageMax Or PageNow <= 0 Then PageNow = 1
 		If PageMax > 1 Then
 			_comSenPrn1_4.Visible = True
@@ -296,7 +296,7 @@ Friend Class frmTeachOPTSet
 			_comSenPrn1_4.Enabled = False
 		End If
 		
-		If Not Me.Visible Then Exit Sub
+		If Not Me.Visible Then Me.ResumeLayout(True) : Exit Sub
 		
 		For i = 1 To 定義.gintTeach
 			If 定義.gintTColorFlg = 0 Then

@@ -213,7 +213,7 @@ Friend Class frmMeisyoAdd
                     If m < 32 Then
                         m = m + 1
                     End If
-                    gstrColor(m) = Lesson(ItteC).strZoku2
+                    gstrColor(m) = Trim(Lesson(ItteC).strZoku2)
                     Lesson(ItteC).lngColor = glngColorTBL(m)
                 End If
             End If
@@ -262,7 +262,7 @@ Friend Class frmMeisyoAdd
                     If m < 32 Then
                         m = m + 1
                     End If
-                    gstrColor(m) = Teach(ItteC).strZoku2
+                    gstrColor(m) = Trim(Teach(ItteC).strZoku2)
                     Teach(ItteC).lngColor = glngColorTBL(m)
                 End If
             End If

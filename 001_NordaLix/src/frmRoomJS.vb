@@ -217,4 +217,9 @@ Friend Class frmRoomJS
         If grdJyu.SelectedCells.Count <> 1 Then Exit Sub
         If e.KeyValue = 13 Or e.KeyValue = 32 Then Call grdJyu_DblClick(grdJyu.SelectedCells(0).RowIndex)
     End Sub
+
+    Private Sub grdJyu_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdJyu.KeyDown
+        ' Enter keeps the current row selected so that KeyUp acts on it.
+        If e.KeyCode = Keys.Enter Then e.Handled = True
+    End Sub
 End Class

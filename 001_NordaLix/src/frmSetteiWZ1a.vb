@@ -172,7 +172,7 @@ Partial Friend Class frmSetteiWZ1a
                     If gcntMAX < 32 Then
                         gcntMAX = gcntMAX + 1
                     End If
-                    gstrColor(gcntMAX) = Lesson(i).strZoku2
+                    gstrColor(gcntMAX) = Trim(Lesson(i).strZoku2)
                     Lesson(i).lngColor = glngColorTBL(gcntMAX)
                 End If
             End If
@@ -225,7 +225,7 @@ Partial Friend Class frmSetteiWZ1a
                     If gcntMAX < 32 Then
                         gcntMAX = gcntMAX + 1
                     End If
-                    gstrColor(gcntMAX) = Teach(i).strZoku2
+                    gstrColor(gcntMAX) = Trim(Teach(i).strZoku2)
                     Teach(i).lngColor = glngColorTBL(gcntMAX)
                 End If
 

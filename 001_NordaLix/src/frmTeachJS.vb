@@ -933,6 +933,11 @@ Friend Class frmTeachJS
         End Select
     End Sub
 
+    Private Sub grdJyu_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdJyu.KeyDown
+        ' Enter keeps the current row selected so that KeyUp acts on it.
+        If e.KeyCode = Keys.Enter Then e.Handled = True
+    End Sub
+
     Private Sub grdJyu_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Call sSaveRegT()
     End Sub

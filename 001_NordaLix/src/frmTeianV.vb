@@ -249,9 +249,8 @@ ABAND:
         If cSize < 2 Then cSize = 2
         If Pcount > 1 Then
             ' Snaps CurPoint to the start of a page of Pcount tiles: with Pcount = 4, CurPoint 7
-            ' becomes 5. It is skipped when Pcount is 1, where the formula would step forward by
-            ' one.
-            CurPoint = Int(CurPoint / Pcount) * Pcount + 1
+            ' becomes 5. It is skipped when Pcount is 1, where every index is already a page start.
+            CurPoint = Int((CurPoint - 1) / Pcount) * Pcount + 1
         End If
         If CurPoint > gintTeach Then CurPoint = 1
         '初期化

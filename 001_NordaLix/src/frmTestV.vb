@@ -173,8 +173,8 @@ Partial Friend Class frmTestV
         '-----------------------
         If Pcount > 1 Then
             ' Snaps CurPoint to the first slot of its page; e.g. Pcount=4 and CurPoint=6 give
-            ' Int(1.5)*4+1=5.
-            CurPoint = Int(CurPoint / Pcount) * Pcount + 1
+            ' Int(1.25)*4+1=5.
+            CurPoint = Int((CurPoint - 1) / Pcount) * Pcount + 1
         End If
         ' Past the last page, wrap to the first.
         If CurPoint > gintTeach Then

@@ -189,7 +189,7 @@ Partial Friend Class mdi2019
                 ANSNO = 0
                 ' iNM(0, 0) acts as the switch for the period mask. When it is nonzero, a positive
                 ' entry at the piece's day and period keeps that piece in place.
-                If gintMASK.iNM(0, 0) <> 0 And gintMASK.iNM(JUGYO(J).JYU.intDnum(I), JUGYO(J).JYU.intHnum(I)) > 0 Then
+                If gintMASK.iNM(0, 0) <> 0 And JUGYO(J).JYU.intDnum(I) > 0 And JUGYO(J).JYU.intHnum(I) > 0 And gintMASK.iNM(JUGYO(J).JYU.intDnum(I), JUGYO(J).JYU.intHnum(I)) > 0 Then
                     ANSNO = 1
                 End If
 
@@ -273,7 +273,7 @@ Partial Friend Class mdi2019
 
             For I = 1 To Sentaku(J).JYU.numMAX
                 ANSNO = 0
-                If gintMASK.iNM(0, 0) <> 0 And gintMASK.iNM(Sentaku(J).JYU.intDnum(I), Sentaku(J).JYU.intHnum(I)) > 0 Then
+                If gintMASK.iNM(0, 0) <> 0 And Sentaku(J).JYU.intDnum(I) > 0 And Sentaku(J).JYU.intHnum(I) > 0 And gintMASK.iNM(Sentaku(J).JYU.intDnum(I), Sentaku(J).JYU.intHnum(I)) > 0 Then
                     ANSNO = 1
                 End If
                 For K = 1 To Sentaku(J).intCRLTMAX
@@ -318,7 +318,7 @@ Partial Friend Class mdi2019
 
             For I = 1 To JUGYO(J).JYU.numMAX
                 ANSNO = 0
-                If gintMASK.iNM(0, 0) <> 0 And gintMASK.iNM(JUGYO(J).JYU.intDnum(I), JUGYO(J).JYU.intHnum(I)) > 0 Then
+                If gintMASK.iNM(0, 0) <> 0 And JUGYO(J).JYU.intDnum(I) > 0 And JUGYO(J).JYU.intHnum(I) > 0 And gintMASK.iNM(JUGYO(J).JYU.intDnum(I), JUGYO(J).JYU.intHnum(I)) > 0 Then
                     ANSNO = 1
                 End If
 

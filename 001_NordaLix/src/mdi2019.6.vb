@@ -96,7 +96,7 @@ Partial Friend Class mdi2019
                             X = 0
                             ' The cell mask counts only when gintMASK.iNM(0, 0) is nonzero, and
                             ' the slot's day and period index the cell.
-                            If gintMASK.iNM(0, 0) <> 0 And gintMASK.iNM(Sentaku(y).JYU.intDnum(i), Sentaku(y).JYU.intHnum(i)) > 0 Then X = 1
+                            If gintMASK.iNM(0, 0) <> 0 And Sentaku(y).JYU.intDnum(i) > 0 And Sentaku(y).JYU.intHnum(i) > 0 And gintMASK.iNM(Sentaku(y).JYU.intDnum(i), Sentaku(y).JYU.intHnum(i)) > 0 Then X = 1
                             For j = 1 To Sentaku(y).intCRLTMAX
                                 If gintTeachMASK = 1 Then
                                     ' Character i of jFlg marks whether this entry takes part in
@@ -160,7 +160,7 @@ Partial Friend Class mdi2019
                             X = 0
                             ' A regular lesson has a single CRLT entry, so no jFlg check is made
                             ' and a flagged teacher, class or lesson masks every slot of it.
-                            If gintMASK.iNM(0, 0) <> 0 And gintMASK.iNM(JUGYO(j).JYU.intDnum(i), JUGYO(j).JYU.intHnum(i)) > 0 Then X = 1
+                            If gintMASK.iNM(0, 0) <> 0 And JUGYO(j).JYU.intDnum(i) > 0 And JUGYO(j).JYU.intHnum(i) > 0 And gintMASK.iNM(JUGYO(j).JYU.intDnum(i), JUGYO(j).JYU.intHnum(i)) > 0 Then X = 1
                             If gintTeachMASK = 1 Then
                                 If Teach(JUGYO(j).CRLT.intT).optMASK = 1 Then X = 1
                             End If
@@ -281,7 +281,7 @@ Partial Friend Class mdi2019
                         'MASK考慮選択
                         For i = 1 To Sentaku(j).JYU.numMAX
                             ChkFlg = 0
-                            If gintMASK.iNM(0, 0) <> 0 And gintMASK.iNM(Sentaku(j).JYU.intDnum(i), Sentaku(j).JYU.intHnum(i)) > 0 Then ChkFlg = 1
+                            If gintMASK.iNM(0, 0) <> 0 And Sentaku(j).JYU.intDnum(i) > 0 And Sentaku(j).JYU.intHnum(i) > 0 And gintMASK.iNM(Sentaku(j).JYU.intDnum(i), Sentaku(j).JYU.intHnum(i)) > 0 Then ChkFlg = 1
                             For s = 1 To Sentaku(j).intCRLTMAX
                                 If gintTeachMASK = 1 Then
                                     If Teach(Sentaku(j).CRLT(s).intT).optMASK = 1 And Mid$(New String(Sentaku(j).CRLT(s).jFlg), i, 1) = "○" Then ChkFlg = 1

@@ -212,7 +212,7 @@ Load_Error:
         If Pcount > 1 Then
             ' Snaps CurPoint to its page start after a resize. Example: Pcount 6, CurPoint 8 gives
             ' 7.
-            CurPoint = Int(CurPoint / Pcount) * Pcount + 1
+            CurPoint = Int((CurPoint - 1) / Pcount) * Pcount + 1
         End If
 
         If CurPoint > gintClass Then

@@ -283,7 +283,7 @@ Friend Class frmClassS
             _OptGaku_1.Checked = True
         ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 3, 1) = "高" Then
             _OptGaku_2.Checked = True
-        ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 4, 1) = "高専" Then
+        ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 4, 2) = "高専" Then
             _OptGaku_3.Checked = True
         ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 5, 1) = "大" Then
             _OptGaku_4.Checked = True
@@ -406,7 +406,7 @@ Friend Class frmClassS
                 _OptGaku_1.Checked = True
             ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 3, 1) = "高" Then
                 _OptGaku_2.Checked = True
-            ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 4, 1) = "高専" Then
+            ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 4, 2) = "高専" Then
                 _OptGaku_3.Checked = True
             ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 5, 1) = "大" Then
                 _OptGaku_4.Checked = True

@@ -315,7 +315,7 @@ ErrorHand:
 		' Snaps CurPoint to a page start. With Pcount 4, 5 stays 5 and 6 becomes 5; if zooming
 		' changes Pcount from 4 to 6, 5 becomes 1.
 		If Pcount > 1 Then
-			CurPoint = Int(CurPoint / Pcount) * Pcount + 1
+			CurPoint = Int((CurPoint - 1) / Pcount) * Pcount + 1
 		End If
 		If CurPoint > gintLesson Then
 			CurPoint = 1

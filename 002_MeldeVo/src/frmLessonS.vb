@@ -226,7 +226,7 @@ Partial Friend Class frmLessonS
 			_OptGaku_1.Checked = True
 		ElseIf Mid(Lesson(lNO).strsCHOOL, 3, 1) = "高" Then 
 			_OptGaku_2.Checked = True
-		ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 1) = "高専" Then 
+		ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 2) = "高専" Then 
 			_OptGaku_3.Checked = True
 		ElseIf Mid(Lesson(lNO).strsCHOOL, 5, 1) = "大" Then 
 			_OptGaku_4.Checked = True
@@ -392,7 +392,7 @@ Partial Friend Class frmLessonS
 				_OptGaku_1.Checked = True
 			ElseIf Mid(Lesson(lNO).strsCHOOL, 3, 1) = "高" Then 
 				_OptGaku_2.Checked = True
-			ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 1) = "高専" Then 
+			ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 2) = "高専" Then 
 				_OptGaku_3.Checked = True
 			ElseIf Mid(Lesson(lNO).strsCHOOL, 5, 1) = "大" Then 
 				_OptGaku_4.Checked = True

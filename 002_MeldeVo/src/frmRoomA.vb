@@ -249,8 +249,8 @@ ERR_Renamed:
         pYY = 1 / 15 * (ViewYpR - fonSZW - 80) / gintHour * 0.86F
 
         ' CurPoint is snapped to a page start after a resize changes Pcount. For example, with
-        ' CurPoint 7 and Pcount 4, Int(7/4)*4+1 = 5.
-        If Pcount > 1 Then CurPoint = Int((CurPoint) / Pcount) * Pcount + 1
+        ' CurPoint 7 and Pcount 4, Int(6/4)*4+1 = 5.
+        If Pcount > 1 Then CurPoint = Int((CurPoint - 1) / Pcount) * Pcount + 1
         If CurPoint > gintRoom Then CurPoint = 1
         Dim I As Integer
 

@@ -336,8 +336,8 @@ errProc:
 
         If Pcount > 1 Then
             ' Snaps CurPoint to the start of its page for the current Pcount. For example,
-            ' CurPoint 7 with Pcount 4 gives Int(1.75) * 4 + 1 = 5.
-            CurPoint = (Int(CurPoint / Pcount) * Pcount) + 1
+            ' CurPoint 7 with Pcount 4 gives Int(1.5) * 4 + 1 = 5.
+            CurPoint = (Int((CurPoint - 1) / Pcount) * Pcount) + 1
         End If
 
         If CurPoint > gintTeach Then CurPoint = 1

@@ -229,7 +229,7 @@ Partial Module AIgogo
                     Next
 
                     If tblGO(intX).intDDD > 0 And tblGO(intX).intDHH > 0 Then
-                        intSDHH = tblGO(intX).intDHH
+                        intSDHH = tblGO(intX).intDHH + tblGO(intX).intJnum - tblGO(intX).intKnum
                         If tblGO(intX).intSJ = 1 Then
                             Call sJSetTujyo(tblGO(intX).intNum, tblGO(intX).intJnum, tblGO(intX).intLEN, tblGO(intX).intDDD, intSDHH, tblGO(intX).intKnum)
                         Else
@@ -372,7 +372,7 @@ Partial Module AIgogo
 
                     If tblGO(intX).intDDD > 0 And tblGO(intX).intDHH > 0 Then
 
-                        intSDHH = tblGO(intX).intDHH
+                        intSDHH = tblGO(intX).intDHH + tblGO(intX).intJnum - tblGO(intX).intKnum
 
                         If tblGO(intX).intSJ = 1 Then
                             Call sJSetTujyo(tblGO(intX).intNum, tblGO(intX).intJnum, tblGO(intX).intLEN, tblGO(intX).intDDD, intSDHH, tblGO(intX).intKnum)

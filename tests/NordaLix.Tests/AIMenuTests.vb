@@ -195,6 +195,28 @@ Public Class AIMenuTests
     End Sub
 
     <Fact>
+    Public Sub BandRuleRunGoesPastAnLhrPeriod()
+        ' 水3 is marked LHR (code 57) in the base settings, and the run first fixes each class's
+        ' LHR there. The band rule is on (帯, one period) with 授業と選択授業を別の科目とする off,
+        ' so every placed piece, the LHR ones too, is walked past. A run still going after 30 s is
+        ' stuck in that walk: 水3 is then made a plain period, which lets the walk end.
+        gintKihon.iNM(3, 3) = 57
+        gintOBIFLG = 1 : gintNIDOBI = 0
+        Dim stuck = False
+        Using watch As New Threading.Timer(Sub()
+                                              stuck = True
+                                              gintKihon.iNM(3, 3) = 1
+                                          End Sub, Nothing, 30000, Threading.Timeout.Infinite)
+            AnswerBoxes(DialogResult.Yes, Sub() RunFor(5, Sub() Main.menuSMake.PerformClick()))
+        End Using
+        Assert.False(stuck, "the run did not end")
+        Dim lhr = Enumerable.Range(1, gintJyugyo).Where(Function(j) Trim(Lesson(JUGYO(j).CRLT.intL).strName) = "ＬＨＲ").ToList()
+        Assert.Equal({1, 2}, lhr.Select(Function(j) JUGYO(j).CRLT.intC))
+        For Each j In lhr : Assert.Equal({3, 3, 20}, Piece(j, 1)) : Next
+        Assert.True(Main.MainMenu1.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub CreateVariantsPlaceElectivesThenDoublePeriodsThenOnlyFixed()
         ' 確定＋選択+連続授業のみ: the elective and 2組数学's double period; the eight single pieces stay left.
         Dim texts = AnswerBoxes(DialogResult.Yes, Sub() RunFor(5, Sub() Main._menuSMake2_3.PerformClick()))

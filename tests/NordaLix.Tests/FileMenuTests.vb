@@ -151,6 +151,33 @@ Public Class FileMenuTests
         End Try
     End Sub
 
+    ' A cell keeps ten entries at most: an eleventh lesson of class 2-1 in its room on day 1
+    ' period 1 overwrites the tenth, and the count of the room's and the lesson's cell stays 10.
+    <Fact>
+    Public Sub OpenOfOldIddKeepsTenEntriesOfACrowdedCell()
+        Dim idd As String = TempPath("crowded.idd")
+        Dim extra As New System.Text.StringBuilder
+        For i = 1 To 10
+            extra.Append("1,0,0,0,1,1," & (2 - i Mod 2) & ",1" & vbCrLf)
+        Next
+        IO.File.WriteAllText(idd, IO.File.ReadAllText(DataFile("file_old.idd")) & extra.ToString())
+        OpenIde("start.ide")
+        gintUpdateFlg = 0
+        AnswerBoxes(DialogResult.OK, Sub() ChooseFile(Main.CmnDialogOpen, idd, Sub() Main.menuOpen.PerformClick()))
+        Try
+            Assert.EndsWith("crowded.ide", Main.Text)
+            Assert.Equal(12, gintJyugyo)
+            Assert.Equal(10, InClass(1).DDHH(1, 1).intNum(0))
+            Assert.Equal(10, InRoom(1).DDHH(1, 1).intNum(0))
+            Assert.Equal(12, InRoom(1).DDHH(1, 1).intNum(10))
+            Assert.Equal(10, InLesson(1).DDHH(1, 1).intNum(0))
+            Assert.Equal(12, InLesson(1).DDHH(1, 1).intNum(10))
+        Finally
+            gintUpdateFlg = 0
+            CloseChildren()
+        End Try
+    End Sub
+
     ' The program empties its tables before it reads, so a file that is no timetable leaves none.
     <Fact>
     Public Sub OpenOfNonTimetableShowsProgramError()
@@ -215,6 +242,35 @@ Public Class FileMenuTests
             kidou.Combo1.SelectedIndex = 1
             Assert.Equal("ファイル試験", gstrJName)
             Assert.True(IsOpen("frmAutoReport"))
+        Finally
+            CloseChildren()
+            DeleteSetting("nordaLixT", "Recent")
+            RegSort(0)
+        End Try
+    End Sub
+
+    ' A recent file that is gone is reported, and the open counts as failed: no file name in
+    ' the title, no timetable mode, no report window.
+    <Fact>
+    Public Sub RecentFileThatIsGoneFailsToOpen()
+        OpenIde("start.ide")
+        gintUpdateFlg = 0
+        Try
+            DeleteSetting("nordaLixT", "Recent")
+        Catch ex As ArgumentException
+        End Try
+        Dim gone As String = TempPath("gone.ide")
+        subPutRecentFiles(gone)
+        RegSort(0)
+        Try
+            Dim item = Main.menuFile.DropDownItems(11)
+            Assert.Equal(gone, item.Text)
+            Dim boxes = AnswerBoxes(DialogResult.OK, Sub() item.PerformClick())
+            Assert.Equal({"指定されたファイルが見つかりません。"}, boxes)
+            Assert.EndsWith("(エラー)", Main.Text)
+            Assert.Equal(0, gintModeFLG)
+            Assert.False(Main.menuSave.Enabled)
+            Assert.False(IsOpen("frmAutoReport"))
         Finally
             CloseChildren()
             DeleteSetting("nordaLixT", "Recent")
@@ -387,6 +443,33 @@ Public Class FileMenuTests
             Assert.Contains("教室名などのデータを書き出しました", boxes)
             Dim fields = Lines(names).Single(Function(l) l.Split(","c)(1) = "理科室").Split(","c)
             Assert.Equal({"", "佐藤"}, {fields(6), fields(7)})
+        Finally
+            CloseChildren()
+        End Try
+    End Sub
+
+    ' 授業簡単設定 text output of 1年1組 on Data/lesson_base.ide, its group 選択A taken as one block of
+    ' four periods in a row: the group's hours field (4) carries the mark of a long block, as a
+    ' lesson's line does.
+    <Fact>
+    Public Sub LessonSetupOutputMarksAGroupOfFourPeriodsInARow()
+        OpenIde("lesson_base.ide")
+        Sentaku(1).JYU.numMAX = 4
+        For k = 1 To 4 : Sentaku(1).JYU.intJnum(k) = 1 : Sentaku(1).JYU.intKnum(k) = k : Next
+        Dim file As String = TempPath("lessons.idx")
+        Try
+            AnswerBoxes(DialogResult.OK, Sub() Main.menuTEXTS.PerformClick())
+            Dim settei = NordaLix.My.Forms.fmdcPrnSettei1
+            Dim pick = NordaLix.My.Forms.fmdcPrnFrm2
+            AnswerBoxes(DialogResult.OK, Sub()
+                                             settei._Option3_36.Checked = True
+                                             settei._comPrnSetOK_2.PerformClick()
+                                             pick._comSenPrn2_3.PerformClick()
+                                             pick.chkSenPrn2(1).CheckState = CheckState.Checked
+                                             ChooseFile(Main.CmnDialogSave, file, Sub() pick._comSenPrn2_0.PerformClick())
+                                         End Sub)
+            Dim fields = Lines(file).Single(Function(l) l.Split(":"c)(4) = "選択A").Split(":"c)
+            Assert.Equal("4③", fields(3))
         Finally
             CloseChildren()
         End Try

@@ -191,6 +191,32 @@ Public Class LessonMenuTests
     End Sub
 
     <Fact>
+    Public Sub UndoOfAnOptionStepPutsBackTheMaskSwitch()
+        ' An option step keeps the options as they were, the mask table too: the mask switched on
+        ' after the step is off again once the step is undone.
+        gintItteFLG = 1
+        subMenuSET()
+        Main.menuIttecls.PerformClick()
+        Dim kept As Object() = {gintOPTKamMAX, gintOPTKam.Clone(), gintMASK.iNM.Clone()}
+        Try
+            Main.menuOption1.PerformClick()
+            Dim opt As frmOption = NordaLix.My.Forms.frmOption
+            opt.CommandABC.PerformClick()
+            ' Double-clicking the 無効 cell of the blank row adds a row: one option step.
+            Dim row As Integer = gintOPTKamMAX + 1
+            GetType(DataGridView).GetMethod("OnCellMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(opt.grdABC, New Object() {New DataGridViewCellMouseEventArgs(1, row, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0))})
+            Assert.Equal(row, gintOPTKamMAX)
+            opt.Command2.PerformClick()
+            opt.CheckMASK.CheckState = CheckState.Checked
+            Assert.Equal(1, gintMASK.iNM(0, 0))
+            Main.menuItteModosi.PerformClick()
+            Assert.Equal({row - 1, 0}, {gintOPTKamMAX, gintMASK.iNM(0, 0)})
+        Finally
+            gintOPTKamMAX = kept(0) : gintOPTKam = kept(1) : gintMASK.iNM = kept(2)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CheckViewsShowTheCountsAndLessonsOfTheTables()
         Main.menuCJyugyoA_Click(Nothing, EventArgs.Empty)
         Application.DoEvents()

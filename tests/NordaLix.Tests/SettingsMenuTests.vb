@@ -237,6 +237,58 @@ Public Class SettingsMenuTests
         Assert.True(asked)
     End Sub
 
+    ' 試験時間割の作成 on to its supervisors: every teacher (全選択) for one exam class, not limited to
+    ' their own year. Each open period of the class gets one supervisor, also after every teacher
+    ' has had the class once.
+    <Fact>
+    Public Sub ExamSupervisorsFillEveryPeriodOfOneClass()
+        OpenAllPeriods()
+        gintUpdateFlg = 0
+        Class_Renamed(1).strZoku1 = gstrNEN(1)
+        AnswerBoxes(DialogResult.OK, Sub()
+                                         main.menuKantanT.PerformClick()
+                                         NordaLix.My.Forms.frmsinki._Command1_0.PerformClick()
+                                         Application.DoEvents()
+                                     End Sub)
+        Dim exam As frmTestV = main.MdiChildren.OfType(Of frmTestV).Single()
+        Dim teachers As frmTTeachSEL = NordaLix.My.Forms.frmTTeachSEL
+        Dim classes As frmTClassSEL = NordaLix.My.Forms.frmTClassSEL
+        Dim before As Integer = gintJyugyo
+        ' A search that never ends is let go after 10 s (the watch keeps clearing the class that
+        ' the teachers remember), so the test fails instead of hanging.
+        Dim done As New Threading.ManualResetEvent(False)
+        Dim hung As Boolean
+        Dim watch As New Threading.Thread(Sub()
+                                              If done.WaitOne(10000) Then Exit Sub
+                                              hung = True
+                                              Do
+                                                  Dim remembered = prin.WKintPrnOptTeach
+                                                  For t = 0 To remembered.Length - 1 : remembered(t).iJUN = 0 : Next
+                                              Loop Until done.WaitOne(1)
+                                          End Sub)
+        watch.Start()
+        Try
+            AnswerBoxes(DialogResult.OK, Sub() WhenLoaded(teachers, Sub()
+                                                                        teachers._comSenPrn1_2.PerformClick()
+                                                                        WhenLoaded(classes, Sub()
+                                                                                                classes.CheckNCG.CheckState = CheckState.Unchecked
+                                                                                                classes._comSenPrn1_3.PerformClick()
+                                                                                                classes.chkSenPrn3(2).CheckState = CheckState.Checked
+                                                                                                classes._comSenPrn1_0.PerformClick()
+                                                                                            End Sub, Sub() teachers._comSenPrn1_0.PerformClick())
+                                                                    End Sub, Sub() exam.Close()))
+        Finally
+            done.Set()
+            watch.Join()
+        End Try
+        Assert.False(hung, "the supervisor search did not end")
+        Dim open As Integer = (From d In Enumerable.Range(1, gintDay), h In Enumerable.Range(1, gintHour)
+                               Where (gintKihon.iNM(d, h) = 1 Or gintKihon.iNM(d, h) = 9) And Class_Renamed(2).iOPT.iNM(d, h) = 1).Count()
+        Assert.True(open > gintTeach)
+        Assert.Equal(open, gintJyugyo - before)
+        Assert.All(Enumerable.Range(before + 1, open), Sub(j) Assert.Equal({"試験監督", "2"}, {JUGYO(j).strName, CStr(JUGYO(j).CRLT.intC)}))
+    End Sub
+
     ' 年度変更（持ち上がり）: the top year goes, the others move up with their names, and the asked
     ' number of new first-year classes comes in front; the lessons follow their classes.
     <Fact>
@@ -253,6 +305,18 @@ Public Class SettingsMenuTests
         Assert.Equal({"1年１", "1年２", "2年1組"}, {Class_Renamed(1).strName, Class_Renamed(2).strName, Class_Renamed(3).strName})
         Assert.Equal(gstrNEN(2), Class_Renamed(3).strZoku1)
         Assert.Equal(3, JUGYO(1).CRLT.intC)
+    End Sub
+
+    ' 年度変更 with a number of new classes typed as a word: the job stops with nothing changed and
+    ' no error, and undo recording, held off during the job, is on again.
+    <Fact>
+    Public Sub YearChangeStopsOnAClassCountThatIsNoNumber()
+        Class_Renamed(1).strZoku1 = gstrNEN(1)
+        Dim names = Enumerable.Range(1, gintClass).Select(Function(i) Class_Renamed(i).strName).ToArray()
+        AnswerInput("二", Sub() AnswerBoxes(DialogResult.No, Sub() main.menuKantanN.PerformClick()))
+        Assert.Equal(names, Enumerable.Range(1, gintClass).Select(Function(i) Class_Renamed(i).strName))
+        Assert.Equal(gstrNEN(1), Class_Renamed(1).strZoku1)
+        Assert.Equal(2, gintItteFLG)
     End Sub
 
     ' 基本設定変更: a third day is added and the name changed; the placed lesson stays and every

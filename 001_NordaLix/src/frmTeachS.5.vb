@@ -190,6 +190,7 @@ Partial Friend Class frmTeachS
             Combo1.SelectedIndex = Teach(tNO).intRoom
             Combo1.Enabled = True
         Else
+            Combo1.Items.Clear()
             Combo1.Items.Add("＊")
             Combo1.Enabled = False
         End If
@@ -283,6 +284,7 @@ Partial Friend Class frmTeachS
             ' This guards against a second double-click while the suggestion window is being
             ' opened.
             If mx Then Exit Sub
+            If e.RowIndex < 0 Then Exit Sub
             mx = True
             TeachTeNaMode = 5
             i = e.RowIndex

@@ -495,6 +495,7 @@ Partial Friend Class frmTeachS
             Next j
         Next i
 
+        g.Dispose()
         ' Drawing went into the Image bitmap; Refresh puts it on screen.
         Call Picture1.Refresh()
 
@@ -506,6 +507,7 @@ Partial Friend Class frmTeachS
         Dim g As System.Drawing.Graphics
         g = System.Drawing.Graphics.FromImage(eventSender.Image)
         Call FandS.PRcaMaker(定義.ClsO(pNHN), g, 0, 0, eventSender.ClientRectangle.Width, eventSender.ClientRectangle.Height)
+        g.Dispose()
     End Sub
 
 End Class

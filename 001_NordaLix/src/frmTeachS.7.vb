@@ -146,8 +146,8 @@ Partial Friend Class frmTeachS
 					' Writing the trimmed text back raises TextChanged and re-enters this routine,
 					' but the trimmed name then matches the stored name, so no second undo step is
 					' recorded.
-					_txtName_0.Text = Trim(_txtName_0.Text)
 					Teach(tNO).strName = Trim(_txtName_0.Text)
+					_txtName_0.Text = Trim(_txtName_0.Text)
 					'加配名更新
 					For iWk = 0 To gintClass
 						If Trim(Class_Renamed(iWk).strZoku3) = strMAE Then
@@ -157,12 +157,14 @@ Partial Friend Class frmTeachS
 					Next iWk
 					' The short names are regenerated only if they are blank, "新規", or still
 					' follow the old name, so hand-edited ones are kept.
-					If _txtName_1.Text = "" Or _txtName_1.Text = "新規" Or _txtName_1.Text = strMAE Then
+					Dim strMAE1 As String
+					strMAE1 = Trim(Strings.Left(fsMTrim((strMAE)) & "    ", 4))
+					If _txtName_1.Text = "" Or _txtName_1.Text = "新規" Or _txtName_1.Text = strMAE Or _txtName_1.Text = strMAE1 Then
 						' Padding with four spaces, taking four characters and trimming gives
 						' "Yama" from "Yamada" and leaves "Li" as "Li".
 						_txtName_1.Text = Trim(Strings.Left(fsMTrim((_txtName_0.Text)) & "    ", 4)) '２人選択A用
 						Teach(tNO).strName1 = Trim(_txtName_1.Text) '２人選択A用
-						If _txtName_2.Text = "" Or _txtName_2.Text = "新規" Or _txtName_2.Text = StrConv(strMAE, VbStrConv.Narrow) Then
+						If _txtName_2.Text = "" Or _txtName_2.Text = "新規" Or _txtName_2.Text = StrConv(strMAE, VbStrConv.Narrow) Or _txtName_2.Text = StrConv(strMAE1, VbStrConv.Narrow) Then
 							_txtName_2.Text = StrConv(_txtName_1.Text, VbStrConv.Narrow) '２人選択B用
 							Teach(tNO).strName2 = Trim(_txtName_2.Text) '２人選択B用
 						End If

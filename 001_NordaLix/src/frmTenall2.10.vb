@@ -376,6 +376,7 @@ Partial Friend Class frmTenall2
 					End If
 				Next T
 				Pic1.Refresh()
+				xg.Dispose()
 				DobPictMM = False
 				' While dragging, the tooltip and side display are not updated.
 				Exit Sub
@@ -392,6 +393,7 @@ Partial Friend Class frmTenall2
 			End If
 		End If
 		
+		If xg IsNot Nothing Then xg.Dispose()
 		i = Int(X / (Pic3.Width / iNokoriDisp))
 		If Nstart + i > NOKORI(0).intNum Then
 			ToolTip1.SetToolTip(Pic3, "")

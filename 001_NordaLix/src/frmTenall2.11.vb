@@ -289,6 +289,8 @@ Partial Friend Class frmTenall2
             Next
         Next
 
+        g.Dispose()
+
         Pic1.Refresh()
         Call subSDisp(0)
 

@@ -194,11 +194,13 @@ Partial Friend Class frmTenall2
                             End If
                         End If
                     Next a2
+                    g1.Dispose()
 
                     ' CInt(True) is -1, so for a row other than 0 this is curOptLesyM + Ystart
                     ' - 1 (row 3 with Ystart 5 gives 7), and row 0 gives 0.
                     iTT = (1 - Frm.curOptLesyM - Frm.Ystart) * CInt(Frm.curOptLesyM <> 0)
                     iCC = iTT
+                    If Frm._Option1_2.Checked And iTT >= 1 And iTT <= Frm.vRoomNo(0, 0) Then iRR = Frm.vRoomNo(1, iTT)
                     ' The cursor becomes PictIcnDrg2 when the row under the pointer names a
                     ' different teacher, class or room than the dragged lesson, as chosen by
                     ' sTC and the checked view, and PictIcnDrg otherwise.

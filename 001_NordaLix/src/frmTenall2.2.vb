@@ -288,6 +288,7 @@ Partial Friend Class frmTenall2
         For i = 0 To XMAX
             Call Disp2(i, j, g)
         Next
+        g.Dispose()
 	End Sub
 	Private Sub subXDisp()
 		Dim i, j As Integer
@@ -300,6 +301,7 @@ Partial Friend Class frmTenall2
                 Call Disp1(i, j, fRGuide(i, j, TeDDS.sSJ, TeDDS.sJJ), g)
             Next j
         Next i	
+        g.Dispose()
 	End Sub
 	
 	Private Sub subYDisp()

@@ -161,7 +161,7 @@ Partial Friend Class frmTenall2
         ' Falls back to an even split of the client height when the row height is not positive, is
         ' 2 or less, or would make four rows taller than the window.
         If 15 * Me.Height - 2380 - Ydiff <= 0 Or Ydiff <= 2 Or Ydiff * (4) > Me.Height Then
-            Ydiff = (Me.ClientRectangle.Height - 159) / (YMAX + 1.0F) / 15
+            Ydiff = (Me.ClientRectangle.Height - 159) / (YMAX + 1.0F)
         End If
         aida = Ydiff * 0.04
         ' One extra column is left for the header. A 988-pixel width gives (14820 - 650) / 13 / 15
@@ -429,6 +429,7 @@ Partial Friend Class frmTenall2
                 Disp1(i, j, 0, g)
             Next j
         Next i
+        g.Dispose()
         Call Disp0(0)
 
         Call subSDisp(0) 'ここに限らず各所に同じルーティンあり。要注意。
@@ -518,6 +519,7 @@ Partial Friend Class frmTenall2
                     Disp1(i, j, 0, g)
                 Next j
             Next i
+            g.Dispose()
 
             ' Pulls the value back after the piece count shrinks. With 25 pieces shown 10 at a
             ' time, it becomes 16.

@@ -18,7 +18,7 @@ Partial Friend Class frmTenall2
         Dim Shift As Integer = System.Math.Abs(CInt(My.Computer.Keyboard.ShiftKeyDown))
         Dim X As Single = eventArgs.X
         Dim Y As Single = eventArgs.Y
-        Dim g8 As Graphics = Graphics.FromImage(Me.Pic1.Image)
+        Using g8 As Graphics = Graphics.FromImage(Me.Pic1.Image)
         Pic1DGI = PictIcnDrg
         Call sTeTCRTClear(TeDDS)
         Call sTeTCRTClear(TeDDD)
@@ -461,5 +461,6 @@ Partial Friend Class frmTenall2
             Disp1((dR), curOptLesyM, 0, g8)
         Next dR
 
+        End Using
     End Sub
 End Class

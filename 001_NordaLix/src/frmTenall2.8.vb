@@ -138,7 +138,7 @@ Partial Friend Class frmTenall2
                     ' subject position. If none matches, entry 1 is used.
                     Do While j <= Sentaku(TeDDD.sJJ).intCRLTMAX
                         If TeDDD.sTT = Sentaku(TeDDD.sJJ).CRLT(j).intT Then
-                            If Mid(Sentaku(TeDDD.sJJ).CRLT(j).jFlg, TeDDS.sKnum, 1) = "○" Then
+                            If Mid(Sentaku(TeDDD.sJJ).CRLT(j).jFlg, TeDDD.sKnum, 1) = "○" Then
                                 Exit Do
                             End If
                         End If

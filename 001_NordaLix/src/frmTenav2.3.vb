@@ -321,6 +321,7 @@ Partial Friend Class frmTenav2
 
         Next
 
+        g.Dispose()
         pa = False
         SaveSetting("nordaLixT", "v2SIZE" & sAA, "YMAX", CStr(YMAX))
         SaveSetting("nordaLixT", "v2SIZE" & sAA, "XMAX", CStr(XMAX))
@@ -461,6 +462,7 @@ Partial Friend Class frmTenav2
                     Disp1(t, h, 0, g)
                 Next
             Next
+            g.Dispose()
             ' iCTN(0..8) is cleared before subSDisp redraws.
             For i = 0 To 8
                 iCTN(i) = 0

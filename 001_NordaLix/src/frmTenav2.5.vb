@@ -84,9 +84,9 @@ Partial Friend Class frmTenav2
                         TeDDD.sjNUM = InTeach2(TeDDD.sTT).DDHH((TeDDD.sDD), (TeDDD.sHH)).intJnum(1)
                         TeDDD.sKnum = InTeach(TeDDD.sTT).DDHH((TeDDD.sDD), (TeDDD.sHH)).intKnum(1)
                         ' Picks the Sentaku CRLT entry that has this teacher and a "○" in jFlg at
-                        ' position TeDDS.sKnum.
+                        ' position TeDDD.sKnum.
                         For keepJNO = 1 To Sentaku(TeDDD.sJJ).intCRLTMAX
-                            If TeDDD.sTT = Sentaku(TeDDD.sJJ).CRLT(keepJNO).intT And Mid(CStr(Sentaku(TeDDD.sJJ).CRLT(keepJNO).jFlg), TeDDS.sKnum, 1) = "○" Then Exit For
+                            If TeDDD.sTT = Sentaku(TeDDD.sJJ).CRLT(keepJNO).intT And Mid(CStr(Sentaku(TeDDD.sJJ).CRLT(keepJNO).jFlg), TeDDD.sKnum, 1) = "○" Then Exit For
                         Next keepJNO
                         ' If the For loop ends without Exit For, keepJNO is left at intCRLTMAX +
                         ' 1, which is how this test detects "no match"; entry 1 is then used. If

@@ -194,6 +194,7 @@ Partial Friend Class frmTenav2
                     ' For example, Ystart 5 and row 3 give 7, and row 0 gives 0.
                     mtch = (1 - curOptLesyM - Ystart) * CInt(curOptLesyM <> 0)
                     mr = mtch
+                    If mtch >= 1 And mtch <= vRoomNo(0, 0) Then mc = vRoomNo(1, mtch)
 
 
                     ' And binds tighter than Or, so each And pair forms one test. The cursor
@@ -226,6 +227,7 @@ Partial Friend Class frmTenav2
                     System.Windows.Forms.Application.DoEvents()
                     ' Leaves early so the tooltip is not updated while dragging; pg must be
                     ' cleared first.
+                    Gra.Dispose()
                     pg = False
                     Exit Sub
                 End If
@@ -316,9 +318,10 @@ Partial Friend Class frmTenav2
                     ToolTip1.SetToolTip(Pic1, "")
                 End If
             Else
-                ' Rows past the room count exit and leave the previous tooltip in place; pg is
+                ' Rows past the room row count exit and leave the previous tooltip in place; pg is
                 ' cleared first.
-                If mtch > gintRoom Then
+                If mtch > vRoomNo(0, 0) Then
+                    Gra.Dispose()
                     pg = False
                     Exit Sub
                 End If
@@ -404,6 +407,7 @@ Partial Friend Class frmTenav2
                 End If
             End If
             ' Clears any error suppressed above so it does not remain in Err for later code.
+            Gra.Dispose()
             Err.Clear()
             pg = False
         End If

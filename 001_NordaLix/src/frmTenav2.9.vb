@@ -120,9 +120,9 @@ Partial Friend Class frmTenav2
                     TeDDD.sjNUM = InTeach2(TeDDD.sTT).DDHH(TeDDD.sDD, TeDDD.sHH).intJnum(1)
                     TeDDD.sKnum = InTeach(TeDDD.sTT).DDHH(TeDDD.sDD, TeDDD.sHH).intKnum(1)
                     ' Picks the group row taught by the target teacher whose jFlg has "○" at the
-                    ' column given by the source's sKnum. If no row matches, row 1 is used.
+                    ' column given by the target's sKnum. If no row matches, row 1 is used.
                     For j = 1 To Sentaku(TeDDD.sJJ).intCRLTMAX
-                        If TeDDD.sTT = Sentaku(TeDDD.sJJ).CRLT(j).intT And Mid(New String(Sentaku(TeDDD.sJJ).CRLT(j).jFlg), TeDDS.sKnum, 1) = "○" Then Exit For
+                        If TeDDD.sTT = Sentaku(TeDDD.sJJ).CRLT(j).intT And Mid(New String(Sentaku(TeDDD.sJJ).CRLT(j).jFlg), TeDDD.sKnum, 1) = "○" Then Exit For
                     Next j
                     If j > Sentaku(TeDDD.sJJ).intCRLTMAX Then j = 1
                     TeDDD.sCC = Sentaku(TeDDD.sJJ).CRLT(j).intC
@@ -152,7 +152,7 @@ Partial Friend Class frmTenav2
             ' Only the upper bound of the row is checked here. The room number read from vRoomNo
             ' is range-checked below.
             wK = (1 - curOptLesyM - Ystart) * CShort(curOptLesyM <> 0)
-            If wK > gintRoom Then
+            If wK > vRoomNo(0, 0) Then
                 sTeTCRTClear(TeDDD)
                 Pic1.Enabled = True
                 GoTo EventExitSub

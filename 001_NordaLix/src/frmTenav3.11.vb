@@ -1,6 +1,8 @@
 Partial Class frmTenav3
     Inherits System.Windows.Forms.Form
 
+    Private disp1Font As Font
+
 #Region "表示"
     ''' <summary>
     ''' Draws cell (i, j) of the grid on GRP. Column i maps to a day and period through intNarabiD
@@ -45,11 +47,14 @@ Partial Class frmTenav3
 
         ' A font size must be above zero, so values at or below 0.1 are held at 0.1 before
         ' scaling. Example: P1FS = 20 with both ratios at 1 gives 20 / 13.33 ≈ 1.5.
+        Dim oldFont As Font = disp1Font
         If P1FS > 0.1 Then
             Pic1.Font = New Font(Pic1.Font.FontFamily, (P1FS * 定義.GSngSysFntHRatio * 定義.gintFontRatiov2 / 13.33))
         Else
             Pic1.Font = New Font(Pic1.Font.FontFamily, (0.1 * 定義.GSngSysFntHRatio * 定義.gintFontRatiov2 / 13.33))
         End If
+        disp1Font = Pic1.Font
+        If Not oldFont Is Nothing AndAlso Not oldFont Is disp1Font Then oldFont.Dispose()
 
         '拡張縮小面積を設定
         If i = 0 And j = 0 Then '--------------------------------------------------------------ABC
@@ -223,12 +228,15 @@ Partial Class frmTenav3
                                         ' Takes the first CRLT entry of the elective that has this
                                         ' teacher and a "○" at character intKnum(1) of jFlg.
                                         ' Example: jFlg "×○×" with intKnum(1) = 2 matches. If no
-                                        ' entry matches, the For leaves kCNT at intCRLTMAX + 1.
+                                        ' entry matches, the last entry is used.
                                         For kCNT = 1 To 定義.Sentaku(iSS).intCRLTMAX
                                             If iT = 定義.Sentaku(iSS).CRLT(kCNT).intT And Mid(定義.Sentaku(iSS).CRLT(kCNT).jFlg, 定義.InTeach(iT).DDHH(Mobi1, Hnum).intKnum(1), 1) = "○" Then
                                                 Exit For
                                             End If
                                         Next kCNT
+                                        If kCNT > 定義.Sentaku(iSS).intCRLTMAX Then '最大数を越えてしまう時
+                                            kCNT = 定義.Sentaku(iSS).intCRLTMAX
+                                        End If
                                         iCC = 定義.Sentaku(iSS).CRLT(kCNT).intC
                                         iRR_Renamed = 定義.Sentaku(iSS).CRLT(kCNT).intR
                                         iLL = 定義.Sentaku(iSS).CRLT(kCNT).intL
@@ -316,6 +324,9 @@ Partial Class frmTenav3
                                                 Exit For
                                             End If
                                         Next kCNT
+                                        If kCNT > 定義.Sentaku(iSS).intCRLTMAX Then '最大数を越えてしまう時
+                                            kCNT = 定義.Sentaku(iSS).intCRLTMAX
+                                        End If
                                         iCC = 定義.Sentaku(iSS).CRLT(kCNT).intC
                                         iRR_Renamed = 定義.Sentaku(iSS).CRLT(kCNT).intR
                                         iLL = 定義.Sentaku(iSS).CRLT(kCNT).intL
@@ -527,6 +538,9 @@ Partial Class frmTenav3
                                                 Exit For
                                             End If
                                         Next kCNT
+                                        If kCNT > 定義.Sentaku(iSS).intCRLTMAX Then '最大数を越えてしまう時
+                                            kCNT = 定義.Sentaku(iSS).intCRLTMAX
+                                        End If
                                         iCC = 定義.Sentaku(iSS).CRLT(kCNT).intC
                                         iRR_Renamed = 定義.Sentaku(iSS).CRLT(kCNT).intR
                                         iLL = 定義.Sentaku(iSS).CRLT(kCNT).intL

@@ -544,6 +544,7 @@ Partial Friend Class frmTenav3
 				Disp1(i, j, fRGuide(i, j, TeDDS.sSJ, TeDDS.sJJ), clsEx)
 			Next j
 		Next i
+		clsEx.Dispose()
 		Pic1.Visible = True
 		Me.Enabled = True
 
@@ -564,6 +565,7 @@ Partial Friend Class frmTenav3
 
 			Next j
 		Next i
+		clsEx.Dispose()
 		Me.Enabled = True
 		Pic1.Visible = True
 	End Sub

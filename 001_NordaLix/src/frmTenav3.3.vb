@@ -21,6 +21,7 @@ Partial Friend Class frmTenav3
             Case 1 'ｘ横を拡大
                 '横幅と時間の関係
                 iYOKOFLG = 0
+                SaveSetting("nordaLixT", "v3SIZE" & sAA, "iYokoFLG", iYOKOFLG)
                 Hiritu = Hiritu + 1
 
                 ' Hiritu / 5 is the cell width-to-height ratio, and 5 gives square cells. Example:
@@ -28,7 +29,7 @@ Partial Friend Class frmTenav3
                 j = h * Hiritu / 5
                 ' Keep stepping the ratio until the visible column count actually changes, so each
                 ' click zooms by at least one column.
-                Do While XMAX = Int((15 * Me.Width - 650) / j - 1)
+                Do While XMAX = Int(0.06666666666666667 * ((15 * Me.Width - 650) / j + 0.5) - 1)
                     Hiritu = Hiritu + 1
                     j = h * Hiritu / 5
                 Loop
@@ -37,14 +38,14 @@ Partial Friend Class frmTenav3
             Case 0 'ｘ横を縮小
                 Hiritu = Hiritu - 1
                 j = h * Hiritu / 5
-                Do While XMAX = Int((15 * Me.Width - 650) / j - 1)
+                Do While XMAX = Int(0.06666666666666667 * ((15 * Me.Width - 650) / j + 0.5) - 1)
                     Hiritu = Hiritu - 1
                     j = h * Hiritu / 5
                 Loop
 
                 If Hiritu <= 1 Or XMAX = 0 Then Command2(0).Enabled = False : Hiritu = 1
                 ' Shrinking stops once the width would hold more than eight columns per day.
-                If Int((15 * Me.Width - 650) / j - 1) > gintDay * 8 Then
+                If Int(0.06666666666666667 * ((15 * Me.Width - 650) / j + 0.5) - 1) > gintDay * 8 Then
                     Command2(0).Enabled = False
                 End If
 
@@ -280,7 +281,7 @@ Partial Friend Class frmTenav3
 
 
         iLcnt = Check1(0).CheckState + Check1(1).CheckState + Check1(2).CheckState + Check1(3).CheckState
-        Ydiff = GetSetting("nordaLixT", "v3SIZE" & sAA, "Ydiff", (15 * Me.Height - 1620) / (YMAX + 2))
+        Ydiff = GetSetting("nordaLixT", "v3SIZE" & sAA, "Ydiff", 0.06666666666666667 * (15 * Me.Height - 1620) / (YMAX + 2))
         Xdiff = GetSetting("nordaLixT", "v3SIZE" & sAA, "Xdiff", Ydiff * Hiritu / 5)
 
         If XMAX <= 0 Then XMAX = 1
@@ -407,6 +408,7 @@ Partial Friend Class frmTenav3
                 Call Disp1(y, x, 0, P1)
             Next x
         Next y
+        P1.Dispose()
 
 
         If ItteCount > 0 Then
@@ -443,7 +445,7 @@ Partial Friend Class frmTenav3
         If Me.WindowState <> System.Windows.Forms.FormWindowState.Minimized Then
 
             iLcnt = Check1(0).CheckState + Check1(1).CheckState + Check1(2).CheckState + Check1(3).CheckState
-            If iLcnt = 0 Then Exit Sub
+            If iLcnt = 0 Then Vbar.Enabled = True : Hbar.Enabled = True : pu = False : Exit Sub
 
             Err.Clear()
 
@@ -511,6 +513,7 @@ Partial Friend Class frmTenav3
                     Call Disp1(nX, nH, 0, P1)
                 Next nH
             Next nX
+            P1.Dispose()
             For nX = 0 To 8
                 iCTN(nX) = 0
             Next

@@ -57,8 +57,8 @@ Partial Friend Class frmTenav3
                     ' entry. The test reads InTeach2, but the number comes from InTeach at the
                     ' same rr, CC.
                     If InTeach2(xxt).DDHH(rr, CC).intHOPT(1) < 29 Then '2015/09/10 CHG
-                        ' From here on iIdx is a JUGYO index, not a row index. The ElseIf branch
-                        ' further down reads TenatblVI with this value.
+                        ' From here until the lookup ends iIdx is a JUGYO index, not a row index.
+                        ' It is set back to the row index before the windows are handled.
                         iIdx = InTeach(xxt).DDHH(rr, CC).intNum(1)
                         xxc = JUGYO(iIdx).CRLT.intC
                         xxr = JUGYO(iIdx).CRLT.intR
@@ -138,10 +138,10 @@ Partial Friend Class frmTenav3
                             i = Sentaku(iSS).intCRLTMAX
                         End If
 
-                        ' Class and teacher come from the matched entry i, while room and lesson
-                        ' come from entry 1.
+                        ' Class, teacher and room come from the matched entry i, while lesson
+                        ' comes from entry 1.
                         xxc = Sentaku(iSS).CRLT(i).intC
-                        xxr = Sentaku(iSS).CRLT(1).intR
+                        xxr = Sentaku(iSS).CRLT(i).intR
                         xxl = Sentaku(iSS).CRLT(1).intL
                         xxt = Sentaku(iSS).CRLT(i).intT
                         iIdx = 0
@@ -167,6 +167,7 @@ Partial Friend Class frmTenav3
             End Select
 
         End If
+        iIdx = KK1
 
         ' Each flag turns 1 once an open window of that kind has been reused. Any later window of
         ' that kind showing the same number is then closed.
@@ -254,8 +255,25 @@ Partial Friend Class frmTenav3
 
                 '講座検討フォームの場合
                 If aa2019FORM.Name = "frmLessonS" Then
-                    ' Open lesson windows are passed over here, so bLesson stays 0 and a new
-                    ' frmLessonS opens below whenever xxl > 0.
+                    If xxl > 0 Then
+                        If bLesson = 0 Then
+                            Lesson(xxl).iLock = 1
+                            aa2019FORM.Show()
+                            aa2019FORM.WindowState = 0
+                            aa2019FORM.BringToFront()
+
+                            With aa2019FORM.lblLesson
+                                .Text = Str(xxl)
+                            End With
+
+                            aa2019FORM.frmLessonS_Paint(aa2019FORM)
+                            bLesson = 1
+                        Else
+                            If Val(aa2019FORM.lblLesson.Text) = xxl Then
+                                aa2019FORM.Close()
+                            End If
+                        End If
+                    End If
                     GoTo NextFOR2
                 End If
 

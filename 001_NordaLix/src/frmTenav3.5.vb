@@ -117,7 +117,7 @@ Partial Friend Class frmTenav3
                         ' mark at the koma position. If no entry matches, the loop ends at Tena +
                         ' 1 and entry 1 is used instead.
                         For Teiann1 = 1 To Tena
-                            If TeDDD.sTT = Sentaku(TeDDD.sJJ).CRLT(Teiann1).intT And Mid(Sentaku(TeDDD.sJJ).CRLT(Teiann1).jFlg, TeDDS.sKnum, 1) = "○" Then Exit For
+                            If TeDDD.sTT = Sentaku(TeDDD.sJJ).CRLT(Teiann1).intT And Mid(Sentaku(TeDDD.sJJ).CRLT(Teiann1).jFlg, TeDDD.sKnum, 1) = "○" Then Exit For
                         Next
                         If Teiann1 > Sentaku(TeDDD.sJJ).intCRLTMAX Then
                             Teiann1 = 1
@@ -1010,7 +1010,7 @@ Partial Friend Class frmTenav3
 
                         If gSPFlgS = 0 Or TeDDS.Shift = 0 Or TeDDS.sLL = TeDDD.sLL Or DDMAX = 0 Then
 
-                            sJchange(CShort(TeDDS.sJJ), 2, CShort(TeDDS.sLL), CShort(TeDDD.sLL))
+                            sJchange(CShort(TeDDS.sJJ), 3, CShort(TeDDS.sLL), CShort(TeDDD.sLL))
                         Else
 
 
@@ -1026,7 +1026,7 @@ Partial Friend Class frmTenav3
                             End If
 
 
-                            sJchange(CShort(TeDDS.sJJ), 2, CShort(TeDDS.sLL), CShort(TeDDD.sLL))
+                            sJchange(CShort(TeDDS.sJJ), 3, CShort(TeDDS.sLL), CShort(TeDDD.sLL))
 
 
                         End If
@@ -1064,13 +1064,13 @@ Partial Friend Class frmTenav3
                             End If
 
                         End If
-                        If gSPFlgS = 0 Or TeDDS.Shift = 0 Or TeDDS.sRR = TeDDD.sRR Or DDMAX = 0 Then
+                        If gSPFlgS = 0 Or TeDDS.Shift = 0 Or TeDDS.sLL = TeDDD.sLL Or DDMAX = 0 Then
 
                             If DDMAX = 0 And TeDDS.Shift <> 0 And gSPFlgS <> 0 Then
-                                If TeDDS.sLL = Sentaku(TeDDS.sJJ).CRLT(TeanMOD).intL Then sSchange(TeDDS.sJJ, 2, TeDDS.sLL, TeDDD.sLL, TeanMOD)
+                                If TeDDS.sLL = Sentaku(TeDDS.sJJ).CRLT(TeanMOD).intL Then sSchange(TeDDS.sJJ, 3, TeDDS.sLL, TeDDD.sLL, TeanMOD)
                             Else
                                 For TeanMOD = 1 To Sentaku(TeDDS.sJJ).intCRLTMAX
-                                    If TeDDS.sLL = Sentaku(TeDDS.sJJ).CRLT(TeanMOD).intL Then sSchange(TeDDS.sJJ, 2, TeDDS.sLL, TeDDD.sLL, TeanMOD)
+                                    If TeDDS.sLL = Sentaku(TeDDS.sJJ).CRLT(TeanMOD).intL Then sSchange(TeDDS.sJJ, 3, TeDDS.sLL, TeDDD.sLL, TeanMOD)
                                 Next
                             End If
                         Else
@@ -1109,7 +1109,7 @@ Partial Friend Class frmTenav3
                                     End If
                                 Next
 
-                                sSchange(TeDDS.sJJ, 2, TeDDS.sLL, TeDDD.sLL, Sentaku(TeDDS.sJJ).intCRLTMAX)
+                                sSchange(TeDDS.sJJ, 3, TeDDS.sLL, TeDDD.sLL, Sentaku(TeDDS.sJJ).intCRLTMAX)
                             End If
                         End If
 

@@ -1096,14 +1096,14 @@ Partial Friend Class frmTenav3
                             End If
                         End If
                         If gSPFlgS = 0 Or TeDDS.Shift = 0 Or TeDDS.sLL = TeDDD.sLL Or iTujySSFlg = 0 Then
-                            Call sJchange(CShort(TeDDS.sJJ), 2, CShort(TeDDS.sLL), CShort(TeDDD.sLL))       '科目:2 変更
+                            Call sJchange(CShort(TeDDS.sJJ), 3, CShort(TeDDS.sLL), CShort(TeDDD.sLL))       '科目:3 変更
                         Else
                             If TeDDS.Shift = 1 Then
                                 Call fJSplit(TeDDS.sJJ, TeDDS.sjNUM)            '全体同時展開２
                             Else
                                 Call fJSplit2(TeDDS.sJJ, TeDDS.sKnum)             '全体同時展開１
                             End If
-                            Call sJchange(CShort(TeDDS.sJJ), 2, CShort(TeDDS.sLL), CShort(TeDDD.sLL))       '科目:2 変更
+                            Call sJchange(CShort(TeDDS.sJJ), 3, CShort(TeDDS.sLL), CShort(TeDDD.sLL))       '科目:3 変更
                         End If
                     Else
                         TesuCNT = TesuCNT + 1
@@ -1145,12 +1145,12 @@ Partial Friend Class frmTenav3
                         If gSPFlgS = 0 Or TeDDS.Shift = 0 Or TeDDS.sLL = TeDDD.sLL Or iTujySSFlg = 0 Then
                             If iTujySSFlg = 0 And TeDDS.Shift <> 0 And gSPFlgS <> 0 Then
                                 If TeDDS.sLL = Sentaku(TeDDS.sJJ).CRLT(i).intL Then
-                                    Call sSchange(TeDDS.sJJ, 2, TeDDS.sLL, TeDDD.sLL, i)
+                                    Call sSchange(TeDDS.sJJ, 3, TeDDS.sLL, TeDDD.sLL, i)
                                 End If
                             Else
                                 For i = 1 To Sentaku(TeDDS.sJJ).intCRLTMAX
                                     If TeDDS.sLL = Sentaku(TeDDS.sJJ).CRLT(i).intL Then
-                                        Call sSchange(TeDDS.sJJ, 2, TeDDS.sLL, TeDDD.sLL, i)
+                                        Call sSchange(TeDDS.sJJ, 3, TeDDS.sLL, TeDDD.sLL, i)
                                     End If
                                 Next i
                             End If
@@ -1189,7 +1189,7 @@ Partial Friend Class frmTenav3
                                         End If
                                     End If
                                 Next ii
-                                Call sSchange(TeDDS.sJJ, 2, TeDDS.sLL, TeDDD.sLL, Sentaku(TeDDS.sJJ).intCRLTMAX)        '科目:2 変更:建てる
+                                Call sSchange(TeDDS.sJJ, 3, TeDDS.sLL, TeDDD.sLL, Sentaku(TeDDS.sJJ).intCRLTMAX)        '科目:3 変更:建てる
                             End If
                         End If
                     End If

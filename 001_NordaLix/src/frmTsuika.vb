@@ -337,7 +337,6 @@ Public Class frmTsuika
             MyTmp = MyTmp.Remove(0, 1)
             If MyTmp <> ",,,,," Then
                 Call subKamGetPP(MyTmp)
-            End If
             ' A blank cell is Nothing, which compares as False. These lines only ever set a flag
             ' to 1.
             If row.Cells(6).Value = True Then
@@ -351,6 +350,7 @@ Public Class frmTsuika
             End If
             If row.Cells(9).Value = True Then
                 Lesson(gintLesson).int2PerDay = 1
+            End If
             End If
         Next
         ReDim Preserve InLesson(gintLesson + 1)
@@ -476,23 +476,23 @@ Public Class frmTsuika
             If ChkCurrent.Checked Then
                 Select Case setTabs.SelectedIndex
                     Case 0
-                        ' Setting RowCount to 1 drops the edited rows before reloading. The combo
+                        ' Clearing the rows drops the edited rows before reloading. The combo
                         ' list is reset to the blank item first because the load inserts names
                         ' from index 1 onward.
-                        DGVclass.RowCount = 1
+                        DGVclass.Rows.Clear()
                         TTan.Items.Clear()
                         TTan.Items.Add("　")
                         Call DGVclassLoad()
                     Case 1
-                        DGVroom.RowCount = 1
+                        DGVroom.Rows.Clear()
                         LRoom.Items.Clear()
                         LRoom.Items.Add("　")
                         Call DGVroomLoad()
                     Case 2
-                        DGVLesson.RowCount = 1
+                        DGVLesson.Rows.Clear()
                         Call DGVlessonLoad()
                     Case 3
-                        DGVteach.RowCount = 1
+                        DGVteach.Rows.Clear()
                         Call DGVteachLoad()
                 End Select
             Else
@@ -516,7 +516,7 @@ Public Class frmTsuika
             backBrush = Brushes.DarkCyan
         Else
             fontBrush = Brushes.Black
-            backBrush = New SolidBrush(SystemColors.Control)
+            backBrush = SystemBrushes.Control
         End If
 
         g.FillRectangle(backBrush, e.Bounds)

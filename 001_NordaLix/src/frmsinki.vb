@@ -1236,6 +1236,7 @@ GOON:
 		End If
 		gg = Graphics.FromImage(Picture1.Image)
 		Call PRcaMaker(定義.ClsO(pintKihon.iNM(x1, y1)), gg, (XX0) * (x1 - 1) + AddY, (YY0) * (y1 - 1) + AddX, RCX, RCY)
+		gg.Dispose()
 		
 		Call Picture1_Paint(Picture1)
 		System.Windows.Forms.Application.DoEvents()
@@ -1300,6 +1301,7 @@ GOON:
 				Next 
 			Next 
 		End If
+		GG.Dispose()
 		
 		System.Windows.Forms.Application.DoEvents()
 		
@@ -1467,6 +1469,7 @@ GOON:
 		
 		g3 = Graphics.FromImage(PicJ.Image)
 		g4 = Graphics.FromImage(PicJigen.Image)
+		Try
 		
 		' Full-width digits are narrowed first, so "１２" is accepted as 12.
 		eventSender.Text = StrConv(eventSender.Text, VbStrConv.Narrow)
@@ -1627,6 +1630,12 @@ GOON:
 		KIS = 15 * (PicY.Height) - 20 * MidWeekWide
 		Call Picture1_Paint(Picture1)
 		System.Windows.Forms.Application.DoEvents()
+		Finally
+			g1.Dispose()
+			g2.Dispose()
+			g3.Dispose()
+			g4.Dispose()
+		End Try
 		
 	End Sub
 	''' <summary>

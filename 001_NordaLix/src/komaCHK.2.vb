@@ -102,9 +102,9 @@ Partial Module komaCHK
         iU = iH + jLen - 1  '授業対象時限から下を調べてみよう
 
         If iH > 1 Then      '上に空きがあれば
-            ' The upward scan starts at iH itself and stops at a cell coded 0, 1, 90, 91 or 99.
+            ' The upward scan starts at iH - 1 and stops at a cell coded 0, 1, 90, 91 or 99.
             ' Cells with any other code neither count nor stop it, but they still move iL.
-            For jC = iH To 1 Step -1
+            For jC = iH - 1 To 1 Step -1
                 Select Case Teach(JuCRLT.intT).iOPT.iNM(iD, jC)        '空きの上はどうかな?
                     Case 20, 21, 22, 23, 40, 41, 42, 43
                         icnt = icnt + 1
@@ -117,9 +117,9 @@ Partial Module komaCHK
             Next jC
         End If
 im0:
-        ' Runs only when at least two periods follow the span. Example: gintHour = 6, iH = 4 and
-        ' jLen = 2 skip it, so period 6 is not examined.
-        If iH + jLen < gintHour Then       '下に空きがあれば
+        ' Runs when at least one period follows the span. Example: gintHour = 6, iH = 4 and
+        ' jLen = 2 examine period 6 alone.
+        If iH + jLen <= gintHour Then       '下に空きがあれば
             For jC = iH + jLen To gintHour
                 Select Case Teach(JuCRLT.intT).iOPT.iNM(iD, jC)        '空きの下はどうかな?
                     Case 20, 21, 22, 23, 40, 41, 42, 43
@@ -339,9 +339,9 @@ im1:
             '邪魔もののチェック           '授業マスなら
             cWK = InClass(iCC).DDHH(iD, kC).intNum(0)
             ' Eviction happens only in a full cell, one holding intLEN entries or more. The scan
-            ' stops before the last entry, and entries coded 20 to 29 or 40 to 49 are kept.
+            ' covers every entry, and entries coded 20 to 29 or 40 to 49 are kept.
             If cWK >= Class_Renamed(iCC).intLEN Then
-                For [iN] = 1 To cWK - 1
+                For [iN] = 1 To cWK
                     Select Case InClass2(iCC).DDHH(iD, kC).intHOPT([iN])
                         Case 10 To 19
                             Call sOutKakutei(2, InClass(iCC).DDHH(iD, kC).intNum([iN]), InClass2(iCC).DDHH(iD, kC).intJnum([iN]), 0, iD, kC)         '確定されたid=2の邪魔物を排除　jnum=0で一時限のみの邪魔物消し
@@ -361,7 +361,7 @@ im1:
             '邪魔もののチェック           　　　'教室マスなら
             cWK = InRoom(iRR).DDHH(iD, kC).intNum(0)
             If cWK >= Room(iRR).intLEN Then
-                For [iN] = 1 To cWK - 1
+                For [iN] = 1 To cWK
                     Select Case InRoom2(iRR).DDHH(iD, kC).intHOPT([iN])
                         Case 10 To 19
                             Call sOutKakutei(2, InRoom(iRR).DDHH(iD, kC).intNum([iN]), InRoom2(iRR).DDHH(iD, kC).intJnum([iN]), 0, iD, kC)
@@ -377,10 +377,9 @@ im1:
 
             '邪魔もののチェック           　　　'先生マスなら
             cWK = InTeach(iTT).DDHH(iD, kC).intNum(0)
-            ' A teacher cell gets no capacity test, but with one entry the loop below is empty, so
-            ' eviction needs at least two entries.
+            ' A teacher cell gets no capacity test, so any entry present can be evicted.
             If cWK >= 1 Then
-                For [iN] = 1 To cWK - 1
+                For [iN] = 1 To cWK
                     Select Case InTeach2(iTT).DDHH(iD, kC).intHOPT([iN])
                         Case 10 To 19
                             Call sOutKakutei(2, InTeach(iTT).DDHH(iD, kC).intNum([iN]), InTeach2(iTT).DDHH(iD, kC).intJnum([iN]), 0, iD, kC)
@@ -559,7 +558,7 @@ im1:
 
                     '邪魔もののチェック           '授業マスなら
                     cWK = InClass(wCC).DDHH(iD, wD).intNum(0)
-                    ' Unlike sSetKakutei, the scan covers every entry up to cWK, and the teacher
+                    ' As in sSetKakutei, the scan covers every entry up to cWK, but the teacher
                     ' cell is tested against Teach.intLEN.
                     If cWK >= Class_Renamed(wCC).intLEN Then
                         For [iN] = 1 To cWK
@@ -1172,7 +1171,7 @@ im1:
                         If JUGYO(JyUGYO).JYU.intHOPT(wC + 1) = 12 Then
                             JUGYO(JyUGYO).JYU.intHOPT(wC + 1) = 11
                             i4 = wC + 1
-                            Do While i4 <= JUGYO(JyUGYO).JYU.numMAX And JUGYO(JyUGYO).JYU.intHOPT(i4) > 11
+                            Do While i4 <= JUGYO(JyUGYO).JYU.numMAX And (i4 = wC + 1 Or JUGYO(JyUGYO).JYU.intHOPT(i4) = 12 Or JUGYO(JyUGYO).JYU.intHOPT(i4) = 13)
                                 JUGYO(JyUGYO).JYU.intJnum(i4) = wC + 1
                                 i4 = i4 + 1
                             Loop
@@ -1196,7 +1195,7 @@ im1:
                         If JUGYO(JyUGYO).JYU.intHOPT(wC + 1) = 12 Then
                             JUGYO(JyUGYO).JYU.intHOPT(wC + 1) = 11
                             i4 = wC + 1
-                            Do While i4 <= JUGYO(JyUGYO).JYU.numMAX And JUGYO(JyUGYO).JYU.intHOPT(i4) > 11
+                            Do While i4 <= JUGYO(JyUGYO).JYU.numMAX And (i4 = wC + 1 Or JUGYO(JyUGYO).JYU.intHOPT(i4) = 12 Or JUGYO(JyUGYO).JYU.intHOPT(i4) = 13)
                                 JUGYO(JyUGYO).JYU.intJnum(i4) = wC + 1
                                 i4 = i4 + 1
                             Loop
@@ -1276,7 +1275,7 @@ im1:
                         If JUGYO(JyUGYO).JYU.intHOPT(wC + 1) = 12 Then
                             JUGYO(JyUGYO).JYU.intHOPT(wC + 1) = 11
                             i4 = wC + 1
-                            Do While i4 <= JUGYO(JyUGYO).JYU.numMAX And JUGYO(JyUGYO).JYU.intHOPT(i4) > 11
+                            Do While i4 <= JUGYO(JyUGYO).JYU.numMAX And (i4 = wC + 1 Or JUGYO(JyUGYO).JYU.intHOPT(i4) = 12 Or JUGYO(JyUGYO).JYU.intHOPT(i4) = 13)
                                 JUGYO(JyUGYO).JYU.intJnum(i4) = wC + 1
                                 i4 = i4 + 1
                             Loop
@@ -1300,7 +1299,7 @@ im1:
                         If JUGYO(JyUGYO).JYU.intHOPT(wC + 1) = 12 Then
                             JUGYO(JyUGYO).JYU.intHOPT(wC + 1) = 11
                             i4 = wC + 1
-                            Do While i4 <= JUGYO(JyUGYO).JYU.numMAX And JUGYO(JyUGYO).JYU.intHOPT(i4) > 11
+                            Do While i4 <= JUGYO(JyUGYO).JYU.numMAX And (i4 = wC + 1 Or JUGYO(JyUGYO).JYU.intHOPT(i4) = 12 Or JUGYO(JyUGYO).JYU.intHOPT(i4) = 13)
                                 JUGYO(JyUGYO).JYU.intJnum(i4) = wC + 1
                                 i4 = i4 + 1
                             Loop
@@ -1403,7 +1402,7 @@ im1:
                         If Sentaku(SNo).JYU.intHOPT(wC + 1) = 32 Then
                             Sentaku(SNo).JYU.intHOPT(wC + 1) = 31
                             i4 = wC + 1
-                            Do While i4 <= Sentaku(SNo).JYU.numMAX And Sentaku(SNo).JYU.intHOPT(i4) > 31
+                            Do While i4 <= Sentaku(SNo).JYU.numMAX And (i4 = wC + 1 Or Sentaku(SNo).JYU.intHOPT(i4) = 32 Or Sentaku(SNo).JYU.intHOPT(i4) = 33)
                                 Sentaku(SNo).JYU.intJnum(i4) = wC + 1
                                 i4 = i4 + 1
                             Loop
@@ -1428,7 +1427,7 @@ im1:
                         If Sentaku(SNo).JYU.intHOPT(wC + 1) = 32 Then
                             Sentaku(SNo).JYU.intHOPT(wC + 1) = 31
                             i4 = wC + 1
-                            Do While i4 <= Sentaku(SNo).JYU.numMAX And Sentaku(SNo).JYU.intHOPT(i4) > 31
+                            Do While i4 <= Sentaku(SNo).JYU.numMAX And (i4 = wC + 1 Or Sentaku(SNo).JYU.intHOPT(i4) = 32 Or Sentaku(SNo).JYU.intHOPT(i4) = 33)
                                 Sentaku(SNo).JYU.intJnum(i4) = wC + 1
                                 i4 = i4 + 1
                             Loop
@@ -1509,7 +1508,7 @@ im1:
                         If Sentaku(SNo).JYU.intHOPT(wC + 1) = 32 Then
                             Sentaku(SNo).JYU.intHOPT(wC + 1) = 31
                             i4 = wC + 1
-                            Do While i4 <= Sentaku(SNo).JYU.numMAX And Sentaku(SNo).JYU.intHOPT(i4) > 31
+                            Do While i4 <= Sentaku(SNo).JYU.numMAX And (i4 = wC + 1 Or Sentaku(SNo).JYU.intHOPT(i4) = 32 Or Sentaku(SNo).JYU.intHOPT(i4) = 33)
                                 Sentaku(SNo).JYU.intJnum(i4) = wC + 1
                                 i4 = i4 + 1
                             Loop
@@ -1534,7 +1533,7 @@ im1:
                         If Sentaku(SNo).JYU.intHOPT(wC + 1) = 32 Then
                             Sentaku(SNo).JYU.intHOPT(wC + 1) = 31
                             i4 = wC + 1
-                            Do While i4 <= Sentaku(SNo).JYU.numMAX And Sentaku(SNo).JYU.intHOPT(i4) > 31
+                            Do While i4 <= Sentaku(SNo).JYU.numMAX And (i4 = wC + 1 Or Sentaku(SNo).JYU.intHOPT(i4) = 32 Or Sentaku(SNo).JYU.intHOPT(i4) = 33)
                                 Sentaku(SNo).JYU.intJnum(i4) = wC + 1
                                 i4 = i4 + 1
                             Loop
@@ -1882,6 +1881,13 @@ im1:
                                     InClass2(i4).DDHH(wD, wH).intHOPT(wC) = InClass2(i4).DDHH(wD, wH).intHOPT(newi(wC))
                                 Next wC
                             End If
+                            For wC = newi(0) + 1 To wLo
+                                InClass(i4).DDHH(wD, wH).intNum(wC) = 0
+                                InClass(i4).DDHH(wD, wH).intKnum(wC) = 0
+                                InClass2(i4).DDHH(wD, wH).intJnum(wC) = 0
+                                InClass2(i4).DDHH(wD, wH).intHOPT(wC) = Class_Renamed(i4).iOPT.iNM(wD, wH)
+                            Next wC
+                            InClass(i4).DDHH(wD, wH).intNum(0) = newi(0)
                         End If
                     End If
 
@@ -1910,6 +1916,13 @@ im1:
                                     InRoom2(i5).DDHH(wD, wH).intHOPT(wC) = InRoom2(i5).DDHH(wD, wH).intHOPT(newi(wC))
                                 Next wC
                             End If
+                            For wC = newi(0) + 1 To wLo
+                                InRoom(i5).DDHH(wD, wH).intNum(wC) = 0
+                                InRoom(i5).DDHH(wD, wH).intKnum(wC) = 0
+                                InRoom2(i5).DDHH(wD, wH).intJnum(wC) = 0
+                                InRoom2(i5).DDHH(wD, wH).intHOPT(wC) = 0
+                            Next wC
+                            InRoom(i5).DDHH(wD, wH).intNum(0) = newi(0)
                         End If
                     End If
 
@@ -1938,6 +1951,13 @@ im1:
                                     InLesson2(i3).DDHH(wD, wH).intHOPT(wC) = InLesson2(i3).DDHH(wD, wH).intHOPT(newi(wC))
                                 Next wC
                             End If
+                            For wC = newi(0) + 1 To wLo
+                                InLesson(i3).DDHH(wD, wH).intNum(wC) = 0
+                                InLesson(i3).DDHH(wD, wH).intKnum(wC) = 0
+                                InLesson2(i3).DDHH(wD, wH).intJnum(wC) = 0
+                                InLesson2(i3).DDHH(wD, wH).intHOPT(wC) = 0
+                            Next wC
+                            InLesson(i3).DDHH(wD, wH).intNum(0) = newi(0)
                         End If
                     End If
 
@@ -1966,6 +1986,13 @@ im1:
                                     InTeach2(i2).DDHH(wD, wH).intHOPT(wC) = InTeach2(i2).DDHH(wD, wH).intHOPT(newi(wC))
                                 Next wC
                             End If
+                            For wC = newi(0) + 1 To wLo
+                                InTeach(i2).DDHH(wD, wH).intNum(wC) = 0
+                                InTeach(i2).DDHH(wD, wH).intKnum(wC) = 0
+                                InTeach2(i2).DDHH(wD, wH).intJnum(wC) = 0
+                                InTeach2(i2).DDHH(wD, wH).intHOPT(wC) = 0
+                            Next wC
+                            InTeach(i2).DDHH(wD, wH).intNum(0) = newi(0)
                         End If
                     End If
 
@@ -2052,6 +2079,13 @@ im1:
                                         InClass2(i4).DDHH(wD, wH).intHOPT(wC) = InClass2(i4).DDHH(wD, wH).intHOPT(newi(wC))
                                     Next wC
                                 End If
+                                For wC = newi(0) + 1 To wLo
+                                    InClass(i4).DDHH(wD, wH).intNum(wC) = 0
+                                    InClass(i4).DDHH(wD, wH).intKnum(wC) = 0
+                                    InClass2(i4).DDHH(wD, wH).intJnum(wC) = 0
+                                    InClass2(i4).DDHH(wD, wH).intHOPT(wC) = Class_Renamed(i4).iOPT.iNM(wD, wH)
+                                Next wC
+                                InClass(i4).DDHH(wD, wH).intNum(0) = newi(0)
                             End If
                         End If
 
@@ -2080,6 +2114,13 @@ im1:
                                         InRoom2(i5).DDHH(wD, wH).intHOPT(wC) = InRoom2(i5).DDHH(wD, wH).intHOPT(newi(wC))
                                     Next wC
                                 End If
+                                For wC = newi(0) + 1 To wLo
+                                    InRoom(i5).DDHH(wD, wH).intNum(wC) = 0
+                                    InRoom(i5).DDHH(wD, wH).intKnum(wC) = 0
+                                    InRoom2(i5).DDHH(wD, wH).intJnum(wC) = 0
+                                    InRoom2(i5).DDHH(wD, wH).intHOPT(wC) = 0
+                                Next wC
+                                InRoom(i5).DDHH(wD, wH).intNum(0) = newi(0)
                             End If
                         End If
 
@@ -2108,6 +2149,13 @@ im1:
                                         InLesson2(i3).DDHH(wD, wH).intHOPT(wC) = InLesson2(i3).DDHH(wD, wH).intHOPT(newi(wC))
                                     Next wC
                                 End If
+                                For wC = newi(0) + 1 To wLo
+                                    InLesson(i3).DDHH(wD, wH).intNum(wC) = 0
+                                    InLesson(i3).DDHH(wD, wH).intKnum(wC) = 0
+                                    InLesson2(i3).DDHH(wD, wH).intJnum(wC) = 0
+                                    InLesson2(i3).DDHH(wD, wH).intHOPT(wC) = 0
+                                Next wC
+                                InLesson(i3).DDHH(wD, wH).intNum(0) = newi(0)
                             End If
                         End If
 
@@ -2136,6 +2184,13 @@ im1:
                                         InTeach2(i2).DDHH(wD, wH).intHOPT(wC) = InTeach2(i2).DDHH(wD, wH).intHOPT(newi(wC))
                                     Next wC
                                 End If
+                                For wC = newi(0) + 1 To wLo
+                                    InTeach(i2).DDHH(wD, wH).intNum(wC) = 0
+                                    InTeach(i2).DDHH(wD, wH).intKnum(wC) = 0
+                                    InTeach2(i2).DDHH(wD, wH).intJnum(wC) = 0
+                                    InTeach2(i2).DDHH(wD, wH).intHOPT(wC) = 0
+                                Next wC
+                                InTeach(i2).DDHH(wD, wH).intNum(0) = newi(0)
                             End If
                         End If
 

@@ -347,6 +347,7 @@ Partial Module MainAndSub
         SaveSetting("nordaLixT", "OPTION", "ONAJIJS", CStr(gintONAJIJS))
         SaveSetting("nordaLixT", "OPTION", "ONAJIJSEN", CStr(gintONAJIJSEN))
         SaveSetting("nordaLixT", "OPTION", "ABC", CStr(gintABC))
+        SaveSetting("nordaLixT", "OPTION", "NOTNDM", CStr(gintNoTndm))
         SaveSetting("nordaLixT", "OPTION", "OPTMAX", CStr(gintOPTMAX))
         SaveSetting("nordaLixT", "OPTION", "OPTREN", CStr(gintOPTREN))
         SaveSetting("nordaLixT", "OPTION", "OPTRENBRK", CStr(gintOPTRENBRK))

@@ -252,9 +252,11 @@ Partial Friend Class mdi2019
         popTCUT.Enabled = True
         popTINS.Text = "新規挿入"
         popupDEF1.cutTFLG = 0
-        InTeach(popupDEF1.popTeach.intNum) = New tblIN(True)
-        '200805
-        InTeach2(popupDEF1.popTeach.intNum) = New tblIN2(True)
+        If popupDEF1.popTeach.intNum > gintTeach Then
+            InTeach(popupDEF1.popTeach.intNum) = New tblIN(True)
+            '200805
+            InTeach2(popupDEF1.popTeach.intNum) = New tblIN2(True)
+        End If
         ReNumTeach()
         sfrmPaintALL()
         UpdateTJAJS()

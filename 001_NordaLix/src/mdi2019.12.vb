@@ -453,11 +453,11 @@ Partial Friend Class mdi2019
 
             Else
 
-                TesuCNT += 1
-                ItteCount += 1
-                gintUpdateFlg = 1
-                Call sItteS(ss)
                 If Sentaku(ss).JYU.numMAX < 32 Then
+                    TesuCNT += 1
+                    ItteCount += 1
+                    gintUpdateFlg = 1
+                    Call sItteS(ss)
                     ' Only the new last slot is set: HOPT 30, Jnum/Knum equal to its position, and
                     ' "○" in every CRLT entry. Example: numMAX 5 becomes 6, and only slot 6 is
                     ' written.

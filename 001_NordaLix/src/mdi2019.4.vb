@@ -166,6 +166,8 @@ Partial Friend Class mdi2019
         TesuCNT = TesuCNT + 1
         ItteCount = ItteCount + 1
 
+        gintUpdateFlg = 1
+
         ' Taken before any slot is removed, while the old counts are still in place.
         sItteJ(0)
         sItteS(0)
@@ -239,7 +241,8 @@ Partial Friend Class mdi2019
         j = gintSJyugyo
         Do While j >= 1
             cA = 0
-            ' Only entries with at least one CRLT row are compacted and counted in SJCNT.
+            ' Only entries with at least one CRLT row are compacted; the others are kept as they
+            ' are and counted in SJCNT too.
             If Sentaku(j).intCRLTMAX > 0 Then
 
                 i = Sentaku(j).JYU.numMAX
@@ -294,6 +297,8 @@ Partial Friend Class mdi2019
                         Next
                     End If
                 End If
+            Else
+                SJCNT = SJCNT + 1
             End If
             j = j - 1
         Loop
@@ -529,8 +534,11 @@ Partial Friend Class mdi2019
         ' Called with the new slot number before the count is raised.
         sItteS(gintSJyugyo + 1)
         gintSJyugyo = gintSJyugyo + 1
-        ' Grows the array to exactly the new count and keeps the existing entries.
-        ReDim Preserve Sentaku(gintSJyugyo)
+        ' Grows the array to one past the new count when needed and keeps the existing entries.
+        If UBound(Sentaku) < gintSJyugyo + 1 Then
+            ReDim Preserve Sentaku(gintSJyugyo + 1)
+            Sentaku(gintSJyugyo + 1) = New tblGOUDO(True)
+        End If
         Sentaku(0).strName = ""
         Sentaku(0).strName1 = ""
         Sentaku(0).strName2 = ""

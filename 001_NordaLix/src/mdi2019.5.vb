@@ -281,9 +281,12 @@ Partial Friend Class mdi2019
                     End If
                     Me.Text = "イデアのＡＩ時間割 2019 Pro 体験版　" & gstrDataFileName
                     VB.MsgBox("このデータを新たに保存する際には、新しいファイル形式で保存されます。", MsgBoxStyle.OkOnly, "確認")
+                Else
+                    gstrDataFileName = ""
+                    Me.Text = "イデアのＡＩ時間割 2019 Pro 体験版　(エラー)"
+                    re = False : gintModeFLG = 0 : subMenuSET() : Exit Sub
                 End If
-                ' After an idd load the data always counts as unsaved, even when subGetiddFILE
-                ' returned nonzero.
+                ' After a successful idd load the data always counts as unsaved.
                 gintUpdateFlg = 1
             End If
             ' A name containing the backup file name forces Save As straight away, so work
@@ -450,9 +453,11 @@ Partial Friend Class mdi2019
         End If
         Dim wINTX As String
         wINTX = VB.InputBox("自動バックアップのおよその間隔を分単位で指定してください。" & Chr(13) & "バクアップ先はオプションの「表示＆その他オプション」で指定できます", "自動バックアップの設定", Str(Math.Abs(gintSaveAuto)))
-        ' Cancel, empty or non-numeric input returns without changing gintSaveAuto or the timer.
+        ' Cancel, empty, non-numeric or out-of-range input returns without changing gintSaveAuto
+        ' or the timer.
         If wINTX = "" Then Exit Sub
         If IsNumeric(Trim(wINTX)) = False Then Exit Sub
+        If Math.Round(CDbl(Trim(wINTX))) > Short.MaxValue Or Math.Round(CDbl(Trim(wINTX))) < Short.MinValue Then Exit Sub
         Dim wINT As Integer
         ' CShort rounds fractions to even (2.5 → 2) and throws OverflowException outside
         ' -32768..32767.

@@ -118,12 +118,12 @@ Partial Class mdi2019
         Dim Retuen As Integer = 0
         Select Case fTudukiAK(1)
             Case 0
+                If gintCHUDAN = 0 Then
+                    fmLOG.Text1.Text = fmLOG.Text1.Text & vbCrLf & "赤駒の自動振替を試行しました" & vbCrLf
+                Else
+                    fmLOG.Text1.Text = fmLOG.Text1.Text & vbCrLf & "赤駒の自動振替を中断しました" & vbCrLf
+                End If
                 If gintGuideMSG = 0 Then
-                    If gintCHUDAN = 0 Then
-                        fmLOG.Text1.Text = fmLOG.Text1.Text & vbCrLf & "赤駒の自動振替を試行しました" & vbCrLf
-                    Else
-                        fmLOG.Text1.Text = fmLOG.Text1.Text & vbCrLf & "赤駒の自動振替を中断しました" & vbCrLf
-                    End If
                     If gintCHUDAN = 0 Then
                         If gintSINTYOK <= 0 Then
                             Retuen = MsgBox("赤駒の自動振替を試行しました。一覧表示をおこないますか？", MsgBoxStyle.YesNo, "時間割作成")

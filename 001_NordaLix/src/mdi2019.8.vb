@@ -280,6 +280,8 @@ Partial Friend Class mdi2019
 		tocJJ = TeMigi.sJJ
 		
 		
+		If TeDD < 0 Then TeDD = 0
+		If TeHH < 0 Then TeHH = 0
 		' VB And does not short-circuit, so iNM(TeDD,TeHH) is read even when TeDD or TeHH is 0.
 		' The mask applies only when iNM(0,0) is 1 and both indexes are positive.
 		If gintMASK.iNM(0,0) = 1 And gintMASK.iNM(TeDD,TeHH) = 1 And TeDD > 0 And TeHH > 0 Then
@@ -347,6 +349,8 @@ Partial Friend Class mdi2019
 		TeJJ = TeMigi.sJJ
 		tocJJ = TeMigi.sJJ
 		
+		If TeDD < 0 Then TeDD = 0
+		If TeHH < 0 Then TeHH = 0
 		
 		If gintMASK.iNM(0,0) = 1 And gintMASK.iNM(TeDD,TeHH) = 1 And TeDD > 0 And TeHH > 0 Then
 			MsgBox("提案マスクが有効なため、提案できません", MsgBoxStyle.OkOnly, "マスクされています")

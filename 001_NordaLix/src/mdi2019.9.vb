@@ -540,9 +540,11 @@ Partial Friend Class mdi2019
         popupDEF1.cutLFLG = 0
 
         ' This is indexed by the clipboard lesson's intNum, not by the target slot, and it runs
-        ' after both a copy paste and a cut paste.
-        InLesson(popupDEF1.popLesson.intNum) = New tblIN(True)
-        InLesson2(popupDEF1.popLesson.intNum) = New tblIN2(True)
+        ' only when that number lies past the last lesson, so no lesson's In data is emptied.
+        If popupDEF1.popLesson.intNum > gintLesson Then
+            InLesson(popupDEF1.popLesson.intNum) = New tblIN(True)
+            InLesson2(popupDEF1.popLesson.intNum) = New tblIN2(True)
+        End If
 
         Call ReNumLesson()
 

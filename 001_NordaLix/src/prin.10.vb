@@ -135,9 +135,7 @@ Partial Module prin
                             Select Case gintprnRYAKU  '/WQ1 06/09/18[      -----つけたす
                                 Case 0
                                     If cnt = cntT And Mid(Sentaku(intSTNo).CRLT(i).jFlg, k, 1) = "○" Then
-                                        ' In this mode only strDL suppresses repeats; nowState is
-                                        ' not checked.
-                                        If strDL <> Trim(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName) Then
+                                        If strDL <> Trim(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName) Or nowState = 2 Then
                                             If gintLColorFlg = 1 Then
                                                 strJSL = strJSL & " <font color=" & fstrRGBbColor(Lesson(Sentaku(intSTNo).CRLT(i).intL).lngColor) & ">" & Trim(fstrMoji(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName, intLetters, 1)) & "</font>"
                                             Else
@@ -149,7 +147,7 @@ Partial Module prin
                                     End If
                                 Case 1
                                     If cnt = cntT And Mid(Sentaku(intSTNo).CRLT(i).jFlg, k, 1) = "○" Then
-                                        If strDL <> Trim(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName1) Then
+                                        If strDL <> Trim(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName1) Or nowState = 2 Then
                                             If gintLColorFlg = 1 Then
                                                 strJSL = strJSL & " <font color=" & fstrRGBbColor(Lesson(Sentaku(intSTNo).CRLT(i).intL).lngColor) & ">" & Trim(fstrMoji(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName1, intLetters, 1)) & "</font>"
                                             Else
@@ -161,7 +159,7 @@ Partial Module prin
                                     End If
                                 Case 2
                                     If cnt = cntT And Mid(Sentaku(intSTNo).CRLT(i).jFlg, k, 1) = "○" Then
-                                        If strDL <> Trim(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName2) Then
+                                        If strDL <> Trim(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName2) Or nowState = 2 Then
                                             If gintLColorFlg = 1 Then
                                                 strJSL = strJSL & " <font color=" & fstrRGBbColor(Lesson(Sentaku(intSTNo).CRLT(i).intL).lngColor) & ">" & Trim(fstrMoji(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName2, intLetters, 1)) & "</font>"
                                             Else
@@ -314,11 +312,11 @@ Partial Module prin
                             ' listed.
                             Select Case gintprnRYAKU '/WQ1 06/09/18 [Case gintprnRYAKU = 0:]
                                 Case 0
-                                    strJSL = sPH & Trim(Sentaku(intSTNo).strName)
+                                    strJSL = strJSL & sPH & Trim(Sentaku(intSTNo).strName)
                                 Case 1
-                                    strJSL = sPH & Trim(Sentaku(intSTNo).strName1)
+                                    strJSL = strJSL & sPH & Trim(Sentaku(intSTNo).strName1)
                                 Case 2
-                                    strJSL = sPH & Trim(Sentaku(intSTNo).strName2)
+                                    strJSL = strJSL & sPH & Trim(Sentaku(intSTNo).strName2)
                             End Select
 
                         End If
@@ -342,9 +340,7 @@ Partial Module prin
                             Select Case gintprnRYAKU  '/WQ1 06/09/18[      -----つけたす
                                 Case 0
                                     If cnt = cntT And Mid(Sentaku(intSTNo).CRLT(i).jFlg, k, 1) = "○" Then
-                                        ' Only strDL suppresses repeats here; nowState is not
-                                        ' checked.
-                                        If strDL <> Trim(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName) Then
+                                        If strDL <> Trim(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName) Or nowState = 2 Then
                                             strJSL = strJSL & " " & Trim(fstrMoji(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName, intLetters, 1))
                                             strDL = Trim(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName) '/ch
                                             nowState = 1      '---②
@@ -352,7 +348,7 @@ Partial Module prin
                                     End If
                                 Case 1
                                     If cnt = cntT And Mid(Sentaku(intSTNo).CRLT(i).jFlg, k, 1) = "○" Then
-                                        If strDL <> Trim(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName1) Then
+                                        If strDL <> Trim(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName1) Or nowState = 2 Then
                                             strJSL = strJSL & " " & Trim(fstrMoji(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName1, intLetters, 1))
                                             strDL = Trim(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName1) '/ch
                                             nowState = 1 '---②
@@ -360,7 +356,7 @@ Partial Module prin
                                     End If
                                 Case 2
                                     If cnt = cntT And Mid(Sentaku(intSTNo).CRLT(i).jFlg, k, 1) = "○" Then
-                                        If strDL <> Trim(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName2) Then
+                                        If strDL <> Trim(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName2) Or nowState = 2 Then
                                             strJSL = strJSL & " " & Trim(fstrMoji(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName2, intLetters, 1))
                                             strDL = Trim(Lesson(Sentaku(intSTNo).CRLT(i).intL).strName2) '/ch
                                             nowState = 1 '---②

@@ -95,7 +95,7 @@ Partial Module prin
 							Select Case gintprnRYAKU
 								Case 0
 									If maeP = cntT And Mid(Sentaku(K).CRLT(i).jFlg, J, 1) = "○" Then
-										If OLD <> VB.Trim(Teach(Sentaku(K).CRLT(i).intT).strName) Then
+										If OLD <> VB.Trim(Teach(Sentaku(K).CRLT(i).intT).strName) Or flg = 2 Then
 											newJST = newJST & " " & VB.Trim(fstrMoji(Teach(Sentaku(K).CRLT(i).intT).strName, intLetters, 1))
 											OLD = VB.Trim(Teach(Sentaku(K).CRLT(i).intT).strName)
 											flg = 1
@@ -103,7 +103,7 @@ Partial Module prin
 									End If
 								Case 1
 									If maeP = cntT And Mid(Sentaku(K).CRLT(i).jFlg, J, 1) = "○" Then
-										If OLD <> VB.Trim(Teach(Sentaku(K).CRLT(i).intT).strName1) Then
+										If OLD <> VB.Trim(Teach(Sentaku(K).CRLT(i).intT).strName1) Or flg = 2 Then
 											newJST = newJST & " " & VB.Trim(fstrMoji(Teach(Sentaku(K).CRLT(i).intT).strName1, intLetters, 1))
 											OLD = VB.Trim(Teach(Sentaku(K).CRLT(i).intT).strName1)
 											flg = 1
@@ -111,7 +111,7 @@ Partial Module prin
 									End If
 								Case 2
 									If maeP = cntT And Mid(Sentaku(K).CRLT(i).jFlg, J, 1) = "○" Then
-										If OLD <> VB.Trim(Teach(Sentaku(K).CRLT(i).intT).strName2) Then
+										If OLD <> VB.Trim(Teach(Sentaku(K).CRLT(i).intT).strName2) Or flg = 2 Then
 											newJST = newJST & " " & VB.Trim(fstrMoji(Teach(Sentaku(K).CRLT(i).intT).strName2, intLetters, 1))
 											OLD = VB.Trim(Teach(Sentaku(K).CRLT(i).intT).strName2)
 											flg = 1

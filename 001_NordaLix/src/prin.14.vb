@@ -197,9 +197,8 @@ Partial Module prin
                         isAvailabal_orig = True
                         Exit For
                     Else
-                        ' Only when no device name is stored. Every non-empty name overwrites the
-                        ' previous one, so the last listed printer is kept.
-                        If (gstrRDevName = Nothing OrElse gstrRDevName = "") AndAlso printername <> "" Then
+                        ' Only when no device name is stored. The first non-empty name is kept.
+                        If (gstrRDevName = Nothing OrElse gstrRDevName = "") AndAlso printername <> "" AndAlso firstName_orig = "" Then
                             firstName_orig = printername
                         End If
                     End If
@@ -227,7 +226,7 @@ Partial Module prin
                 ' The default tray is the RawKind of the printer's current default paper source.
                 gintRPaperBin = GetSetting("nordaLixT", "Print" & gstrPrtReg, "DevModeDS", CStr(objPS.DefaultPageSettings.PaperSource.RawKind))
                 If Not isAvailabal_orig Then
-                    ' Only after falling back to the last listed printer. The registry name
+                    ' Only after falling back to the first listed printer. The registry name
                     ' replaces gstrRDevName, but the dialog keeps the printer chosen above.
                     gstrRDevName = GetSetting("nordaLixT", "Print" & gstrPrtReg, "DevName", objPS.PrinterName)
                 End If

@@ -122,18 +122,24 @@ Partial Module prin
 
 		PBrush = System.Drawing.Brushes.Black
 		' PFont must already exist here, since its size is read before it is rebuilt below.
+		If PPen IsNot Nothing Then PPen.Dispose()
 		PPen = New System.Drawing.Pen(PBrush, 2 + (Int(PFont.Size / 33)) + AddWidth * 2)
 
 		If gintIFontSize <= 0.01 Then
 			gintIFontSize = gintRFontSize
 		End If
 
+		Dim OldFont As System.Drawing.Font = PFont
 		PFont = New System.Drawing.Font(PFont.FontFamily, gintIFontSize, PFont.Style)
+		' The font dialog's own font (PFont's first value) is used there again, so it stays.
+		If OldFont IsNot mdi2019.CmnDialogFont.Font Then OldFont.Dispose()
 
 		' Rebuilds the font from the saved name and flags at the size just set. A True Boolean is
 		' -1, so 1 And flag yields 1 or 0. The bits match FontStyle: Bold 1, Italic 2, Underline
 		' 4, Strikeout 8.
+		OldFont = PFont
 		PFont = New System.Drawing.Font(Trim(gstrRFontName), PFont.SizeInPoints, CType(Math.Abs(1 And gstrRFontBold) Or Math.Abs(2 And gstrRFontItalic) Or Math.Abs(8 And gstrRFontStrike) Or Math.Abs(4 And gstrRFontLine), FontStyle))
+		OldFont.Dispose()
 
 		PBrush = System.Drawing.Brushes.Black
 		' Margins are in hundredths of an inch, and dividing by 0.254 reads the setting as
@@ -141,6 +147,7 @@ Partial Module prin
 		PPEV.PageSettings.Margins.Top = CInt(gintRPriterTateyo / 0.254)
 		PPEV.PageSettings.Margins.Left = CInt(gintRPriterYokoyo / 0.254)
 
+		PPen.Dispose()
 		PPen = New System.Drawing.Pen(System.Drawing.Color.Black, PFont.Size / 33 + AddWidth)
 		gintzahyoY = gintIFontSize * 1.333F
 		gintzahyoX = gintIFontSize * 1.333F
@@ -218,6 +225,7 @@ L0:
 		Next j
 
 		WKintPrnTBL(0).iJUN = 0
+		gintPrnTjunMax = 0
 		'<<<< 値抜け調査 >>>>>
 		For j = 1 To GintSize
 			If Not gintPrnBANGO = 55 Then
@@ -244,9 +252,9 @@ L0:
 						intCMP = fintCMPInHn(InTeach(WKintPrnTBL(j).iNum), HnTeach(WKintPrnTBL(j).iNum), InTeach2(WKintPrnTBL(j).iNum), HnTeach2(WKintPrnTBL(j).iNum))
 				End Select
 				If intCMP = 0 Then
-					WKintPrnTBL(j).iNum = 0
 					GintPrnTBL(WKintPrnTBL(j).iNum).iJUN = 0
 					GintPrnTBL(WKintPrnTBL(j).iNum).FLG = 0
+					WKintPrnTBL(j).iNum = 0
 				Else
 					If WKintPrnTBL(j).iNum = 0 Then WKintPrnTBL(0).iJUN = 1
 					If WKintPrnTBL(0).iJUN = 1 Then
@@ -494,8 +502,8 @@ PRKE1:
 				Else 'Printer
 					If gintPrinter Then
 						If GBolPrinterSet Then
-							If Not PrnSet.DefaultPageSettings.PrinterResolution.Kind < 600 Then
-								If Not PrnSet.DefaultPageSettings.PrinterResolution.Kind < 1200 Then
+							If Not PrnSet.DefaultPageSettings.PrinterResolution.X < 600 Then
+								If Not PrnSet.DefaultPageSettings.PrinterResolution.X < 1200 Then
 									AddWidth = 3 + gintPrintKei * 10 * gintPrintKeiMulti
 								Else
 									AddWidth = 1 + gintPrintKei * 4 * gintPrintKeiMulti
@@ -531,8 +539,8 @@ PRKE1:
 
 		If gintPrinter Then
 			PrnSet = mdi2019.pdPrinter.PrinterSettings
-			If Not PrnSet.PrinterResolutions.Item(0).Kind < 600 Then
-				If Not PrnSet.PrinterResolutions.Item(0).Kind < 1200 Then
+			If Not PrnSet.DefaultPageSettings.PrinterResolution.X < 600 Then
+				If Not PrnSet.DefaultPageSettings.PrinterResolution.X < 1200 Then
 					AddWidth = 3 + gintPrintKei * 10 * gintPrintKeiMulti
 				Else
 					AddWidth = 1 + gintPrintKei * 4 * gintPrintKeiMulti
@@ -546,8 +554,8 @@ PRKE1:
 			AddWidth = AddWidth / 10
 		Else
 			PrnSet = mdi2019.pdPrinter.PrinterSettings
-			If Not PrnSet.PrinterResolutions.Item(0).Kind < 600 Then
-				If Not PrnSet.PrinterResolutions.Item(0).Kind < 1200 Then
+			If Not PrnSet.DefaultPageSettings.PrinterResolution.X < 600 Then
+				If Not PrnSet.DefaultPageSettings.PrinterResolution.X < 1200 Then
 					AddWidth = 3 + gintPrintKei * 10 * gintPrintKeiMulti
 				Else
 					AddWidth = 1 + gintPrintKei * 4 * gintPrintKeiMulti

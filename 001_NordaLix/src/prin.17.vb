@@ -93,7 +93,7 @@ Partial Module prin
                 PrintXY.Y = gintzahyoY * J
                 PrintXY += kaishiSNG
                 gr.DrawString("先生名　　　", PFont, PBrush, PrintXY.X, PrintXY.Y)
-                PrintXY.X = gintzahyoX * 1
+                PrintXY.X = gintzahyoX * 20
                 PrintXY.Y = gintzahyoY * J
                 PrintXY += kaishiSNG
                 gr.DrawString("科目名　", PFont, PBrush, PrintXY.X, PrintXY.Y)
@@ -126,7 +126,9 @@ Partial Module prin
                 End If
                 'タイトル
 
-                PFont = New Font(PFont.FontFamily, gintIFontSize * PMRacio, PFont.Style)
+                Dim oldPFont As Font = PFont
+                PFont = New Font(oldPFont.FontFamily, gintIFontSize * PMRacio, oldPFont.Style)
+                oldPFont.Dispose()
                 PBrush = Brushes.Black
                 ' A new page restarts at row 0 with the title, page number and header repeated.
                 J = 0
@@ -191,7 +193,7 @@ Partial Module prin
                         PrintXY.Y = gintzahyoY * J
                         PrintXY += kaishiSNG
                         gr.DrawString("先生名　　　", PFont, PBrush, PrintXY.X, PrintXY.Y)
-                        PrintXY.X = gintzahyoX * 1
+                        PrintXY.X = gintzahyoX * 20
                         PrintXY.Y = gintzahyoY * J
                         PrintXY += kaishiSNG
                         gr.DrawString("科目名　", PFont, PBrush, PrintXY.X, PrintXY.Y)
@@ -274,7 +276,7 @@ Partial Module prin
                         PrintXY += kaishiSNG
                         prnTColorSet(gr, NOKORI(I).intT)
                         gr.DrawString(Trim(Teach(NOKORI(I).intT).strName2), PFont, PBrush, PrintXY.X, PrintXY.Y)
-                        PrintXY.X = gintzahyoX * 1
+                        PrintXY.X = gintzahyoX * 20
                         PrintXY.Y = gintzahyoY * J
                         PrintXY += kaishiSNG
                         prnLColorSet(gr, NOKORI(I).intL)
@@ -348,7 +350,7 @@ Partial Module prin
                         PrintXY += kaishiSNG
                         prnTColorSet(gr, NOKORI(I).intT)
                         gr.DrawString(Trim(Teach(NOKORI(I).intT).strName2), PFont, PBrush, PrintXY.X, PrintXY.Y)
-                        PrintXY.X = gintzahyoX * 1
+                        PrintXY.X = gintzahyoX * 20
                         PrintXY.Y = gintzahyoY * J
                         PrintXY += kaishiSNG
                         prnLColorSet(gr, NOKORI(I).intL)

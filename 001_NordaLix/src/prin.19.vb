@@ -12,8 +12,8 @@ Partial Module prin
         Dim fontSNG As Single
 
         pG = PPEV.Graphics
-        On Error GoTo OKNG
         On Error GoTo 0
+        On Error GoTo OKNG
 
         Dim lineNo As Integer
 
@@ -379,6 +379,7 @@ Partial Module prin
                 ' The cell font size is saved here and restored after the total and comment are
                 ' printed.
                 gBakFontSize = PFont.Size
+                PBrush = Brushes.Black
                 PFont = New Font(PFont.FontFamily, gHEADFontSize, PFont.Style)
                 PrintXY.X = D1 + gintzahyoX
                 ' The total line sits one row below the last period row. For example, 6 periods,
@@ -425,8 +426,9 @@ Partial Module prin
                     pG.DrawString(" ", PFont, PBrush, PrintXY.X, PrintXY.Y)
                 End If
                 PFont = New Font(PFont.FontFamily, gBakFontSize, PFont.Style)
-                ' Lt1 is cleared so that each teacher's total counts only that teacher's slots.
+                ' Lt1 and t3 are cleared so that each teacher's totals count only that teacher's slots.
                 Lt1 = 0
+                t3 = 0
             Next A
         End If
 

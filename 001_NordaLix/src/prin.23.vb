@@ -203,11 +203,11 @@ Partial Module prin
                                         ' Blanks the heading when an earlier entry of the group
                                         ' has the same class and also matches iCRLT under
                                         ' iCRLTFlg, so that class is not named twice in the merged
-                                        ' heading. Earlier entries count here whatever their
-                                        ' period mark, and this check runs even when
+                                        ' heading. Only earlier entries marked for this period
+                                        ' count here, and this check runs even when
                                         ' gintCSVSenMeiflg is 0.
                                         For k = 1 To j - 1
-                                            If Sentaku(SS).CRLT(j).intC = Sentaku(SS).CRLT(k).intC Then
+                                            If Sentaku(SS).CRLT(j).intC = Sentaku(SS).CRLT(k).intC AndAlso Mid(New String(Sentaku(SS).CRLT(k).jFlg), JNKoma, 1) = "○" Then
                                                 Select Case iCRLTFlg
                                                     Case 4
                                                         If iCRLT = Sentaku(SS).CRLT(k).intT Then
@@ -296,7 +296,7 @@ Partial Module prin
                                         End Select
 
                                         For k = 1 To j - 1
-                                            If Sentaku(SS).CRLT(j).intR = Sentaku(SS).CRLT(k).intR Then
+                                            If Sentaku(SS).CRLT(j).intR = Sentaku(SS).CRLT(k).intR AndAlso Mid(New String(Sentaku(SS).CRLT(k).jFlg), JNKoma, 1) = "○" Then
                                                 Select Case iCRLTFlg
                                                     Case 4
                                                         If iCRLT = Sentaku(SS).CRLT(k).intT Then

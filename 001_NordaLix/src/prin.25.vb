@@ -60,11 +60,9 @@ Public Sub prnClsKekaDispHFr()
         '雛形ファイルのオープン
         WK = PrintFileName
         FreeNo = FreeFile()
-        ' Only opening the index file is trapped here, and the handler is switched off again right
-        ' after.
+        ' Opening and writing the index file are trapped here.
         On Error GoTo ERR_Renamed
         FileOpen(FreeNo, WK, OpenMode.Output)
-        On Error GoTo 0
 
         'ファイル書きこみ
         PrintLine(FreeNo, "<html>")
@@ -106,11 +104,11 @@ Public Sub prnClsKekaDispHFr()
         For bb = 1 To WKintPrnOptClass(0).iNum
 
             m = WKintPrnOptClass(bb).iNum
-            cc = cc + 1
-            ' Link numbers count every listed entry, while the pages below count only entries
-            ' whose FLG is 1. The menu links point at the right pages only when every listed class
-            ' has FLG 1.
-            PrintLine(FreeNo, "<A href=""" & Extension & Right("000" & Trim(cc), 3) & "." & Extension2 & """ target=""mainA"">" & Trim(Class_Renamed(m).strName) & "</A><br>")
+            ' Link numbers count only entries whose FLG is 1, as the pages below do.
+            If gintPrnOptClass(m).FLG = 1 Then
+                cc = cc + 1
+                PrintLine(FreeNo, "<A href=""" & Extension & Right("000" & Trim(cc), 3) & "." & Extension2 & """ target=""mainA"">" & Trim(Class_Renamed(m).strName) & "</A><br>")
+            End If
         Next
 
         PrintLine(FreeNo, "<br>")
@@ -313,6 +311,7 @@ ERR_Renamed:
                 MsgBox("保存の作業中にエラーが起きました。エラー原因を取り除いて、やり直してください。", MsgBoxStyle.Exclamation, "エラー")
                 Err().Clear()
         End Select
+        FileClose(FreeNo)
 End Sub
 
 End Module

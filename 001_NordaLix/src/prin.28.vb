@@ -51,11 +51,9 @@ Partial Module prin
                
         prnFileInput = strFilePath
         fileNum = FreeFile
-        ' The handler is switched on only around this open, so a later write error here is not
-        ' sent to errHand.
+        ' Opening and writing the index file are trapped here.
         On Error GoTo errHand
         FileOpen(fileNum, prnFileInput, OpenMode.Output)
-        On Error GoTo 0
         PrintLine(fileNum, "<html>")
         PrintLine(fileNum, "<head>")
         PrintLine(fileNum, "<Title>＜先生の授業時間割＞</Title>")
@@ -73,7 +71,6 @@ Partial Module prin
         fileNum = FreeFile
         On Error GoTo errHand
         FileOpen(fileNum, prnFileInput, OpenMode.Output)
-        On Error GoTo 0
         PrintLine(fileNum, "<html>")
         PrintLine(fileNum, "<head>")
         PrintLine(fileNum, "<Title>＜先生の授業時間割＞</Title>")
@@ -141,7 +138,7 @@ Partial Module prin
             wC = wC + 1
             prnFileInput = strFileDrv & "\" & prnFileName & Right("000" & Trim(wC), 3) & "." & prnFileExt
             fileNum = FreeFile
-            ' Unlike the two pages above, the handler stays on for the whole page, so a failed
+            ' As for the two pages above, the handler stays on for the whole page, so a failed
             ' write also goes to errHand and a retry repeats that write.
             On Error GoTo errHand
             FileOpen(fileNum, prnFileInput, OpenMode.Output)
@@ -263,6 +260,7 @@ errHand:
                 MsgBox("保存の作業中にエラーが起きました。エラー原因を取り除いて、やり直してください。", vbExclamation, "エラー")
                 Err.Clear()
         End Select
+        FileClose(fileNum)
         
     End Sub
     ''' <summary>

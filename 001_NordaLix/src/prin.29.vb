@@ -15,7 +15,6 @@ Partial Module prin
         G = PPEV.Graphics
         On Error GoTo Errtrap
 
-        On Error GoTo 0
 
         temp = PFont.Size '標準フォントサイズを待避
         gintPrintPage = 1          '頁カウントアット
@@ -74,10 +73,9 @@ Partial Module prin
         '１ページあたり表示日数を求める
         '１ｐあたりの表示日数を求める
         If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then
-            ' This assignment has no Int(), so the Integer conversion rounds to the nearest day
-            ' count, while the other branch truncates. For example, (1100 - 100 - 40) / 42 / 6 =
-            ' 3.81 gives 4 days here and 3 days there.
-            gintPageYobiSu = (PPEV.PageBounds.Width - (gintRPriterYokoyo / 0.127F) - (gintzahyoX * gintLetters)) / (gintzahyoX * gintLetters + 2) / gintHour
+            ' Like the other branch, Int() truncates to whole days. For example, (1100 - 100 - 40)
+            ' / 42 / 6 = 3.81 gives 3 days.
+            gintPageYobiSu = Int((PPEV.PageBounds.Width - (gintRPriterYokoyo / 0.127F) - (gintzahyoX * gintLetters)) / (gintzahyoX * gintLetters + 2) / gintHour)
         Else
             gintPageYobiSu = Int((PPEV.PageBounds.Width - (gintRPriterYokoyo / 0.127F) - (gintzahyoX * gintLetters)) / (gintzahyoX * gintLetters + 2) / gintHour)
         End If

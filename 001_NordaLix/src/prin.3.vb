@@ -113,18 +113,34 @@ Partial Module prin
                     Case 4
                         intJ_Color_Renamed = " <font color=" & fstrRGBbColor(定義.Teach(定義.JUGYO(InNK.intNum(1)).CRLT.intT).lngColor) & ">"
                 End Select
-                ret = fstrMoji(定義.JUGYO(InNK.intNum(1)).strName, intLetters, 1)
+                ret = intJ_Color_Renamed & " " & fstrMoji(定義.JUGYO(InNK.intNum(1)).strName, intLetters, 1) & strFontEnd
                 str_Renamed = Trim(定義.JUGYO(InNK.intNum(1)).strName)
                 If InNK.intNum(0) > 1 Then
                     For i = 2 To InNK.intNum(0)
                         If Trim(定義.JUGYO(InNK.intNum(i)).strName) <> str_Renamed Then
-                            ret = ret & intJ_Color_Renamed & " " & fstrMoji(定義.JUGYO(InNK.intNum(i)).strName, intLetters, 1) & strFontEnd
+                            ret = ret & fstrJColorTag(InNK.intNum(i)) & " " & fstrMoji(定義.JUGYO(InNK.intNum(i)).strName, intLetters, 1) & strFontEnd
                             str_Renamed = Trim(定義.JUGYO(InNK.intNum(i)).strName)
                         End If
                     Next i
                 End If
         End Select
         fstrJJH = ret
+    End Function
+    Private Function fstrJColorTag(ByVal intJ As Integer) As String
+        On Error Resume Next
+        fstrJColorTag = ""
+        Select Case 定義.gintJColorFlg
+            Case 0
+                fstrJColorTag = " <font color=" & fstrRGBbColor(0) & ">"
+            Case 1
+                fstrJColorTag = " <font color=" & fstrRGBbColor(定義.Class_Renamed(定義.JUGYO(intJ).CRLT.intC).lngColor) & ">"
+            Case 2
+                fstrJColorTag = " <font color=" & fstrRGBbColor(定義.Room(定義.JUGYO(intJ).CRLT.intR).lngColor) & ">"
+            Case 3
+                fstrJColorTag = " <font color=" & fstrRGBbColor(定義.Lesson(定義.JUGYO(intJ).CRLT.intL).lngColor) & ">"
+            Case 4
+                fstrJColorTag = " <font color=" & fstrRGBbColor(定義.Teach(定義.JUGYO(intJ).CRLT.intT).lngColor) & ">"
+        End Select
     End Function
     Function fstrSC(ByRef InNK As 定義.tblINDH, ByRef cntT As Integer, ByRef cntFLG As Integer) As String
         Dim ret1 As String

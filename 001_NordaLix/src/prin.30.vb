@@ -72,11 +72,10 @@ Partial Module prin
         'ページ計算
         If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then     '特定サイズ または 横幅固定の場合M18.7.31
             ' Margins are in millimetres, and dividing by 0.254 turns them into hundredths of an
-            ' inch, the unit of PageBounds. Storing into an Integer rounds here, while Int
-            ' truncates below. For example, width 827, margin 10 mm, gintzahyoX 5, gintLetters 4,
-            ' gintPrnHmax 7 gives (827-78.74-40)/22/7 = 4.6. That is 5 days per page here and 4
-            ' below.
-            gintPageYobiSu = (PPEV.PageBounds.Width - (gintRPriterYokoyo * 2) / 0.254 - (gintzahyoX * gintLetters * 2)) / (gintzahyoX * gintLetters + 2) / gintPrnHmax
+            ' inch, the unit of PageBounds. As below, Int truncates to whole days. For example,
+            ' width 827, margin 10 mm, gintzahyoX 5, gintLetters 4, gintPrnHmax 7 gives
+            ' (827-78.74-40)/22/7 = 4.6, that is 4 days per page.
+            gintPageYobiSu = Int((PPEV.PageBounds.Width - (gintRPriterYokoyo * 2) / 0.254 - (gintzahyoX * gintLetters * 2)) / (gintzahyoX * gintLetters + 2) / gintPrnHmax)
         Else
             gintPageYobiSu = Int((PPEV.PageBounds.Width - (gintRPriterYokoyo * 2) / 0.254 - (gintzahyoX * gintLetters * 2)) / (gintzahyoX * gintLetters + 2) / gintPrnHmax)
         End If
@@ -88,8 +87,8 @@ Partial Module prin
         If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then     '特定サイズ または 横幅固定の場合M18.7.25
             ' Rows per page are the page height less both margins, three header lines and 1,
             ' divided by the row height gintzahyoY*TateGyou+2, less one more row. As with days per
-            ' page, this is rounded in fixed-size mode and truncated otherwise.
-            gintPageTeaSu = CInt((PPEV.PageBounds.Height - (gintRPriterTateyo * 2) / 0.254 - (gintzahyoY * 3) - 1) / (gintzahyoY * TateGyou + 2)) - 1
+            ' page, Int truncates to whole rows.
+            gintPageTeaSu = Int((PPEV.PageBounds.Height - (gintRPriterTateyo * 2) / 0.254 - (gintzahyoY * 3) - 1) / (gintzahyoY * TateGyou + 2)) - 1
         Else
             gintPageTeaSu = Int((PPEV.PageBounds.Height - (gintRPriterTateyo * 2) / 0.254 - (gintzahyoY * 3) - 1) / (gintzahyoY * TateGyou + 2) - 1)
         End If
@@ -414,8 +413,10 @@ Partial Module prin
                             Next
 
                             ' iDayが1杯になったときの処理
+                            Dim oldFont As System.Drawing.Font = PFont
                             PFont = New System.Drawing.Font(PFont.FontFamily, PFont.SizeInPoints,
                             CType(IIf(gstrRFontBold = True, FontStyle.Bold, 0), FontStyle) Or CType(IIf(gstrRFontItalic = True, FontStyle.Italic, 0), FontStyle))
+                            oldFont.Dispose()
                             ' Before this, the font is rebuilt with the configured bold and
                             ' italic, undoing FontBI for the next cell. When gintPrintNaname is 0,
                             ' cells whose iNM is 0 or above 89 get a line from the cell's top-left

@@ -26,12 +26,12 @@ Partial Module prin
         fName = strPath
         IFILE = FreeFile()
 
-        ' Only FileOpen is covered. After On Error GoTo 0, write errors are not caught here. On a
-        ' Retry answer, Resume runs FileOpen again. Every other path leaves the sub without
-        ' writing.
+        ' Only FileOpen goes to Err_Handler: on a Retry answer, Resume runs FileOpen again, and
+        ' every other path leaves the sub without writing. Write errors close the file at L1 and
+        ' go to the caller.
         On Error GoTo Err_Handler
         FileOpen(IFILE, fName, OpenMode.Output)
-        On Error GoTo 0
+        On Error GoTo L1
         WriteLine(IFILE, "＜先生の授業時間割一覧＞")
 
         ReDim strWork(255)
@@ -249,6 +249,10 @@ Partial Module prin
             MsgBox(printEnd, MsgBoxStyle.OkOnly, "終了")
         End If
         Exit Sub
+L1:
+        Dim exWrite As Exception = Err.GetException()
+        FileClose(IFILE)
+        Throw exWrite
 
 Err_Handler:
         ' Error-handling routine.
@@ -344,7 +348,7 @@ Err_Handler:
         ' title plus 12 characters fits in 80% of the page width. PFont is shared, so the size is
         ' restored below.
         Do Until ((PFont.Size * (Len(gstrTitles) + 12)) * 1 <= (PPEV.PageBounds.Width * 0.8))
-            PFont = New Font(PFont.FontFamily, PFont.Size * 0.8!, PFont.Style)
+            ReplacePFontTeaKekaRanM(PFont.Size * 0.8!)
         Loop
         gHEADFontSize = PFont.Size
 
@@ -376,7 +380,7 @@ Err_Handler:
 
         ' This restores the size saved before the title shrink, so day labels and period numbers
         ' use the body size, not the heading size.
-        PFont = New Font(PFont.FontFamily, gBakFontSize, PFont.Style)
+        ReplacePFontTeaKekaRanM(gBakFontSize)
 
         Dim x As Integer
 
@@ -417,13 +421,13 @@ Err_Handler:
         ' The name heading is drawn only when a cell holds more than two letters. When
         ' gintNNoPageT hides it, blanks are drawn instead.
         If gintLetters > 2 Then
-            PFont = New Font(PFont.FontFamily, gBakFontSize, PFont.Style)
+            ReplacePFontTeaKekaRanM(gBakFontSize)
             If gintNNoPage = 0 Or (gintNNoPage <> 0 And gintNNoPageT <> 0) Then
                 g.DrawString("先生名", PFont, PBrush, PrintXY.X, PrintXY.Y)
             Else
                 g.DrawString("　　　", PFont, PBrush, PrintXY.X, PrintXY.Y)
             End If
-            PFont = New Font(PFont.FontFamily, gBakFontSize, PFont.Style)
+            ReplacePFontTeaKekaRanM(gBakFontSize)
         End If
 
         ' The total column sits after i*gintHour period cells plus the name column, shifted by
@@ -459,6 +463,12 @@ Err_Handler:
                 End If
             Next dHour
         Next dDay
+    End Sub
+
+    Private Sub ReplacePFontTeaKekaRanM(ByVal newSize As Single)
+        Dim oldFont As Font = PFont
+        PFont = New Font(oldFont.FontFamily, newSize, oldFont.Style)
+        oldFont.Dispose()
     End Sub
 
 End Module

@@ -73,8 +73,8 @@ Partial Module prin
         If gintPageYobiSu > 定義.gintDay Then gintPageYobiSu = 定義.gintDay
         If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then
             ' The last column subtracted is column 0, which no class uses because kaisu1 starts at
-            ' 1. In fit mode CInt rounds to the nearest whole column; otherwise Int truncates.
-            gintPageClsSu = CInt((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.127! - gintzahyoX * 3 - 1) / ((gintzahyoX * gintLetters) + 2)) - 1
+            ' 1. Int truncates to whole columns in both modes.
+            gintPageClsSu = Int((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.127! - gintzahyoX * 3 - 1) / ((gintzahyoX * gintLetters) + 2)) - 1
         Else
             gintPageClsSu = Int((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.127! - gintzahyoX * 3 - 1) / ((gintzahyoX * gintLetters) + 2)) - 1
         End If
@@ -357,7 +357,9 @@ Partial Module prin
                             ' Resets the style to the user's bold/italic options after FontBI
                             ' changed it for this cell. CInt(True) is -1, so each And keeps its
                             ' flag only when the option is set.
+                            Dim oldPFont As Font = PFont
                             PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, CType(Math.Abs(FontStyle.Bold And CInt(gstrRFontBold)) Or Math.Abs(FontStyle.Italic And CInt(gstrRFontItalic)), FontStyle))
+                            oldPFont.Dispose()
 
 
                             If gintPrintNaname = 0 Then
@@ -384,7 +386,7 @@ obj0:
         If gintCMTFlg = 1 And gintKobetu = 0 Then
             ' j has run past gintHour, so this places the comment one cell below the last drawn
             ' period. After a jump to obj0, ii and j hold the values of the last class drawn.
-            PrintXY.Y = (ii - 1) * ((gintzahyoY * IntNaname) + 2) * 定義.gintHour + ((gintzahyoY * IntNaname) + 2) * j + gintzahyoY + gintzahyoY + 1
+            PrintXY.Y = (ii - 1) * ((gintzahyoY * IntNaname) + 2) * 定義.gintHour + ((gintzahyoY * IntNaname) + 2) * j + gintzahyoY + gintzahyoY + 1 + kaishiSNG.Height
             PrintXY.X = kaishiSNG.Width
             Graphi.DrawString(gstrCMT, PFont, System.Drawing.Brushes.Black, PrintXY.X, PrintXY.Y)
         End If

@@ -32,11 +32,11 @@ Partial Module prin
 		FB = sFname
 		FF = FreeFile()
 
-		' Only FileOpen is routed to ErrFile. After On Error GoTo 0, write errors are not handled
-		' here.
+		' Only FileOpen is routed to ErrFile. After it, write errors go to ErrWrite, which closes
+		' the file and passes the error on.
 		On Error GoTo ErrFile
 		FileOpen(FF, FB, OpenMode.Output)
-		On Error GoTo 0
+		On Error GoTo ErrWrite
 		'見出し
 		WriteLine(FF, "＜クラスの授業時間割一覧＞")
 
@@ -231,6 +231,10 @@ Partial Module prin
 		End If
 
 		Exit Sub
+ErrWrite:
+		Dim exWrite As Exception = Err.GetException()
+		FileClose(FF)
+		Throw exWrite
 ErrFile:
 		Select Case Err.Number
 
@@ -292,6 +296,7 @@ ErrFile:
 		Dim e As Graphics = PPEV.Graphics
 		Dim X As Integer, Y As Integer, s1 As Integer, s2 As Integer
 		Dim i1 As Integer
+		Dim oldFont As Font
 		Dim YS As Integer
 		YS = 0
 		For s1 = 1 To 4
@@ -338,11 +343,13 @@ ErrFile:
 		' page width.
 		Do While (PFont.Size * (Len(gstrTitles) + 12) * 1.0) > PPEV.PageBounds.Width * 0.8
 			'フォント変更
+			oldFont = PFont
 			PFont = New Font( _
 			 PFont.FontFamily _
 			, CSng(PFont.Size * 0.8) _
 			, PFont.Style _
 			)
+			oldFont.Dispose()
 		Loop
 		gHEADFontSize = PFont.Size
 
@@ -372,11 +379,13 @@ ErrFile:
 		End If
 
 		'２１．５．１９でフォントサイズ原始設定に
+		oldFont = PFont
 		PFont = New Font( _
 			PFont.FontFamily _
 		   , gBakFontSize _
 		   , PFont.Style _
 		   )
+		oldFont.Dispose()
 
 		PrintXY.X = 3
 		' With more than one row per period, the labels move down one row.
@@ -397,11 +406,13 @@ ErrFile:
 				e.DrawString("   　", PFont, PBrush, PrintXY.X, PrintXY.Y)
 			End If
 
+			oldFont = PFont
 			PFont = New Font( _
 			 PFont.FontFamily _
 			 , gBakFontSize _
 			 , PFont.Style _
 			 )
+			oldFont.Dispose()
 		End If
 
 		For s1 = 1 To gintPageYobiSu

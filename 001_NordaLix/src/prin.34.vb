@@ -85,12 +85,11 @@ Module prin
             If gintPageYobiSu = 0 Then gintPageYobiSu = 1       '曜日数が０（１日に満たない）の場合１に設定　記入できない元なので
             '指定ページの最大曜日（行）数を超えれば、最大曜日（行）数にする
             If gintPageYobiSu > gintDay Then gintPageYobiSu = gintDay
-            '1ページに横並びの日数、基本１日であるが、文字の大きさに依存する。ページに合わせて印刷する場合は端数を四捨五入する
+            '1ページに横並びの日数、基本１日であるが、文字の大きさに依存する。
             If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then
-                ' CInt rounds to the nearest whole number, so a partly fitting column still counts
-                ' when printing to page size. The final -1 leaves room for the left label column.
-                ' Example: 4.6 gives 5-1 = 4 teachers here.
-                gintPageTeaSu = CInt((PPEV.PageBounds.Width - (PPEV.PageSettings.Margins.Left * 2) - (gintzahyoX * 3) - 1) / (gintzahyoX * gintLetters + 2)) - 1
+                ' As below, Int drops the fraction so no column is cut off. The final -1 leaves
+                ' room for the left label column. Example: 4.6 gives 4-1 = 3 teachers.
+                gintPageTeaSu = Int((PPEV.PageBounds.Width - (PPEV.PageSettings.Margins.Left * 2) - (gintzahyoX * 3) - 1) / (gintzahyoX * gintLetters + 2)) - 1
             Else
                 ' Int drops the fraction so no column is cut off. Example: 4.6 gives 4-1 = 3
                 ' teachers.
@@ -348,7 +347,9 @@ Module prin
                                 Next j
 
                                 '戻す  必ず必要
+                                Dim oldPFont As Font = PFont
                                 PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, CType(Abs(FontStyle.Bold And CInt(gstrRFontBold)) Or Abs(FontStyle.Italic And CInt(gstrRFontItalic)), FontStyle))
+                                oldPFont.Dispose()
 
                                 If gintPrintNaname = 0 Then                                                     '斜め罫線なしの場合
                                     ' With gintPrintNaname 0, a diagonal is drawn from the slot's

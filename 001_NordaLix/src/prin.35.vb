@@ -40,7 +40,7 @@ Partial Module prin
         ' any other choice ends the procedure with nothing written.
         On Error GoTo ErrHandl ' エラーが発生した時は、ErrHandlラベルにジャンプ
         FileOpen(FileN, WKstr, OpenMode.Output)  ' 書き込みモードでファイルをオープン
-        On Error GoTo 0 ' エラー処理の解除
+        On Error GoTo ErrClose ' 書き込み中のエラーはファイルを閉じてから呼び出し元へ返す
 
         ' Write separates fields with commas and quotes strings; WriteLine ends the record.
         WriteLine(FileN, "＜先生の授業時間割一覧＞")
@@ -234,11 +234,17 @@ Partial Module prin
         Next
 
         FileClose(FileN)  ' ファイルをクローズ
+        On Error GoTo 0 ' エラー処理の解除
         ' The finish message is shown only when GBolTextFile is True.
         If GBolTextFile = True Then
             MsgBox(printEnd, vbOKOnly, "終了")
         End If
         Exit Sub
+
+ErrClose:
+        Dim WKexc As Exception = Err.GetException()
+        FileClose(FileN)
+        Throw WKexc
 
 ErrHandl:
         Select Case Err.Number
@@ -336,7 +342,7 @@ ErrHandl:
         ' Shrinks the heading font by 20% per step until the estimated width, size times title
         ' length plus 12, fits 80% of the page width; an empty title still counts 12 characters.
         Do While PFont.Size * (Len(gstrTitles) + 12) * 1 > PPEV.PageBounds.Width * 0.8
-            PFont = New Font(PFont.FontFamily, PFont.Size * 0.8F, PFont.Style)
+            sSwapPFont(New Font(PFont.FontFamily, PFont.Size * 0.8F, PFont.Style))
         Loop
         gHEADFontSize = PFont.Size
 
@@ -365,7 +371,7 @@ ErrHandl:
             End If
         End If
 
-        PFont = New Font(PFont.FontFamily, gBakFontSize, PFont.Style)
+        sSwapPFont(New Font(PFont.FontFamily, gBakFontSize, PFont.Style))
 
         PrintXY.X = 1
         If jCRLF > 1 Then
@@ -379,14 +385,14 @@ ErrHandl:
 
         ' The teacher header is drawn only when the label column is more than two letters wide.
         If gintLetters > 2 Then
-            PFont = New Font(PFont.FontFamily, gBakFontSize, PFont.Style)
+            sSwapPFont(New Font(PFont.FontFamily, gBakFontSize, PFont.Style))
 
             If gintNNoPage = 0 Or (gintNNoPage <> 0 And (gintNNoPageT <> 0)) Then
                 G.DrawString("先生名", PFont, PBrush, PrintXY.X, PrintXY.Y)
             Else
                 G.DrawString("　　　", PFont, PBrush, PrintXY.X, PrintXY.Y)
             End If
-            PFont = New Font(PFont.FontFamily, gBakFontSize, PFont.Style)
+            sSwapPFont(New Font(PFont.FontFamily, gBakFontSize, PFont.Style))
         End If
 
         If jCRLF > 1 Then

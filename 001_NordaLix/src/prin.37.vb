@@ -370,11 +370,11 @@ prnSET2PageEXIT:
         End If
         iffile = PathName
         FileNum = FreeFile()
-        ' Only the open is covered by SaveFileErr. After On Error GoTo 0, write errors go to the
-        ' caller.
+        ' Only the open is covered by SaveFileErr. Write errors close the file through
+        ' WriteFileErr and then go to the caller.
         On Error GoTo SaveFileErr
         FileOpen(FileNum, iffile, OpenMode.Output)
-        On Error GoTo 0
+        On Error GoTo WriteFileErr
         ' WriteLine writes comma-separated fields with strings in quotes, one record per call.
         WriteLine(FileNum, "＜クラス毎の授業設定＞")
         If WKintPrnOptClass(0).iNum > 0 Then
@@ -444,6 +444,7 @@ prnSET2PageEXIT:
         WriteLine(FileNum, "合計時間", GokeiJ)
         rowt = 0
         FileClose(FileNum)
+        On Error GoTo 0
         If GBolTextFile Then
             MsgBox(printEnd, , "終了")
         End If
@@ -505,6 +506,11 @@ SaveFileErr:
                 Err.Clear()
 
         End Select
+        Exit Sub
+WriteFileErr:
+        Dim writeEx As Exception = Err.GetException()
+        FileClose(FileNum)
+        Throw writeEx
     End Sub
 
     ''' <summary>

@@ -366,6 +366,7 @@ Partial Module prin
             ' The cell font size is saved so the total and comment use the header size. The cell
             ' size is restored afterwards.
             gBakFontSize = PFont.Size
+            PBrush = System.Drawing.Brushes.Black
             PFont = New Font(PFont.FontFamily,
                         gHEADFontSize,
                         PFont.Style)                'フォントサイズ

@@ -68,12 +68,12 @@ Partial Module prin
                                     strTemp2 = fstrMoji(Class_Renamed(Sentaku(intC).CRLT(i).intC).strName, gintLetters, 1)
                                 Else
                                     strTemp2 = fstrHead(Class_Renamed(Sentaku(intC).CRLT(i).intC).strName, strSepaTemp)
-                                    ' This scan looks at every earlier row, chosen or not, so a
+                                    ' This scan looks at every earlier chosen row, so a
                                     ' class met before prints nothing even when other names came
                                     ' between. The name check above only skips back-to-back
                                     ' repeats. strOLD1 still moves on to the suppressed name.
                                     For intF = 1 To i - 1
-                                        If Sentaku(intC).CRLT(i).intC = Sentaku(intC).CRLT(intF).intC Then
+                                        If Sentaku(intC).CRLT(i).intC = Sentaku(intC).CRLT(intF).intC And Mid(Sentaku(intC).CRLT(intF).jFlg, intKno, 1) = "○" Then
                                             strTemp2 = ""
                                             Exit For
                                         End If
@@ -123,7 +123,7 @@ Partial Module prin
                                 Else
                                     strTemp2 = fstrHead(Class_Renamed(Sentaku(intC).CRLT(i).intC).strName1, strSepaTemp)
                                     For intF = 1 To i - 1
-                                        If Sentaku(intC).CRLT(i).intC = Sentaku(intC).CRLT(intF).intC Then
+                                        If Sentaku(intC).CRLT(i).intC = Sentaku(intC).CRLT(intF).intC And Mid(Sentaku(intC).CRLT(intF).jFlg, intKno, 1) = "○" Then
                                             strTemp2 = ""
                                             Exit For
                                         End If
@@ -168,7 +168,7 @@ Partial Module prin
                                 Else
                                     strTemp2 = fstrHead(Class_Renamed(Sentaku(intC).CRLT(i).intC).strName2, strSepaTemp)
                                     For intF = 1 To i - 1
-                                        If Sentaku(intC).CRLT(i).intC = Sentaku(intC).CRLT(intF).intC Then
+                                        If Sentaku(intC).CRLT(i).intC = Sentaku(intC).CRLT(intF).intC And Mid(Sentaku(intC).CRLT(intF).jFlg, intKno, 1) = "○" Then
                                             strTemp2 = ""
                                             Exit For
                                         End If

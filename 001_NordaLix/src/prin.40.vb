@@ -78,9 +78,8 @@ Partial Module prin
 
         If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then
             With PPEV.PageBounds  'プリント矩形
-                ' Without Int the Integer assignment rounds rather than truncates. A quotient
-                ' of 2.6 gives 3 day columns here but 2 on the Int branch.
-                gintPageYobiSu = ((.Width - PPEV.PageSettings.Margins.Left * 2 - gintzahyoX * gintLetters) / (gintzahyoX * gintLetters + 2) / gintHour)
+                ' As on the other branch, Int truncates: a quotient of 2.6 gives 2 day columns.
+                gintPageYobiSu = Int((.Width - PPEV.PageSettings.Margins.Left * 2 - gintzahyoX * gintLetters) / (gintzahyoX * gintLetters + 2) / gintHour)
 
             End With
         Else
@@ -98,9 +97,9 @@ Partial Module prin
         '   枠数=用紙サイズ/枠サイズを取得
         If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then
             With PPEV.PageBounds  'プリント矩形
-                ' CInt rounds where Int floors. The final -1 allows for room rows starting at
+                ' Int floors to whole rows. The final -1 allows for room rows starting at
                 ' index 1, which leaves one row height above the first room.
-                gintPageClsSu = CInt((.Height - PPEV.PageSettings.Margins.Top * 2 - gintzahyoY * 3 - 1) / (gintzahyoY * Jsu + 2)) - 1
+                gintPageClsSu = Int((.Height - PPEV.PageSettings.Margins.Top * 2 - gintzahyoY * 3 - 1) / (gintzahyoY * Jsu + 2)) - 1
             End With
         Else
             With PPEV.PageBounds 'プリント矩形
@@ -402,7 +401,9 @@ Partial Module prin
                         Next
                         ' Resets the style that FontBI changed for this period. 1 And True
                         ' gives 1 (Bold) and 2 And True gives 2 (Italic), so both set gives 3.
+                        Dim oldFont As Font = PFont
                         PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, CType(Math.Abs(1 And gstrRFontBold) Or Math.Abs(2 And gstrRFontItalic), FontStyle))   '   ADD 2016.8.9
+                        oldFont.Dispose()
 
 
                         ' The diagonal across the cell is drawn only when gintPrintNaname is 0

@@ -363,7 +363,9 @@ Partial Module prin
                         ' Boolean True is -1 (all bits set), so 1 And True = 1 (Bold) and 2 And
                         ' True = 2 (Italic). This rebuilds the saved style after FontBI changed it
                         ' for one cell.
+                        Dim oldCellFont As Font = PFont
                         PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, CType(Math.Abs(1 And gstrRFontBold) Or Math.Abs(2 And gstrRFontItalic), FontStyle))
+                        oldCellFont.Dispose()
 
                         '２重枠の印刷
                         If gintPrintNaname = 0 Then '斜め線を表示するならば
@@ -386,7 +388,7 @@ prnOwari:
             graphic.DrawString("", PFont, Brushes.Black, PrintXY.x, PrintXY.y)
             ' After a completed For loop PNum is gintHour+1, so the comment lands one period below
             ' the last one printed.
-            PrintXY.Y = (ii - 1) * (gintzahyoY * TYPEX + 2) * gintHour + (gintzahyoY * TYPEX + 2) * PNum + gintzahyoY + gintzahyoY + 1
+            PrintXY.Y = (ii - 1) * (gintzahyoY * TYPEX + 2) * gintHour + (gintzahyoY * TYPEX + 2) * PNum + gintzahyoY + gintzahyoY + 1 + kaishiSNG.Height
             PrintXY.X = kaishiSNG.Width
             graphic.DrawString(gstrCMT, PFont, Brushes.Black, PrintXY.x, PrintXY.y)
         End If

@@ -78,12 +78,13 @@ Partial Module prin
 
         intTextFile = FreeFile()
 
-        ' The handler covers only FileOpen. Errors raised while writing are not trapped here.
+        ' The handler covers only FileOpen. Errors raised while writing close the file at L1 and
+        ' go to the caller.
         On Error GoTo ERR_PROGRAM
 
         FileOpen(intTextFile, strTextFile, OpenMode.Output)
 
-        On Error GoTo 0
+        On Error GoTo L1
 
         ' Write and WriteLine emit quoted, comma-separated fields, and WriteLine ends the record.
         WriteLine(intTextFile, "＜教室の授業時間割一覧＞")
@@ -261,6 +262,10 @@ Partial Module prin
 
         '------------------------------------------------------------
         Exit Sub
+L1:
+        Dim exWrite As Exception = Err.GetException()
+        FileClose(intTextFile)
+        Throw exWrite
 ERR_PROGRAM:
         Select Case Err.Number
             Case 53 '指定されたファイルが見つからない場合のエラー
@@ -353,7 +358,7 @@ ERR_PROGRAM:
         gBakFontSize = PFont.Size
         'タイトルフォントサイズ
         While PFont.Size * (Len(gstrTitles) + 12) * 1.0 > PPEV.PageBounds.Width * 0.8
-            PFont = New Font(PFont.FontFamily, PFont.Size * 0.8F, PFont.Style)
+            sSwapPFont(New Font(PFont.FontFamily, PFont.Size * 0.8F, PFont.Style))
         End While
         gHEADFontSize = PFont.Size
         ' The heading text goes with the title only when gintNNoPage is 0. Otherwise the bare
@@ -381,7 +386,7 @@ ERR_PROGRAM:
             End If
         End If
         'むきデフォルト
-        PFont = New Font(PFont.FontFamily, gBakFontSize, PFont.Style)
+        sSwapPFont(New Font(PFont.FontFamily, gBakFontSize, PFont.Style))
         PrintXY.X = PPen.Width
         ' With more than one line per period the labels start one gintzahyoY lower, leaving room
         ' for the two-line day and period header.
@@ -396,7 +401,7 @@ ERR_PROGRAM:
         PrintXY += kaishiSNG
 
         If gintLetters > 2 Then
-            PFont = New Font(PFont.FontFamily, gBakFontSize, PFont.Style)
+            sSwapPFont(New Font(PFont.FontFamily, gBakFontSize, PFont.Style))
             If gintNNoPage = 0 Or (gintNNoPage <> 0 And gintNNoPageT <> 0) Then
 
                 e.DrawString("教室名", PFont, PBrush, PrintXY.X, PrintXY.Y)
@@ -405,7 +410,7 @@ ERR_PROGRAM:
             End If
 
 
-            PFont = New Font(PFont.FontFamily, gBakFontSize, PFont.Style)
+            sSwapPFont(New Font(PFont.FontFamily, gBakFontSize, PFont.Style))
         End If
 
         For ii = 1 To gintPageYobiSu
@@ -459,6 +464,14 @@ ERR_PROGRAM:
         Exit Sub
 
     End Sub
+    Private Sub sSwapPFont(ByVal fntNew As Font)
+        Dim fntOld As Font = PFont
+        PFont = fntNew
+        If fntOld IsNot Nothing AndAlso fntOld IsNot fntNew Then
+            fntOld.Dispose()
+        End If
+    End Sub
+
     Public Sub sEndDOC(ByRef PPEV As System.Drawing.Printing.PrintPageEventArgs)
         ' Marks the current page as the last, so printing ends after it.
         PPEV.HasMorePages = False

@@ -81,11 +81,9 @@ Partial Module prin
                                     Next sochi
                                 Else
                                     For sochi = 1 To Sentaku(senNo).intCRLTMAX
-                                        ' And binds tighter than Or, so this reads as (marked and
-                                        ' name differs) Or flg2 = 2. While flg2 is 2, the entry is
-                                        ' taken without checking its mark or name, and flg2 drops
-                                        ' to 1 once one is taken.
-                                        If Mid(Sentaku(senNo).CRLT(sochi).jFlg, intKnumk, 1) = "○" And strPre <> Trim(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName) Or flg2 = 2 Then
+                                        ' Only a marked entry is taken. While flg2 is 2 its name
+                                        ' is not checked, and flg2 drops to 1 once one is taken.
+                                        If Mid(Sentaku(senNo).CRLT(sochi).jFlg, intKnumk, 1) = "○" And (strPre <> Trim(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName) Or flg2 = 2) Then
                                             ' strHead is set once per call, from the first pair of
                                             ' a previous name and the current one, and then shapes
                                             ' every later name through fstrHead.
@@ -100,7 +98,7 @@ Partial Module prin
                                                 ' A class already listed earlier in this elective's
                                                 ' CRLT list gives an empty body, so it adds no name.
                                                 For j = 1 To sochi - 1
-                                                    If Sentaku(senNo).CRLT(sochi).intC = Sentaku(senNo).CRLT(j).intC Then
+                                                    If Sentaku(senNo).CRLT(sochi).intC = Sentaku(senNo).CRLT(j).intC And Mid(Sentaku(senNo).CRLT(j).jFlg, intKnumk, 1) = "○" Then
                                                         strBody = ""
                                                         Exit For
                                                     End If
@@ -145,14 +143,14 @@ Partial Module prin
                                     Next sochi
                                 Else
                                     For sochi = 1 To Sentaku(senNo).intCRLTMAX
-                                        If Mid(Sentaku(senNo).CRLT(sochi).jFlg, intKnumk, 1) = "○" And strPre <> Trim(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName) Or flg2 = 2 Then
+                                        If Mid(Sentaku(senNo).CRLT(sochi).jFlg, intKnumk, 1) = "○" And (strPre <> Trim(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName1) Or flg2 = 2) Then
                                             If strHead = "" And strPre <> "" Then strHead = fstrSepa(strPre, Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName1)
                                             If strKokugo = "" Then
                                                 strBody = fstrMoji(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName1, gintLetters, 1)
                                             Else
                                                 strBody = fstrHead(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName1, strHead)
                                                 For j = 1 To sochi - 1
-                                                    If Sentaku(senNo).CRLT(sochi).intC = Sentaku(senNo).CRLT(j).intC Then
+                                                    If Sentaku(senNo).CRLT(sochi).intC = Sentaku(senNo).CRLT(j).intC And Mid(Sentaku(senNo).CRLT(j).jFlg, intKnumk, 1) = "○" Then
                                                         strBody = ""
                                                         Exit For
                                                     End If
@@ -191,14 +189,14 @@ Partial Module prin
                                     Next sochi
                                 Else
                                     For sochi = 1 To Sentaku(senNo).intCRLTMAX
-                                        If Mid(Sentaku(senNo).CRLT(sochi).jFlg, intKnumk, 1) = "○" And strPre <> Trim(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName) Or flg2 = 2 Then
+                                        If Mid(Sentaku(senNo).CRLT(sochi).jFlg, intKnumk, 1) = "○" And (strPre <> Trim(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName2) Or flg2 = 2) Then
                                             If strHead = "" And strPre <> "" Then strHead = fstrSepa(strPre, Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName2)
                                             If strKokugo = "" Then
                                                 strBody = fstrMoji(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName2, gintLetters, 1)
                                             Else
                                                 strBody = fstrHead(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName2, strHead)
                                                 For j = 1 To sochi - 1
-                                                    If Sentaku(senNo).CRLT(sochi).intC = Sentaku(senNo).CRLT(j).intC Then
+                                                    If Sentaku(senNo).CRLT(sochi).intC = Sentaku(senNo).CRLT(j).intC And Mid(Sentaku(senNo).CRLT(j).jFlg, intKnumk, 1) = "○" Then
                                                         strBody = ""
                                                         Exit For
                                                     End If
@@ -244,9 +242,7 @@ Partial Module prin
                                 Case 0
                                     '<font color=《color》>《文字列》</font> 
                                     If intHoj = cntT And Mid(Sentaku(senNo).CRLT(sochi).jFlg, intKnumk, 1) = "○" Then
-                                        ' This branch has no flg2 override, so equal adjacent
-                                        ' names are always merged here.
-                                        If strPre <> Trim(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName) Then
+                                        If strPre <> Trim(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName) Or flg2 = 2 Then
                                             If 定義.gintCColorFlg = 1 Then
                                                 strKokugo = strKokugo & " <font color=" & fstrRGBbColor(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).lngColor) & ">" & Trim(fstrMoji(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName, intLetters, 1)) & "</font>"
                                             Else
@@ -259,7 +255,7 @@ Partial Module prin
                                     End If
                                 Case 1
                                     If intHoj = cntT And Mid(Sentaku(senNo).CRLT(sochi).jFlg, intKnumk, 1) = "○" Then
-                                        If strPre <> Trim(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName1) Then
+                                        If strPre <> Trim(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName1) Or flg2 = 2 Then
                                             If 定義.gintCColorFlg = 1 Then
                                                 strKokugo = strKokugo & " <font color=" & fstrRGBbColor(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).lngColor) & ">" & Trim(fstrMoji(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName1, intLetters, 1)) & "</font>"
                                             Else
@@ -271,7 +267,7 @@ Partial Module prin
                                     End If
                                 Case 2
                                     If intHoj = cntT And Mid(Sentaku(senNo).CRLT(sochi).jFlg, intKnumk, 1) = "○" Then
-                                        If strPre <> Trim(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName2) Then
+                                        If strPre <> Trim(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName2) Or flg2 = 2 Then
                                             If 定義.gintCColorFlg = 1 Then
                                                 strKokugo = strKokugo & " <font color=" & fstrRGBbColor(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).lngColor) & ">" & Trim(fstrMoji(Class_Renamed(Sentaku(senNo).CRLT(sochi).intC).strName2, intLetters, 1)) & "</font>"
                                             Else

@@ -67,7 +67,7 @@ Partial Module prin
                                     Next
                                 Else                                        '独立結合型
                                     For cntC = 1 To 定義.Sentaku(i1).intCRLTMAX
-                                        If VB.Mid(定義.Sentaku(i1).CRLT(cntC).jFlg, i2, 1) = "○" And STR2 <> VB.Trim(定義.Class_Renamed(定義.Sentaku(i1).CRLT(cntC).intC).strName) Or intCLSCHK = 2 Then
+                                        If VB.Mid(定義.Sentaku(i1).CRLT(cntC).jFlg, i2, 1) = "○" And (STR2 <> VB.Trim(定義.Class_Renamed(定義.Sentaku(i1).CRLT(cntC).intC).strName) Or intCLSCHK = 2) Then
                                             ' The separator is worked out once, from the first two
                                             ' names seen, and reused for all later names in the
                                             ' line.
@@ -87,7 +87,7 @@ Partial Module prin
                                                 ' CRLT adds nothing. For example, with intC 3, 5, 3
                                                 ' the third row adds "".
                                                 For cntD = 1 To cntC - 1
-                                                    If 定義.Sentaku(i1).CRLT(cntC).intC = 定義.Sentaku(i1).CRLT(cntD).intC Then
+                                                    If 定義.Sentaku(i1).CRLT(cntC).intC = 定義.Sentaku(i1).CRLT(cntD).intC And VB.Mid(定義.Sentaku(i1).CRLT(cntD).jFlg, i2, 1) = "○" Then
                                                         STR3 = ""
                                                         Exit For
                                                     End If
@@ -112,7 +112,7 @@ Partial Module prin
                                     Next
                                 Else                                        '独立結合型
                                     For cntC = 1 To 定義.Sentaku(i1).intCRLTMAX
-                                        If VB.Mid(定義.Sentaku(i1).CRLT(cntC).jFlg, i2, 1) = "○" And STR2 <> VB.Trim(定義.Class_Renamed(定義.Sentaku(i1).CRLT(cntC).intC).strName) Or intCLSCHK = 2 Then
+                                        If VB.Mid(定義.Sentaku(i1).CRLT(cntC).jFlg, i2, 1) = "○" And (STR2 <> VB.Trim(定義.Class_Renamed(定義.Sentaku(i1).CRLT(cntC).intC).strName1) Or intCLSCHK = 2) Then
                                             If str2B = "" And STR2 <> "" Then
                                                 str2B = fstrSepa(STR2, 定義.Class_Renamed(定義.Sentaku(i1).CRLT(cntC).intC).strName1)
                                             End If
@@ -123,7 +123,7 @@ Partial Module prin
                                                 'あたまがダブる場合には区切りの後を表示
                                                 STR3 = fstrHead(定義.Class_Renamed(定義.Sentaku(i1).CRLT(cntC).intC).strName1, str2B)
                                                 For cntD = 1 To cntC - 1
-                                                    If 定義.Sentaku(i1).CRLT(cntC).intC = 定義.Sentaku(i1).CRLT(cntD).intC Then
+                                                    If 定義.Sentaku(i1).CRLT(cntC).intC = 定義.Sentaku(i1).CRLT(cntD).intC And VB.Mid(定義.Sentaku(i1).CRLT(cntD).jFlg, i2, 1) = "○" Then
                                                         STR3 = ""
                                                         Exit For
                                                     End If
@@ -148,7 +148,7 @@ Partial Module prin
                                     Next
                                 Else                                        '独立結合型
                                     For cntC = 1 To 定義.Sentaku(i1).intCRLTMAX
-                                        If VB.Mid(定義.Sentaku(i1).CRLT(cntC).jFlg, i2, 1) = "○" And STR2 <> VB.Trim(定義.Class_Renamed(定義.Sentaku(i1).CRLT(cntC).intC).strName) Or intCLSCHK = 2 Then
+                                        If VB.Mid(定義.Sentaku(i1).CRLT(cntC).jFlg, i2, 1) = "○" And (STR2 <> VB.Trim(定義.Class_Renamed(定義.Sentaku(i1).CRLT(cntC).intC).strName2) Or intCLSCHK = 2) Then
                                             If str2B = "" And STR2 <> "" Then
                                                 str2B = fstrSepa(STR2, 定義.Class_Renamed(定義.Sentaku(i1).CRLT(cntC).intC).strName2)
                                             End If
@@ -159,7 +159,7 @@ Partial Module prin
                                                 'あたまがダブる場合には区切りの後を表示
                                                 STR3 = fstrHead(定義.Class_Renamed(定義.Sentaku(i1).CRLT(cntC).intC).strName2, str2B)
                                                 For cntD = 1 To cntC - 1
-                                                    If 定義.Sentaku(i1).CRLT(cntC).intC = 定義.Sentaku(i1).CRLT(cntD).intC Then
+                                                    If 定義.Sentaku(i1).CRLT(cntC).intC = 定義.Sentaku(i1).CRLT(cntD).intC And VB.Mid(定義.Sentaku(i1).CRLT(cntD).jFlg, i2, 1) = "○" Then
                                                         STR3 = ""
                                                         Exit For
                                                     End If

@@ -80,7 +80,7 @@ Partial Module prin
                                 ' distinct selected names (stmp still holds the earlier one).
                                 ' Every later name is shortened against that same value with
                                 ' fstrHead.
-                                If fstrSRH = "" Then '先頭(複数科目は"、"無し)
+                                If fstrSRH = " " Then '先頭(複数科目は"、"無し)
                                     Tmp_tbl2 = fstrMoji(Room(Sentaku(s_pt).CRLT(i).intR).strName, gintLetters, 1)
                                 Else
                                     '科目名の省略
@@ -152,7 +152,7 @@ Partial Module prin
                                     '前科目名がなくコード順でないときは科目名は省略することを設定する
                                     Tmp_tbl1 = fstrSepa(stmp, Room(Sentaku(s_pt).CRLT(i).intR).strName1)
                                 End If
-                                If fstrSRH = "" Then '先頭(複数科目は"、"無し)
+                                If fstrSRH = " " Then '先頭(複数科目は"、"無し)
                                     Tmp_tbl2 = fstrMoji(Room(Sentaku(s_pt).CRLT(i).intR).strName1, gintLetters, 1)
                                 Else
                                     '科目名の省略
@@ -207,7 +207,7 @@ Partial Module prin
                                     '前科目名がなくコード順でないときは科目名は省略することを設定する
                                     Tmp_tbl1 = fstrSepa(stmp, Room(Sentaku(s_pt).CRLT(i).intR).strName2)
                                 End If
-                                If fstrSRH = "" Then '先頭(複数科目は"、"無し)
+                                If fstrSRH = " " Then '先頭(複数科目は"、"無し)
                                     Tmp_tbl2 = fstrMoji(Room(Sentaku(s_pt).CRLT(i).intR).strName2, gintLetters, 1)
                                 Else
                                     '科目名の省略

@@ -103,7 +103,7 @@ Partial Module prin
 										Next jjj
 									Else
 										For jjj = 1 To Sentaku(intTjgn).intCRLTMAX
-											If Mid(Sentaku(intTjgn).CRLT(jjj).jFlg, OintS, 1) = "○" And strJK <> Trim(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName) Or atok = 2 Then
+											If Mid(Sentaku(intTjgn).CRLT(jjj).jFlg, OintS, 1) = "○" And (strJK <> Trim(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName) Or atok = 2) Then
 												' strTK is set once, from the previous written name
 												' and the current one, and then kept for the rest of
 												' the call across all entries.
@@ -118,11 +118,11 @@ Partial Module prin
 												Else
 													strStatic = fstrHead(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName, strTK)
 													' If the same room index already appeared in an
-													' earlier slot of this lesson, strStatic is cleared
+													' earlier marked slot of this lesson, strStatic is cleared
 													' so the room text is not repeated. strJK and atok
 													' are still updated.
 													For jj = 1 To jjj - 1
-														If Sentaku(intTjgn).CRLT(jjj).intR = Sentaku(intTjgn).CRLT(jj).intR Then
+														If Sentaku(intTjgn).CRLT(jjj).intR = Sentaku(intTjgn).CRLT(jj).intR And Mid(Sentaku(intTjgn).CRLT(jj).jFlg, OintS, 1) = "○" Then
 															strStatic = ""
 															Exit For
 														End If
@@ -165,14 +165,14 @@ Partial Module prin
 										Next jjj
 									Else
 										For jjj = 1 To Sentaku(intTjgn).intCRLTMAX
-											If Mid(Sentaku(intTjgn).CRLT(jjj).jFlg, OintS, 1) = "○" And strJK <> Trim(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName1) Or atok = 2 Then
+											If Mid(Sentaku(intTjgn).CRLT(jjj).jFlg, OintS, 1) = "○" And (strJK <> Trim(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName1) Or atok = 2) Then
 												If strTK = "" And strJK <> "" Then strTK = fstrSepa(strJK, Room(Sentaku(intTjgn).CRLT(jjj).intR).strName1)
 												If fstrJSRH = "" Then
 													strStatic = fstrMoji(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName1, gintLetters, 1)
 												Else
 													strStatic = fstrHead(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName1, strTK)
 													For jj = 1 To jjj - 1
-														If Sentaku(intTjgn).CRLT(jjj).intR = Sentaku(intTjgn).CRLT(jj).intR Then
+														If Sentaku(intTjgn).CRLT(jjj).intR = Sentaku(intTjgn).CRLT(jj).intR And Mid(Sentaku(intTjgn).CRLT(jj).jFlg, OintS, 1) = "○" Then
 															strStatic = ""
 															Exit For
 														End If
@@ -211,14 +211,14 @@ Partial Module prin
 										Next jjj
 									Else
 										For jjj = 1 To Sentaku(intTjgn).intCRLTMAX
-											If Mid(Sentaku(intTjgn).CRLT(jjj).jFlg, OintS, 1) = "○" And strJK <> Trim(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName2) Or atok = 2 Then
+											If Mid(Sentaku(intTjgn).CRLT(jjj).jFlg, OintS, 1) = "○" And (strJK <> Trim(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName2) Or atok = 2) Then
 												If strTK = "" And strJK <> "" Then strTK = fstrSepa(strJK, Room(Sentaku(intTjgn).CRLT(jjj).intR).strName2)
 												If fstrJSRH = "" Then
 													strStatic = fstrMoji(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName2, gintLetters, 1)
 												Else
 													strStatic = fstrHead(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName2, strTK)
 													For jj = 1 To jjj - 1
-														If Sentaku(intTjgn).CRLT(jjj).intR = Sentaku(intTjgn).CRLT(jj).intR Then
+														If Sentaku(intTjgn).CRLT(jjj).intR = Sentaku(intTjgn).CRLT(jj).intR And Mid(Sentaku(intTjgn).CRLT(jj).jFlg, OintS, 1) = "○" Then
 															strStatic = ""
 															Exit For
 														End If
@@ -262,9 +262,7 @@ Partial Module prin
 								Select Case gintprnRYAKU
 									Case 0
 										If OstrMoji = cntT And Mid(Sentaku(intTjgn).CRLT(jjj).jFlg, OintS, 1) = "○" Then
-											' This path only compares with the last written name,
-											' and atok never forces output here.
-											If strJK <> Trim(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName) Then
+											If strJK <> Trim(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName) Or atok = 2 Then
 												' 同一の表記ですか ●
 
 												'(1) # 部屋 を表示
@@ -279,7 +277,7 @@ Partial Module prin
 										End If
 									Case 1
 										If OstrMoji = cntT And Mid(Sentaku(intTjgn).CRLT(jjj).jFlg, OintS, 1) = "○" Then
-											If strJK <> Trim(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName1) Then
+											If strJK <> Trim(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName1) Or atok = 2 Then
 												' 同一の表記ですか ●
 
 												'(1) # 部屋 を表示
@@ -294,7 +292,7 @@ Partial Module prin
 										End If
 									Case 2
 										If OstrMoji = cntT And Mid(Sentaku(intTjgn).CRLT(jjj).jFlg, OintS, 1) = "○" Then
-											If strJK <> Trim(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName2) Then
+											If strJK <> Trim(Room(Sentaku(intTjgn).CRLT(jjj).intR).strName2) Or atok = 2 Then
 												' 同一の表記ですか ●
 
 												'(1) # 部屋 を表示

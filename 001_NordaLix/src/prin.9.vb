@@ -90,10 +90,9 @@ Partial Module prin
                                     '選択科目理由・講義室表示対応 --- Start 2021/03/27
                                     Dim max As Integer = Sentaku(m).intCRLTMAX
                                     For k = 1 To max
-                                        ' VB evaluates And before Or. The entry is taken when it
-                                        ' is marked for period j and differs from OldC, or
-                                        ' whenever S = 2.
-                                        If (Mid$(Sentaku(m).CRLT(k).jFlg, j, 1) = "○") And (OldC <> Trim(Room(Sentaku(m).CRLT(k).intR).strName)) Or (S = 2) Then
+                                        ' The entry is taken when it is marked for period j and
+                                        ' either differs from OldC or S = 2.
+                                        If (Mid$(Sentaku(m).CRLT(k).jFlg, j, 1) = "○") And ((OldC <> Trim(Room(Sentaku(m).CRLT(k).intR).strName)) Or (S = 2)) Then
                                             ' Sepa is chosen only once, from the first pair of
                                             ' rooms, and then reused for every later room in this
                                             ' call. Items after that do not reset it.
@@ -156,7 +155,7 @@ Partial Module prin
                                     '選択科目理由・講義室表示対応 --- Start 2021/03/27
                                     Dim max As Integer = Sentaku(m).intCRLTMAX
                                     For k = 1 To max
-                                        If (Mid$(Sentaku(m).CRLT(k).jFlg, j, 1) = "○") And (OldC <> Trim(Room(Sentaku(m).CRLT(k).intR).strName)) Or (S = 2) Then
+                                        If (Mid$(Sentaku(m).CRLT(k).jFlg, j, 1) = "○") And ((OldC <> Trim(Room(Sentaku(m).CRLT(k).intR).strName1)) Or (S = 2)) Then
                                             If (Sepa = "") And (OldC <> "") Then
                                                 '取込みした教室は教室セパレータが有るが、教室指定無しは教室セパレータはない
                                                 Sepa = fstrSepa(OldC, Room(Sentaku(m).CRLT(k).intR).strName1)
@@ -205,7 +204,7 @@ Partial Module prin
                                     '選択科目理由・講義室表示対応 --- Start 2021/03/27
                                     Dim max As Integer = Sentaku(m).intCRLTMAX
                                     For k = 1 To max
-                                        If (Mid$(Sentaku(m).CRLT(k).jFlg, j, 1) = "○") And (OldC <> Trim(Room(Sentaku(m).CRLT(k).intR).strName)) Or (S = 2) Then
+                                        If (Mid$(Sentaku(m).CRLT(k).jFlg, j, 1) = "○") And ((OldC <> Trim(Room(Sentaku(m).CRLT(k).intR).strName2)) Or (S = 2)) Then
                                             If (Sepa = "") And (OldC <> "") Then
                                                 '取込みした教室は教室セパレータが有るが、教室指定無しは教室セパレータはない
                                                 Sepa = fstrSepa(OldC, Room(Sentaku(m).CRLT(k).intR).strName2)

@@ -73,8 +73,8 @@ Partial Module prin
     Public GSngThinL As Single
     Public kaishiSNG As SizeF = New SizeF
     ''' <summary>
-    ''' Starts out holding the dialog font's reference. subPrnStar swaps new Font objects into this
-    ''' variable rather than changing the font it points to.
+    ''' Starts out holding the dialog font's reference. subPrnStar draws with a temporary Font and
+    ''' leaves this variable pointing at the same font.
     ''' </summary>
     Public PFont As Font = mdi2019.CmnDialogFont.Font
     Public PDWid As Single
@@ -182,14 +182,14 @@ Partial Module prin
     End Function
 
     ''' <summary>
-    ''' Draws the marker at the current print position in a font 2.25 times smaller. It then puts
-    ''' back a font of the full size so that text drawn after it is not shrunk.
+    ''' Draws the marker at the current print position in a font 2.25 times smaller. PFont itself
+    ''' stays at the full size so that text drawn after it is not shrunk.
     ''' </summary>
     Public Sub subPrnStar(ByRef prnOBJ As Graphics, ByRef strStar As String)
         Dim objSize As Object = PFont.Size
-        PFont = New Font(PFont.FontFamily, CSng(objSize / 2.25F), PFont.Style)
-        prnOBJ.DrawString(strStar, PFont, Brushes.Black, PrintXY.X, PrintXY.Y)
-        PFont = New Font(PFont.FontFamily, CSng(objSize), PFont.Style)
+        Using starFont As New Font(PFont.FontFamily, CSng(objSize / 2.25F), PFont.Style)
+            prnOBJ.DrawString(strStar, starFont, Brushes.Black, PrintXY.X, PrintXY.Y)
+        End Using
         ' Only the star moves the pen. With a size 9 font the star is drawn at 4, and X advances
         ' by 4.
         If strStar = "☆" Then PrintXY.X = CSng(PrintXY.X + objSize / 2.25F)

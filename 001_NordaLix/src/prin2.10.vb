@@ -49,8 +49,12 @@ Partial Module prin2
         ' Each pass shrinks the title font by 20% until the estimated width, size × (characters +
         ' 12), is within 80% of the page width. gBakFontSize keeps the original size so it can be
         ' restored after the heading.
+        Dim fntOrg As Font = PFont
+        Dim fntOld As Font
         Do While ((PFont.Size * (Len(gstrTitles) + 12) * 1) > (PPEV.PageBounds.Width * 0.8))
+            fntOld = PFont
             PFont = New Font(PFont.FontFamily, PFont.Size * 0.8F, PFont.Style)
+            If fntOld IsNot fntOrg Then fntOld.Dispose()
         Loop
         gHEADFontSize = PFont.Size
         PrintXY.Y = PrintXY.Y - gintzahyoY
@@ -74,7 +78,9 @@ Partial Module prin2
                 PGR.DrawString(gintPrintPage & "ページ", PFont, PBrush, PrintXY.X, PrintXY.Y)
             End If
         End If
+        fntOld = PFont
         PFont = New Font(PFont.FontFamily, gBakFontSize, PFont.Style)
+        If fntOld IsNot fntOrg Then fntOld.Dispose()
 
         PrintXY.X = 0
         ' With more than one detail line the header takes an extra row, so the subject heading
@@ -185,8 +191,8 @@ Partial Module prin2
 
         '<1> タイトルをつける
         WriteLine(fileno, "＜科目の授業時間割＞")
-        ReDim strA(gintDay), strB(gintDay), strC(gintDay), strD(gintDay)
-        ReDim TMP(gintDay)
+        ReDim strA(Math.Max(gintDay, 12)), strB(Math.Max(gintDay, 12)), strC(Math.Max(gintDay, 12)), strD(Math.Max(gintDay, 12))
+        ReDim TMP(Math.Max(gintDay, 12))
         If WKintPrnOptLesson(0).iNum > 0 Then
             For l = 1 To WKintPrnOptLesson(0).iNum
                 WPnum = WKintPrnOptLesson(l).iNum
@@ -296,9 +302,6 @@ Partial Module prin2
         Exit Sub
 
 TFERR:
-        ' The file may not be open here, so a failing close must not re-enter this handler.
-        On Error Resume Next
-        FileClose(fileno)
         '<5> エラートラップ
         Select Case Err.Number
             Case 53
@@ -337,6 +340,9 @@ TFERR:
                 Err.Clear()
                 Exit Select
         End Select
+        ' The file may not be open here, so a failing close must not re-enter this handler.
+        On Error Resume Next
+        FileClose(fileno)
 
     End Sub
 End Module

@@ -41,10 +41,10 @@ Partial Module prin2
         '***** ファイル書き込み
 
         WriteLine(FileNum, "＜科目の授業時間割一覧＞")
-        ' strDay is rebuilt with indices 0 to 31. Only the first period column of each day gets a
+        ' strDay is rebuilt with indices 0 to gintDay * gintHour. Only the first period column of each day gets a
         ' label and the rest stay empty. With gintHour = 6, day 3 lands at index 1 + 2 * 6 = 13.
-        ' gintDay * gintHour must stay at or below 31 for this fill and for the header loop below.
-        ReDim strDay(16 * 2 - 1)
+        ' This size covers this fill and the header loop below.
+        ReDim strDay(gintDay * gintHour)
         For i = 1 To gintDay
             If gintCSVDATE = 1 Then
                 strDay(1 + (i - 1) * gintHour) = gstrCSVDATE(i)
@@ -190,10 +190,6 @@ Partial Module prin2
         Exit Sub
         '20050915 1-63-66 保存先指定のメッセージ追加
 err_pr:
-        On Error Resume Next
-        ' Closing here keeps the file number from staying open after a failed write. Any error
-        ' from the close itself is ignored.
-        FileClose(FileNum)
         Select Case Err.Number
 
             ' ファイルが存在しない場合
@@ -241,6 +237,10 @@ err_pr:
                 Err.Clear()
 
         End Select
+        ' Closing here keeps the file number from staying open after a failed write. Any error
+        ' from the close itself is ignored.
+        On Error Resume Next
+        FileClose(FileNum)
 
 
     End Sub
@@ -443,8 +443,6 @@ err_pr:
         Exit Sub
         '20050915 1-63-66 保存先指定のメッセージ追加
 err_pr:
-        On Error Resume Next
-        FileClose(FileNum)
         Select Case Err.Number
 
             ' ファイルが存在しない場合
@@ -492,6 +490,8 @@ err_pr:
                 Err.Clear()
 
         End Select
+        On Error Resume Next
+        FileClose(FileNum)
 
 
     End Sub

@@ -129,6 +129,7 @@ Partial Module prin2
                 ' are English, unlike the Japanese labels above.
                 Try
                     ret = [Enum].GetName(GetType(Drawing.Printing.PaperKind), psize)
+                    If ret Is Nothing Then ret = "ユーザー定義のサイズ"
                 Catch ex As Exception
                     ret = "ユーザー定義のサイズ"
                     GoTo Err_Jump

@@ -71,7 +71,7 @@ Partial Module prin2
         End If
 		
         If prnInit(PPEV) Then
-            PFont = New System.Drawing.Font(PFont.FontFamily, YYFont, PFont.Style)
+            PFont = New System.Drawing.Font(PFont.FontFamily, gintIFontSize * PMRacio, PFont.Style)
 
             Exit Sub
         End If
@@ -84,11 +84,11 @@ Partial Module prin2
         If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then
             ' PageBounds is in hundredths of an inch, and dividing by 0.254 turns a millimetre
             ' margin into that unit. The margin is taken on both sides and the label column is
-            ' removed before dividing by one cell width per period. In fit mode CInt rounds to
-            ' nearest; otherwise Int floors. The 0.001 keeps a float result such as 5.9999 from
-            ' dropping a day. Example: width 1169, no margin, cells 32 wide with a 30-wide label,
-            ' 6 periods: (1169 - 30) / 32 / 6 = 5.93, which floors to 5 days or rounds to 6.
-            gintPageYobiSu = CInt((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - (gintzahyoX * gintLetters)) / (gintzahyoX * gintLetters + 2) / gintHour + 0.001)
+            ' removed before dividing by one cell width per period. Int floors. The 0.001 keeps a
+            ' float result such as 5.9999 from dropping a day. Example: width 1169, no margin,
+            ' cells 32 wide with a 30-wide label, 6 periods: (1169 - 30) / 32 / 6 = 5.93, which
+            ' floors to 5 days.
+            gintPageYobiSu = Int((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - (gintzahyoX * gintLetters)) / (gintzahyoX * gintLetters + 2) / gintHour + 0.001)
         Else
             gintPageYobiSu = CInt(Int((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - (gintzahyoX * gintLetters)) / (gintzahyoX * gintLetters + 2) / gintHour + 0.001))
         End If
@@ -104,7 +104,7 @@ Partial Module prin2
             ' divided by the row height, minus one row for the header. Example: height 827, no
             ' margin, gintzahyoY 12, t 3: (827 - 36 - 1) / 38 = 20.79, which floors to 20, leaving
             ' 19 rows.
-            gintPageClsSu = CInt((PPEV.PageBounds.Height - gintRPriterTateyo / 0.254 * 2 - gintzahyoY * 3 - 1) / (gintzahyoY * t + 2)) - 1
+            gintPageClsSu = Int((PPEV.PageBounds.Height - gintRPriterTateyo / 0.254 * 2 - gintzahyoY * 3 - 1) / (gintzahyoY * t + 2)) - 1
         Else
             gintPageClsSu = CInt(Int((PPEV.PageBounds.Height - gintRPriterTateyo / 0.254 * 2 - gintzahyoY * 3 - 1) / (gintzahyoY * t + 2)) - 1)
         End If
@@ -435,7 +435,9 @@ Partial Module prin2
                             Next wkCT
                             ' The font is rebuilt with the style taken from the global bold and
                             ' italic settings, which undoes the per-cell style set by FontBI.
+                            Dim prevFont As System.Drawing.Font = PFont
                             PFont = New System.Drawing.Font(PFont.FontFamily, PFont.SizeInPoints, CType(System.Math.Abs(FontStyle.Bold And CInt(gstrRFontBold)) Or System.Math.Abs(FontStyle.Italic And CInt(gstrRFontItalic)), FontStyle))
+                            prevFont.Dispose()
 
                             '-----------------------------------------------------------------------------'
                             'ななめ線を描く
@@ -538,10 +540,11 @@ Partial Module prin2
                     PFont = New System.Drawing.Font(PFont.FontFamily, YYFont, PFont.Style)
 
                     'interval定義
+                    wkD1 = System.Math.Min(gintPageYobiSu, gintDay - r + 1)
 
                     If t > 1 Then
-                        ' wkD1 is only reset further down, so here it still holds the number of
-                        ' days drawn in the previous row's day loop, and the totals column sits
+                        ' wkD1 holds the number of days in the current day block, and the
+                        ' totals column sits
                         ' just after that many day blocks. Example: cell width 32, gintHour 6,
                         ' wkD1 5, gintzahyoX 10, gintLetters 3 gives 1 + 960 + 32 + 10 = 1003
                         ' before the offset.
@@ -750,7 +753,9 @@ Partial Module prin2
                                     End If
                                 End If
                             Next wkCT
+                            Dim prevFont As System.Drawing.Font = PFont
                             PFont = New System.Drawing.Font(PFont.FontFamily, PFont.SizeInPoints, CType(System.Math.Abs(FontStyle.Bold And CInt(gstrRFontBold)) Or System.Math.Abs(FontStyle.Italic And CInt(gstrRFontItalic)), FontStyle))
+                            prevFont.Dispose()
                             '-----------------------------------------------------------------------------
                             'ななめ線を描く
                             '-----------------------------------------------------------------------------

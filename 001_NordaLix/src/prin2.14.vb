@@ -84,10 +84,9 @@ Partial Module prin2
         If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then
             ' Dividing the margin by 0.254 turns millimetres into the hundredths of an inch that
             ' PageBounds uses. It is taken twice, once per side, and one name column is taken off.
-            ' Fit-to-page rounds to the nearest day while the other branch truncates. Example:
-            ' width 827, margin 10, cell 30+2, 6 periods: (827-78.74-30)/32/6 = 3.74, which gives
-            ' 4 days here and 3 below.
-            gintPageYobiSu = CInt((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - gintzahyoX * gintLetters) / (gintzahyoX * gintLetters + 2) / gintHour + 0.001)  '用紙の印刷可能幅に収まるページごとの曜日数
+            ' Example: width 827, margin 10, cell 30+2, 6 periods: (827-78.74-30)/32/6 = 3.74,
+            ' which gives 3 days.
+            gintPageYobiSu = Int((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - gintzahyoX * gintLetters) / (gintzahyoX * gintLetters + 2) / gintHour + 0.001)  '用紙の印刷可能幅に収まるページごとの曜日数
         Else
             gintPageYobiSu = CInt(Int((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - gintzahyoX * gintLetters) / (gintzahyoX * gintLetters + 2) / gintHour + 0.001))  '用紙の印刷可能幅に収まるページごとの曜日数
         End If
@@ -95,7 +94,7 @@ Partial Module prin2
         If gintPageYobiSu = 0 Then gintPageYobiSu = 1                                     '最低１日文は必要
 
         If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then
-            gintPageClsSu = CInt((PPEV.PageBounds.Height - gintRPriterTateyo / 0.254 * 2 - gintzahyoY * 3 - 1) / (gintzahyoY * chk_All + 2)) - 1        '用紙に収まるページごとのクラス数
+            gintPageClsSu = Int((PPEV.PageBounds.Height - gintRPriterTateyo / 0.254 * 2 - gintzahyoY * 3 - 1) / (gintzahyoY * chk_All + 2)) - 1        '用紙に収まるページごとのクラス数
         Else
             gintPageClsSu = CInt(Int((PPEV.PageBounds.Height - gintRPriterTateyo / 0.254 * 2 - gintzahyoY * 3 - 1) / (gintzahyoY * chk_All + 2)) - 1)        '用紙に収まるページごとのクラス数
         End If
@@ -358,7 +357,7 @@ NewPrnProcess2:
 
                     '-------------------------------------------------------------------
 
-                    If cK_S_N = 1 Or WKPrnTable(kkk_1).iCNT = 1 Then
+                    If cK_S_N = 1 Or WKPrnTableT(kkk_1).iCNT = 1 Then
 
                         PrintXY.X = 1
                         Call prnTColorSet(g, bangou_T)
@@ -430,7 +429,7 @@ NewPrnProcess2:
 
                         For intL = 1 To gintHour
 
-                            Call sPTEAJCRLT(intRAI, intL, WKPrnTable(kkk_1), typeS)
+                            Call sPTEAJCRLT(intRAI, intL, WKPrnTableT(kkk_1), typeS)
                             strKaku = typeS.KakuFLG
 
                             Kkk = sItteModosiTZN(kkkk, ViewPage, 0, intRAI, intL)

@@ -95,12 +95,11 @@ Partial Module prin2
         End If
         If gintPageYobiSu > gintDay Then gintPageYobiSu = gintDay
         If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then
-            ' Columns per page. In the fit modes CInt rounds to the nearest whole number, so a
-            ' column that mostly fits is counted; otherwise Int drops it. The final -1 keeps
+            ' Columns per page. Int drops a column that does not wholly fit. The final -1 keeps
             ' column slot 0 free, since columns are placed at width * jnum with jnum starting at
             ' 1. Example: width 850, margin 39.4, gintzahyoX 10, gintLetters 4 gives (850 - 39.4 -
-            ' 30 - 1) / 42 = 18.6, so 18 here and 17 below.
-            gintPageTeaSu = CInt((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - gintzahyoX * 3 - 1) / (gintzahyoX * gintLetters + 2)) - 1 '先生ページ数
+            ' 30 - 1) / 42 = 18.6, so 17.
+            gintPageTeaSu = Int((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - gintzahyoX * 3 - 1) / (gintzahyoX * gintLetters + 2)) - 1 '先生ページ数
         Else
             gintPageTeaSu = Int((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - gintzahyoX * 3 - 1) / (gintzahyoX * gintLetters + 2)) - 1 '先生ページ数
         End If
@@ -113,7 +112,7 @@ Partial Module prin2
 
         ' ro makes this check run once: it is tested only while 0 and set to 1 here. The message
         ' is shown only when gintPageSizeFlg is set and gintWidthSizeFlg is not.
-        If ro = 0 And tnum > gintPageTeaSu And (gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1) Then
+        If ro = 0 And maxCNum + tnum > gintPageTeaSu And (gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1) Then
             ro = 1
             If gintWidthSizeFlg = 0 Then
                 MsgBox("文字サイズが小さくなりすぎるために、１ページに収めることができません。", MsgBoxStyle.Exclamation)
@@ -660,12 +659,14 @@ Partial Module prin2
                                     If wi = 1 Then
                                         For j = 1 To Sentaku(cFlg).intCRLTMAX
                                             If Sentaku(cFlg).CRLT(j).intT = thcnt And Mid(Sentaku(cFlg).CRLT(j).jFlg, kFlg, 1) = "○" Then
+                                                prnJColorSet(JG, 定義.Sentaku(cFlg).CRLT(j).intC, 定義.Sentaku(cFlg).CRLT(j).intR, 定義.Sentaku(cFlg).CRLT(j).intL, 定義.Sentaku(cFlg).CRLT(j).intT)
                                                 JG.DrawString(fstrMoji(Sentaku(cFlg).JName(j), gintLetters, 1), PFont, PBrush, PrintXY.X, PrintXY.Y)
 
                                                 Exit For
                                             End If
                                         Next
                                     Else
+                                        prnJColorSet(JG, 定義.JUGYO(cFlg).CRLT.intC, 定義.JUGYO(cFlg).CRLT.intR, 定義.JUGYO(cFlg).CRLT.intL, 定義.JUGYO(cFlg).CRLT.intT)
                                         JG.DrawString(fstrMoji(定義.JUGYO(cFlg).strName, gintLetters, 1), PFont, PBrush, PrintXY.X, PrintXY.Y)
                                     End If
                                 End If

@@ -52,12 +52,16 @@ Partial Module prin2
 		
 		'フォントの大きさを記録
 		gBakFontSize = PFont.Size
+		Dim origFont As System.Drawing.Font = PFont
+		Dim oldFont As System.Drawing.Font
 		
 		'タイトルに表を書く領域があったら小さい文字にする
 		Do While PFont.Size * (Len(gstrTitles) + 12) * 1 > PPEV.PageBounds.Width * 0.8
 			' Shrinks the font by 20% each pass until the estimated title width, font size times
 			' (title length + 12), fits in 80% of the page width.
+			oldFont = PFont
 			PFont = New System.Drawing.Font(PFont.FontFamily, PFont.Size * 0.8F, PFont.Style)
+			If oldFont IsNot origFont Then oldFont.Dispose()
 		Loop 
 		
 		gHEADFontSize = PFont.Size
@@ -88,7 +92,8 @@ Partial Module prin2
 		End If
 		
 		'フォントの大きさを戻す
-		PFont = New System.Drawing.Font(PFont.FontFamily, gBakFontSize, PFont.Style)
+		If PFont IsNot origFont Then PFont.Dispose()
+		PFont = origFont
 		
 		If j > 1 Then
 			' CShort(j > 2) is -1, so when j exceeds 2 the total row sits j - 1 rows of gintzahyoY

@@ -377,7 +377,9 @@ Partial Module prin2
 						Next j
 						' FontBI may have changed the style for this cell, so the style goes back
 						' to Regular at the same size before the next cell.
+						Dim oldCellFont As Font = PFont
 						PFont = New Font(PFont.FontFamily, PFont.SizeInPoints, FontStyle.Regular)
+						oldCellFont.Dispose()
 					End If
 				Next WHH
 			Next WDD
@@ -406,6 +408,7 @@ Partial Module prin2
 			'講座名記入領域の用紙サイズ変更　2007/07/09
 			'gBakFontSizeに合計フォントサイズを入れる
 			gBakFontSize = PFont.Size
+			PBrush = Brushes.Black
 			PFont = New Font(PFont.FontFamily, gHEADFontSize, PFont.Style)
 			PrintXY.X = PX + gintzahyoX
 			PrintXY.Y = ((gintPrnHmax + 1) * ((gintzahyoY * tpitch2 + 2))) + gintzahyoY + PY + 1
@@ -452,6 +455,7 @@ Partial Module prin2
 			PFont = New Font(PFont.FontFamily, gBakFontSize, PFont.Style)
 			
 			gokei = 0
+			yokei = 0
 		Next HHH
 		
 		' The shared comment is printed once, after all teachers, at the PrEndXY position of the

@@ -16,6 +16,7 @@ Partial Module prin2
         Dim intPelFLP, intPelP As Integer
         Dim strKekkk As String
         Dim intPage As Integer
+        Dim oldPFont As Font
 
         gintPrintPage = 1
         Dim intWorkC As Integer = 0
@@ -61,7 +62,9 @@ Partial Module prin2
                 ' on an 850-wide page, so it becomes 16 (640). An empty title never enters the
                 ' loop.
                 Do While prin.PFont.Size * Len(prin.gstrTitles) * 1 > PPEV.PageBounds.Width * 0.8
-                    prin.PFont = New Font(prin.PFont.FontFamily, (prin.PFont.Size * 0.8F), prin.PFont.Style)
+                    oldPFont = prin.PFont
+                    prin.PFont = New Font(oldPFont.FontFamily, (oldPFont.Size * 0.8F), oldPFont.Style)
+                    oldPFont.Dispose()
                 Loop
                 ' This header size is restored at the total line, after the grid font has been
                 ' used for the cells.
@@ -72,7 +75,9 @@ Partial Module prin2
                     End If
                 End If
                 ' The page number uses half the header size.
-                prin.PFont = New Font(prin.PFont.FontFamily, ((prin.gintIFontSize * prin.PMRacio) * 0.5F), prin.PFont.Style)
+                oldPFont = prin.PFont
+                prin.PFont = New Font(oldPFont.FontFamily, ((prin.gintIFontSize * prin.PMRacio) * 0.5F), oldPFont.Style)
+                oldPFont.Dispose()
 
                 prin.PrintXY.X = (PPEV.PageBounds.Width - prin.gintRPriterYokoyo / 0.254 * 2) / 5 * 4 + prin.gintRPriterYokoyo / 0.254 * 2
                 prin.PrintXY.Y = gintPrnYP
@@ -92,7 +97,9 @@ Partial Module prin2
                 Else
                     gintPrnYP = gintPrnYP + prin.gintzahyoY / 2
                 End If
-                prin.PFont = New Font(prin.PFont.FontFamily, (prin.gintIFontSize * prin.PMRacio), prin.PFont.Style)
+                oldPFont = prin.PFont
+                prin.PFont = New Font(oldPFont.FontFamily, (prin.gintIFontSize * prin.PMRacio), oldPFont.Style)
+                oldPFont.Dispose()
             End If
 
             ' Cell width is zahyoX × letters + 2 and cell height is zahyoY × rows + 2. For
@@ -364,6 +371,7 @@ Partial Module prin2
             ' The cell font size is saved here and restored after the comment block for the next
             ' class.
             prin.gBakFontSize = prin.PFont.Size
+            prin.PBrush = Brushes.Black
             prin.PFont = New Font(prin.PFont.FontFamily, prin.gHEADFontSize, prin.PFont.Style)
             prin.PrintXY.X = gintPrnXP + prin.gintzahyoX
             ' The total line sits one cell height below the last hour row.

@@ -174,9 +174,11 @@ Partial Module prin2
         Dim KKFLG As Integer
         '
         ReDim WKPrnTable(1)
+        ReDim WKPrnTableT(1)
         ' This works like sPROMJCount but matches on intT. It also fills WKPrnTableT with the same
         ' rows as WKPrnTable.
         WKPrnTable(0).iNum = 0
+        WKPrnTableT(0).iNum = 0
         TMS = 0
         '
         If wkPTable(0).iNum <= 0 Then Exit Sub

@@ -345,11 +345,6 @@ Partial Module prin2
         'エラー処理
 ERR_PRINT_PROC:
 
-        ' With Resume Next, a failing FileClose continues to the next line instead of entering the
-        ' handler again.
-        On Error Resume Next
-        FileClose(intFile)
-
         Select Case Err.Number
 
             Case 53
@@ -392,6 +387,10 @@ ERR_PRINT_PROC:
                 MsgBox("保存の作業中にエラーが起きました。エラー原因を取り除いて、やり直してください。", MsgBoxStyle.Exclamation, "エラー")
                 Err.Clear()
         End Select
+        ' With Resume Next, a failing FileClose continues to the next line instead of entering the
+        ' handler again.
+        On Error Resume Next
+        FileClose(intFile)
 
     End Sub
 

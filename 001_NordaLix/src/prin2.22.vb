@@ -264,10 +264,6 @@ Partial Module prin2
         Exit Sub
 
 ERR_Renamed:
-        ' From here on, errors are ignored, so closing a file that was never opened cannot
-        ' re-enter this handler.
-        On Error Resume Next '複数発生時に無視して先に進む
-        FileClose(FileNumber)
 
         Select Case Err.Number
 
@@ -307,6 +303,10 @@ ERR_Renamed:
                 MsgBox("保存の作業中にエラーが起きました。エラー原因を取り除いて、やり直してください。", MsgBoxStyle.Exclamation, "エラー")
                 Err.Clear()
         End Select
+        ' From here on, errors are ignored, so closing a file that was never opened cannot
+        ' re-enter this handler.
+        On Error Resume Next '複数発生時に無視して先に進む
+        FileClose(FileNumber)
         Exit Sub
     End Sub
 #End Region

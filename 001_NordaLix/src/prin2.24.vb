@@ -285,11 +285,6 @@ Partial Module prin2
 
 ErrFileCsvStep:
 
-        ' Ignores errors here so that closing a file that never opened cannot raise again inside
-        ' the handler.
-        On Error Resume Next ' エラーが発生しても無視して次の文へ。
-        FileClose(intF)
-
         Select Case Err.Number ' エラー番号を取得する。
             Case 53
                 MsgBox("指定されたファイルが見つかりません。", MsgBoxStyle.Exclamation, "エラー")
@@ -326,6 +321,11 @@ ErrFileCsvStep:
             "エラー")
                 Err.Clear()
         End Select
+
+        ' Ignores errors here so that closing a file that never opened cannot raise again inside
+        ' the handler.
+        On Error Resume Next ' エラーが発生しても無視して次の文へ。
+        FileClose(intF)
 
 
 

@@ -56,7 +56,7 @@ Partial Module prin2
 			' PageBounds is in hundredths of an inch, so dividing a millimetre margin by 0.254
 			' converts it. Example: width 827, margin 10, cell 8*4: (827-78.7-32)/34/6 ≈ 3.5, so
 			' three days fit.
-			gintPageYobiSu = (PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - (gintzahyoX * gintLetters)) / (gintzahyoX * gintLetters + 2) / gintHour + 0.001
+			gintPageYobiSu = Int((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - (gintzahyoX * gintLetters)) / (gintzahyoX * gintLetters + 2) / gintHour + 0.001)
 		Else
 			' The 0.001 stops a quotient that lands just under a whole number from losing a day to
 			' Int.
@@ -70,10 +70,10 @@ Partial Module prin2
 		If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then
 			' Height left after margins and three heading rows, divided by one class block (tGyou
 			' rows plus 2), less one row for the heading.
-			gintPageClsSu = CInt((PPEV.PageBounds.Height - (gintRPriterTateyo / 0.254 * 2) - (gintzahyoY * 3) - 1) / (gintzahyoY * tGyou + 2)) - 1
+			gintPageClsSu = Int((PPEV.PageBounds.Height - (gintRPriterTateyo / 0.254 * 2) - (gintzahyoY * 3) - 1) / (gintzahyoY * tGyou + 2)) - 1
 		Else
 			
-			gintPageClsSu = CInt((PPEV.PageBounds.Height - (gintRPriterTateyo / 0.254 * 2) - (gintzahyoY * 3) - 1) / (gintzahyoY * tGyou + 2)) - 1
+			gintPageClsSu = Int((PPEV.PageBounds.Height - (gintRPriterTateyo / 0.254 * 2) - (gintzahyoY * 3) - 1) / (gintzahyoY * tGyou + 2)) - 1
 		End If
 		'*******************************************************
 		

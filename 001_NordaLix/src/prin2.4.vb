@@ -7,7 +7,7 @@ Partial Module prin2
 	''' fit side by side, and a block of days that does not fit goes on later pages.
 	''' </summary>
 	Public Sub prnRomKekaRanA(ByRef PPEV As System.Drawing.Printing.PrintPageEventArgs, ByRef ViewPage As Integer)
-		On Error GoTo 0
+		On Error GoTo PrinterError
 		
 		Dim pb As Integer
 		Dim act As Integer
@@ -56,7 +56,7 @@ Partial Module prin2
 				' room-name column, divided by cell width plus a 2-unit gap and by periods per
 				' day. Example: (827 - 78.7 - 40) / 42 / 6 = 2.81, and Int gives 2 days. The 0.001
 				' keeps an exact fit from dropping just under a whole number.
-				gintPageYobiSu = (PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - gintzahyoX * gintLetters) / (gintzahyoX * gintLetters + 2) / 定義.gintHour + 0.001
+				gintPageYobiSu = Int((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - gintzahyoX * gintLetters) / (gintzahyoX * gintLetters + 2) / 定義.gintHour + 0.001)
 			Else
 				gintPageYobiSu = Int((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - gintzahyoX * gintLetters) / (gintzahyoX * gintLetters + 2) / 定義.gintHour + 0.001)
 			End If
@@ -65,7 +65,7 @@ Partial Module prin2
 			If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then
 				' Rows per page come from the height, less margins, three header lines and 1,
 				' divided by row height. One is subtracted for the header row.
-				gintPageClsSu = CInt((PPEV.PageBounds.Height - gintRPriterTateyo / 0.254 * 2 - gintzahyoY * 3 - 1) / (gintzahyoY * a2intMokVal + 2)) - 1
+				gintPageClsSu = Int((PPEV.PageBounds.Height - gintRPriterTateyo / 0.254 * 2 - gintzahyoY * 3 - 1) / (gintzahyoY * a2intMokVal + 2)) - 1
 			Else
 				gintPageClsSu = Int((PPEV.PageBounds.Height - gintRPriterTateyo / 0.254 * 2 - gintzahyoY * 3 - 1) / (gintzahyoY * a2intMokVal + 2)) - 1
 			End If
@@ -207,7 +207,7 @@ Partial Module prin2
                                     PrintXY.Y = MAX1 * (gintzahyoY * a2intMokVal + 2) + gintzahyoY + gintzahyoY * L2 + 1
                                     PrintXY += kaishiSNG
                                     Call subPrnStar(PPG, N)
-                                    Call prnCColorSet(PPG, 定義.JUGYO(pb).CRLT.intC)
+                                    Call prnCColorSet(PPG, CRLTStar.intC)
                                     Select Case gintprnRYAKU
                                         Case 0
                                             PPG.DrawString(fstrMoji(定義.Class_Renamed(CRLTStar.intC).strName, gintLetters, 1), PFont, PBrush, PrintXY.X, PrintXY.Y)
@@ -257,6 +257,7 @@ PrintComment:
 
         Exit Sub
 
+PrinterError:
         Select Case MsgBox(printErr, MsgBoxStyle.RetryCancel, "プリンタエラー")
             Case MsgBoxResult.Retry
                 Resume

@@ -6,8 +6,8 @@ Imports System.Drawing.Printing
 Partial Module prin2
 
     Public Sub prnLsnKekaRanA(ByRef PPEV As PrintPageEventArgs, ByRef ViewPage As Integer) 'ok
-		' Errors are not trapped here and go straight to the caller.
-		On Error GoTo 0
+		' Errors go to the retry prompt at LabelHyouji.
+		On Error GoTo LabelHyouji
 		Dim PrnSpace As Graphics = PPEV.Graphics
 		Dim Ans As Integer
 		Dim SFont As Single
@@ -53,9 +53,7 @@ Partial Module prin2
 		
 		SFont = prin.PFont.Size
 		If prin.gintPageSizeFlg = 1 Or prin.gintWidthSizeFlg = 1 Then
-			' This has no Int, so the fraction is only dropped or rounded according to the type of
-			' gintPageYobiSu.
-			prin.gintPageYobiSu = (PPEV.PageBounds.Width - prin.gintRPriterYokoyo / 0.254 * 2 - prin.gintzahyoX * prin.gintLetters) / (prin.gintzahyoX * prin.gintLetters + 2) / gintHour + 0.001
+			prin.gintPageYobiSu = Int((PPEV.PageBounds.Width - prin.gintRPriterYokoyo / 0.254 * 2 - prin.gintzahyoX * prin.gintLetters) / (prin.gintzahyoX * prin.gintLetters + 2) / gintHour + 0.001)
 		Else
 			' Take the page width, less both margins, less one column for the lesson name. Divide
 			' by the column width (letters plus 2) and then by periods per day. For example, with
@@ -68,9 +66,8 @@ Partial Module prin2
 		If prin.gintPageYobiSu = 0 Then prin.gintPageYobiSu = 1
 		
 		If prin.gintPageSizeFlg = 1 Or prin.gintWidthSizeFlg = 1 Then
-			' Each lesson block is roomCNT rows plus 2 units. CInt rounds to the nearest whole
-			' number, while the Int branch truncates.
-			prin.gintPageClsSu = CInt((PPEV.PageBounds.Height - prin.gintRPriterTateyo / 0.254 * 2 - prin.gintzahyoY * 3 - 1) / (prin.gintzahyoY * roomCNT + 2)) - 1
+			' Each lesson block is roomCNT rows plus 2 units.
+			prin.gintPageClsSu = Int((PPEV.PageBounds.Height - prin.gintRPriterTateyo / 0.254 * 2 - prin.gintzahyoY * 3 - 1) / (prin.gintzahyoY * roomCNT + 2)) - 1
 		Else
 			prin.gintPageClsSu = Int((PPEV.PageBounds.Height - prin.gintRPriterTateyo / 0.254 * 2 - prin.gintzahyoY * 3 - 1) / (prin.gintzahyoY * roomCNT + 2)) - 1
 		End If
@@ -248,9 +245,9 @@ Partial Module prin2
                     Next KeyViewCNT
 
 				Next KeyPage
-				' This is cleared only when a new page starts.
-				LwkintPAGE = 1
 			Next ser
+			' This is cleared only when a new page starts.
+			LwkintPAGE = 1
 			
 		Next KeyCnt
 

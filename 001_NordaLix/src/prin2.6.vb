@@ -53,6 +53,7 @@ Partial Module prin2
         If prnInit(PPEV) <> 0 Then
             PFont = New Font(PFont.FontFamily, wPFontSize, PFont.Style)
         Else
+            On Error GoTo PrnCLLError
             PFont = New Font(PFont.FontFamily, gintIFontSize * PMRacio, PFont.Style)
             Call CountTjikan()
 
@@ -61,16 +62,14 @@ Partial Module prin2
                 ' on both sides. Two label columns come off, then the rest is divided by cell
                 ' width and periods. Example: (827 - 78.7 - 80) / 42 / 7 = 2.27, which Int makes 2
                 ' days per page.
-                gintPageYobiSu = (PPEV.PageBounds.Width - gintRPriterYokoyo * 2 / 0.254 - gintzahyoX * gintLetters * 2) / (gintzahyoX * gintLetters + 2) / gintPrnHmax
+                gintPageYobiSu = Int((PPEV.PageBounds.Width - gintRPriterYokoyo * 2 / 0.254 - gintzahyoX * gintLetters * 2) / (gintzahyoX * gintLetters + 2) / gintPrnHmax)
             Else
                 gintPageYobiSu = Int((PPEV.PageBounds.Width - gintRPriterYokoyo * 2 / 0.254 - gintzahyoX * gintLetters * 2) / (gintzahyoX * gintLetters + 2) / gintPrnHmax)
             End If
             ' Zero would make the day loop below Step 0 and never end.
             If gintPageYobiSu = 0 Then gintPageYobiSu = 1
             If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then
-                ' CInt rounds to nearest, while Int drops the fraction. So fitting can give one
-                ' more row: 5.6 gives 5 rows here but 4 with Int.
-                gintPageTeaSu = CInt((PPEV.PageBounds.Height - gintRPriterTateyo * 2 / 0.254 - gintzahyoY * 3 - 1) / (gintzahyoY * 若干 + 2)) - 1
+                gintPageTeaSu = Int((PPEV.PageBounds.Height - gintRPriterTateyo * 2 / 0.254 - gintzahyoY * 3 - 1) / (gintzahyoY * 若干 + 2)) - 1
             Else
                 gintPageTeaSu = Int(((PPEV.PageBounds.Height - gintRPriterTateyo * 2 / 0.254 - gintzahyoY * 3 - 1) / (gintzahyoY * 若干 + 2))) - 1
             End If

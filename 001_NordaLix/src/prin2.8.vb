@@ -76,7 +76,7 @@ Partial Module prin2
             ' The title shrinks by 20% per step until the estimated width fits in 80% of the page
             ' width.
             Do While prin.PFont.Size * (VB.Len(prin.gstrTitles) + 12) * 1.0! > PPEV.PageBounds.Width * 0.8
-                prin.PFont = New System.Drawing.Font(prin.PFont.FontFamily, prin.PFont.Size * 0.8!, prin.PFont.Style)
+                ReplacePFontSize(prin.PFont.Size * 0.8!)
             Loop
 
             prin.gHEADFontSize = prin.PFont.Size
@@ -103,7 +103,7 @@ Partial Module prin2
                 End If
             End If
 
-            prin.PFont = New System.Drawing.Font(prin.PFont.FontFamily, prin.gBakFontSize, prin.PFont.Style)
+            ReplacePFontSize(prin.gBakFontSize)
             mNum = 0
 
             If prin.gintOBIFLG <= 0 Then
@@ -132,13 +132,13 @@ Partial Module prin2
 
             If prin.gintLetters > 2 Then
 
-                prin.PFont = New System.Drawing.Font(prin.PFont.FontFamily, prin.gBakFontSize, prin.PFont.Style)
+                ReplacePFontSize(prin.gBakFontSize)
                 If prin.gintNNoPage = 0 Or prin.gintNNoPage <> 0 And prin.gintNNoPageT <> 0 Then
                     .DrawString("科目名", prin.PFont, prin.PBrush, prin.PrintXY.X, prin.PrintXY.Y) '科目名
                 Else
                     .DrawString("　　　", prin.PFont, prin.PBrush, prin.PrintXY.X, prin.PrintXY.Y) '科目名
                 End If
-                prin.PFont = New System.Drawing.Font(prin.PFont.FontFamily, prin.gBakFontSize, prin.PFont.Style)
+                ReplacePFontSize(prin.gBakFontSize)
             End If
             For ColNum = 1 To kk
                 For blail = 1 To prin.gintPrnHmax
@@ -164,6 +164,12 @@ Partial Module prin2
             Next ColNum
 
         End With
+    End Sub
+
+    Private Sub ReplacePFontSize(ByVal newSize As Single)
+        Dim oldFont As System.Drawing.Font = prin.PFont
+        prin.PFont = New System.Drawing.Font(oldFont.FontFamily, newSize, oldFont.Style)
+        oldFont.Dispose()
     End Sub
 
 End Module

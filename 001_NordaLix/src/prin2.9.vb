@@ -30,7 +30,7 @@ Partial Module prin2
         Dim Rc As Long
         Dim Pf1 As Single
         If prnInit(PPEV) <> 0 Then
-            PFont = New Font(PFont.FontFamily, Pf1, PFont.Style)
+            PFont = New Font(PFont.FontFamily, PFont.Size, PFont.Style)
             Exit Sub
         End If
         '**************
@@ -49,11 +49,9 @@ Partial Module prin2
             gintPageYobiSu = 1
         End If
         If gintPageYobiSu > gintDay Then gintPageYobiSu = gintDay   '2008/2/24
-        ' CInt rounds to the nearest value in this branch, while the Else branch truncates with
-        ' Int first. So in size-fit mode one more column can be counted than strictly fits.
         If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then
             '２．条幅指定！
-            gintPageClsSu = CInt((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - gintzahyoX * 3 - 1) / (gintzahyoX * gintLetters + 2)) - 1
+            gintPageClsSu = Int((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - gintzahyoX * 3 - 1) / (gintzahyoX * gintLetters + 2)) - 1
         Else
             gintPageClsSu = CInt(Int((PPEV.PageBounds.Width - gintRPriterYokoyo / 0.254 * 2 - gintzahyoX * 3 - 1) / (gintzahyoX * gintLetters + 2)) - 1)
         End If

@@ -283,8 +283,8 @@ Partial Module prin2
 
                         ElseIf gintPageSizeFlg2 = 8 Then
                             ' Example: a width of 1100 with 8 per sheet gives starts 275, 550 and
-                            ' 825. kaishiX at or beyond 275 jumps to 825.
-                            If kaishiX >= PPEV.PageBounds.Width / 4 Then
+                            ' 825. kaishiX beyond 275 jumps to 825.
+                            If kaishiX > PPEV.PageBounds.Width / 4 Then
                                 kaishiX = PPEV.PageBounds.Width / 4 * 3
                             ElseIf kaishiX > 0 Then
                                 kaishiX = PPEV.PageBounds.Width / 4 * 2
@@ -404,6 +404,7 @@ Partial Module prin2
         If gintPrintDATE = 1 Then
             tmpStr = gstrPrintDATE(yobi)
             Dim tmpInt As Object
+            Dim orgFont As Font = PFont
             tmpInt = PFont.Size
             If Len(tmpStr) > 5 And gintLetters < 5 Then
                 PFont = New Font(PFont.FontFamily, PFont.Size * gintLetters / 5, PFont.Style)
@@ -412,7 +413,10 @@ Partial Module prin2
             End If
             prnOBJ.DrawString(tmpStr, PFont, PBrush, PrintXY.X, PrintXY.Y)
             ' Restore the saved size so later labels are not drawn shrunk.
-            PFont = New Font(PFont.FontFamily, tmpInt, PFont.Style)
+            If PFont IsNot orgFont Then
+                PFont.Dispose()
+                PFont = orgFont
+            End If
         Else
             If gintLetters - 1 > Len(Trim(gstrDay(yobi))) Then
                 ' Pad with full-width spaces to centre the name in half the free width. Example:
@@ -457,7 +461,9 @@ Partial Module prin2
     Public Sub sPCLSJCount(ByRef wkPTable() As tprnTBL)
         ' Results from an earlier call are discarded.
         ReDim WKPrnTable(1)
+        ReDim WKPrnTableC(1)
         WKPrnTable(0).iNum = 0
+        WKPrnTableC(0).iNum = 0
         Dim i As Integer
         Dim j As Integer
         Dim jNum As Integer
@@ -471,7 +477,7 @@ Partial Module prin2
         Dim tmpMaxCNT As Integer
         Dim WKPrnTableCNT As Integer
         WKPrnTableCNT = 0
-        ' Empty input leaves a count of 0 in WKPrnTable, and WKPrnTableC is left untouched.
+        ' Empty input leaves a count of 0 in WKPrnTable and WKPrnTableC.
         If wkPTable(0).iNum <= 0 Then Exit Sub
         For CNT = 1 To wkPTable(0).iNum
             jNum = wkPTable(CNT).iNum

@@ -23,11 +23,11 @@ Partial Module prin
         'ファイル
         y = outf
         i = FreeFile()
-        ' The handler covers only FileOpen. Errors while writing rows go to the caller, and the
-        ' file is left open.
+        ' The handler covers only FileOpen. Errors while writing rows close the file at L1 and go
+        ' to the caller.
         On Error GoTo ProcERR
         FileOpen(i, y, OpenMode.Output)
-        On Error GoTo 0
+        On Error GoTo L1
 
         ' Write quotes each value and follows it with a comma. WriteLine ends the record.
         WriteLine(i, "＜クラスの授業時間割一覧＞")
@@ -171,6 +171,10 @@ Partial Module prin
         End If
         ' This keeps the success path out of the error handler.
         Exit Sub
+L1:
+        Dim exWrite As Exception = Err.GetException()
+        FileClose(i)
+        Throw exWrite
 
 ProcERR:
         Select Case Err.Number
@@ -275,10 +279,13 @@ OWariE1:
         SenDraw3(PPEV, kaishiSNG.Width, kaishiSNG.Height + gintzahyoY * 2, 定義.gintHour, gintzahyoX * gintLetters + 2, gintzahyoY * KpitT2 + 2, iptr, PkiN)
         ' The base size is saved so it can be restored once the title and page number are drawn.
         gBakFontSize = PFont.Size
+        Dim orgFont As Font = PFont
         ' The 12 extra characters cover the "＜クラスの授業一覧＞  " prefix. The font shrinks by 20% per
         ' pass until this width estimate fits in 80% of the page width.
         While PFont.Size * (Len(gstrTitles) + 12) * 1 > PPEV.PageBounds.Width * 0.8
+            Dim oldFont As Font = PFont
             PFont = New Font(PFont.FontFamily, CSng(PFont.Size * 0.8), PFont.Style)
+            If oldFont IsNot orgFont Then oldFont.Dispose()
         End While
         gHEADFontSize = PFont.Size
         PrintXY.X = gintzahyoX * 2
@@ -298,7 +305,10 @@ OWariE1:
             If gintNNoPage = 0 Or (gintNNoPage <> 0 And gintNNoPageP <> 0) Then gg.DrawString(gintPrintPage & "ページ", PFont, PBrush, PrintXY.X, PrintXY.Y)
         End If
 
-        PFont = New Font(PFont.FontFamily, gBakFontSize, PFont.Style)
+        If PFont IsNot orgFont Then
+            PFont.Dispose()
+            PFont = orgFont
+        End If
 
         Dim yA As Integer = 0
         Dim dptr As Integer
@@ -334,7 +344,7 @@ OWariE1:
                 gg.DrawString("   　", PFont, PBrush, PrintXY.X, PrintXY.Y)
             End If
 
-            PFont = New Font(PFont.FontFamily, gBakFontSize, PFont.Style)
+            If PFont IsNot orgFont Then PFont = New Font(PFont.FontFamily, gBakFontSize, PFont.Style)
         End If
 
         Dim iA As Integer

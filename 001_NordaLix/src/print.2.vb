@@ -35,10 +35,11 @@ Partial Module prin
         Dim WfileNum As Integer = FreeFile()
 
         ' Only FileOpen is covered by ErrorHandler. Because of this, a Resume after Retry runs the
-        ' open again. Errors raised by the later writes are not routed to the handler.
+        ' open again. Errors raised by the later writes go to WriteErrorHandler, which closes the
+        ' file and passes the error on.
         On Error GoTo ErrorHandler
         FileOpen(WfileNum, WpathFileName, OpenMode.Output)
-        On Error GoTo 0
+        On Error GoTo WriteErrorHandler
 
         ' Write and WriteLine put each string in quotes and separate the values with commas. Each
         ' room therefore comes out as comma-separated rows.
@@ -158,11 +159,16 @@ Partial Module prin
             End If
         Next k
         FileClose(WfileNum) '2005.11.16
+        On Error GoTo 0
         ' The completion message appears only when GBolTextFile is True.
         If GBolTextFile = True Then
             MsgBox(printEnd, MsgBoxStyle.OKOnly, "終了")
         End If
         Exit Sub
+WriteErrorHandler:
+        Dim exWrite As Exception = Err.GetException()
+        FileClose(WfileNum)
+        Throw exWrite
 ErrorHandler:
 
         ' These are Visual Basic runtime error numbers. Apart from a Retry, every case shows a

@@ -158,23 +158,31 @@ Public Class DBDataGridView
                 Dim FirstCellSelected As Boolean = (Me.AreAllCellsSelected(False))
 
                 If PasteStr.Length = 0 Then
+                    定義.gintUpdateFlg = 1
+                    Pasting = False
                     Exit Sub
                 End If
 
                 '末尾の\r\nの削除
                 If PasteStr.Length > 2 AndAlso PasteStr(PasteStr.Length - 1) = vbLf AndAlso PasteStr(PasteStr.Length - 2) = vbCr Then
                     PasteStr = PasteStr.Remove(PasteStr.Length - 2, 2)
+                ElseIf PasteStr.Length > 1 AndAlso PasteStr(PasteStr.Length - 1) = vbLf Then
+                    PasteStr = PasteStr.Remove(PasteStr.Length - 1, 1)
                 End If
 
                 'CRLFでデータを分割
-                StrWs = PasteStr.Replace(vbLf, "").Split(CChar(vbCr))
+                StrWs = PasteStr.Replace(vbCr & vbLf, vbCr).Replace(vbLf, vbCr).Split(CChar(vbCr))
                 '仮にセパレートはTAB もしくはCOMAとする
                 cell = Array.ConvertAll(StrWs, Function(strs) strs.Split({CChar(vbTab), ","c}))
 
                 SelLastIndex = Me.GetCellCount(DataGridViewElementStates.Selected) - 1
 
                 'Cellの選択範囲
-                If Not Me.SColRowRange(FirstCellR, FirstCellC, RowR, ColumnC) Then Exit Sub
+                If Not Me.SColRowRange(FirstCellR, FirstCellC, RowR, ColumnC) Then
+                    定義.gintUpdateFlg = 1
+                    Pasting = False
+                    Exit Sub
+                End If
 
 
                 '行数の拡張
@@ -196,7 +204,7 @@ Public Class DBDataGridView
                         ' displayed, start column 4 and 5 values keep 2.
                         If Me.DisplayedColumnCount(False) - FirstCellC < cell(0).Length Then
                             cell = Array.ConvertAll(cell, Function(strs)
-                                                              Array.Resize(strs, Me.DisplayedColumnCount(False) - FirstCellC)
+                                                              Array.Resize(strs, Math.Max(0, Me.DisplayedColumnCount(False) - FirstCellC))
                                                               Return strs
                                                           End Function)
                         End If
@@ -285,7 +293,8 @@ Public Class DBDataGridView
 
     ''' <summary>
     ''' Rebuilds the copied data with checkbox cells as header text, or empty when unchecked. It
-    ''' assumes the base text is tab-separated and aligned to the selection's top-left cell. It sets
+    ''' assumes the base text is tab-separated, holds the visible rows and columns that contain
+    ''' selected cells, and may start with a header row and a header column. It sets
     ''' CSV and Text formats, both CRLF-separated with no trailing CRLF.
     ''' </summary>
     Public Function DataOBJConfirm(ByRef DOBJ As DataObject) As Boolean
@@ -294,18 +303,28 @@ Public Class DBDataGridView
         Dim DBS()() As String = Array.ConvertAll(StrWs, Function(WWSTR) WWSTR.Split(CChar(vbTab)))
         Dim ColumnC As Integer = Me.SelectedCells(0).ColumnIndex
         Dim RowR As Integer = Me.SelectedCells(0).RowIndex
+        Dim ColUsed(Me.ColumnCount - 1) As Boolean
+        Dim RowUsed(Me.RowCount - 1) As Boolean
         For i As Integer = 0 To Me.SelectedCells.Count - 1
             If Me.SelectedCells(i).ColumnIndex < ColumnC Then ColumnC = Me.SelectedCells(i).ColumnIndex
             If Me.SelectedCells(i).RowIndex < RowR Then RowR = Me.SelectedCells(i).RowIndex
+            If Me.SelectedCells(i).Visible Then
+                ColUsed(Me.SelectedCells(i).ColumnIndex) = True
+                RowUsed(Me.SelectedCells(i).RowIndex) = True
+            End If
         Next
+        Dim ColOff As Integer = DBS(0).Length - CountTrue(ColUsed, 0, ColUsed.Length - 1)
+        Dim RowOff As Integer = DBS.Length - CountTrue(RowUsed, 0, RowUsed.Length - 1)
         For Each Cell As DataGridViewCell In Me.SelectedCells
-            If TypeOf (Cell) Is DataGridViewCheckBoxCell Then
+            If TypeOf (Cell) Is DataGridViewCheckBoxCell AndAlso Cell.Visible Then
+                Dim R As Integer = RowOff + CountTrue(RowUsed, RowR, Cell.RowIndex - 1)
+                Dim C As Integer = ColOff + CountTrue(ColUsed, ColumnC, Cell.ColumnIndex - 1)
                 If TypeOf (Cell.Value) Is Boolean AndAlso Cell.Value = True Then
-                    DBS(Cell.RowIndex - RowR)(Cell.ColumnIndex - ColumnC) = Me.Columns(Cell.ColumnIndex).HeaderText
+                    DBS(R)(C) = Me.Columns(Cell.ColumnIndex).HeaderText
                 ElseIf TypeOf (Cell.Value) Is String AndAlso Cell.Value = Me.Columns(Cell.ColumnIndex).HeaderText Then
-                    DBS(Cell.RowIndex - RowR)(Cell.ColumnIndex - ColumnC) = Me.Columns(Cell.ColumnIndex).HeaderText
+                    DBS(R)(C) = Me.Columns(Cell.ColumnIndex).HeaderText
                 Else
-                    DBS(Cell.RowIndex - RowR)(Cell.ColumnIndex - ColumnC) = ""
+                    DBS(R)(C) = ""
                 End If
             End If
         Next Cell
@@ -331,6 +350,14 @@ Public Class DBDataGridView
                      Sub(StrW) DBstr += StrW & vbCr & vbLf)
         DOBJ.SetData(DataFormats.Text, DBstr.Remove(DBstr.Length - 2, 2))
 
+    End Function
+
+    Private Shared Function CountTrue(ByVal Flags() As Boolean, ByVal First As Integer, ByVal Last As Integer) As Integer
+        Dim n As Integer = 0
+        For i As Integer = First To Last
+            If Flags(i) Then n += 1
+        Next
+        Return n
     End Function
 
     Public Event Pasted()

@@ -171,20 +171,19 @@ Module JKantan
             vTANNI = Trim(Join(Split(uTANNI, "、"), ","))      '、を,に置換
             ' The limit of 7 keeps any further colons inside the ID field. The fields are grade,
             ' subjects, teachers, credits, elective group, split and ID. A line with fewer than
-            ' two colons, including an empty line, fails at sTANNI(1) or sTANNI(2) below. That
-            ' failure ends the whole read through L0.
+            ' two colons, including an empty line, leaves the missing fields unread below.
             sTANNI = Split(vTANNI, ":", 7, CompareMethod.Text) ' リスト分離
             iMAX(3) = UBound(sTANNI)
             ' One line expands to as many rows as the longer of its subject and teacher lists, and
             ' always at least one. Subjects "A" with teachers "X,Y" give two rows, both with
             ' subject A.
             iMAX0 = 1
-            If sTANNI(1) <> "" Then
+            If iMAX(3) > 0 AndAlso sTANNI(1) <> "" Then
                 iMY = Split(sTANNI(1), ",", -1, CompareMethod.Text)    '科目リスト
                 iMXUB = UBound(iMY)
                 If iMXUB + 1 > iMAX0 Then iMAX0 = iMXUB + 1
             End If
-            If sTANNI(2) <> "" Then
+            If iMAX(3) > 1 AndAlso sTANNI(2) <> "" Then
                 iMY = Split(sTANNI(2), ",", -1, CompareMethod.Text)    '教師リスト
                 iMXUB = UBound(iMY)
                 If iMXUB + 1 > iMAX0 Then iMAX0 = iMXUB + 1
@@ -585,6 +584,7 @@ L0:
                 System.Windows.Forms.Application.DoEvents()
                 Err.Clear()                     'エラーのクリア
         End Select
+        FileClose(nFILENO)
         iPutnow = False
     End Function
     '-----------------------------

@@ -28,10 +28,14 @@ Public Class LinePControl
 
     Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
         MyBase.OnSizeChanged(e)
-        ' A new bitmap replaces the old one on every resize. The inset matches LineWidth: 80x40
+        ' A new bitmap replaces the old one on every resize to a nonzero size. The inset matches LineWidth: 80x40
         ' with width 1 draws at (1,1) sized 78x38. Property changes show only after a resize.
+        If Width <= 0 OrElse Height <= 0 Then Return
+        Dim oldImage As Image = Me.BackgroundImage
         Me.BackgroundImage = New Bitmap(Width, Height)
-        Dim g As Graphics = Graphics.FromImage(BackgroundImage)
-        g.DrawRectangle(New Pen(LineColor, LineWidth), LineWidth, LineWidth, Width - LineWidth * 2.0F, Height - LineWidth * 2.0F)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
+        Using g As Graphics = Graphics.FromImage(BackgroundImage), p As New Pen(LineColor, LineWidth)
+            g.DrawRectangle(p, LineWidth, LineWidth, Width - LineWidth * 2.0F, Height - LineWidth * 2.0F)
+        End Using
     End Sub
 End Class

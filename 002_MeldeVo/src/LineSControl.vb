@@ -30,8 +30,12 @@ Public Class LineSControl
         MyBase.OnSizeChanged(e)
         ' The frame is inset by LineWidth on each side. Example: 100x50 with width 2 draws at
         ' (2,2) sized 96x46. Changing LineColor or LineWidth takes effect only after a resize.
+        If Width <= 0 OrElse Height <= 0 Then Return
+        Dim oldImage As Image = Me.BackgroundImage
         Me.BackgroundImage = New Bitmap(Width, Height)
-        Dim g As Graphics = Graphics.FromImage(BackgroundImage)
-        g.DrawRectangle(New Pen(LineColor, LineWidth), LineWidth, LineWidth, Width - LineWidth * 2.0F, Height - LineWidth * 2.0F)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
+        Using g As Graphics = Graphics.FromImage(BackgroundImage), p As New Pen(LineColor, LineWidth)
+            g.DrawRectangle(p, LineWidth, LineWidth, Width - LineWidth * 2.0F, Height - LineWidth * 2.0F)
+        End Using
     End Sub
 End Class

@@ -61,7 +61,10 @@ Partial Module MainAndSub
         comb3.Clear()
         comb3.AddItem("", 0)
         j = 0 '登録値を格納した連番
-        If gintTeach <= 0 Then Exit Sub
+        If gintTeach <= 0 Then
+            If blFlg Then comb3.Enabled = blFlg
+            Exit Sub
+        End If
         For i = 1 To gintTeach
             If i = 1 Then
                 comb3.AddItem(Trim(Teach(i).strZoku4), 1)

@@ -26,10 +26,11 @@ Partial Module MainAndSub
             PINFHelp.WindowStyle = ProcessWindowStyle.Normal
 
             PRCHelp.StartInfo = PINFHelp
-            PRCHelp.Start()
-            GstrNameOfHelpP = PRCHelp.ProcessName
-            ' Stored so later sessions can find the running viewer.
-            SaveSetting(gconstRegName, "USER", "NameOfHelp", GstrNameOfHelpP)
+            If PRCHelp.Start() Then
+                GstrNameOfHelpP = PRCHelp.ProcessName
+                ' Stored so later sessions can find the running viewer.
+                SaveSetting(gconstRegName, "USER", "NameOfHelp", GstrNameOfHelpP)
+            End If
 
         Catch ex As Exception
             PRCHelp = Nothing

@@ -32,7 +32,7 @@ Partial Module MainAndSub
                 ' The error handler is armed only just before the dialog is shown. An error raised
                 ' while the properties above are being set is not trapped by this function.
                 On Error GoTo Err_FilenameBTN1
-                mdi2010.CmnDialogOpen.ShowDialog()
+                If mdi2010.CmnDialogOpen.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Function
                 ' Copying the chosen name into the other dialog keeps both on the same file, so
                 ' code reading either dialog afterwards sees the same name.
                 mdi2010.CmnDialogSave.FileName = mdi2010.CmnDialogOpen.FileName
@@ -52,7 +52,7 @@ Partial Module MainAndSub
                 mdi2010.CmnDialogOpen.CheckPathExists = True
                 mdi2010.CmnDialogOpen.ShowReadOnly = False
                 On Error GoTo Err_FilenameBTN1
-                mdi2010.CmnDialogOpen.ShowDialog()
+                If mdi2010.CmnDialogOpen.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Function
                 mdi2010.CmnDialogSave.FileName = mdi2010.CmnDialogOpen.FileName
                 fstrGetPathName = mdi2010.CmnDialogOpen.FileName
                 '------------------------------------------------------------------------------------------------------------------------
@@ -70,7 +70,7 @@ Partial Module MainAndSub
                 mdi2010.CmnDialogOpen.CheckPathExists = True
                 mdi2010.CmnDialogOpen.ShowReadOnly = False
                 On Error GoTo Err_FilenameBTN1
-                mdi2010.CmnDialogOpen.ShowDialog()
+                If mdi2010.CmnDialogOpen.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Function
                 mdi2010.CmnDialogSave.FileName = mdi2010.CmnDialogOpen.FileName
                 fstrGetPathName = mdi2010.CmnDialogOpen.FileName
             Case 3  'テキストファイルファイルOPEN
@@ -89,7 +89,7 @@ Partial Module MainAndSub
                 mdi2010.CmnDialogOpen.CheckPathExists = True
                 mdi2010.CmnDialogOpen.ShowReadOnly = False
                 On Error GoTo Err_FilenameBTN1
-                mdi2010.CmnDialogOpen.ShowDialog()
+                If mdi2010.CmnDialogOpen.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Function
                 mdi2010.CmnDialogSave.FileName = mdi2010.CmnDialogOpen.FileName
                 fstrGetPathName = mdi2010.CmnDialogOpen.FileName
                 '------------------------------------------------------------------------------------------------------------------------
@@ -108,7 +108,7 @@ Partial Module MainAndSub
                 mdi2010.CmnDialogOpen.CheckPathExists = True
                 mdi2010.CmnDialogOpen.ShowReadOnly = False
                 On Error GoTo Err_FilenameBTN1
-                mdi2010.CmnDialogOpen.ShowDialog()
+                If mdi2010.CmnDialogOpen.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Function
                 mdi2010.CmnDialogSave.FileName = mdi2010.CmnDialogOpen.FileName
                 fstrGetPathName = mdi2010.CmnDialogOpen.FileName
             Case -2
@@ -126,7 +126,7 @@ Partial Module MainAndSub
                 mdi2010.CmnDialogOpen.ShowReadOnly = False
                 mdi2010.CmnDialogSave.OverwritePrompt = True
                 On Error GoTo Err_FilenameBTN1
-                mdi2010.CmnDialogSave.ShowDialog()
+                If mdi2010.CmnDialogSave.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Function
                 ' Copied back into the Open dialog because the path split after the Select reads
                 ' only CmnDialogOpen.FileName.
                 mdi2010.CmnDialogOpen.FileName = mdi2010.CmnDialogSave.FileName
@@ -146,7 +146,7 @@ Partial Module MainAndSub
                 mdi2010.CmnDialogOpen.ShowReadOnly = False
                 mdi2010.CmnDialogSave.OverwritePrompt = True
                 On Error GoTo Err_FilenameBTN1
-                mdi2010.CmnDialogSave.ShowDialog()
+                If mdi2010.CmnDialogSave.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Function
                 mdi2010.CmnDialogOpen.FileName = mdi2010.CmnDialogSave.FileName
                 fstrGetPathName = mdi2010.CmnDialogOpen.FileName
             Case -8
@@ -163,7 +163,7 @@ Partial Module MainAndSub
                 mdi2010.CmnDialogOpen.ShowReadOnly = False
                 mdi2010.CmnDialogSave.OverwritePrompt = True
                 On Error GoTo Err_FilenameBTN1
-                mdi2010.CmnDialogSave.ShowDialog()
+                If mdi2010.CmnDialogSave.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Function
                 mdi2010.CmnDialogOpen.FileName = mdi2010.CmnDialogSave.FileName
                 fstrGetPathName = mdi2010.CmnDialogOpen.FileName
             Case -12
@@ -178,7 +178,7 @@ Partial Module MainAndSub
                 mdi2010.CmnDialogOpen.ShowReadOnly = False
                 mdi2010.CmnDialogSave.OverwritePrompt = True
                 On Error GoTo Err_FilenameBTN1
-                mdi2010.CmnDialogOpen.ShowDialog()
+                If mdi2010.CmnDialogOpen.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Function
                 mdi2010.CmnDialogSave.FileName = mdi2010.CmnDialogOpen.FileName
                 fstrGetPathName = mdi2010.CmnDialogOpen.FileName
                 '------------------------------------------------------------------------------------------------------------------------
@@ -196,7 +196,7 @@ Partial Module MainAndSub
                 mdi2010.CmnDialogOpen.ShowReadOnly = False
                 mdi2010.CmnDialogSave.OverwritePrompt = True
                 On Error GoTo Err_FilenameBTN1
-                mdi2010.CmnDialogSave.ShowDialog()
+                If mdi2010.CmnDialogSave.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Function
                 mdi2010.CmnDialogOpen.FileName = mdi2010.CmnDialogSave.FileName
                 fstrGetPathName = mdi2010.CmnDialogOpen.FileName
             Case 8
@@ -216,7 +216,7 @@ Partial Module MainAndSub
                 mdi2010.CmnDialogOpen.ShowReadOnly = False
                 mdi2010.CmnDialogSave.OverwritePrompt = True
                 On Error GoTo Err_FilenameBTN1
-                mdi2010.CmnDialogOpen.ShowDialog()
+                If mdi2010.CmnDialogOpen.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Function
                 mdi2010.CmnDialogSave.FileName = mdi2010.CmnDialogOpen.FileName
                 fstrGetPathName = mdi2010.CmnDialogOpen.FileName
             Case 13
@@ -233,7 +233,7 @@ Partial Module MainAndSub
                 mdi2010.CmnDialogOpen.CheckPathExists = True
                 mdi2010.CmnDialogOpen.ShowReadOnly = False
                 On Error GoTo Err_FilenameBTN1
-                mdi2010.CmnDialogOpen.ShowDialog()
+                If mdi2010.CmnDialogOpen.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Function
                 mdi2010.CmnDialogSave.FileName = mdi2010.CmnDialogOpen.FileName
                 fstrGetPathName = mdi2010.CmnDialogOpen.FileName
             Case 14
@@ -250,7 +250,7 @@ Partial Module MainAndSub
                 mdi2010.CmnDialogOpen.CheckPathExists = True
                 mdi2010.CmnDialogOpen.ShowReadOnly = False
                 On Error GoTo Err_FilenameBTN1
-                mdi2010.CmnDialogOpen.ShowDialog()
+                If mdi2010.CmnDialogOpen.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Function
                 mdi2010.CmnDialogSave.FileName = mdi2010.CmnDialogOpen.FileName
                 fstrGetPathName = mdi2010.CmnDialogOpen.FileName
         End Select

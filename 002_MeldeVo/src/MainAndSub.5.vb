@@ -129,7 +129,7 @@ Partial Module MainAndSub
         ' Sized for numbers up to gintClass + 1 and enlarged when a class holds a larger number.
         ReDim TranTBL(gintClass + 1)
         For idx = 1 To gintClass
-            If Class_Renamed(idx).intNum > gintClass + 1 Then
+            If Class_Renamed(idx).intNum > UBound(TranTBL) Then
                 ReDim Preserve TranTBL(Class_Renamed(idx).intNum)
             End If
             ' For example, classes numbered 3, 1, 2 give TranTBL(3)=1, TranTBL(1)=2 and
@@ -184,7 +184,7 @@ Partial Module MainAndSub
         ' through the same table before the windows refresh.
         ReDim TranTBL(gintRoom + 1)
         For idx = 1 To gintRoom
-            If Room(idx).intNum > gintRoom + 1 Then
+            If Room(idx).intNum > UBound(TranTBL) Then
                 ReDim Preserve TranTBL(Room(idx).intNum)
             End If
             TranTBL(Room(idx).intNum) = idx
@@ -236,7 +236,7 @@ Partial Module MainAndSub
         ' Teacher numbers are held only by lessons and selections here.
         ReDim TranTBL(gintTeach + 1)
         For idx = 1 To gintTeach
-            If Teach(idx).intNum > gintTeach + 1 Then
+            If Teach(idx).intNum > UBound(TranTBL) Then
                 ReDim Preserve TranTBL(Teach(idx).intNum)
             End If
             TranTBL(Teach(idx).intNum) = idx
@@ -323,6 +323,7 @@ Partial Module MainAndSub
                                 InClass2(idx).DDHH(intDAY, intHR).intHOPT(intIN) = InClass2(idx).DDHH(intDAY, intHR).intHOPT(intWORK(intIN))
                             Next
                         End If
+                        InClass(idx).DDHH(intDAY, intHR).intNum(0) = intWORK(0)
                     End If
                 Next
                 ' Rooms, lessons and teachers get the same translate-and-compact pass as classes.
@@ -346,6 +347,7 @@ Partial Module MainAndSub
                                 InRoom2(idx).DDHH(intDAY, intHR).intHOPT(intIN) = InRoom2(idx).DDHH(intDAY, intHR).intHOPT(intWORK(intIN))
                             Next
                         End If
+                        InRoom(idx).DDHH(intDAY, intHR).intNum(0) = intWORK(0)
                     End If
                 Next
                 For idx = 1 To gintLesson
@@ -368,6 +370,7 @@ Partial Module MainAndSub
                                 InLesson2(idx).DDHH(intDAY, intHR).intHOPT(intIN) = InLesson2(idx).DDHH(intDAY, intHR).intHOPT(intWORK(intIN))
                             Next
                         End If
+                        InLesson(idx).DDHH(intDAY, intHR).intNum(0) = intWORK(0)
                     End If
                 Next
                 For idx = 1 To gintTeach
@@ -390,6 +393,7 @@ Partial Module MainAndSub
                                 InTeach2(idx).DDHH(intDAY, intHR).intHOPT(intIN) = InTeach2(idx).DDHH(intDAY, intHR).intHOPT(intWORK(intIN))
                             Next
                         End If
+                        InTeach(idx).DDHH(intDAY, intHR).intNum(0) = intWORK(0)
                     End If
                 Next
             Next

@@ -26,7 +26,7 @@ Partial Module MainAndSub
         ' TranTBL maps each old session number to its new position j. For example, sessions
         ' numbered 2, 5 and 7 become 1, 2 and 3, with TranTBL(5) = 2. Unused entries stay 0.
         For j = 1 To gintSJyugyo
-            If Sentaku(j).intNum > gintSJyugyo + 1 Then
+            If Sentaku(j).intNum > UBound(TranTBL) Then
                 ' Grows the table so the largest old number has an index; Preserve keeps the
                 ' mappings already written.
                 ReDim Preserve TranTBL(0 To Sentaku(j).intNum)
@@ -68,6 +68,7 @@ Partial Module MainAndSub
                                 InClass2(i).DDHH(k, h).intHOPT(s) = InClass2(i).DDHH(k, h).intHOPT(DciSu(s))
                             Next
                         End If
+                        InClass(i).DDHH(k, h).intNum(0) = DciSu(0)
                         ' (Class)次の人に移行
                     End If
                 Next i
@@ -93,6 +94,7 @@ Partial Module MainAndSub
                                 InRoom2(i).DDHH(k, h).intHOPT(s) = InRoom2(i).DDHH(k, h).intHOPT(DciSu(s))
                             Next
                         End If
+                        InRoom(i).DDHH(k, h).intNum(0) = DciSu(0)
                         ' (Room)次の人に移行
                     End If
                 Next i
@@ -118,6 +120,7 @@ Partial Module MainAndSub
                                 InLesson2(i).DDHH(k, h).intHOPT(s) = InLesson2(i).DDHH(k, h).intHOPT(DciSu(s))
                             Next
                         End If
+                        InLesson(i).DDHH(k, h).intNum(0) = DciSu(0)
                         ' (Lesson)次の人に移行
                     End If
                 Next i
@@ -143,6 +146,7 @@ Partial Module MainAndSub
                                 InTeach2(i).DDHH(k, h).intHOPT(s) = InTeach2(i).DDHH(k, h).intHOPT(DciSu(s))
                             Next
                         End If
+                        InTeach(i).DDHH(k, h).intNum(0) = DciSu(0)
                         ' (Teach)次の人に移行
                     End If
                 Next i
@@ -167,7 +171,7 @@ Partial Module MainAndSub
         Call SetMousePtr(gintMOUSE_HOURGLASS)
         ReDim TranTBL(0 To gintLesson + 1)
         For i = 1 To gintLesson
-            If Lesson(i).intNum > gintLesson + 1 Then
+            If Lesson(i).intNum > UBound(TranTBL) Then
                 ReDim Preserve TranTBL(0 To Lesson(i).intNum)
             End If
             ' Same old-to-new table as for sessions, indexed by the old lesson number.
@@ -232,7 +236,7 @@ Partial Module MainAndSub
 
         For i = 1 To [iS]
             strC = Mid(strS, i, 1)
-            If strC <> "　" And strC <> " " And strC <> "" Then
+            If strC <> "　" And strC <> " " And strC <> vbTab Then
                 fsMTrim = fsMTrim & strC
             End If
         Next

@@ -11,8 +11,8 @@ Partial Module MainAndSub
         Dim i As Short
         Dim j As Short
 
-        ReDim Class_Renamed(1)
         If gintClass = 0 Then
+            ReDim Class_Renamed(1)
             ReDim InClass(1)
             ReDim InClass2(1)
         End If
@@ -58,6 +58,7 @@ Partial Module MainAndSub
                 gintClass = gintClass + 1
                 ReDim Preserve InClass(gintClass)
                 ReDim Preserve InClass2(gintClass)
+                ReDim Preserve Class_Renamed(gintClass)
                 ' Lets the form repaint during a long build, but other event handlers may run
                 ' while the arrays are half updated.
                 System.Windows.Forms.Application.DoEvents()
@@ -117,6 +118,7 @@ Partial Module MainAndSub
                 gintClass = gintClass + 1
                 ReDim Preserve InClass(gintClass)
                 ReDim Preserve InClass2(gintClass)
+                ReDim Preserve Class_Renamed(gintClass)
                 System.Windows.Forms.Application.DoEvents()
                 Class_Renamed(gintClass).intNum = gintClass : Class_Renamed(gintClass).strName = o & strH & s
                 Class_Renamed(gintClass).strName1 = StrConv(Class_Renamed(gintClass).strName, vbNarrow) : Class_Renamed(gintClass).strName2 = StrConv(o & s, vbNarrow)
@@ -320,7 +322,7 @@ Partial Module MainAndSub
                                             hi = hi + 1
                                             If SOK = 0 Then
                                                 SOK = 1
-                                                If Sentaku(e).JYU.intJnum(SYURYO) = Sentaku(e).JYU.intKnum(SYURYO) Then
+                                                If Sentaku(e).JYU.intJnum(i) = Sentaku(e).JYU.intKnum(i) Then
                                                     NOKORISJ = NOKORISJ + 1
                                                 End If
                                             End If

@@ -96,6 +96,7 @@ Partial Module MainAndSub
         comb1.AddItem("", 0)
         j = 0
         If Not (定義.gintTeach > 0) Then
+            comb1.Enabled = blnEnable
             Exit Sub
         End If
         For lngCount = 1 To 定義.gintTeach

@@ -458,9 +458,10 @@ Module 定義
         End Function
         Public Function Clones() As tblCRLT
             Dim RETC As tblCRLT
-            ' MemberwiseClone does not copy the jFlg array, so the clone and the source refer to
-            ' the same array, and a write through either shows in both.
+            ' MemberwiseClone does not copy the jFlg array, so it is cloned next and the clone
+            ' and the source each keep their own array.
             RETC = Me.MemberwiseClone
+            If Me.jFlg IsNot Nothing Then RETC.jFlg = CType(Me.jFlg.Clone, Char())
             Return RETC
         End Function
     End Structure
@@ -601,8 +602,8 @@ Module 定義
 
             RETG = Me.MemberwiseClone
             RETG.iOPT.iNM = CType(Me.iOPT.iNM.Clone, Integer(,))
-            ' Each entry goes through tblCRLT.Clones, so the array of entries is new but each jFlg
-            ' array is still shared with the source.
+            ' Each entry goes through tblCRLT.Clones, so the array of entries is new and each jFlg
+            ' array is copied as well.
             RETG.CRLT = Array.ConvertAll(Of tblCRLT, tblCRLT)(CRLT, Function(fcrlt As tblCRLT)
                                                                        Return fcrlt.Clones
                                                                    End Function)
@@ -727,23 +728,23 @@ Module 定義
             If strName Is Nothing Then
                 strName = New String(" "c, 16)
             Else
-                strName.PadRight(16)
+                strName = strName.PadRight(16)
             End If
             If strName1 Is Nothing Then
                 strName1 = New String(" "c, 16)
             Else
-                strName1.PadRight(16)
+                strName1 = strName1.PadRight(16)
             End If
             If strName2 Is Nothing Then
                 strName2 = New String(" "c, 8)
             Else
-                strName2.PadRight(8)
+                strName2 = strName2.PadRight(8)
             End If
         End Sub
         Public Function Clones() As tblJYUGYO
             Dim RETj As tblJYUGYO
             RETj = Me.MemberwiseClone
-            RETj.iOPT.iNM = Me.iOPT.iNM
+            If Me.iOPT.iNM IsNot Nothing Then RETj.iOPT.iNM = CType(Me.iOPT.iNM.Clone, Integer(,))
             RETj.CRLT = Me.CRLT.Clones
             RETj.JYU = tJYUClones(Me.JYU)
 
@@ -949,7 +950,7 @@ Module 定義
     ''' </summary>
     Public Sub InitDef(ByRef strct As Object)
         Dim ifrdh4 As Integer
-        For ifrdh4 = 0 To UBound(strct) - 1
+        For ifrdh4 = 0 To UBound(strct)
             strct(ifrdh4).Initialize()
         Next
 

@@ -264,11 +264,13 @@ Public Class DBDataGridView : Inherits DataGridView
             ElseIf WCBoardtext.Length > 2 AndAlso WCBoardtext(WCBoardtext.Length - 1) = vbLf Then
                 If WCBoardtext(WCBoardtext.Length - 2) = vbCr Then
                     WCBoardtext = WCBoardtext.Remove((WCBoardtext.Length - 2), 2)
+                Else
+                    WCBoardtext = WCBoardtext.Remove((WCBoardtext.Length - 1), 1)
                 End If
             End If
 
-            ' Rows split on CR only, and LF is removed, so LF-only text reads as one row.
-            Dim ClipRows As String() = WCBoardtext.Replace(vbLf, "").Split(CChar(vbCr))
+            ' Rows split on CRLF, CR or LF alone.
+            Dim ClipRows As String() = WCBoardtext.Replace(vbCr & vbLf, vbCr).Replace(vbLf, vbCr).Split(CChar(vbCr))
             ' Only tabs separate fields, so a value holding a comma stays in one cell.
             Dim RowsDT As String()() = Array.ConvertAll(Of String, String())(ClipRows, Function(strs) strs.Split(CChar(vbTab)))
             '選択範囲を取得

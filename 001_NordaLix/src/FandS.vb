@@ -193,9 +193,9 @@ Partial Public Module FandS
     Public Function DGVClipPrepare(ByRef cntDGV As DBDataGridView, ByRef ClipRows() As String) As Boolean
         DGVClipPrepare = False
         If Clipboard.ContainsText Then
-            ' Split on vbCrLf alone, so text copied with a trailing CRLF gives a final empty line,
-            ' and so one extra row.
-            ClipRows = Split(Clipboard.GetText(), vbCrLf)
+            ' Split on CRLF or LF alone, so text copied with a trailing line end gives a final empty
+            ' line, and so one extra row.
+            ClipRows = Split(Replace(Clipboard.GetText(), vbCrLf, vbLf), vbLf)
             Array.ForEach(Of String)(ClipRows, Sub(str) Replace(str, vbLf, ""))
             Array.ForEach(Of String)(ClipRows, Sub(str) Replace(str, vbCr, ""))
             DGVClipPrepare = True

@@ -65,6 +65,7 @@ Partial Module MainAndSub
                                 InClass2(N).DDHH(ii, i).intHOPT(z) = InClass2(N).DDHH(ii, i).intHOPT(WAZA(z))
                             Next z
                         End If
+                        InClass(N).DDHH(ii, i).intNum(0) = WAZA(0)
                     End If
                 Next N
                 For N = 1 To gintRoom
@@ -92,6 +93,7 @@ Partial Module MainAndSub
                                 InRoom2(N).DDHH(ii, i).intHOPT(z) = InRoom2(N).DDHH(ii, i).intHOPT(WAZA(z))
                             Next z
                         End If
+                        InRoom(N).DDHH(ii, i).intNum(0) = WAZA(0)
                     End If
                 Next N
                 For N = 1 To gintLesson '単元
@@ -119,6 +121,7 @@ Partial Module MainAndSub
                                 InLesson2(N).DDHH(ii, i).intHOPT(z) = InLesson2(N).DDHH(ii, i).intHOPT(WAZA(z))
                             Next z
                         End If
+                        InLesson(N).DDHH(ii, i).intNum(0) = WAZA(0)
                     End If
                 Next N
 
@@ -147,6 +150,7 @@ Partial Module MainAndSub
                                 InTeach2(N).DDHH(ii, i).intHOPT(z) = InTeach2(N).DDHH(ii, i).intHOPT(WAZA(z))
                             Next z
                         End If
+                        InTeach(N).DDHH(ii, i).intNum(0) = WAZA(0)
                     End If
                 Next N
             Next i
@@ -168,7 +172,7 @@ Partial Module MainAndSub
         If BackFLG = 0 Then sItteS(0)
         ReDim TranTBL(BintSjyugyo + 1)
         For N = 1 To BintSjyugyo
-            If Sentaku(N).intNum > (gintSJyugyo + 1) Then
+            If Sentaku(N).intNum > UBound(TranTBL) Then
                 ReDim Preserve TranTBL(Sentaku(N).intNum + 1)
             End If
             TranTBL(Sentaku(N).intNum) = N : Sentaku(N).intNum = N
@@ -199,6 +203,7 @@ Partial Module MainAndSub
                                 InClass2(N).DDHH(ii, i).intHOPT(z) = InClass2(N).DDHH(ii, i).intHOPT(WAZA(z))
                             Next z
                         End If
+                        InClass(N).DDHH(ii, i).intNum(0) = WAZA(0)
                     End If
                 Next N
                 For N = 1 To gintRoom
@@ -222,6 +227,7 @@ Partial Module MainAndSub
                                 InRoom2(N).DDHH(ii, i).intHOPT(z) = InRoom2(N).DDHH(ii, i).intHOPT(WAZA(z))
                             Next z
                         End If
+                        InRoom(N).DDHH(ii, i).intNum(0) = WAZA(0)
                     End If
                 Next N
                 For N = 1 To gintLesson '単元
@@ -245,6 +251,7 @@ Partial Module MainAndSub
                                 InLesson2(N).DDHH(ii, i).intHOPT(z) = InLesson2(N).DDHH(ii, i).intHOPT(WAZA(z))
                             Next z
                         End If
+                        InLesson(N).DDHH(ii, i).intNum(0) = WAZA(0)
                     End If
                 Next N
 
@@ -269,6 +276,7 @@ Partial Module MainAndSub
                                 InTeach2(N).DDHH(ii, i).intHOPT(z) = InTeach2(N).DDHH(ii, i).intHOPT(WAZA(z))
                             Next z
                         End If
+                        InTeach(N).DDHH(ii, i).intNum(0) = WAZA(0)
                     End If
                 Next N
             Next i
@@ -347,7 +355,7 @@ Partial Module MainAndSub
         If N <> 0 Then
             For ii = 1 To N
                 strP = Mid(strS, ii, 1)
-                If strP <> "　" And strP <> " " And strP <> "" Then
+                If strP <> "　" And strP <> " " And strP <> vbTab Then
                     Wfsmtrim = Wfsmtrim + strP
                 End If
             Next ii

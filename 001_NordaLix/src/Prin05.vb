@@ -388,6 +388,7 @@ Partial Module prin
                 ' The body size is saved here and restored after the comment, so the next class
                 ' draws with it.
                 gBakFontSize = PFont.Size      '現在の文字ポイント保存
+                PBrush = Brushes.Black
                 PFont = New Font(PFont.FontFamily, gHEADFontSize, PFont.Style)
                 PrintXY.X = WKX + gintzahyoX
                 ' The total sits one row below the last printed period, gintPrnHmax + 1.

@@ -315,6 +315,7 @@ Partial Friend Class frmTenav2
                 Disp1(i, j, fRGuide(i, j, TeDDS.sSJ, TeDDS.sJJ), P1)
             Next j
         Next i
+        P1.Dispose()
         Pic1.Visible = True
     End Sub
 
@@ -332,6 +333,7 @@ Partial Friend Class frmTenav2
                 Disp1(i, j, fRGuide(i, j, TeDDS.sSJ, TeDDS.sJJ), P1)
             Next j
         Next i
+        P1.Dispose()
     End Sub
 #End Region
 
@@ -488,7 +490,7 @@ Partial Friend Class frmTenav2
             Case 0
                 Hiritu = Hiritu - 1
                 Diff2 = ymax2 * Hiritu / 5
-                Do While xmax2 = Int((15 * Me.Width - 650) / Diff2 - 1)
+                Do While xmax2 = Int((15 * Me.Width - 650) / Diff2 - 1) / 15
                     Hiritu = Hiritu - 1
                     Diff2 = ymax2 * Hiritu / 5
                 Loop

@@ -270,7 +270,7 @@ Partial Friend Class frmTenav2
 
                 ' Only the upper bound is checked before vRoomNo is indexed. A header row gives
                 ' index 0 and is rejected by the sRR check below.
-                If (1 - curOptLesyMS - Ystart) * (curOptLesyMS <> 0) > gintRoom Then
+                If (1 - curOptLesyMS - Ystart) * (curOptLesyMS <> 0) > vRoomNo(0, 0) Then
                     Call sTeTCRTClear(TeDDS)
                     Exit Sub
                 End If

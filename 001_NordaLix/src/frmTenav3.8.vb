@@ -184,6 +184,7 @@ Partial Friend Class frmTenav3
                     End If
                     ' Clearing the guard and leaving here skips the tooltip part for the whole
                     ' drag.
+                    g.Dispose()
                     bMYfl = False
                     Exit Sub
                 End If
@@ -411,6 +412,7 @@ Partial Friend Class frmTenav3
             End If
             ' Clears an error swallowed by Resume Next so it does not remain in Err for later
             ' code.
+            g.Dispose()
             Err.Clear()
 
             bMYfl = False

@@ -126,10 +126,10 @@ Partial Module prin
 										Case 2 : s3 = fstrHead(Class_Renamed(Sentaku(SS).CRLT(x).intC).strName2, s2)
 									End Select
 									
-									' An earlier entry with the same id whose field, chosen by
-									' iCRLTFlg, matches iCRLT blanks this name.
+									' An earlier entry of this period with the same id whose field,
+									' chosen by iCRLTFlg, matches iCRLT blanks this name.
 									For Y = 1 To x - 1
-										If Sentaku(SS).CRLT(x).intC = Sentaku(SS).CRLT(Y).intC Then
+										If Sentaku(SS).CRLT(x).intC = Sentaku(SS).CRLT(Y).intC And Mid(Sentaku(SS).CRLT(Y).jFlg, JNKoma, 1) = "○" Then
 											Select Case iCRLTFlg
 												Case 4
 													If iCRLT = Sentaku(SS).CRLT(Y).intT Then s3 = ""
@@ -191,7 +191,7 @@ Partial Module prin
 									End Select
 									
 									For Y = 1 To x - 1
-										If Sentaku(SS).CRLT(x).intR = Sentaku(SS).CRLT(Y).intR Then
+										If Sentaku(SS).CRLT(x).intR = Sentaku(SS).CRLT(Y).intR And Mid(Sentaku(SS).CRLT(Y).jFlg, JNKoma, 1) = "○" Then
 											Select Case iCRLTFlg
 												Case 4
 													If iCRLT = Sentaku(SS).CRLT(Y).intT Then s3 = ""

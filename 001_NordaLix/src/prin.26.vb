@@ -114,9 +114,11 @@ Partial Module prin
         For WKintRecx = 1 To WKintPrnOptRoom(0).iNum
 
             intRoomFlg = WKintPrnOptRoom(WKintRecx).iNum
-            intRecx = intRecx + 1
-            ' The menu numbers every listed room, counting 1 upward in list order.
-            PrintLine(intFl, "<A href=" & Chr(34) & strNAMEF & Right("000" & Trim(intRecx), 3) & "." & strEXTF & Chr(34) & " target=" & Chr(34) & "mainA" & Chr(34) & ">" & Trim(Room(intRoomFlg).strName) & "</A><br>")
+            If gintPrnOptRoom(intRoomFlg).FLG = 1 Then
+                intRecx = intRecx + 1
+                ' The menu numbers only flagged rooms, 1 upward in list order, as the pages do.
+                PrintLine(intFl, "<A href=" & Chr(34) & strNAMEF & Right("000" & Trim(intRecx), 3) & "." & strEXTF & Chr(34) & " target=" & Chr(34) & "mainA" & Chr(34) & ">" & Trim(Room(intRoomFlg).strName) & "</A><br>")
+            End If
         Next WKintRecx
         PrintLine(intFl, "<br>")
         Print(intFl, "　" & "<A href=" & Chr(34) & gstrHTMLHome & Chr(34) & "target=" & Chr(34) & "_top" & Chr(34) & ">戻る</A><br>" & "<p>")

@@ -239,10 +239,11 @@ L_Cancel:
 
         'ファイルオープン
         fileNo = FreeFile()
-        ' Only FileOpen is covered by ErrorHandler. Errors while writing go back to the caller.
+        ' Only FileOpen is covered by ErrorHandler. Errors while writing close the file at L1 and
+        ' go back to the caller.
         On Error GoTo ErrorHandler
         FileOpen(fileNo, PfilemyPath, OpenMode.Output)
-        On Error GoTo 0
+        On Error GoTo L1
         'ファイル書き込み
 
         WriteLine(fileNo, "＜選択授業毎の授業設定＞") 'タイトル
@@ -293,6 +294,10 @@ L_Cancel:
         FileClose(fileNo)
         If GBolTextFile = True Then MsgBox(printEnd, , "終了")
         Exit Sub
+L1:
+        Dim exWrite As Exception = Err.GetException()
+        FileClose(fileNo)
+        Throw exWrite
 ErrorHandler:
         '処理するエラーの種類によって処理を分岐  
         Select Case Err.Number

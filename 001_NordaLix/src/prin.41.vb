@@ -30,13 +30,13 @@ Partial Module prin
 
         intFN = FreeFile()
 
-        ' Only FileOpen is covered by errExit. Errors raised while writing are not handled in this
-        ' routine.
+        ' Only FileOpen is covered by errExit. Errors raised while writing close the file at L1
+        ' and go to the caller.
         On Error GoTo errExit
 
         FileOpen(intFN, strPathName, OpenMode.Output)
 
-        On Error GoTo 0
+        On Error GoTo L1
 
         WriteLine(intFN, "＜教室の授業時間割一覧＞")
 
@@ -178,6 +178,10 @@ Partial Module prin
         End If
 
         Exit Sub
+L1:
+        Dim exWrite As Exception = Err.GetException()
+        FileClose(intFN)
+        Throw exWrite
 ' Only a failed FileOpen reaches here, so there is no open file to close.
 errExit:
 
@@ -270,9 +274,9 @@ errExit:
         ' page width. For example, size 12, a 40-character title and width 500 need two steps,
         ' ending at 7.68. The original size is kept in gBakFontSize and restored afterwards.
         Do Until PFont.Size * (Len(gstrTitles) + 12) * 1 <= PPEV.PageBounds.Width * 0.8
-            PFont = New Font(PFont.FontFamily,
+            sSwapPFont(New Font(PFont.FontFamily,
                                            PFont.Size * 0.8F,
-                                           PFont.Style)
+                                           PFont.Style))
 
         Loop
         gHEADFontSize = PFont.Size
@@ -311,9 +315,9 @@ errExit:
 
         End If
 
-        PFont = New Font(PFont.FontFamily,
+        sSwapPFont(New Font(PFont.FontFamily,
                                            gBakFontSize,
-                                           PFont.Style)
+                                           PFont.Style))
 
 
         ii = 0
@@ -350,9 +354,9 @@ errExit:
         PrintXY = PrintXY + kaishiSNG
 
         If gintLetters > 2 Then
-            PFont = New Font(PFont.FontFamily,
+            sSwapPFont(New Font(PFont.FontFamily,
                                                gBakFontSize,
-                                               PFont.Style)
+                                               PFont.Style))
             If gintNNoPage = 0 Or gintNNoPage <> 0 And gintNNoPageT <> 0 Then
                 e.DrawString("教室名",
                         PFont, PBrush,
@@ -364,9 +368,9 @@ errExit:
                         PrintXY.X, PrintXY.Y)
             End If
 
-            PFont = New Font(PFont.FontFamily,
+            sSwapPFont(New Font(PFont.FontFamily,
                                                gBakFontSize,
-                                               PFont.Style)
+                                               PFont.Style))
         End If
 
         For Ci = 1 To i

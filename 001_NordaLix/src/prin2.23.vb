@@ -415,10 +415,6 @@ Partial Module prin2
         ' Exit here so a successful run does not fall into the error handler.
         Exit Sub
 prnKekaEnd:
-        On Error Resume Next
-        ' Closes the file number so a failed export does not leave it open.
-        FileClose(j)
-
         Select Case Err.Number
             Case 53
                 MsgBox("指定されたファイルが見つかりません。", MsgBoxStyle.Exclamation, "エラー")
@@ -453,6 +449,10 @@ prnKekaEnd:
                 MsgBox("保存の作業中にエラーが起きました。エラー原因を取り除いて、やり直してください。", MsgBoxStyle.Exclamation, "エラー")
                 Err.Clear()
         End Select
+
+        On Error Resume Next
+        ' Closes the file number so a failed export does not leave it open.
+        FileClose(j)
 
     End Sub
 

@@ -44,9 +44,9 @@ Partial Module prin2
 
         If (gintPageSizeFlg = 1) Or (gintWidthSizeFlg = 1) Then
             ' Days per page = (page width - both side margins - the label column) / column width /
-            ' periods. Here CInt rounds, while Int below truncates. The +0.001 stops a quotient
-            ' such as 2.9999 from dropping a whole day under Int.
-            gintPageYobiSu = CInt(((PPEV.PageBounds.Width _
+            ' periods. The +0.001 stops a quotient such as 2.9999 from dropping a whole day under
+            ' Int.
+            gintPageYobiSu = Int(((PPEV.PageBounds.Width _
                              - gintRPriterYokoyo / 0.254 * 2 _
                              - gintzahyoX * gintLetters) / _
                                (gintzahyoX * gintLetters + 2) / gintHour) + 0.001)
@@ -63,7 +63,7 @@ Partial Module prin2
         If (gintPageSizeFlg = 1) Or (gintWidthSizeFlg = 1) Then
             ' Rows per page = (height - both margins - three header lines - 1) / row height, minus
             ' one row. The row height is xpage lines plus 2.
-            gintPageClsSu = CInt((PPEV.PageBounds.Height _
+            gintPageClsSu = Int((PPEV.PageBounds.Height _
                             - gintRPriterTateyo / 0.254 * 2 _
                             - gintzahyoY * 3 - 1) / _
                              ((gintzahyoY * xpage + 2))) - 1

@@ -23,13 +23,17 @@ Public Class LineSControl
     End Sub
     ''' <summary>
     ''' LineColor and LineWidth are read only here and in New, so changes show after the next
-    ''' resize. New Bitmap throws when Width or Height is 0.
+    ''' resize. A zero Width or Height keeps the previous image.
     ''' </summary>
     Protected Overrides Sub OnSizeChanged(e As EventArgs)
         MyBase.OnSizeChanged(e)
+        If Width <= 0 OrElse Height <= 0 Then Return
+        Dim oldImage As Image = BackgroundImage
         BackgroundImage = New Bitmap(Width, Height)
-        Dim g As Graphics = Graphics.FromImage(Me.BackgroundImage)
-        g.DrawRectangle(New Pen(LineColor, LineWidth), LineWidth, LineWidth, Width - LineWidth * 2, Height - LineWidth * 2)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
+        Using g As Graphics = Graphics.FromImage(Me.BackgroundImage), p As New Pen(LineColor, LineWidth)
+            g.DrawRectangle(p, LineWidth, LineWidth, Width - LineWidth * 2, Height - LineWidth * 2)
+        End Using
     End Sub
 
 End Class

@@ -445,9 +445,11 @@ Module 定義
         End Function
 
         Public Function Clones() As CellFlags
-            ' MemberwiseClone copies the four integers and Sequence, but only the FlagChars
-            ' reference, so the copy and the original point at one character array.
-            Return DirectCast(Me.MemberwiseClone(), CellFlags)
+            ' MemberwiseClone copies the four integers and Sequence; FlagChars is cloned, so the copy
+            ' keeps its own character array.
+            Dim RETC As CellFlags = DirectCast(Me.MemberwiseClone(), CellFlags)
+            If FlagChars IsNot Nothing Then RETC.FlagChars = CType(FlagChars.Clone(), Char())
+            Return RETC
         End Function
 
     End Structure
@@ -631,23 +633,23 @@ Module 定義
             If strName Is Nothing Then
                 strName = New String(" "c, 16)
             Else
-                strName.PadRight(16)
+                strName = strName.PadRight(16)
             End If
             If strName1 Is Nothing Then
                 strName1 = New String(" "c, 16)
             Else
-                strName1.PadRight(16)
+                strName1 = strName1.PadRight(16)
             End If
             If strName2 Is Nothing Then
                 strName2 = New String(" "c, 8)
             Else
-                strName2.PadRight(8)
+                strName2 = strName2.PadRight(8)
             End If
         End Sub
 
         Public Function Clones() As LectureRecord
             Dim TMPJYG As LectureRecord = DirectCast(Me.MemberwiseClone(), LectureRecord)
-            TMPJYG.iOPT.Cells = iOPT.Cells
+            If iOPT.Cells IsNot Nothing Then TMPJYG.iOPT.Cells = CType(iOPT.Cells.Clone(), Integer(,))
             TMPJYG.CellFlags = CellFlags.Clones()
             TMPJYG.Counts = tJYUClones(Counts)
             Return TMPJYG

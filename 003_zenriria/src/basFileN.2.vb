@@ -30,7 +30,7 @@ Partial Module basFileN
                     Exit For
                 Else
                     '初期設定がない場合は、取得された最初のプリンタを初期設定にする
-                    If (PrinterSetNT.gstrRDevName = Nothing OrElse PrinterSetNT.gstrRDevName = "") AndAlso DeviceName <> "" Then
+                    If (PrinterSetNT.gstrRDevName = Nothing OrElse PrinterSetNT.gstrRDevName = "") AndAlso DeviceName <> "" AndAlso strFirstItem = "" Then
                         strFirstItem = DeviceName
 
                     End If

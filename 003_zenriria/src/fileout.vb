@@ -511,15 +511,15 @@ NewFileEnd:
 			PINFHelp.FileName = gstrAplPath & "\詳細ガイド.pdf"
 			PINFHelp.WindowStyle = ProcessWindowStyle.Normal
 			PRCHelp.StartInfo = PINFHelp
-			PRCHelp.Start()
+			If PRCHelp.Start() Then
+				' Stored so the next call can find this viewer by its process name. Start gives
+				' False when a running viewer took the guide, and then no process name is read.
+				GstrNameOfHelpP = PRCHelp.ProcessName
 
-			' Stored so the next call can find this viewer by its process name. Any failure
-			' here, including reading the process name, ends in the Catch.
-			GstrNameOfHelpP = PRCHelp.ProcessName
-
-			Call SaveSetting("cyvibex", "USER",
-							 "NameOfHelp",
-							 GstrNameOfHelpP)
+				Call SaveSetting("cyvibex", "USER",
+								 "NameOfHelp",
+								 GstrNameOfHelpP)
+			End If
 
 		Catch ex As Exception
 			PRCHelp = Nothing

@@ -1840,7 +1840,7 @@ Friend Class frmLessonS
 
                     '自動的に作成
 
-                    If _txtName_1.Text = "" Or _txtName_1.Text = "新規" Or _txtName_1.Text = stTMP Then
+                    If _txtName_1.Text = "" Or _txtName_1.Text = "新規" Or _txtName_1.Text = stTMP Or _txtName_1.Text = Trim(VB.Left(fsMTrim(stTMP) & "    ", 4)) Then
 
                         ' The text is padded to 4 characters and trimmed again, so a shorter
                         ' result stays whole. "ab" becomes "ab    ", which is cut to 4 characters
@@ -1848,7 +1848,7 @@ Friend Class frmLessonS
                         _txtName_1.Text = Trim(VB.Left(fsMTrim(_txtName_0.Text) & "    ", 4))
                         Lesson(lNO).strName1 = Trim(_txtName_1.Text)
 
-                        If _txtName_2.Text = "" Or _txtName_2.Text = "新規" Or _txtName_2.Text = StrConv(stTMP, vbNarrow) Then
+                        If _txtName_2.Text = "" Or _txtName_2.Text = "新規" Or _txtName_2.Text = StrConv(stTMP, vbNarrow) Or _txtName_2.Text = StrConv(Trim(VB.Left(fsMTrim(stTMP) & "    ", 4)), vbNarrow) Then
                             _txtName_2.Text = StrConv(_txtName_1.Text, vbNarrow)
                             Lesson(lNO).strName2 = Trim(_txtName_2.Text)
 

@@ -1695,18 +1695,19 @@ Partial Friend Class frmRoomS
                     _txtName_0.Text = Trim(_txtName_0.Text)
                     Room(rNO).strName = Trim(_txtName_0.Text)
                     ' A new name also rewrites the first abbreviation when it is empty, still "新規"
-                    ' or still equal to the old name. An abbreviation edited by hand is kept.
+                    ' or still equal to the old name or the one made from it. An abbreviation edited
+                    ' by hand is kept.
                     If _txtName_1.Text = "" Or _txtName_1.Text = "新規" _
-                    Or _txtName_1.Text = txtName0Tmp Then
+                    Or _txtName_1.Text = txtName0Tmp Or _txtName_1.Text = Trim(Strings.Left(fsMTrim(txtName0Tmp) & "    ", 4)) Then
                         ' Padding with four spaces and taking four characters keeps at most four.
                         ' Trim then drops the padding from shorter names.
                         _txtName_1.Text = Trim(Strings.Left(fsMTrim(_txtName_0.Text) & "    ", 4))
                         Room(rNO).strName1 = Trim(_txtName_1.Text)
                         ' The second abbreviation follows only when the first was rewritten, and
                         ' it becomes the half-width form of the first. It is compared with the
-                        ' half-width old name.
+                        ' half-width old name and the half-width abbreviation made from it.
                         If _txtName_2.Text = "" Or _txtName_2.Text = "新規" _
-                        Or _txtName_2.Text = StrConv(txtName0Tmp, VbStrConv.Narrow) Then
+                        Or _txtName_2.Text = StrConv(txtName0Tmp, VbStrConv.Narrow) Or _txtName_2.Text = StrConv(Trim(Strings.Left(fsMTrim(txtName0Tmp) & "    ", 4)), VbStrConv.Narrow) Then
                             _txtName_2.Text = StrConv(_txtName_1.Text, VbStrConv.Narrow)
                             Room(rNO).strName2 = Trim(_txtName_2.Text)
                         End If

@@ -166,6 +166,7 @@ Friend Class frmTeianV
     Sub frmTeianV_Paint(ByVal eventSender As System.Object)
         Dim m As Integer
         Dim p As Integer
+        If RedPen IsNot Nothing Then RedPen.Dispose()
         RedPen = New Pen(Color.Red, PenWid)
         ' nm blocks re-entry. Setting Width or Height below raises Resize, which calls this
         ' procedure again. While nm is True the nested call returns at once, and nm is cleared
@@ -189,6 +190,8 @@ Friend Class frmTeianV
             ' an earlier error. nm is reset before Close so the flag is not left set.
             nm = False
             Me.Close()
+            Me.ResumeLayout(False)
+            Exit Sub
         End If
         XX = Int((15 * Me.Width - 60 / GSngSysFntHRatio) / (ViewXpT3V * 1.05))
         yy = Int((15 * Me.Height - 920 / GSngSysFntHRatio) / (ViewYpT3V * 1.05))
@@ -517,6 +520,7 @@ ABAND:
             End If
         Next m
 
+        g.Dispose()
         nn = False
     End Sub
 
@@ -629,6 +633,7 @@ ABAND:
                 Next W
             End If
         Next m
+        g.Dispose()
         nn = False
     End Sub
 
@@ -752,6 +757,7 @@ ABAND:
                 Next W
             End If
         Next m
+        g.Dispose()
         np = False
     End Sub
 
@@ -875,6 +881,7 @@ ABAND:
                 Next W
             End If
         Next m
+        g.Dispose()
         nq = False
     End Sub
 End Class

@@ -185,8 +185,8 @@ Partial Friend Class frmTestV
         For CntL = 1 To gintClass
             ' Only classes whose name ends in "試験時間割" get a slot. Grid position comes from J1, not
             ' CntL, so skipped classes leave no gaps.
-            If J1 >= CurPoint And J1 < CurPoint + Pcount Then
-                If Microsoft.VisualBasic.Right(Trim(Class_Renamed(CntL).strName), 5) = "試験時間割" Then
+            If Microsoft.VisualBasic.Right(Trim(Class_Renamed(CntL).strName), 5) = "試験時間割" Then
+                If J1 >= CurPoint And J1 < CurPoint + Pcount Then
                     Picture1(CntL).Font = CFontSize(Picture1(CntL).Font, fonSZ * 7 / 20)
                     Picture1(CntL).Width = 0.1 * 10 / 15 * ViewXpVT
                     Picture1(CntL).Height = 0.1 * 10 / 15 * ViewYpVT
@@ -202,11 +202,10 @@ Partial Friend Class frmTestV
                     RemoveHandler Picture1(CntL).DoubleClick, AddressOf Picture1_DoubleClick
                     AddHandler Picture1(CntL).DoubleClick, AddressOf Picture1_DoubleClick
 
-                    J1 = J1 + 1
-
                 Else
                     Picture1(CntL).Visible = False
                 End If
+                J1 = J1 + 1
             Else
                 Picture1(CntL).Visible = False
 
@@ -431,6 +430,7 @@ Partial Friend Class frmTestV
             Next Gwk2
         Next Gwk1
 
+        g.Dispose()
         busy = False
         Application.DoEvents()
 

@@ -30,15 +30,14 @@ Partial Friend Class mdi2019
         Call subUNLoadWithoutME("frmCName")
         Select Case fTuduki(BGIndex)
             Case 0 '自己解答
-                ' When gintGuideMSG is nonzero, no message or log line is written here. A
-                ' completed run then opens the overview directly (YesNo = 6), and an interrupted
-                ' one opens nothing.
+                ' When gintGuideMSG is nonzero, no message is shown here. A completed run then
+                ' opens the overview directly (YesNo = 6), and an interrupted one opens nothing.
+                If gintCHUDAN = 0 Then
+                    fmLOG.Text1.Text = fmLOG.Text1.Text + vbCrLf & "時間割作成を完了しました" & vbCrLf
+                Else
+                    fmLOG.Text1.Text = fmLOG.Text1.Text + vbCrLf & "時間割作成を中断しました" & vbCrLf
+                End If
                 If gintGuideMSG = 0 Then
-                    If gintCHUDAN = 0 Then
-                        fmLOG.Text1.Text = fmLOG.Text1.Text + vbCrLf & "時間割作成を完了しました" & vbCrLf
-                    Else
-                        fmLOG.Text1.Text = fmLOG.Text1.Text + vbCrLf & "時間割作成を中断しました" & vbCrLf
-                    End If
                     If gintCHUDAN = 0 Then
                         If gintSINTYOK <= 0 Then
                             YesNo = MsgBox("時間割作成を完了しました。一覧表示をおこないますか？", MsgBoxStyle.YesNo, "時間割作成")

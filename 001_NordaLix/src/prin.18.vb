@@ -22,10 +22,10 @@ Partial Module prin
 
         ' 結果をテキストファイルに書き込み
         On Error GoTo GerrorE        '130422
-        ' Passing False overwrites any existing file. Only this open is covered by GerrorE. Once
-        ' On Error GoTo 0 runs, errors while writing go up to the caller.
+        ' Passing False overwrites any existing file. Only this open is covered by GerrorE. Errors
+        ' while writing go to L1, which closes the file and passes the error on to the caller.
         GObjTextWriter = New System.IO.StreamWriter(strFileName, False, System.Text.Encoding.Default)
-        On Error GoTo 0             '130422
+        On Error GoTo L1
 
         GObjTextWriter.WriteLine("＜残り駒＞")
         GObjTextWriter.WriteLine("""授業ＩＤ"",""選択授業"",""先生名"",""科目名"",""クラス名"",""教室名""")
@@ -82,6 +82,10 @@ Partial Module prin
         ' shows it.
         If GBolTextFile Then MsgBox(printEnd, , "終了")
         Exit Sub         '130422
+L1:
+        Dim exWrite As Exception = Err.GetException()
+        GObjTextWriter.Close()
+        Throw exWrite
 
 GerrorE:            '130422
         ' Each case clears the error and falls through to End Sub, so a failed open writes
@@ -145,10 +149,10 @@ GerrorE:            '130422
         ' 結果をテキストファイルに書き込み
         iintPtr = FreeFile()        '130422
         On Error GoTo GerrorF        '130422
-        ' OpenMode.Output replaces any existing file. Only this open is guarded, and later write
-        ' errors go to the caller.
+        ' OpenMode.Output replaces any existing file. Only this open goes to GerrorF; later write
+        ' errors go to L1, which closes the file and passes the error on to the caller.
         FileOpen(iintPtr, strFileName, OpenMode.Output)     '130422
-        On Error GoTo 0             '130422
+        On Error GoTo L1
 
         WriteLine(iintPtr, "＜残り駒＞")
         WriteLine(iintPtr, "授業ＩＤ", "選択授業", "先生名", "科目名", "クラス名", "教室名")
@@ -194,6 +198,10 @@ GerrorE:            '130422
         FileClose(iintPtr)
         If GBolTextFile Then MsgBox(printEnd, , "終了")
         Exit Sub            '130422
+L1:
+        Dim exWrite As Exception = Err.GetException()
+        FileClose(iintPtr)
+        Throw exWrite
 
 GerrorF:            '130422
         Select Case Err.Number      '130422

@@ -43,7 +43,7 @@ Partial Module prin
 		' Resume. Every other case shows a message and the routine ends with no file written.
 		On Error GoTo errfileopen
 		FileOpen(NewFile, str_Renamed, OpenMode.Output)
-		On Error GoTo 0
+		On Error GoTo L1
 		
 		
 		
@@ -189,6 +189,10 @@ Partial Module prin
 		End If
 		
 		Exit Sub
+L1:
+		Dim exWrite As Exception = Err.GetException()
+		FileClose(NewFile)
+		Throw exWrite
 		
 errfileopen:
 		Select Case Err.Number

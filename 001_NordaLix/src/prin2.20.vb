@@ -441,6 +441,7 @@ L1000:
                 ' The cell font size is kept so it can be restored after the totals line at the
                 ' title size.
                 gBakFontSize = prin.PFont.Size
+                prin.PBrush = System.Drawing.Brushes.Black
                 prin.PFont = New Drawing.Font(prin.PFont.FontFamily, gHEADFontSize, prin.PFont.Style)
                 prin.PrintXY.X = kaishiSNG.Width + gintzahyoX
                 ' One row below the last period row.

@@ -179,6 +179,7 @@ Partial Friend Class frmTenall2
         For I = 0 To XMAX
             Disp2(I, j, GS)
         Next
+        GS.Dispose()
 
     End Sub
     Private Sub subXDisp()
@@ -193,6 +194,7 @@ Partial Friend Class frmTenall2
                 Disp1(I, J, GS)
             Next
         Next
+        GS.Dispose()
 
 
     End Sub

@@ -120,7 +120,7 @@ Partial Class frmTenall2
         If XMAX <= 0 Then XMAX = 1
         If XMAX > Narabi Then XMAX = Narabi
         If (15 * Me.Height - 2380) - Ydiff <= 0 Or Ydiff <= 2 Or (Ydiff * 4) > Me.Height Then
-            Ydiff = ((Me.ClientRectangle.Height - 159) / (YMAX + 1.0F)) / 15
+            Ydiff = ((Me.ClientRectangle.Height - 159) / (YMAX + 1.0F))
         End If
 
         aida = (Ydiff * 0.04)

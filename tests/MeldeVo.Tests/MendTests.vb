@@ -1,4 +1,4 @@
-''' <summary>Faults mended in 002: electives in an old .idd, and unplaced periods in the band slide.</summary>
+''' <summary>Faults mended in 002: electives in an old .idd, unplaced periods in the band slide, and a cancelled Save As.</summary>
 Public Class MendTests
     <Fact>
     Sub OldIddWithElectivesReadsEachElectiveAndItsPlacement()
@@ -45,5 +45,16 @@ Public Class MendTests
         Dim pieces = Enumerable.Range(1, AIgogo.NOKORI(0).intNum).Select(Function(n) AIgogo.NOKORI(n)).Where(Function(k) k.Ktype = 0 AndAlso k.intNum = 1).ToList()
         Assert.Equal(2, pieces.Count)
         Assert.All(pieces, Sub(k) Assert.Equal(1, CInt(k.intLEN)))
+    End Sub
+
+    <Fact>
+    Sub CancelInSaveAsLeavesTheOpenFileAsItWas()
+        Dim ide As String = CopyData("small.ide")
+        StartBehindCheck(ide)
+        Dim before As Byte() = File.ReadAllBytes(ide)
+        定義.gintUpdateFlg = 1
+        Answering(AddressOf Forms.mdi2010.menuSaveAs.PerformClick, "Cancel")
+        Assert.Equal(before, File.ReadAllBytes(ide))
+        Assert.Equal(1, CInt(定義.gintUpdateFlg))
     End Sub
 End Class

@@ -669,6 +669,27 @@ Public Class AIMenuTests
     End Sub
 
     <Fact>
+    Public Sub RoomRowsPastTheRoomCountActOnTheirPiece()
+        ' 1年1組's room takes two lessons at a time, so the room rows of frmTenav2 are 1年1組's room
+        ' twice and then 1年2組's room in row 3, past the count of rooms; 駒はずし on its 月3 piece
+        ' (2組国語).
+        Room(1).intLEN = 2
+        PlaceAll()
+        ShowList()
+        CallHandler(NordaLix.My.Forms.frmTenall2, "Command11_Click")
+        Dim teach = NordaLix.My.Forms.frmTenav2
+        Try
+            teach.Option1(2).Checked = True
+            RightClick(3, 1, 3, teach)
+            Assert.Equal({3, 2}, {TeMigi.sJJ, TeMigi.sRR})
+            Main.pop1Hazusi.PerformClick()
+            Assert.Equal({0, 0, 10}, Piece(3, 1))
+        Finally
+            teach.Option1(1).Checked = True
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LeftPieceStripProposesAPeriodAndPlacesIt()
         PlaceAll()
         JUGYO(2).JYU.intDnum(2) = 0 : JUGYO(2).JYU.intHnum(2) = 0

@@ -88,6 +88,25 @@ Public Class EventTests
         End Try
     End Sub
 
+    ' Text with LF line ends, as other programs copy it, pastes one line a row.
+    <Fact>
+    Public Sub JyugyoPasteOfLfLinesFillsOneRowEach()
+        LoadStart()
+        Dim f = NordaLix.My.Forms.frmJyugyo
+        f.Show()
+        Application.DoEvents()
+        Try
+            f.grdJyu.ClearSelection()
+            f.grdJyu(1, 1).Selected = True
+            Clipboard.SetText("国語" & vbLf & "数学" & vbLf)
+            f.grdJyu.PasteData(1)
+            Assert.Equal("国語", f.grdJyu(1, 1).Value)
+            Assert.Equal("数学", f.grdJyu(1, 2).Value)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub TenallFullViewButtonShowsAllRowsAndColumns()
         LoadStart()

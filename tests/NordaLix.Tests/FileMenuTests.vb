@@ -386,6 +386,153 @@ Public Class FileMenuTests
         End Try
     End Sub
 
+    ' The teacher timetable's total line (合計) counts each teacher's own hours: with 国語 made a
+    ' lesson that is not counted, 山田's page shows its hours as ＋他 and 佐藤's page, printed
+    ' after it, shows none. 54 prints the moved lessons (振替分), here all of them, as none was
+    ' placed when the file was read.
+    <Theory>
+    <InlineData(4)>
+    <InlineData(54)>
+    Public Sub TeacherTimetablePrintCountsEachTeachersOwnOtherHours(ByVal kind As Integer)
+        OpenIde("file_small.ide")
+        Dim kokugo As Integer = Enumerable.Range(1, gintLesson).First(Function(i) Trim(Lesson(i).strName) = "国語")
+        Lesson(kokugo).intNOCount = 1
+        Dim hn = HnTeach
+        If kind = 54 Then HnTeach = Enumerable.Range(0, HnTeach.Length).Select(Function(i) New tblIN(True)).ToArray()
+        Dim sizeFlags = {gintPageSizeFlg, gintPageSizeFlg2, gintPrintNPP}
+        Try
+            AnswerBoxes(DialogResult.OK, Sub() CallHandler(Main, "menuInsatuS_Click"))
+            Dim settei = NordaLix.My.Forms.fmdcPrnSettei
+            settei.optSenakuPrn1(kind).Checked = True
+            ' One timetable a sheet (the size fixed, 1 a page), so 佐藤 starts a new sheet.
+            Assert.True(settei.CheckSIZE.Enabled)
+            settei.CheckSIZE.CheckState = CheckState.Checked
+            AnswerBoxes(DialogResult.OK, Sub() settei._comPrnSetOK_1.PerformClick())
+            Dim pick = NordaLix.My.Forms.fmdcPrnFrm1
+            Assert.True(pick.Visible)
+            AnswerBoxes(DialogResult.OK, Sub() pick._comSenPrn1_2.PerformClick())
+            AnswerBoxes(DialogResult.OK, Sub() pick._comSenPrn1_0.PerformClick())
+            Dim preview = NordaLix.My.Forms.frmPreView
+            Assert.True(preview.Visible)
+
+            Dim pdfs As String = "/root/PDF"
+            Dim known = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs), New String() {})
+            Dim ok As FieldInfo = GetType(PrintDialog).GetField("accept_button", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Dim boxes = AnswerBoxes(DialogResult.OK, Sub() WhenOpen(Function() CType(ok.GetValue(Main.CmnDialogPrint), Button)?.FindForm(), Sub(dialog) dialog.AcceptButton.PerformClick(), Sub() preview._Command2_0.PerformClick()))
+            Assert.Contains("印刷が終了しました", boxes)
+            ' Other jobs may print to the same folder meanwhile; this job's file is the new one that
+            ' holds ＋他, as no other job marks a lesson not counted.
+            Dim pdfText = Function(file As String) As String
+                              Using p = System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo("pdftotext", """" & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                                  Dim read As String = p.StandardOutput.ReadToEnd()
+                                  p.WaitForExit()
+                                  Return read
+                              End Using
+                          End Function
+            Dim text As String = ""
+            For i = 1 To 60
+                If Directory.Exists(pdfs) Then text = If(Directory.GetFiles(pdfs).Except(known).Select(pdfText).FirstOrDefault(Function(t) t.Contains("＋他") And t.Contains("佐藤")), "")
+                If text <> "" Then Exit For
+                Threading.Thread.Sleep(500)
+            Next
+            ' 山田's page first, then 佐藤's: ＋他 only once, on 山田's total.
+            Dim sato As Integer = text.IndexOf("佐藤")
+            Assert.True(text.IndexOf("山田") >= 0 And sato > text.IndexOf("山田"), text)
+            Assert.Contains("＋他", text.Substring(0, sato))
+            Assert.DoesNotContain("＋他", text.Substring(sato))
+        Finally
+            Lesson(kokugo).intNOCount = 0
+            HnTeach = hn
+            gintPageSizeFlg = sizeFlags(0) : gintPageSizeFlg2 = sizeFlags(1) : gintPrintNPP = sizeFlags(2)
+            gintPrinter = False
+            CloseChildren()
+        End Try
+    End Sub
+
+    ' クラス一覧 (8) and 教室一覧 (11) printed down the days (縦), with a comment typed in the layout
+    ' window: the comment comes below the timetable, past the page's top margin as the cells are.
+    <Theory>
+    <InlineData(8)>
+    <InlineData(11)>
+    Public Sub ListDownTheDaysPrintsTheCommentBelowTheTable(ByVal kind As Integer)
+        OpenIde("file_small.ide")
+        Dim render As Func(Of String, Bitmap) =
+            Function(comment)
+                AnswerBoxes(DialogResult.OK, Sub() CallHandler(Main, "menuInsatuS_Click"))
+                Dim settei = NordaLix.My.Forms.fmdcPrnSettei
+                settei.optSenakuPrn1(kind).Checked = True
+                settei.ChkTate.CheckState = CheckState.Checked
+                settei._comPrnSetOK_5.PerformClick()
+                Dim layout = NordaLix.My.Forms.fmdcPrnSetteiT
+                layout.CheckKobetu.CheckState = CheckState.Unchecked
+                layout.TextCMT.Text = comment
+                GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(layout.TextCMT, New Object() {EventArgs.Empty})
+                AnswerBoxes(DialogResult.OK, Sub() settei._comPrnSetOK_1.PerformClick())
+                Dim all As Button, show As Button
+                If kind = 8 Then
+                    all = NordaLix.My.Forms.fmdcPrnFrm2._comSenPrn2_2 : show = NordaLix.My.Forms.fmdcPrnFrm2._comSenPrn2_0
+                Else
+                    all = NordaLix.My.Forms.fmdcPrnFrm5._comSenPrn5_2 : show = NordaLix.My.Forms.fmdcPrnFrm5._comSenPrn5_0
+                End If
+                AnswerBoxes(DialogResult.OK, Sub() all.PerformClick())
+                AnswerBoxes(DialogResult.OK, Sub() show.PerformClick())
+                Dim preview = NordaLix.My.Forms.frmPreView
+                preview.PicPreview.Refresh()
+                Application.DoEvents()
+                Dim pages = CType(GetType(PrintPreviewControl).GetField("page_infos", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(preview.PicPreview), PreviewPageInfo())
+                Dim page As New Bitmap(pages(0).Image)
+                CloseChildren()
+                Return page
+            End Function
+        Try
+            Dim plain As Bitmap = render("")
+            Dim commented As Bitmap = render("■■■■■■■■")
+            Dim tableBottom, commentTop As Integer
+            commentTop = plain.Height
+            For y = 0 To plain.Height - 1
+                For x = 0 To plain.Width - 1
+                    If plain.GetPixel(x, y).GetBrightness() < 0.5 Then tableBottom = y
+                    If commentTop = plain.Height AndAlso plain.GetPixel(x, y) <> commented.GetPixel(x, y) Then commentTop = y
+                Next
+            Next
+            Assert.True(commentTop < plain.Height, "no comment drawn")
+            Assert.True(commentTop > tableBottom, "comment from " & commentTop & ", table down to " & tableBottom)
+        Finally
+            gintCMTFlg = 0
+            gstrCMT = ""
+            gintTateFlg = 0
+            CloseChildren()
+        End Try
+    End Sub
+
+    ' 科目一覧 with すべての項目を印刷する on Data/file_small.ide: the few subjects of a day block
+    ' share one page, so the preview of page 1 knows of no second page.
+    <Fact>
+    Public Sub SubjectListAllItemsKeepsTheSubjectsOnOnePage()
+        OpenIde("file_small.ide")
+        Try
+            AnswerBoxes(DialogResult.OK, Sub() CallHandler(Main, "menuInsatuS_Click"))
+            Dim settei = NordaLix.My.Forms.fmdcPrnSettei
+            settei._optSenakuPrn1_12.Checked = True
+            settei.ChkTate.CheckState = CheckState.Unchecked
+            settei.CheckPrnALL.CheckState = CheckState.Checked
+            AnswerBoxes(DialogResult.OK, Sub() settei._comPrnSetOK_1.PerformClick())
+            Dim pick = NordaLix.My.Forms.fmdcPrnFrm6
+            Assert.True(pick.Visible)
+            pick._comSenPrn2_2.PerformClick()
+            Assert.Empty(AnswerBoxes(DialogResult.OK, Sub() pick._comSenPrn2_0.PerformClick()))
+            Dim preview = NordaLix.My.Forms.frmPreView
+            Assert.True(preview.Visible)
+            preview.PicPreview.Refresh()
+            Application.DoEvents()
+            Assert.True(WKPrnTable(0).iNum > 1, "subjects " & WKPrnTable(0).iNum)
+            Assert.Equal(1, gintMAXPage)
+        Finally
+            gintPRNALLFLG = 0
+            CloseChildren()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub TextOutputWritesClassTimetableAndNameList()
         OpenIde("file_small.ide")
@@ -470,6 +617,36 @@ Public Class FileMenuTests
                                          End Sub)
             Dim fields = Lines(file).Single(Function(l) l.Split(":"c)(4) = "選択A").Split(":"c)
             Assert.Equal("4③", fields(3))
+        Finally
+            CloseChildren()
+        End Try
+    End Sub
+
+    ' 教室時間割 text output of 普通教室 on Data/lesson_base.ide, 国語's second period put on 火1
+    ' beside 選択A, the group given by its name only (授業名のみ, 該当分のみ, 内訳も出力する): the
+    ' cell keeps the lesson before the group's name.
+    <Fact>
+    Public Sub RoomTimetableOutputKeepsTheLessonBeforeAGroupName()
+        OpenIde("lesson_base.ide")
+        JUGYO(1).JYU.intDnum(2) = 2 : JUGYO(1).JYU.intHnum(2) = 1
+        sJSSETALL(True)
+        Dim file As String = TempPath("rooms.txt")
+        Try
+            AnswerBoxes(DialogResult.OK, Sub() Main.menuTEXTS.PerformClick())
+            Dim settei = NordaLix.My.Forms.fmdcPrnSettei1
+            Dim pick = NordaLix.My.Forms.fmdcPrnFrm5
+            settei.CheckMoji.CheckState = CheckState.Unchecked
+            settei._Option3_10.Checked = True
+            settei._OptSen_0.Checked = True
+            settei._OptsenM_1.Checked = True
+            settei.CheckSuchi.CheckState = CheckState.Checked
+            Dim boxes = AnswerBoxes(DialogResult.OK, Sub()
+                                                         settei._comPrnSetOK_2.PerformClick()
+                                                         pick._comSenPrn5_2.PerformClick()
+                                                         ChooseFile(Main.CmnDialogSave, file, Sub() pick._comSenPrn5_0.PerformClick())
+                                                     End Sub)
+            Assert.Contains("ファイルへの出力が終了しました", boxes)
+            Assert.Contains(Lines(file), Function(l) l.StartsWith("""1"",""国語"",""国語 選択A"""))
         Finally
             CloseChildren()
         End Try

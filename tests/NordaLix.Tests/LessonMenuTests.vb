@@ -72,6 +72,28 @@ Public Class LessonMenuTests
         Assert.Contains("削除するべき残り駒がありません", AnswerBoxes(DialogResult.OK, Sub() Main.menuJugyoDelNokori_Click(Nothing, EventArgs.Empty)))
     End Sub
 
+    ' A blank elective group, added with no rows yet, stays when the left pieces are deleted, and so
+    ' does the elective before it.
+    <Fact>
+    Public Sub DeleteLeftPiecesKeepsABlankElective()
+        Main.menuSjyugyo_Click(Nothing, EventArgs.Empty)
+        Dim f As frmSJyugyo = NordaLix.My.Forms.frmSJyugyo
+        Application.DoEvents()
+        Dim nm As frmSName = NordaLix.My.Forms.frmSName
+        WhenLoaded(nm, Sub()
+                           nm._TextName_0.Text = "選択B"
+                           nm.ComboN.SelectedIndex = 2
+                           nm.Check1.CheckState = CheckState.Checked
+                           nm.ComboS.SelectedIndex = 0
+                           AnswerBoxes(DialogResult.Yes, Sub() nm._Command1_1.PerformClick())
+                       End Sub, Sub() f._Command3_1.PerformClick())
+        Assert.Equal(2, gintSJyugyo)
+        AnswerBoxes(DialogResult.Yes, Sub() Main.menuJugyoDelNokori_Click(Nothing, EventArgs.Empty))
+        Assert.Equal({2, 1}, {gintJyugyo, JUGYO(1).JYU.numMAX})
+        Assert.Equal({"2", "選択B"}, {CStr(gintSJyugyo), Trim(Sentaku(2).strName)})
+        Assert.Equal({1, 1}, {InC(1, 2, 1), InC(2, 2, 1)})
+    End Sub
+
     <Fact>
     Public Sub DeleteAllLessonsEmptiesTheTimetable()
         AnswerBoxes(DialogResult.No, Sub() Main.menuJugyoDel_Click(Nothing, EventArgs.Empty))

@@ -689,6 +689,25 @@ Public Class SettingsMenuTests
         Assert.Equal(0, Teach(1).iOPT.iNM(1, 2))
     End Sub
 
+    ' 先生: renaming a teacher again renews the short names made from the longer old name, and a
+    ' trailing space typed after the name is trimmed in one undo step.
+    <Fact>
+    Public Sub TeacherRenameRenewsTheShortNamesMadeFromTheOldName()
+        main.menuTeach_Click(Nothing, EventArgs.Empty)
+        Dim tiles As frmTeachA = NordaLix.My.Forms.frmTeachA
+        tiles.Picture1_DoubleClick(tiles.Picture1(1), EventArgs.Empty)
+        Dim detail As frmTeachS = main.MdiChildren.OfType(Of frmTeachS).Single()
+        detail._txtName_0.Text = "山田太郎先生"
+        Assert.Equal("山田太郎", Trim(Teach(1).strName1))
+        detail._txtName_0.Text = "佐藤花子先生"
+        Assert.Equal({"佐藤花子先生", "佐藤花子"}, {Trim(Teach(1).strName), Trim(Teach(1).strName1)})
+        ' A short name edited by hand stays.
+        detail._txtName_1.Text = "さとう"
+        Dim steps As Integer = TesuCNT
+        detail._txtName_0.Text = "佐藤先生 "
+        Assert.Equal({"佐藤先生", "さとう", CStr(steps + 1)}, {Trim(Teach(1).strName), Trim(Teach(1).strName1), CStr(TesuCNT)})
+    End Sub
+
     ' 先生の詳細 with a single teacher: 前へ wraps round to that same teacher, and the window the
     ' user works in stays open.
     <Fact>

@@ -1881,13 +1881,7 @@ im1:
                                     InClass2(i4).DDHH(wD, wH).intHOPT(wC) = InClass2(i4).DDHH(wD, wH).intHOPT(newi(wC))
                                 Next wC
                             End If
-                            For wC = newi(0) + 1 To wLo
-                                InClass(i4).DDHH(wD, wH).intNum(wC) = 0
-                                InClass(i4).DDHH(wD, wH).intKnum(wC) = 0
-                                InClass2(i4).DDHH(wD, wH).intJnum(wC) = 0
-                                InClass2(i4).DDHH(wD, wH).intHOPT(wC) = Class_Renamed(i4).iOPT.iNM(wD, wH)
-                            Next wC
-                            InClass(i4).DDHH(wD, wH).intNum(0) = newi(0)
+                            sCutTail(InClass(i4).DDHH(wD, wH), InClass2(i4).DDHH(wD, wH), newi(0), wLo, Class_Renamed(i4).iOPT.iNM(wD, wH))
                         End If
                     End If
 
@@ -1916,13 +1910,7 @@ im1:
                                     InRoom2(i5).DDHH(wD, wH).intHOPT(wC) = InRoom2(i5).DDHH(wD, wH).intHOPT(newi(wC))
                                 Next wC
                             End If
-                            For wC = newi(0) + 1 To wLo
-                                InRoom(i5).DDHH(wD, wH).intNum(wC) = 0
-                                InRoom(i5).DDHH(wD, wH).intKnum(wC) = 0
-                                InRoom2(i5).DDHH(wD, wH).intJnum(wC) = 0
-                                InRoom2(i5).DDHH(wD, wH).intHOPT(wC) = 0
-                            Next wC
-                            InRoom(i5).DDHH(wD, wH).intNum(0) = newi(0)
+                            sCutTail(InRoom(i5).DDHH(wD, wH), InRoom2(i5).DDHH(wD, wH), newi(0), wLo, 0)
                         End If
                     End If
 
@@ -1951,13 +1939,7 @@ im1:
                                     InLesson2(i3).DDHH(wD, wH).intHOPT(wC) = InLesson2(i3).DDHH(wD, wH).intHOPT(newi(wC))
                                 Next wC
                             End If
-                            For wC = newi(0) + 1 To wLo
-                                InLesson(i3).DDHH(wD, wH).intNum(wC) = 0
-                                InLesson(i3).DDHH(wD, wH).intKnum(wC) = 0
-                                InLesson2(i3).DDHH(wD, wH).intJnum(wC) = 0
-                                InLesson2(i3).DDHH(wD, wH).intHOPT(wC) = 0
-                            Next wC
-                            InLesson(i3).DDHH(wD, wH).intNum(0) = newi(0)
+                            sCutTail(InLesson(i3).DDHH(wD, wH), InLesson2(i3).DDHH(wD, wH), newi(0), wLo, 0)
                         End If
                     End If
 
@@ -1986,13 +1968,7 @@ im1:
                                     InTeach2(i2).DDHH(wD, wH).intHOPT(wC) = InTeach2(i2).DDHH(wD, wH).intHOPT(newi(wC))
                                 Next wC
                             End If
-                            For wC = newi(0) + 1 To wLo
-                                InTeach(i2).DDHH(wD, wH).intNum(wC) = 0
-                                InTeach(i2).DDHH(wD, wH).intKnum(wC) = 0
-                                InTeach2(i2).DDHH(wD, wH).intJnum(wC) = 0
-                                InTeach2(i2).DDHH(wD, wH).intHOPT(wC) = 0
-                            Next wC
-                            InTeach(i2).DDHH(wD, wH).intNum(0) = newi(0)
+                            sCutTail(InTeach(i2).DDHH(wD, wH), InTeach2(i2).DDHH(wD, wH), newi(0), wLo, 0)
                         End If
                     End If
 
@@ -2079,13 +2055,7 @@ im1:
                                         InClass2(i4).DDHH(wD, wH).intHOPT(wC) = InClass2(i4).DDHH(wD, wH).intHOPT(newi(wC))
                                     Next wC
                                 End If
-                                For wC = newi(0) + 1 To wLo
-                                    InClass(i4).DDHH(wD, wH).intNum(wC) = 0
-                                    InClass(i4).DDHH(wD, wH).intKnum(wC) = 0
-                                    InClass2(i4).DDHH(wD, wH).intJnum(wC) = 0
-                                    InClass2(i4).DDHH(wD, wH).intHOPT(wC) = Class_Renamed(i4).iOPT.iNM(wD, wH)
-                                Next wC
-                                InClass(i4).DDHH(wD, wH).intNum(0) = newi(0)
+                                sCutTail(InClass(i4).DDHH(wD, wH), InClass2(i4).DDHH(wD, wH), newi(0), wLo, Class_Renamed(i4).iOPT.iNM(wD, wH))
                             End If
                         End If
 
@@ -2114,13 +2084,7 @@ im1:
                                         InRoom2(i5).DDHH(wD, wH).intHOPT(wC) = InRoom2(i5).DDHH(wD, wH).intHOPT(newi(wC))
                                     Next wC
                                 End If
-                                For wC = newi(0) + 1 To wLo
-                                    InRoom(i5).DDHH(wD, wH).intNum(wC) = 0
-                                    InRoom(i5).DDHH(wD, wH).intKnum(wC) = 0
-                                    InRoom2(i5).DDHH(wD, wH).intJnum(wC) = 0
-                                    InRoom2(i5).DDHH(wD, wH).intHOPT(wC) = 0
-                                Next wC
-                                InRoom(i5).DDHH(wD, wH).intNum(0) = newi(0)
+                                sCutTail(InRoom(i5).DDHH(wD, wH), InRoom2(i5).DDHH(wD, wH), newi(0), wLo, 0)
                             End If
                         End If
 
@@ -2149,13 +2113,7 @@ im1:
                                         InLesson2(i3).DDHH(wD, wH).intHOPT(wC) = InLesson2(i3).DDHH(wD, wH).intHOPT(newi(wC))
                                     Next wC
                                 End If
-                                For wC = newi(0) + 1 To wLo
-                                    InLesson(i3).DDHH(wD, wH).intNum(wC) = 0
-                                    InLesson(i3).DDHH(wD, wH).intKnum(wC) = 0
-                                    InLesson2(i3).DDHH(wD, wH).intJnum(wC) = 0
-                                    InLesson2(i3).DDHH(wD, wH).intHOPT(wC) = 0
-                                Next wC
-                                InLesson(i3).DDHH(wD, wH).intNum(0) = newi(0)
+                                sCutTail(InLesson(i3).DDHH(wD, wH), InLesson2(i3).DDHH(wD, wH), newi(0), wLo, 0)
                             End If
                         End If
 
@@ -2184,13 +2142,7 @@ im1:
                                         InTeach2(i2).DDHH(wD, wH).intHOPT(wC) = InTeach2(i2).DDHH(wD, wH).intHOPT(newi(wC))
                                     Next wC
                                 End If
-                                For wC = newi(0) + 1 To wLo
-                                    InTeach(i2).DDHH(wD, wH).intNum(wC) = 0
-                                    InTeach(i2).DDHH(wD, wH).intKnum(wC) = 0
-                                    InTeach2(i2).DDHH(wD, wH).intJnum(wC) = 0
-                                    InTeach2(i2).DDHH(wD, wH).intHOPT(wC) = 0
-                                Next wC
-                                InTeach(i2).DDHH(wD, wH).intNum(0) = newi(0)
+                                sCutTail(InTeach(i2).DDHH(wD, wH), InTeach2(i2).DDHH(wD, wH), newi(0), wLo, 0)
                             End If
                         End If
 
@@ -2211,6 +2163,17 @@ im1:
     '------------------------------------------------------------------------------------------
     '　　選択可能なものフラグをセットする
     '------------------------------------------------------------------------------------------
+    Sub sCutTail(ByRef D As tblINDH, ByRef D2 As tblINDH2, ByVal Cnt As Integer, ByVal wLo As Integer, ByVal HOPT As Integer)
+        ' Clears the entries Cnt + 1 to wLo left behind once the survivors are moved down, gives
+        ' them the free-cell code HOPT, and stores the new count Cnt.
+        For wC = Cnt + 1 To wLo
+            D.intNum(wC) = 0
+            D.intKnum(wC) = 0
+            D2.intJnum(wC) = 0
+            D2.intHOPT(wC) = HOPT
+        Next wC
+        D.intNum(0) = Cnt
+    End Sub
     Sub sAllFlgSET(ByVal Lockflg As Integer, ByRef strSW As String)
 
         ' iLock holds two flags, the units digit and the tens digit. Each digit of Lockflg that is

@@ -262,9 +262,9 @@ Module basCommon
     '  Windows/95 vs. Windows NT is desired.
     '---------------------------------------------------------------------
     Public Function IsWindowsNT() As Boolean
-        ' True when the bit with value 2 is set in the major version. Major 6 (binary 110) gives
-        ' True, and major 5 (binary 101) gives False.
-        IsWindowsNT = ((basCommon.GetWinPlatform() And 2) <> 0)
+        ' True when the platform reported by Environment.OSVersion is the NT family, whatever the
+        ' major version.
+        IsWindowsNT = (System.Environment.OSVersion.Platform = System.PlatformID.Win32NT)
     End Function
     '---------------------------------------------------------------------
     '  SetMousePtr

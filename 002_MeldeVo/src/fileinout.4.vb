@@ -40,7 +40,7 @@ Partial Module fileinout
         Dim fwriter As StreamWriter = New StreamWriter(FileName, False, System.Text.Encoding.GetEncoding("shift_jis"))
         ' The format's lines end in CR LF, which funGetIdeFile splits on, on every platform.
         fwriter.NewLine = vbCrLf
-        fwriter.WriteLine("2000,0,0,""" & Format(Today, "yyyy/MM/dd") & """,""" & Format(TimeOfDay, "hh:mm:ss") & """," & 0)
+        fwriter.WriteLine("2000,0,0,""" & Format(Today, "yyyy/MM/dd") & """,""" & Format(TimeOfDay, "HH:mm:ss") & """," & 0)
         ' Set as soon as the header line is written, so they change even when a later write fails.
         gSavedDate = Today
         gSavedTime = TimeOfDay
@@ -213,13 +213,22 @@ Partial Module fileinout
         '-----<エラー　ルーチン>-----
 ErrESC:
         ' This check runs on every entry to the handler, before the retry count is looked at.
-        If TypeOf Err.GetException() Is UnauthorizedAccessException Then MsgBox("このフォルダにはアクセス権限がありません。保存をやり直してください。", MsgBoxStyle.Exclamation, "エラー")
-        ' The return value is the error number unless a Retry choice below sets it back to 0.
+        If TypeOf Err.GetException() Is UnauthorizedAccessException Then
+            MsgBox("このフォルダにはアクセス権限がありません。保存をやり直してください。", MsgBoxStyle.Exclamation, "エラー")
+            funPutIdeFile = Err.Number
+            gstrDESTPATH = gstrDataFileName
+            Err.Clear()
+            If fwriter IsNot Nothing Then fwriter.Close()
+            bol1 = False
+            Exit Function
+        End If
+        ' The return value is the error number unless a retry sets it back to 0.
         funPutIdeFile = Err.Number
         ' Resume reruns the statement that failed. icount covers the whole call, not one
         ' statement, so after five resumes any further error falls through to the messages below.
         If icount < 5 Then
             icount += 1
+            funPutIdeFile = 0
             Err.Clear()
             Resume
         End If
@@ -269,8 +278,8 @@ ErrESC:
                 MsgBox("保存の作業中にエラーが起きました。エラー原因を取り除いて、保存をやり直してください。", MsgBoxStyle.Exclamation, "エラー")
                 gstrDESTPATH = gstrDataFileName
                 Err.Clear()
-                If fwriter IsNot Nothing Then fwriter.Close()
         End Select
+        If fwriter IsNot Nothing Then fwriter.Close()
         ' Cleared so that later saves are not blocked.
         bol1 = False
         Exit Function

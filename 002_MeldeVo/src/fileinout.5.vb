@@ -43,7 +43,7 @@ Partial Module fileinout
         FileOpen(FileNo, FileName, OpenMode.Output)
         'Header
         '2000	Version, (dummy), Backup-Count, Saved date, Saved time, Mode
-        WriteLine(FileNo, 2000, 0, 0, VB.Format(VB.Today, "yyyy/MM/dd"), VB.Format(VB.TimeOfDay, "hh:mm:ss"), 0)
+        WriteLine(FileNo, 2000, 0, 0, VB.Format(VB.Today, "yyyy/MM/dd"), VB.Format(VB.TimeOfDay, "HH:mm:ss"), 0)
         gSavedDate = VB.Today
         gSavedTime = VB.TimeOfDay
 
@@ -313,7 +313,8 @@ ErrorPutIdeFile2:
         End Select
 
         ' Every exit from the handler, Retry aside, reaches this line, so an error never leaves
-        ' the guard set and blocks later saves.
+        ' the guard set or the file open and blocks later saves.
+        If FileNo <> 0 Then FileClose(FileNo)
         af = False
     End Function
 

@@ -45,6 +45,7 @@ Partial Module fileinout
 funGetIdeFile_ERR:
 		'エラー処理
 		g_isInFunction = False
+		If FileReader IsNot Nothing Then FileReader.Dispose()
 		' FileNotFoundException and DirectoryNotFoundException both derive from IOException, so
 		' they must be tested before the IOException case or they would fall into its generic
 		' retry prompt.
@@ -56,6 +57,7 @@ funGetIdeFile_ERR:
 				gstrDESTPATH = gstrDataFileName
 				MsgBox("指定されたファイルが見つかりません。", MsgBoxStyle.Exclamation, "エラー")
 				Err.Clear()
+				funGetIdeFile = 55
 
 			Case TypeOf Err.GetException() Is System.IO.DirectoryNotFoundException
 
@@ -66,7 +68,7 @@ funGetIdeFile_ERR:
 					' Each retry clears g_isInFunction first so the re-entry guard at the label
 					' lets the jump through; the On Error handler stays active for the new
 					' attempt.
-					GoTo 10000
+					Resume 10000
 				Else
 					gstrDESTPATH = gstrDataFileName
 					MsgBox("パスまたはフォルダが無効です。", MsgBoxStyle.Exclamation, "エラー")
@@ -78,11 +80,14 @@ funGetIdeFile_ERR:
 				If MsgBox(Err.GetException().Message.ToString() & Chr(13) & Chr(10) & "再試行しますか？", MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, "ファイルアクセスエラー") = MsgBoxResult.Yes Then
 					g_isInFunction = False
 					Err.Clear()
-					GoTo 10000
+					Resume 10000
 				End If
 				funGetIdeFile = 55
 			Case TypeOf Err.GetException() Is System.UnauthorizedAccessException
-
+				gstrDESTPATH = gstrDataFileName
+				MsgBox("ファイルにアクセスできません。", MsgBoxStyle.Exclamation, "エラー")
+				Err.Clear()
+				funGetIdeFile = 55
 			Case Else
 				Select Case Err.Number
 					Case 61
@@ -101,7 +106,7 @@ funGetIdeFile_ERR:
 							funGetIdeFile = 0
 							Err.Clear()
 							g_isInFunction = False
-							GoTo 10000
+							Resume 10000
 						Else
 							Err.Clear()
 						End If
@@ -111,7 +116,7 @@ funGetIdeFile_ERR:
 							funGetIdeFile = 0
 							Err.Clear()
 							g_isInFunction = False
-							GoTo 10000
+							Resume 10000
 						Else
 							Err.Clear()
 						End If

@@ -655,6 +655,7 @@ ERR_Renamed:
 				System.Windows.Forms.Application.DoEvents()
 				Err.Clear()
 		End Select
+		If intFileNo > 0 Then FileClose(intFileNo)
 		ah = False
 	End Function
 	

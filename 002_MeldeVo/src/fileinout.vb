@@ -39,7 +39,7 @@ Partial Module fileinout
 			wks = Split(w, ",", 8, vbTextCompare)
 			w1 = UBound(wks)
 			
-			If w1 >= 0 Then
+			If w1 >= 0 And w <> "" Then
 				gintClass = gintClass + 1
 				ReDim Preserve Class_Renamed(gintClass)
 				Class_Renamed(gintClass).intNum = gintClass 'クラス数
@@ -220,11 +220,11 @@ STOP_Renamed:
 											' Field 5 names a room. It only resolves against rooms
 											' already loaded, for example by subClassGet with iR =
 											' 1. intRoom stays 0 if no room matches.
-											If wks(5) <> "" And gintRoom > 0 Then '必要な教室数
+											If VB.Trim(wks(5)) <> "" And gintRoom > 0 Then '必要な教室数
 												' The search runs from the last room down, so if two
 												' rooms share a name the later one wins.
 												For i = gintRoom To 1 Step -1
-													If wks(5) = VB.Trim(Room(i).strName) Then
+													If VB.Trim(wks(5)) = VB.Trim(Room(i).strName) Then
 														Lesson(gintLesson).intRoom = i
 														Exit For
 													End If

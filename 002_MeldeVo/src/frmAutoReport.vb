@@ -23,7 +23,7 @@ Friend Class frmAutoReport
         Label3(2).Text = "状況２： 時間割ファイルを開いてください"
 			Else
 				If (gintClass = 0 Or gintRoom = 0 Or gintLesson = 0 Or gintTeach = 0) Then
-          TmpGuide = "状況２： 登録が不完全な時間割データです"
+          Label3(2).Text = "状況２： 登録が不完全な時間割データです"
 				Else
 
 					If gintJyugyo = 0 Then
@@ -83,7 +83,7 @@ Friend Class frmAutoReport
     If IsDate(gSavedDate) = False Or gSavedDate = System.DateTime.FromOADate(0) Then
       Label1(2).Text = "　保存日付：未保存"
 		Else
-      Label1(2).Text = "　保存日付：" & Format(gSavedDate, "yyyy/MM/dd　") & Format(gSavedTime, "hh:mm:ss") 'm [2009/1/3]
+      Label1(2).Text = "　保存日付：" & Format(gSavedDate, "yyyy/MM/dd　") & Format(gSavedTime, "HH:mm:ss") 'm [2009/1/3]
 		End If
 		
 		'基本設定

@@ -90,8 +90,8 @@ Friend Class frmJyugyo
                 Case 0 '先生サーチ
                     Picture3.Visible = True
                     Picture3.Focus()
-                    ' The search for a teacher starts after row 1.
-                    JNO = 1
+                    ' The search for a teacher starts at row 1.
+                    JNO = 0
                 Case 1 '次へ
                     If iSerch > 0 And iSerch <= gintTeach Then
                         ' When JNO is already the last lesson, nothing happens and no message is
@@ -787,17 +787,21 @@ Friend Class frmJyugyo
                         If k > 0 Then
                             LeftHOSEI = TmpLeft
                             TopHOSEI = TmpTop
-                            g.DrawString(CStr(k), Picture1.Font, _
-                            New SolidBrush(Picture1.ForeColor), LeftHOSEI, TopHOSEI)
+                            Using br As New SolidBrush(Picture1.ForeColor)
+                                g.DrawString(CStr(k), Picture1.Font, br, LeftHOSEI, TopHOSEI)
+                            End Using
 
                             ' JCNO is a grid column, and period numbers start at column 7. For
                             ' example, JCNO 9 frames placement 3.
                             If JCNO - 6 = k Then
-                                g.DrawRectangle(New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 128, 255)), Fgcolor), TmpLeft, TmpTop, TmpWidth, TmpHeight)
+                                Using pn As New System.Drawing.Pen(System.Drawing.ColorTranslator.FromOle(RGB(0, 128, 255)), Fgcolor)
+                                    g.DrawRectangle(pn, TmpLeft, TmpTop, TmpWidth, TmpHeight)
+                                End Using
                             End If
                         End If
                     Next j
                 Next i
+                g.Dispose()
                 Picture1.ResumeLayout(False)
             End If
         End With
@@ -946,7 +950,7 @@ Friend Class frmJyugyo
         grdJyu.Columns(6).Width = CInt(15 / 225 * CDbl(GetSetting(gconstRegName, "JSIZE", "COLW06", CStr(560))) / GSngSysFntHRatio)
         Dim C As Integer
         For C = 7 To 38
-            grdJyu.Columns(C).Width = CInt(15.0 * CDbl(GetSetting(gconstRegName, "JSIZE", "COLW" & Format(C, "00"), CStr(250))) / GSngSysFntHRatio)
+            grdJyu.Columns(C).Width = CInt(15 / 225 * CDbl(GetSetting(gconstRegName, "JSIZE", "COLW" & Format(C, "00"), CStr(250))) / GSngSysFntHRatio)
             ' Period columns are capped at 22 pixels divided by the font ratio.
             If grdJyu.Columns(C).Width > 22.0! / GSngSysFntHRatio Then grdJyu.Columns(C).Width = CInt(22.0! / GSngSysFntHRatio)
         Next C

@@ -58,7 +58,7 @@ Partial Friend Class frmLessonS
 			lNO = 1
 		End If
         For Each Form As Object In mdi2010.MdiChildren()
-            If Form.Name = "frmLessonS" Then
+            If Form.Name = "frmLessonS" AndAlso Form IsNot Me Then
                 ' If another open detail window already shows the target subject, that window is
                 ' brought forward and this one closes, so stepping never shows the same subject
                 ' twice.
@@ -90,7 +90,7 @@ Partial Friend Class frmLessonS
         ' to, so the panel and view state carry over when moving backwards.
         Lesson(lNO).iLock = wkiLock
         For Each Form As Object In mdi2010.MdiChildren()
-            If Form.Name = "frmLessonS" Then
+            If Form.Name = "frmLessonS" AndAlso Form IsNot Me Then
                 If Val(Form.lblLesson.Text) = lNO Then
                     Form.Show()
                     Form.WindowState = Windows.Forms.FormWindowState.Normal
@@ -408,6 +408,7 @@ Partial Friend Class frmLessonS
 				Command2.Enabled = True
 			Else
 				Command2.Enabled = False
+				JyuFLG = 0
 			End If
 			
 			If JyuFLG = 1 Then
@@ -630,6 +631,7 @@ Partial Friend Class frmLessonS
                 End If
             Next
         Next
+        ClsG.Dispose()
 
     End Sub
 

@@ -121,6 +121,7 @@ Friend Class frmMark
         Picture2_Paint(Picture2(59))
         Picture2_Paint(Picture2(60))
         Picture2_Paint(Picture2(62))
+        Frame1.ResumeLayout()
         ' Set again to False in FormClosing, so the menu check shows whether this form is open.
         mdi2010.menuMKHelp.Checked = True
 	End Sub
@@ -140,5 +141,6 @@ Friend Class frmMark
         ' control.
         Dim clsGra As Graphics = Graphics.FromImage(Picture2(Index).Image)
         Call FandS.PRcaMaker(ClsO(Index), clsGra, 0, 0, Picture2(Index).ClientRectangle.Width, Picture2(Index).ClientRectangle.Height)
+        clsGra.Dispose()
     End Sub
 End Class

@@ -302,7 +302,7 @@ Friend Class frmTeachJS
         ' and this one closes. ChildForm is Object, so the Name and LblTeach lookups are late
         ' bound, which needs Option Strict Off.
         For Each ChildForm In mdi2010.MdiChildren
-            If ("frmTeachJS" = ChildForm.Name) Then
+            If ("frmTeachJS" = ChildForm.Name) AndAlso ChildForm IsNot Me Then
                 If Val(ChildForm.LblTeach.Text) = tNO Then
                     ChildForm.Show()
                     ChildForm.WindowState = 0
@@ -323,7 +323,7 @@ Friend Class frmTeachJS
         On Error Resume Next
         Dim ChildForm As Object
         For Each ChildForm In mdi2010.MdiChildren
-            If ("frmTeachJS" = ChildForm.Name) Then
+            If ("frmTeachJS" = ChildForm.Name) AndAlso ChildForm IsNot Me Then
                 If Val(ChildForm.LblTeach.Text) = tNO Then
                     ChildForm.Show()
                     ChildForm.WindowState = 0
@@ -511,7 +511,7 @@ Friend Class frmTeachJS
         Dim wSNo As Integer
         Dim gNo As Integer
 
-        If grdJyu.RowCount <= 1 Then
+        If grdJyu.RowCount <= 1 Or RowBak <= 0 Then
             Exit Sub
         End If
         GrdFlg = 0
@@ -673,12 +673,18 @@ Friend Class frmTeachJS
         End If
 
         ' 900 twips is 60 pixels, the same width Command12 restores.
-        grdJyu.Columns(0).Width = 1 / 15 * CInt(GetSetting(gconstRegName, "TSIZE", "COLW00", CStr(900)))
-        grdJyu.Columns(1).Width = 1 / 15 * CInt(GetSetting(gconstRegName, "TSIZE", "COLW01", CStr(900)))
-        grdJyu.Columns(2).Width = 1 / 15 * CInt(GetSetting(gconstRegName, "TSIZE", "COLW02", CStr(900)))
-        grdJyu.Columns(3).Width = 1 / 15 * CInt(GetSetting(gconstRegName, "TSIZE", "COLW03", CStr(900)))
-        grdJyu.Columns(4).Width = 1 / 15 * CInt(GetSetting(gconstRegName, "TSIZE", "COLW04", CStr(900)))
-        grdJyu.Columns(5).Width = 1 / 15 * CInt(GetSetting(gconstRegName, "TSIZE", "COLW05", CStr(900)))
+        Dim w0 As Integer = CInt(GetSetting(gconstRegName, "TSIZE", "COLW00", CStr(900)))
+        Dim w1 As Integer = CInt(GetSetting(gconstRegName, "TSIZE", "COLW01", CStr(900)))
+        Dim w2 As Integer = CInt(GetSetting(gconstRegName, "TSIZE", "COLW02", CStr(900)))
+        Dim w3 As Integer = CInt(GetSetting(gconstRegName, "TSIZE", "COLW03", CStr(900)))
+        Dim w4 As Integer = CInt(GetSetting(gconstRegName, "TSIZE", "COLW04", CStr(900)))
+        Dim w5 As Integer = CInt(GetSetting(gconstRegName, "TSIZE", "COLW05", CStr(900)))
+        grdJyu.Columns(0).Width = 1 / 15 * w0
+        grdJyu.Columns(1).Width = 1 / 15 * w1
+        grdJyu.Columns(2).Width = 1 / 15 * w2
+        grdJyu.Columns(3).Width = 1 / 15 * w3
+        grdJyu.Columns(4).Width = 1 / 15 * w4
+        grdJyu.Columns(5).Width = 1 / 15 * w5
 
         grdJyu.Columns(6).Visible = False
         grdJyu.Columns(7).Visible = False

@@ -462,6 +462,7 @@ Friend Class frmTeachS
         End If
         Me.Combo1.SelectedIndex = Teach(tNO).intRoom
       Else
+        Me.Combo1.Items.Clear()
         Me.Combo1.Items.Add("＊")
       End If
 
@@ -514,9 +515,9 @@ Friend Class frmTeachS
 
       On Error GoTo 0
 
-      Me.ResumeLayout()
-      sFin = True
     End If
+    Me.ResumeLayout()
+    sFin = True
 
   End Sub
 
@@ -632,6 +633,8 @@ Friend Class frmTeachS
       Next ii
     Next i
 
+    pic.Dispose()
+
   End Sub
 
   Private Sub Picture2_Paint(ByVal eventSender As System.Object)
@@ -643,6 +646,7 @@ Friend Class frmTeachS
 
     Dim pic As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(eventSender.Image)
     Call FandS.PRcaMaker(ClsO(i), pic, 0, 0, eventSender.ClientRectangle.Width, eventSender.ClientRectangle.Height)
+    pic.Dispose()
 
   End Sub
 
@@ -787,7 +791,7 @@ Friend Class frmTeachS
     ' not open twice.
     For Each frm As Object In mdi2010.MdiChildren
       If frm.Name = "frmTeachS" Then
-        If Val(frm.LblTeach.Text) = tNO Or Val(frm.LblTeach.Text) > gintTeach Then
+        If frm IsNot Me AndAlso Val(frm.LblTeach.Text) = tNO Then
           frm.Show()
           frm.WindowState = System.Windows.Forms.FormWindowState.Normal
           frm.BringToFront()
@@ -828,7 +832,7 @@ Friend Class frmTeachS
 
     For Each frm As Object In mdi2010.MdiChildren
       If frm.Name = "frmTeachS" Then
-        If Val(frm.LblTeach.Text) = tNO Then
+        If frm IsNot Me AndAlso Val(frm.LblTeach.Text) = tNO Then
           frm.Show()
           frm.WindowState = System.Windows.Forms.FormWindowState.Normal
           frm.BringToFront()

@@ -236,6 +236,7 @@ Partial Friend Class frmTenall2
         ' Rows that fit below the control panel and above the scroll bar: 590 free pixels at 20
         ' per row gives Int 29, less 1, so YMAX is 28.
         YMAX = Int((Me.ClientSize.Height - Hbar.Height - 10 - TableLayoutPanel2.Bottom) / Xdiff) - 1
+        If YMAX < 1 Then YMAX = 1
 
         Slider1.Enabled = False
         ' The slider runs opposite to YMAX; the value is set only when the result stays above 0.
@@ -339,10 +340,13 @@ Partial Friend Class frmTenall2
             If TeDDS.sHH < 0 Then TeDDS.sHH = 0
             TeDDS.sKnum = TeDDS.sjNUM
         End If
+        If GRPICN IsNot Nothing Then GRPICN.Dispose()
+        If DispIcn IsNot Nothing Then DispIcn.Dispose()
         DispIcn = New System.Drawing.Bitmap(Me.Cursor.Size.Width, Me.Cursor.Size.Height)
         GRPICN = Graphics.FromImage(DispIcn)
         GRPICN.TextRenderingHint() = Drawing.Text.TextRenderingHint.AntiAlias
         Dim fntLes As Font = Pic3.Font.Clone()
+        fntLes.Dispose()
         Dim colLes = Pic3.ForeColor
         Dim iIdx As Integer = curOptLesxN + Nstart
         Dim iDD As Integer = 0

@@ -121,7 +121,7 @@ Partial Friend Class frmTenall2
         sAA = iIndex.ToString
         wkStr = InputBox("四文字以下で「ｸﾗｽ用」や「教師用」など分かり易い表示設定名を入力してください", "表示設定名変更", gstrItiranSettei(iIndex))
         ' InputBox returns an empty string on Cancel, so the name stays as it was.
-        If wkStr <> "" Then
+        If Trim(wkStr) <> "" Then
             Option2(iIndex).Text = Trim(wkStr)
             Option2(iIndex).Font = CFontSize(Option2(iIndex).Font, 8 + CShort((Len(Trim(wkStr)) > 4) + (Len(Trim(wkStr)) > 6) + (Len(Trim(wkStr)) > 7)) * 0)
             gstrItiranSettei(iIndex) = Option2(iIndex).Text
@@ -140,7 +140,7 @@ Partial Friend Class frmTenall2
         iIndex = iTag
         sAA = iIndex.ToString
         wkStr = InputBox("四文字以下で「ｸﾗｽ用」や「教師用」など分かり易い表示設定名を入力してください", "表示設定名変更", gstrItiranSettei(iIndex))
-        If wkStr <> "" Then
+        If Trim(wkStr) <> "" Then
             Option2(iIndex).Text = Trim(wkStr)
             Option2(iIndex).Font = CFontSize(Option2(iIndex).Font, 8 + CShort((Len(Trim(wkStr)) > 4) + (Len(Trim(wkStr)) > 6) + (Len(Trim(wkStr)) > 7)) * 0)
             gstrItiranSettei(iIndex) = Option2(iIndex).Text

@@ -212,6 +212,7 @@ Partial Friend Class frmTenall2
 
         Dim g As Graphics
         g = Graphics.FromImage(Pic1.Image)
+        g.Dispose()
 
         ' The drag state is kept while the left button is held with a class and lesson set. With
         ' no class and no teacher held, sTC is cleared too.

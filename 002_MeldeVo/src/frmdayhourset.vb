@@ -41,6 +41,7 @@ Friend Class frmDayHourSet
         ComboHH.Visible = False
         ComboHH.Enabled = True
         ComboHH.Visible = True
+		updateFLG = 0
 		Me.CenterToParent()
     End Sub
 	
@@ -51,6 +52,7 @@ Friend Class frmDayHourSet
             modeFLG = MsgBox("曜日と時限の指定を変更しますか", MsgBoxStyle.YesNoCancel, "終了")
             If modeFLG = MsgBoxResult.Cancel Then
                 eventArgs.Cancel = True
+                modeFLG = 0
                 Exit Sub
 
             ElseIf modeFLG = MsgBoxResult.Yes Then            ' Ｙｅｓボタン!

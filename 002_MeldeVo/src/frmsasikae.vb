@@ -13,7 +13,7 @@ Friend Class frmsasikae
     ''' <summary>
     ''' As the code uses it, 2 means close without applying (set on load and by the cancel button),
     ''' 0 means apply (run button), and 1 means a drag swap was made so closing must ask. After the
-    ''' prompt it holds the MsgBox result: 6 Yes, 7 No, 2 Cancel.
+    ''' prompt it holds the MsgBox result: 6 Yes, 7 No; Cancel sets it back to 1.
     ''' </summary>
     Private modeFLG As Short 'modeFLG=0 実行ボタン
     '                        modeFLG=1 取消ボタン(1->プロジェクト呼び出し２：そのまま終了)
@@ -520,7 +520,7 @@ Friend Class frmsasikae
         If CatchDD = 0 And CatchHH = 0 Then Exit Sub
         If CatchDD = 0 And ReleaseDD = 0 Then
             'ReleaseDDは０の場合、時限点滅処理モード
-            For DAYNum = 1 To gintDay
+            For DAYNum = 1 To gintObiDay
                 Buf = pintKihon.iNM(DAYNum, ReleaseHH)
                 pintKihon.iNM(DAYNum, ReleaseHH) = pintKihon.iNM(DAYNum, CatchHH)
                 pintKihon.iNM(DAYNum, CatchHH) = Buf
@@ -691,6 +691,7 @@ Friend Class frmsasikae
             modeFLG = MsgBox("帯スライド処理を行いますか", (MsgBoxStyle.YesNoCancel), "終了")
             If modeFLG = 2 Then
                 eventArgs.Cancel = True
+                modeFLG = 1
                 Exit Sub
             End If
         End If
@@ -888,15 +889,15 @@ Friend Class frmsasikae
                 Next DD
             End If
             Call Picture1_Paint()
-            ' Renumbering rewrites the origin of every band cell of kind 1, 9 or 57 from
-            ' gintObiStart, wrapping as on load; kind 17 cells keep their origin here.
+            ' Renumbering rewrites the origin of every band cell of kind 1, 9, 17 or 57 from
+            ' gintObiStart, wrapping as on load.
             Answer = MsgBox("帯の番号をスタート番号から振りなおしますか？", (MsgBoxStyle.YesNo), "確認")
             If Answer = MsgBoxResult.Yes Then
                 ObiNum = gintObiStart
                 For DD = 1 To gintObiDay
                     For i = 1 To gintObiHour
                         Select Case pintKihon.iNM(DD, i)
-                            Case 1, 9, 57
+                            Case 1, 9, 17, 57
                                 itte = 0
                                 For oDD = 1 To gintDay
                                     For oHH = 1 To gintHour
@@ -1067,6 +1068,7 @@ Friend Class frmsasikae
                 PSTRMaker(XXX, YYY, Picture1.Font, Picture1.ForeColor, g, stritem)
             Next TTLESN
         Next DD
+        g.Dispose()
     End Sub
 
     Private Sub Picture1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Picture1.MouseLeave

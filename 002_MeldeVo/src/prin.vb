@@ -406,8 +406,8 @@ Module prin
                     Exit For
                 Else
                     intCntLines = intCntLines + 1
-                    intWkLetters = 0
-                    fstrMoji = ""
+                    intWkLetters = 0.567
+                    fstrMoji = strMoji
                 End If
             Else
                 fstrMoji = fstrMoji & strMoji

@@ -111,7 +111,7 @@ Friend Class ClassLessonResultsForm
             ResultsGrid.Item(1, intRow).Value = Strings.Right("      " & Format(ClassLessons(0).intTimes / 10, "#,##0.0"), 7)
 
         Next
-        Dim i, intPTS As Short
+        Dim i As Short, intPTS As Single
         Dim intClsKEP As Short
         For i = 1 To LessonNameCount
             ClassHoursSum = 0 : ClassHoursCount = 0 : ClassHoursAverage = 0
@@ -180,6 +180,9 @@ Friend Class ClassLessonResultsForm
         For intRow = 1 To ClassCountMax
             'クラスの時間数単位と頻度単位の読み込み
             Call subClsNen(intRow)
+            For intCol = 1 To LessonNameCount
+                ResultsGrid.Item(intCol + 1, intRow).Value = Nothing
+            Next
             If ClassLessonMax > 0 Then 'クラス授業データが存在すれば、
                 Dim intColumn As Short
 
@@ -188,7 +191,7 @@ Friend Class ClassLessonResultsForm
                     If ClassLessons(intColumn).intTimes > 0 And ClassLessons(intColumn).intLnum > 0 Then
                         ResultsGrid.Columns(1 + ClassLessons(intColumn).intLnum).Width = CInt(45 / GSngSysFntHRatio)
                         If ResultsGrid.Item(1 + ClassLessons(intColumn).intLnum, intRow).Value = "" Then ResultsGrid.Item(1 + ClassLessons(intColumn).intLnum, intRow).Value = "0"
-                        ResultsGrid.Item(1 + ClassLessons(intColumn).intLnum, intRow).Value = Strings.Right("      " & Format(ClassLessons(intColumn).intTimes / 10, "#,##0.0"), 7)
+                        ResultsGrid.Item(1 + ClassLessons(intColumn).intLnum, intRow).Value = Strings.Right("      " & Format(ClassLessons(intColumn).intTimes / 10 + CDbl(ResultsGrid.Item(1 + ClassLessons(intColumn).intLnum, intRow).Value), "#,##0.0"), 7)
                     End If
 
                     If ClassLessons(intColumn).intSnum > 0 Then
@@ -241,7 +244,7 @@ Friend Class ClassLessonResultsForm
         If Me.Width < (400 / GSngSysFntHRatio) Then Me.Width = CInt(400 / GSngSysFntHRatio)
         ' This works out to the form width less 20 divided by GSngSysFntHRatio.
         ResultsGrid.Width = 1 / 15 * (15 * Me.Width - (300 / GSngSysFntHRatio))
-        If Me.Width < 138 / GSngSysFntHRatio Then Me.Height = CInt(CInt(138 / GSngSysFntHRatio))
+        If Me.Height < 138 / GSngSysFntHRatio Then Me.Height = CInt(CInt(138 / GSngSysFntHRatio))
         ' This works out to the form height less about 66.7 divided by GSngSysFntHRatio.
         ResultsGrid.Height = 1 / 15 * (15 * Me.Height - (1000 / GSngSysFntHRatio))
 

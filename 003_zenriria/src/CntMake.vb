@@ -195,6 +195,7 @@ Module CntMake
 				End If
 			Next i
 		End If
+		gr.Dispose()
 
 	End Sub
 
@@ -250,6 +251,7 @@ Module CntMake
 					End If
 				End If
 			Next i
+			gr.Dispose()
 		End If
 	End Sub
 

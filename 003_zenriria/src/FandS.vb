@@ -95,16 +95,23 @@ Public Module FandS
         Dim sf As New StringFormat()
         Dim rct As New RectangleF(x, y, Wid, Hei)
 
-        kmGP3.FillRectangle(New SolidBrush(FColor), rct)
+        Using br As New SolidBrush(FColor)
+            kmGP3.FillRectangle(br, rct)
+        End Using
 
         sf.FormatFlags = StringFormatFlags.DisplayFormatControl
-        kmGP3.DrawString(STRS, New Font("MS UI Gothic", (STRsize)), Brushes.Black, _
+        Using fnt As New Font("MS UI Gothic", (STRsize))
+            kmGP3.DrawString(STRS, fnt, Brushes.Black, _
                         rct, sf)
+        End Using
 
         ' The control gets a copy because kmBMP1 is disposed right after.
+        Dim oldImage As Image = cntrl.BackgroundImage
         cntrl.BackgroundImage = kmBMP1.Clone
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         kmGP3.Dispose()
         kmBMP1.Dispose()
+        sf.Dispose()
     End Sub
 
     ''' <summary>
@@ -133,7 +140,9 @@ Public Module FandS
         sf.FormatFlags = StringFormatFlags.NoWrap
         sf.Alignment = StringAlignment.Near
         sf.LineAlignment = StringAlignment.Near
-        kmGP2.DrawString(STRS, cntrl.Font, New SolidBrush(cntrl.ForeColor), x, y, sf)
+        Using br As New SolidBrush(cntrl.ForeColor)
+            kmGP2.DrawString(STRS, cntrl.Font, br, x, y, sf)
+        End Using
 
         kmGP2.Dispose()
         sf.Dispose()
@@ -152,7 +161,9 @@ Public Module FandS
         sf.Alignment = StringAlignment.Near
         sf.LineAlignment = StringAlignment.Near
 
-        kmGP2.DrawString(STRS, cntrl.Font, New SolidBrush(cntrl.ForeColor), recp, sf)
+        Using br As New SolidBrush(cntrl.ForeColor)
+            kmGP2.DrawString(STRS, cntrl.Font, br, recp, sf)
+        End Using
 
         ' ssize returns the measured size of STRS with the layout width limited to wid.
         ssize = kmGP2.MeasureString(STRS, cntrl.Font, wid, sf)   'テスト用
@@ -163,7 +174,9 @@ Public Module FandS
     Public Sub StrMaker(ByVal cntrl As Control, ByVal x As Single, ByVal y As Single, ByVal STRS As String, ByVal kmBMP As Bitmap)
         Dim kmGP2 As Graphics = Graphics.FromImage(kmBMP)
 
-        kmGP2.DrawString(STRS, cntrl.Font, New SolidBrush(cntrl.ForeColor), x, y)
+        Using br As New SolidBrush(cntrl.ForeColor)
+            kmGP2.DrawString(STRS, cntrl.Font, br, x, y)
+        End Using
 
         kmGP2.Dispose()
     End Sub
@@ -303,7 +316,9 @@ Public Module FandS
     Public Sub PSTRMaker(ByVal x As Single, ByVal y As Single, ByVal STRFONT As Font, ByVal colorC As Color, _
         ByRef kmGPC As Graphics, ByVal STRS As String)
         ' The Graphics belongs to the caller and is not disposed here.
-        kmGPC.DrawString(STRS, STRFONT, New SolidBrush(colorC), x, y, New StringFormat(StringFormatFlags.NoClip))
+        Using br As New SolidBrush(colorC), fmt As New StringFormat(StringFormatFlags.NoClip)
+            kmGPC.DrawString(STRS, STRFONT, br, x, y, fmt)
+        End Using
     End Sub
 
     Public Sub FitSTRMaker(ByVal x As Single, ByVal y As Single, ByVal STRFONT As Font, ByVal colorC As Color, _
@@ -314,11 +329,15 @@ Public Module FandS
         ' Nothing here means a 0 by 0 size, so an empty measurement skips scaling.
         If sf <> Nothing Then
             If sf.Width > Wid Then
-                kmGPC.DrawString(STRS, New Font(STRFONT.FontFamily, STRFONT.SizeInPoints * Wid / sf.Width), New SolidBrush(colorC), x, y, New StringFormat(StringFormatFlags.NoClip))
+                Using fnt As New Font(STRFONT.FontFamily, STRFONT.SizeInPoints * Wid / sf.Width), br As New SolidBrush(colorC), fmt As New StringFormat(StringFormatFlags.NoClip)
+                    kmGPC.DrawString(STRS, fnt, br, x, y, fmt)
+                End Using
                 Exit Sub
             End If
         End If
-        kmGPC.DrawString(STRS, STRFONT, New SolidBrush(colorC), x, y, New StringFormat(StringFormatFlags.NoClip))
+        Using br As New SolidBrush(colorC), fmt As New StringFormat(StringFormatFlags.NoClip)
+            kmGPC.DrawString(STRS, STRFONT, br, x, y, fmt)
+        End Using
     End Sub
 
     ''' <summary>
@@ -327,15 +346,19 @@ Public Module FandS
     ''' </summary>
     Public Sub PSTRMakerXP(ByRef x As Single, ByRef y As Single, ByVal STRFONT As Font, ByVal colorC As Color, _
         ByRef kmGPC As Graphics, ByVal STRS As String)
-        kmGPC.DrawString(STRS, STRFONT, New SolidBrush(colorC), x, y, New StringFormat(StringFormatFlags.NoClip))
+        Using br As New SolidBrush(colorC), fmt As New StringFormat(StringFormatFlags.NoClip)
+            kmGPC.DrawString(STRS, STRFONT, br, x, y, fmt)
+        End Using
         x += kmGPC.MeasureString(STRS, STRFONT).Width * 1.33F
 
     End Sub
 
     Public Sub PSTRMaker(ByVal x As Single, ByVal y As Single, ByVal STRS As String, ByVal STRFONT As Font, _
                              ByVal colorC As Color, ByRef GRP As Graphics)
-        GRP.DrawString(STRS, STRFONT, New SolidBrush(colorC), x, y, _
-            New StringFormat(StringFormatFlags.NoClip))
+        Using br As New SolidBrush(colorC), fmt As New StringFormat(StringFormatFlags.NoClip)
+            GRP.DrawString(STRS, STRFONT, br, x, y, _
+                fmt)
+        End Using
     End Sub
 
     Public Sub PSTRMaker2(ByVal x As Single, ByVal y As Single, ByVal STRS As String, ByVal STRFONT As Font, _
@@ -346,8 +369,10 @@ Public Module FandS
         ' 130 by 26.
         siz = New SizeF(siz.Width * 1.3, siz.Height * 1.3)
 
-        GRP.DrawString(STRS, STRFONT, New SolidBrush(colorC), New RectangleF(New PointF(x, y), siz), _
-            New StringFormat(StringFormatFlags.NoClip))
+        Using br As New SolidBrush(colorC), fmt As New StringFormat(StringFormatFlags.NoClip)
+            GRP.DrawString(STRS, STRFONT, br, New RectangleF(New PointF(x, y), siz), _
+                fmt)
+        End Using
     End Sub
 
     ''' <summary>
@@ -355,20 +380,28 @@ Public Module FandS
     ''' </summary>
     Public Sub PRLNMaker(ByVal GRP As Graphics, ByVal x As Single, ByVal y As Single, ByVal x2 As Single, _
                             ByVal y2 As Single, ByVal colorIN As Integer, ByVal PenSize As Single)
-        GRP.DrawRectangle(New Pen(ColorTranslator.FromOle(colorIN), PenSize), x, y, x2 - x, y2 - y)
+        Using pn As New Pen(ColorTranslator.FromOle(colorIN), PenSize)
+            GRP.DrawRectangle(pn, x, y, x2 - x, y2 - y)
+        End Using
     End Sub
 
     Public Sub PRLNMaker(ByVal GRP As Graphics, ByVal x As Single, ByVal y As Single, ByVal x2 As Single, _
                                 ByVal y2 As Single, ByVal colorC As Color, ByVal PenSize As Single)
-        GRP.DrawRectangle(New Pen(colorC, PenSize), x, y, x2 - x, y2 - y)
+        Using pn As New Pen(colorC, PenSize)
+            GRP.DrawRectangle(pn, x, y, x2 - x, y2 - y)
+        End Using
     End Sub
 
     Public Sub PRFLMaker(ByVal GRP As Graphics, ByVal x As Single, ByVal y As Single, ByVal x2 As Single, ByVal y2 As Single, ByVal colorIN As Integer)
-        GRP.FillRectangle(New SolidBrush(ColorTranslator.FromOle(colorIN)), x, y, x2 - x, y2 - y)
+        Using br As New SolidBrush(ColorTranslator.FromOle(colorIN))
+            GRP.FillRectangle(br, x, y, x2 - x, y2 - y)
+        End Using
     End Sub
 
     Public Sub PRFLMaker(ByVal GRP As Graphics, ByVal x As Single, ByVal y As Single, ByVal x2 As Single, ByVal y2 As Single, ByVal colorC As Color)
-        GRP.FillRectangle(New SolidBrush(colorC), x, y, x2 - x, y2 - y)
+        Using br As New SolidBrush(colorC)
+            GRP.FillRectangle(br, x, y, x2 - x, y2 - y)
+        End Using
     End Sub
 
 
@@ -378,15 +411,19 @@ Public Module FandS
     Public Sub PFNLMaker(ByVal GRP As Graphics, ByVal x As Single, ByVal y As Single, ByVal x2 As Single, ByVal y2 As Single, _
                         ByVal colorF As Color, ByVal colorL As Color, ByVal PenSize As Single)
 
-        GRP.FillRectangle(New SolidBrush(colorF), x, y, x2 - x, y2 - y)
-        GRP.DrawRectangle(New Pen(colorL, PenSize), x, y, x2 - x, y2 - y)
+        Using br As New SolidBrush(colorF), pn As New Pen(colorL, PenSize)
+            GRP.FillRectangle(br, x, y, x2 - x, y2 - y)
+            GRP.DrawRectangle(pn, x, y, x2 - x, y2 - y)
+        End Using
     End Sub
 
     Public Sub PFNLMaker(ByVal GRP As Graphics, ByVal x As Single, ByVal y As Single, ByVal x2 As Single, ByVal y2 As Single, _
                         ByVal colorF As Integer, ByVal colorL As Integer, ByVal PenSize As Single)
 
-        GRP.FillRectangle(New SolidBrush(ColorTranslator.FromOle(colorF)), x, y, x2 - x, y2 - y)
-        GRP.DrawRectangle(New Pen(ColorTranslator.FromOle(colorL), PenSize), x, y, x2 - x, y2 - y)
+        Using br As New SolidBrush(ColorTranslator.FromOle(colorF)), pn As New Pen(ColorTranslator.FromOle(colorL), PenSize)
+            GRP.FillRectangle(br, x, y, x2 - x, y2 - y)
+            GRP.DrawRectangle(pn, x, y, x2 - x, y2 - y)
+        End Using
     End Sub
 
     ''' <summary>

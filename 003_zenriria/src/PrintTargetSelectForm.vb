@@ -1,15 +1,15 @@
 Friend Class PrintTargetSelectForm
 	Inherits System.Windows.Forms.Form
 	Private Sub comSenakuPrn1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _comSenakuPrn1_7.Click, _comSenakuPrn1_6.Click, _comSenakuPrn1_4.Click, _comSenakuPrn1_5.Click, _comSenakuPrn1_10.Click, _comSenakuPrn1_9.Click, _comSenakuPrn1_2.Click, _comSenakuPrn1_3.Click, _comSenakuPrn1_1.Click, _comSenakuPrn1_0.Click, _comSenakuPrn1_17.Click, _comSenakuPrn1_16.Click
-        ' This check runs before every button, so help and exit are blocked too while no printer
-        ' is found.
-        If basFileN.CheckPrinterSettings() = False Then
-            MsgBox("プリンターが正しくインストールされていません。プリンターが一つ以上インストールされていることを確認してください。", MsgBoxStyle.OkOnly, "印刷")
-            Exit Sub
-        End If
         ' The designer Tag, not the name or TabIndex, picks the branch; Tag 3 (終了) falls to Case
         ' Else and closes.
         Dim Index As Short = eventSender.Tag
+        ' This check runs only before the print and print-settings buttons, as the main menu's;
+        ' help, exit and file output still work while no printer is found.
+        If (Index = 0 OrElse Index = 1 OrElse Index = 4 OrElse Index = 6 OrElse Index = 16 OrElse Index = 9) AndAlso basFileN.CheckPrinterSettings() = False Then
+            MsgBox("プリンターが正しくインストールされていません。プリンターが一つ以上インストールされていることを確認してください。", MsgBoxStyle.OkOnly, "印刷")
+            Exit Sub
+        End If
 		Select Case Index
 			Case 0 ' ｶﾚﾝﾀﾞ
 				' The target form reads these globals when shown, so they must be set before Show.

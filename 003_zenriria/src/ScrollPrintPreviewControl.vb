@@ -47,7 +47,9 @@ Public Class ScrollPrintPreviewControl
         Me.Refresh()
     End Sub
     Public Sub PINVP()
-        Me.InvokePaint(Me, New PaintEventArgs(Me.CreateGraphics(), Me.ClientRectangle)) '再描画
+        Using g As Graphics = Me.CreateGraphics()
+            Me.InvokePaint(Me, New PaintEventArgs(g, Me.ClientRectangle)) '再描画
+        End Using
     End Sub
     ''' <summary>
     ''' Static Busy blocks re-entry while Refresh runs. AmountX and AmountY are ByRef and come back

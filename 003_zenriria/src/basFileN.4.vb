@@ -225,6 +225,7 @@ Partial Module basFileN
         prnCALALLCLSF = True '処理正常終了
         Exit Function
 OpenERR: 'オープンエラーの場合、制御が移る
+        SetMousePtr(gintMOUSE_DEFAULT)
         MsgBox("指定のﾌｧｲﾙはｵｰﾌﾟﾝできません。出力を中止します。他ｱﾌﾟﾘｹｰｼｮﾝで使用中かもしれません", , "オープンエラー")
         Call Err.Clear() 'エラーの後始末
     End Function

@@ -179,6 +179,7 @@ Partial Module basFileN
 
 Err_prnCALALLCLSF_Open:
 
+        SetMousePtr(gintMOUSE_DEFAULT)
         MsgBox("指定のﾌｧｲﾙはｵｰﾌﾟﾝできません。出力を中止します。他ｱﾌﾟﾘｹｰｼｮﾝで使用中かもしれません", MsgBoxStyle.OkOnly, "オープンエラー")
         Err.Clear()
 

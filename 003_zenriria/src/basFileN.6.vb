@@ -7,7 +7,6 @@ Partial Module basFileN
         Dim CNTX2, CNTY2 As Short
         Dim YOBI As Short
         Dim CNTX, CNTY As Integer
-        Dim wkFont As Single
         Dim strMiti As String
         Dim NenZine As Short
         SetMousePtr(gintMOUSE_HOURGLASS)     'マウスポインタを砂時計形にする
@@ -115,12 +114,11 @@ Partial Module basFileN
                                 '行事内容を表示する
                                 CurrentY = CurrentY + CSng(GridStepY / 4)
                                 CurrentX = CurrentX + CSng(WIDTH_COL2 / 3)
-                                ' Only the size is saved, so the font is rebuilt from its family
-                                ' at that size for the memo and event lines.
-                                wkFont = PRNfont.Size
-                                PRNfont = New System.Drawing.Font(PRNfont.FontFamily, CSng(PRNfont.Size * 0.6))
-                                Call PSTRMaker(CurrentX, CurrentY, PRNfont, Color.Black, PrintGraphics, Format(Nenkan(CalendarGrid(CNTX2, CNTY2)).ntype * 5, "　　##") & "分授業")
-                                PRNfont = New System.Drawing.Font(PRNfont.FontFamily, wkFont)
+                                ' A smaller font is built from the family for this label only, so
+                                ' PRNfont stays as it is for the memo and event lines.
+                                Dim fntShort As New System.Drawing.Font(PRNfont.FontFamily, CSng(PRNfont.Size * 0.6))
+                                Call PSTRMaker(CurrentX, CurrentY, fntShort, Color.Black, PrintGraphics, Format(Nenkan(CalendarGrid(CNTX2, CNTY2)).ntype * 5, "　　##") & "分授業")
+                                fntShort.Dispose()
                             End If
                             CurrentX = CShort(CNTX2 * WIDTH_COL2) + CNTX
                             CurrentY = (CNTY2 + 1) * (GridStepY * 4) + GridStepY * 2 + CNTY

@@ -221,9 +221,9 @@ Partial Module basFileN
         Do While linecnt < (lines.Length - 1)
 
             'mod20141221
-            ActualRecords(AA).JikanFile = ""
-
             AA = lines(linecnt) 'TIKAN ISSUE#234 20070714
+
+            ActualRecords(AA).JikanFile = ""
 
             linecnt = linecnt + 1
 
@@ -344,5 +344,6 @@ ErrorHandler:
         gstrDESTPATH = ""
         FileClose(intFileNo)
         frmReport.Visible = True
+        Call SetMousePtr(gintMOUSE_DEFAULT)
     End Sub
 End Module

@@ -143,7 +143,7 @@ Partial Module basFileN
         End If
         If PeriodEnd = "" Then
             PeriodEnd = gstrNENGETU(12)
-            wyobi = "31"
+            PeriodEndDay = "31"
         End If
 
         ' Flags the months from start to end inclusive. The flag is set before the assignment and
@@ -338,6 +338,7 @@ ERR_RTN:
 
         gstrDESTPATH = ""
         FileClose(fp)
+        SetMousePtr(gintMOUSE_DEFAULT)
         frmReport.Visible = True
     End Sub
 

@@ -125,13 +125,17 @@ Partial Module basFileN
 
     End Sub
 
+    Private _nFileSaved As Boolean
+
     ''' <summary>
     ''' Writes the yearly file in Shift_JIS. Section markers, counts and per-day line counts are
-    ''' fixed, so any change here changes the file format. Any error is caught and ignored. The
-    ''' re-entry flag is cleared after the Try, so a failed save does not block later ones.
+    ''' fixed, so any change here changes the file format. Any error is caught, reported and the
+    ''' save recorded as not completed. The re-entry flag is cleared after the Try, so a failed
+    ''' save does not block later ones.
     ''' </summary>
     Private Sub subPutNewNFile()
         Static _fileWriting As Boolean
+        _nFileSaved = False
         If _fileWriting = True Then Exit Sub
         _fileWriting = True
         Dim intYOBI As Short
@@ -144,7 +148,7 @@ Partial Module basFileN
         Try
             strDest = gstrDESTPATH
 
-            Dim objStreamWriter As New System.IO.StreamWriter(strDest, False, System.Text.Encoding.GetEncoding("shift_jis"))
+            Using objStreamWriter As New System.IO.StreamWriter(strDest, False, System.Text.Encoding.GetEncoding("shift_jis"))
             objStreamWriter.NewLine = vbCrLf '読み込み側は CRLF で行を分ける
 
             Novrt = PeriodStart
@@ -202,9 +206,12 @@ Partial Module basFileN
                 Next
             Next
             objStreamWriter.Close()
+            End Using
 
+            _nFileSaved = True
             gintUpdateFlg = False
         Catch ex As Exception
+            MsgBox(strOPerr, MsgBoxStyle.OkOnly, "オープンエラー")
         End Try
 
         _fileWriting = False
@@ -243,8 +250,8 @@ Partial Module basFileN
             basCommon.SetMousePtr(basCommon.gintMOUSE_HOURGLASS)
             subPutNewNFile()
             gstrNDestName = gstrDESTPATH
-            NboolOpenWriteFile = True
-            gintUpdateFlg = False '更新回数セット
+            NboolOpenWriteFile = _nFileSaved
+            If _nFileSaved Then gintUpdateFlg = False '更新回数セット
             basCommon.SetMousePtr(basCommon.gintMOUSE_DEFAULT)
             frmMsg.Close()
         Else
@@ -252,7 +259,7 @@ Partial Module basFileN
             NboolOpenWriteFile = False
         End If
 
-        gstrNDestName = gstrDESTPATH
+        If gstrDESTPATH <> "" Then gstrNDestName = gstrDESTPATH
         _openWriteActive = False
     End Function
 

@@ -611,6 +611,7 @@ MyError:
         End Select
 
         ' Reached on every handled error, so a failed read never leaves the guard set.
+        If wFile <> 0 Then FileClose(wFile)
         busyNewRead = False
 
     End Function
@@ -649,9 +650,10 @@ MyError:
                 '文字コードはシフトJIS
                 Try
                     '全てのデータを読み込む。最後が改行コードだと最後に空行が入る
-                    Dim sr As New IO.StreamReader(FileName, System.Text.Encoding.GetEncoding("shift_jis"), False, 1)
-                    fileData = sr.ReadToEnd
-                    sr.Close()
+                    Using sr As New IO.StreamReader(FileName, System.Text.Encoding.GetEncoding("shift_jis"), False, 1)
+                        fileData = sr.ReadToEnd
+                        sr.Close()
+                    End Using
 
                     '文字列中の"を削除
                     fileData = Replace(fileData, """", "")

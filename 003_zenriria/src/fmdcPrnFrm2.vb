@@ -124,7 +124,7 @@ Partial Friend Class fmdcPrnFrm2
         ' shown per page.
         PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1500) + 1 'Multi page mode pitch
         PagePer = PageLow * 20
-        PageMax = CShort(Int(ClassCountMax / PagePer) + 1)
+        PageMax = CShort(Int((ClassCountMax - 1) / PagePer) + 1)
         PageNow = 1
         If PageMax > 1 Then
             _comSenPrn1_4.Visible = True
@@ -231,6 +231,7 @@ Partial Friend Class fmdcPrnFrm2
             Me.Width = 444.5333333333333 / GSngSysFntHRatio
             Me.Height = 373.3333333333333 / GSngSysFntHRatio
         End If
+        WidthMax = 15 * fmdiNenkan.Width '(Greater than 16/Cl)
         If Not (15 * Me.Width < WidthMax) Then
             Me.Width = 0.06666666666666667 * (Int((WidthMax - 1668) / 1500) * 1500 + 1668) / GSngSysFntHRatio
             PageMax = Int(((Int((ClassCountMax - 1) / 20) + 1) * 1500 + 1668) / (15 * Me.Width) + 1) 'Max desired pages
@@ -243,8 +244,12 @@ Partial Friend Class fmdcPrnFrm2
         WidthMax = 15 * Me.Width
         PageLow = Int((WidthMax - 1668) * GSngSysFntHRatio / 1500) + 1 'Multi page mode pitch
         PagePer = PageLow * 20
-        PageMax = CShort(Int(ClassCountMax / PagePer) + 1)
+        PageMax = CShort(Int((ClassCountMax - 1) / PagePer) + 1)
         PageNow = 1
+        Dim i As Short
+        For i = 1 To ClassCountMax
+            ChkSen(i).Visible = (Int((i - 1) / PagePer) + 1 = PageNow)
+        Next i
         If PageMax > 1 Then
             _comSenPrn1_4.Visible = True
             _comSenPrn1_4.Left = 0.06666666666666667 * (WidthMax - 280 - 15 * _comSenPrn1_4.Width) 'See comSenPrn1_4 Click

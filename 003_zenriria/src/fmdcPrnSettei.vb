@@ -118,9 +118,10 @@ ErrProc:
         _lblFontSET_1.Text = fmdiNenkan.PrintDialog1.PrinterSettings.PrinterName
         _lblFontSET_2.Text = YoshiName(fmdiNenkan.PrintDialog1.PrinterSettings.DefaultPageSettings.PaperSize.Kind)
         Exit Sub
-' Any error exits quietly, leaving the labels as they were and skipping whatever steps had not yet
-' run.
+' Any error shows its message and exits, leaving the labels as they were and skipping whatever steps
+' had not yet run.
 ErrPrinter:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
         On Error Resume Next
         Exit Sub
         On Error GoTo 0

@@ -305,6 +305,7 @@ Friend Class fmdiNenkan
                 gstrNDestName = ""
                 frmMsg.Close()
                 MsgBox("ファイルが見つかりませんでした。ファイルが存在するかどうか確認してください。", MsgBoxStyle.OkOnly, "確認")
+                Call SetMousePtr(gintMOUSE_DEFAULT)
                 boolExec = False
                 Exit Sub
             End If
@@ -656,7 +657,6 @@ Friend Class fmdiNenkan
                 Call subPutRecentFiles(gstrNDestName)
                 Call RegSort(CShort(0))
                 Me.Text = "イデアのAI時間割 年間実績 " & gstrNDestName
-                gintUpdateFlg = 0
             Case 3
                 saveNKFName = "" '保存準備
                 ' An empty name is passed instead of gstrNDestName; the recent list and title
@@ -665,7 +665,6 @@ Friend Class fmdiNenkan
                 Call subPutRecentFiles(gstrNDestName)
                 Call RegSort(CShort(0))
                 Me.Text = "イデアのAI時間割 年間実績 " & gstrNDestName
-                gintUpdateFlg = 0
             Case 4
                 If CheckPrinterSettings() = False Then
                     MsgBox("プリンターが正しくインストールされていません。プリンターが一つ以上インストールされていることを確認してください。", MsgBoxStyle.OkOnly, "印刷")

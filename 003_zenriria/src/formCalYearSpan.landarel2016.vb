@@ -60,7 +60,7 @@ Partial Friend Class frmCalChilSet
     Private Sub frmCalChilSet_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         ' The SelectedIndex and Text assignments below fire the change handlers, which set
-        ' UpdateFlg back to 1.
+        ' UpdateFlg to 1; it is cleared again at the end, so only the user's changes count.
         UpdateFlg = 0
         endType = 0
 
@@ -143,6 +143,8 @@ Partial Friend Class frmCalChilSet
                 _Option1_0.Checked = True
         End Select
 
+        UpdateFlg = 0
+
     End Sub
 
     Private Sub frmCalChilSet_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -199,10 +201,10 @@ Partial Friend Class frmCalChilSet
 
             'コンボボックスの情報からデータベースに保管する日付 2005/02/14
             gstrInST = gstrNENGETU(cMonS + 1)
-            gstrInSTD = FandS.CMBGetItemString((_hinichi_0), cDayS)
+            gstrInSTD = FandS.CMBGetItemString((IIf(cMonS = _cmbNenGetu_1.SelectedIndex, _hinichi_1, _hinichi_0)), cDayS)
 
             gstrInED = gstrNENGETU(cMonE + 1)
-            gstrInEDD = FandS.CMBGetItemString((_hinichi_1), cDayE)
+            gstrInEDD = FandS.CMBGetItemString((IIf(cMonE = _cmbNenGetu_0.SelectedIndex, _hinichi_0, _hinichi_1)), cDayE)
             '選択された開始月と終了月の間を判定する
             '但し曜日設定のみの場合、すべて判断する 2009/03/31
             Dim intInPeriod As Short = 0
@@ -367,7 +369,7 @@ Partial Friend Class frmCalChilSet
         iIndex = Int(X / 40) + 1
 
         ' The top 16 pixels hold the period captions, so clicks there change nothing.
-        If Y <= 16 Then Exit Sub
+        If Y <= 16 Or iIndex > filedefine.gintHMAX Then note.Dispose() : Exit Sub
 
         UpdateFlg = 1
 
@@ -393,9 +395,14 @@ Partial Friend Class frmCalChilSet
                           QBColor(11))
         End Select
 
+        note.Dispose()
         Me.picDaySet.Refresh()
         GC.Collect()
         System.Windows.Forms.Application.DoEvents()
+    End Sub
+
+    Private Sub Option1_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Option1_0.CheckedChanged, _Option1_9.CheckedChanged, _Option1_6.CheckedChanged, _Option1_5.CheckedChanged, _Option1_3.CheckedChanged
+        UpdateFlg = 1
     End Sub
 
     Private Sub txtGyoji_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _txtGyoji_0.TextChanged, _txtGyoji_1.TextChanged
@@ -407,29 +414,33 @@ Partial Friend Class frmCalChilSet
         Dim intCls As Short
 
         ' A fresh bitmap is drawn on each call, so the picture always matches workIJigen.
+        Dim oldImage As Image = Me.picDaySet.Image
         Me.picDaySet.Image = New Bitmap(Me.picDaySet.Width, Me.picDaySet.Height)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
+        Dim g As Graphics = Graphics.FromImage(picDaySet.Image)
 
         For intCls = 1 To filedefine.gintHMAX
             Select Case workIJigen(intCls)
                 Case 0
-                    Call PRFLMaker(Graphics.FromImage(picDaySet.Image), intCls * 40 - 38, _
+                    Call PRFLMaker(g, intCls * 40 - 38, _
                                     16, _
                                     intCls * 40 - 2, _
                                     50, QBColor(12))
                 Case 1
-                    Call PRFLMaker(Graphics.FromImage(picDaySet.Image), intCls * 40 - 38, _
+                    Call PRFLMaker(g, intCls * 40 - 38, _
                                     16, _
                                     intCls * 40 - 2, _
                                     50, QBColor(11))
                 Case Else
-                    Call PRFLMaker(Graphics.FromImage(picDaySet.Image), intCls * 40 - 38, _
+                    Call PRFLMaker(g, intCls * 40 - 38, _
                                     16, _
                                     intCls * 40 - 2, _
                                     50, QBColor(14))
             End Select
             Call PSTRMaker(intCls * 40 - 38, 2, Format(intCls, "#") & "時限", _
-                           picDaySet.Font, Color.Black, Graphics.FromImage(picDaySet.Image))
+                           picDaySet.Font, Color.Black, g)
         Next
+        g.Dispose()
 
         Me.picDaySet.Refresh()
         GC.Collect()

@@ -155,6 +155,13 @@ Friend Class frmCalChilSet2
         Dim c1BR, c1BC As Short
 
         Combo1.Visible = False
+        If Grid1.SelectedCells.Count > 0 Then
+            c1BR = Grid1.SelectedCells(0).RowIndex
+            c1BC = Grid1.SelectedCells(0).ColumnIndex
+        Else
+            c1BR = 1
+            c1BC = 1
+        End If
         Grid1(c1BC, c1BR).Selected = True
 
         If Combo1.SelectedIndex = c1K Then
@@ -197,6 +204,13 @@ Friend Class frmCalChilSet2
         Dim c2BR, c2BC As Short
 
         Combo2.Visible = False
+        If Grid1.SelectedCells.Count > 0 Then
+            c2BR = Grid1.SelectedCells(0).RowIndex
+            c2BC = Grid1.SelectedCells(0).ColumnIndex
+        Else
+            c2BR = 1
+            c2BC = 1
+        End If
         Grid1(c2BC, c2BR).Selected = True
 
         If Combo2.SelectedIndex = c2K Then
@@ -829,7 +843,7 @@ Friend Class frmCalChilSet2
         End Select
 
         ' Reloads the working record of the new day from the saved records.
-        basFileN.WorkNnTBL(basFileN.workNenIndex) = basFileN.ActualRecords(basFileN.workNenIndex)
+        basFileN.WorkNnTBL(basFileN.workNenIndex) = basFileN.ActualRecords(basFileN.workNenIndex).Clone(basFileN.ActualRecords(basFileN.workNenIndex))
         Dim MaxI As Short
         Dim j As Short
         ' In band mode, a day with no band continues from the most recent earlier day that has
@@ -1002,21 +1016,25 @@ Friend Class frmCalChilSet2
 
     Private Sub subCalSDISP()
         Dim i As Short
+        Dim oldImage As Image = picDaySet.Image
         picDaySet.Image = New Bitmap(picDaySet.Width, picDaySet.Height)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
+        Using g As Graphics = Graphics.FromImage(picDaySet.Image)
         For i = 1 To filedefine.gintHMAX
             Select Case basFileN.workIJigen(i)
                 Case 0 '休業
                     ' Colour key for each period, matching the legend boxes: red for rest, cyan
                     ' for lesson, yellow for event. Period i covers x from i×21−15 to i×21, so
                     ' period 3 spans 48 to 63.
-                    Call FandS.PRFLMaker(Graphics.FromImage(picDaySet.Image), i * 21 - 15, 10, i * 21, 18, QBColor(12))
+                    Call FandS.PRFLMaker(g, i * 21 - 15, 10, i * 21, 18, QBColor(12))
                 Case 1
-                    Call FandS.PRFLMaker(Graphics.FromImage(picDaySet.Image), i * 21 - 15, 10, i * 21, 18, QBColor(11))
+                    Call FandS.PRFLMaker(g, i * 21 - 15, 10, i * 21, 18, QBColor(11))
                 Case Else '行事
-                    Call FandS.PRFLMaker(Graphics.FromImage(picDaySet.Image), i * 21 - 15, 10, i * 21, 18, QBColor(14))
+                    Call FandS.PRFLMaker(g, i * 21 - 15, 10, i * 21, 18, QBColor(14))
             End Select
-            Call FandS.PSTRMaker(i * 21 - 15, 1, i.ToString, picDaySet.Font, picDaySet.ForeColor, Graphics.FromImage(picDaySet.Image))
+            Call FandS.PSTRMaker(i * 21 - 15, 1, i.ToString, picDaySet.Font, picDaySet.ForeColor, g)
         Next i
+        End Using
 
         picDaySet.Refresh()
         GC.Collect()

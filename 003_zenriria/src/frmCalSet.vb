@@ -157,6 +157,8 @@ Friend Class frmCalSet
         Dim dHsp As Single
 
         Dim cg As System.Drawing.Graphics
+        Dim gList As New System.Collections.Generic.List(Of System.Drawing.Graphics)
+        Dim oldImage As System.Drawing.Image
 
 
         dWid = picCalender.Width / 7
@@ -164,7 +166,9 @@ Friend Class frmCalSet
         dHei = picCalender.Height / 7
         dHsp = picCalender.Height / 28
 
+        oldImage = picCalender.Image
         picCalender.Image = Nothing
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         picCalender.Image = New Bitmap(picCalender.Width, picCalender.Height)
         picCalender.Font = CFontSize(picCalender.Font, 20)
 
@@ -182,8 +186,8 @@ Friend Class frmCalSet
             Else
                 picCalender.ForeColor = System.Drawing.Color.Black
             End If
-            Call PFNLMaker(System.Drawing.Graphics.FromImage(picCalender.Image), dWid * iCal + dWsps, 0, dWid * (iCal + 1) - dWsps, dHei - dHsp, RGB(255, 255, 255), RGB(0, 0, 0), 1)
-            cg = System.Drawing.Graphics.FromImage(picCalender.Image)
+            Call PFNLMaker(CalGraphics(gList), dWid * iCal + dWsps, 0, dWid * (iCal + 1) - dWsps, dHei - dHsp, RGB(255, 255, 255), RGB(0, 0, 0), 1)
+            cg = CalGraphics(gList)
             Call PSTRMaker(dWid * iCal + dWsps, dHsp * 0.3, WeekdayName(intYOBI).Substring(0, 1), picCalender.Font, picCalender.ForeColor, cg)
         Next iCal
         picCalender.ForeColor = System.Drawing.Color.Black
@@ -193,13 +197,13 @@ Friend Class frmCalSet
                     If gintCalender = 0 Then
                         Select Case workNenKan(CalendarGrid(iCal, j)).intJigen(0)
                             Case 2
-                                Call PRFLMaker(System.Drawing.Graphics.FromImage(picCalender.Image), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(14))
+                                Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(14))
                             Case 3
-                                Call PRFLMaker(System.Drawing.Graphics.FromImage(picCalender.Image), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(14))
+                                Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(14))
                             Case 9
-                                Call PRFLMaker(System.Drawing.Graphics.FromImage(picCalender.Image), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(12))
+                                Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(12))
                             Case Else
-                                Call PRFLMaker(System.Drawing.Graphics.FromImage(picCalender.Image), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(15))
+                                Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(15))
                         End Select
                     Else
                         ' In the entry mode, days with CLMAX > 0 get the strong colours and the
@@ -207,49 +211,58 @@ Friend Class frmCalSet
                         If ActualRecords(CalendarGrid(iCal, j)).CLMAX > 0 Then
                             Select Case workNenKan(CalendarGrid(iCal, j)).intJigen(0)
                                 Case 2, 3
-                                    Call PRFLMaker(System.Drawing.Graphics.FromImage(picCalender.Image), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(255, 255, 0))
+                                    Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(255, 255, 0))
                                 Case 9
-                                    Call PRFLMaker(System.Drawing.Graphics.FromImage(picCalender.Image), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(255, 0, 0))
+                                    Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(255, 0, 0))
                                 Case Else
-                                    Call PRFLMaker(System.Drawing.Graphics.FromImage(picCalender.Image), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(15))
+                                    Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(15))
                             End Select
                         Else
                             Select Case workNenKan(CalendarGrid(iCal, j)).intJigen(0)
                                 Case 2, 3
-                                    Call PRFLMaker(System.Drawing.Graphics.FromImage(picCalender.Image), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(224, 224, 0))
+                                    Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(224, 224, 0))
                                 Case 9
-                                    Call PRFLMaker(System.Drawing.Graphics.FromImage(picCalender.Image), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(224, 0, 0))
+                                    Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(224, 0, 0))
                                 Case Else
-                                    Call PRFLMaker(System.Drawing.Graphics.FromImage(picCalender.Image), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(224, 224, 224))
+                                    Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(224, 224, 224))
                             End Select
                         End If
                     End If
                     System.Windows.Forms.Application.DoEvents()
                     picCalender.Font = CFontSize(picCalender.Font, 9)
-                    cg = System.Drawing.Graphics.FromImage(picCalender.Image)
+                    cg = CalGraphics(gList)
                     Call PSTRMaker(iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, workNenKan(CalendarGrid(iCal, j)).intNiti & "日", picCalender.Font, picCalender.ForeColor, cg)
                     If workNenKan(CalendarGrid(iCal, j)).ntype <> 0 And workNenKan(CalendarGrid(iCal, j)).ntype <> 10 Then
                         ' dWsps is reused here to hold the font size so it can be restored; the
                         ' header loop that used it as spacing has already run.
                         dWsps = picCalender.Font.SizeInPoints
                         picCalender.Font = CFontSize(picCalender.Font, picCalender.Font.SizeInPoints * 0.9)
-                        cg = System.Drawing.Graphics.FromImage(picCalender.Image)
+                        cg = CalGraphics(gList)
                         ' ntype counts five-minute steps, so 3 prints as "15分". Types 0 and 10 are
                         ' not printed.
                         Call PSTRMaker(iCal * dWid + picCalender.Font.SizeInPoints * 3 / GSngSysFntHRatio, j * dHei + dHei - dHsp + dHsp / 2, Format(workNenKan(CalendarGrid(iCal, j)).ntype * 5, "##分"), picCalender.Font, picCalender.ForeColor, cg)
                         picCalender.Font = CFontSize(picCalender.Font, dWsps)
                     End If
-                    cg = System.Drawing.Graphics.FromImage(picCalender.Image)
+                    cg = CalGraphics(gList)
                     Call PSTRMaker(iCal * dWid, j * dHei + dHei + dHsp / 3 * 2, FitTextToLines(Trim(workNenKan(CalendarGrid(iCal, j)).strMemo), 5, 1), picCalender.Font, picCalender.ForeColor, cg)
-                    cg = System.Drawing.Graphics.FromImage(picCalender.Image)
+                    cg = CalGraphics(gList)
                     Call PSTRMaker(iCal * dWid, j * dHei + dHei + dHsp * 1.5 + dHsp / 2, FitTextToLines(Trim(workNenKan(CalendarGrid(iCal, j)).strGyoji), 5, 1), picCalender.Font, picCalender.ForeColor, cg)
                 End If
             Next iCal
         Next j
+        For Each cg In gList
+            cg.Dispose()
+        Next cg
         picCalender.Refresh()
         System.GC.Collect()
         System.Windows.Forms.Application.DoEvents()
     End Sub
+
+    Private Function CalGraphics(ByVal gList As System.Collections.Generic.List(Of System.Drawing.Graphics)) As System.Drawing.Graphics
+        Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(picCalender.Image)
+        gList.Add(g)
+        Return g
+    End Function
 
     'フォームがクローズするとき
     Private Sub frmCalSet_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -302,6 +315,7 @@ Friend Class frmCalSet
         ' Hit test: with a width of 461, a column is 65.9 wide, so X = 60 gives (60 + 4.6) / 65.9
         ' = 0.98, which is column 0.
         iCal = Int((X + picCalender.Width * 0.01) / (picCalender.Width / 7))
+        If iCal > 6 Then iCal = 6
         ' The header row is skipped by subtracting 0.78 of a row. With a height of 304, a row is
         ' 43.4, so Y = 50 gives (50 − 33.9) / 43.4 = 0.37, which is day row 0.
         j = Int((Y - picCalender.Height / 7 * 0.78) / (picCalender.Height / 7))

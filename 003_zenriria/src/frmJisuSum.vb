@@ -137,7 +137,7 @@ Friend Class frmJisuSum
         ' iDays is 0 until Load sets it. Any resize before then would divide by zero.
         If Me.WindowState = System.Windows.Forms.FormWindowState.Minimized Or Not Me.Visible Or iDays = 0 Then Exit Sub
         If Me.Width < 200 / GSngSysFntHRatio Then
-            Me.Height = 200 / GSngSysFntHRatio
+            Me.Width = 200 / GSngSysFntHRatio
         End If
 
         '文字サイズ算出
@@ -171,7 +171,7 @@ Friend Class frmJisuSum
 
         Grap = System.Drawing.Graphics.FromImage(Pict.Image)
 
-        If iDays <= 12 And iDays > 0 Then
+        If iDays <= 14 And iDays > 0 Then
             '文字サイズ算出（１小モジの幅）
             jx = Pict.Width / iDays
             iX1 = jx
@@ -204,6 +204,7 @@ Friend Class frmJisuSum
 
             Next ix
         End If
+        Grap.Dispose()
     End Sub
 
     Public Sub Picture1_Paint()
@@ -273,7 +274,7 @@ Friend Class frmJisuSum
         ImgMaker(Picture1, Picture1.Width, Picture1.Height, Picture1.Image)
         System.GC.Collect()
 
-        LGoukei.Text = "合計時間数     授業可能" & Microsoft.VisualBasic.Right("     " & Trim(Str(T_T1cnt)), 5) & "時間　　　行事" & Microsoft.VisualBasic.Right("     " & Trim(Str(T_T2cnt)), 5) & "時間"
+        LGoukei.Text = "合計時間数     授業可能" & Microsoft.VisualBasic.Right("     " & Format(T_T1cnt / 10, "###0.0"), 6) & "時間　　　行事" & Microsoft.VisualBasic.Right("     " & Format(T_T2cnt / 10, "###0.0"), 6) & "時間"
     End Sub
 
     Private Sub frmJisuSum_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown

@@ -139,9 +139,9 @@ Friend Class frmKikan
         End If
 
         PeriodStart = gstrNENGETU(Bgetu + 1)
-        PeriodStartDay = CMBGetItemString(_hinichi_0, Bhini)
+        PeriodStartDay = CMBGetItemString(If(_cmbNenGetu_0.SelectedIndex > _cmbNenGetu_1.SelectedIndex, _hinichi_1, _hinichi_0), Bhini)
         PeriodEnd = gstrNENGETU(SGetu + 1)
-        PeriodEndDay = CMBGetItemString(_hinichi_1, SHini)
+        PeriodEndDay = CMBGetItemString(If(_cmbNenGetu_0.SelectedIndex > _cmbNenGetu_1.SelectedIndex, _hinichi_0, _hinichi_1), SHini)
 
         Now_Renamed = 0
         ' The flag is set on the start month before writing and cleared on the end month after

@@ -173,10 +173,10 @@ Friend Class frmKikan2
         End If
 
         gstrInST = gstrNENGETU(ST1 + 1)
-        gstrInSTD = CMBGetItemString(_hinichi_0, bStart)
+        gstrInSTD = CMBGetItemString(If(ST1 <> _cmbNenGetu_0.SelectedIndex, _hinichi_1, _hinichi_0), bStart)
 
         gstrInED = gstrNENGETU(Ed1 + 1)
-        gstrInEDD = CMBGetItemString(_hinichi_1, bEnd)
+        gstrInEDD = CMBGetItemString(If(Ed1 <> _cmbNenGetu_1.SelectedIndex, _hinichi_0, _hinichi_1), bEnd)
 
         Ed2 = 0
         For i = 1 To 12

@@ -188,9 +188,9 @@ Friend Class frmKikan3
         ''' 期間の指定のグローバル変数に代入
         '''''''''''''''''''''''''''''''''''''''''''''''''''
         gstrInST = gstrNENGETU(itemStartNen + 1)
-        gstrInSTD = FandS.CMBGetItemString(_hinichi_0, itemStartHi)
+        gstrInSTD = FandS.CMBGetItemString(If(itemStartNen = _cmbNenGetu_0.SelectedIndex, _hinichi_0, _hinichi_1), itemStartHi)
         gstrInED = gstrNENGETU(itemEndNen + 1)
-        gstrInEDD = FandS.CMBGetItemString(_hinichi_1, itemEndHi)
+        gstrInEDD = FandS.CMBGetItemString(If(itemEndNen = _cmbNenGetu_1.SelectedIndex, _hinichi_1, _hinichi_0), itemEndHi)
 
         '''''''''''''''''''''''''''''''''''''''''''''''''''
         ''' 休業を追加する部分の処理

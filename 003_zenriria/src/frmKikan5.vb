@@ -133,9 +133,9 @@ Friend Class frmKikan5
             eDAY = _hinichi_0.SelectedIndex
         End If
         gstrInST = gstrNENGETU(sMONTH + 1)
-        gstrInSTD = CMBGetItemString(_hinichi_0, sDAY)
+        gstrInSTD = CMBGetItemString(If(_cmbNenGetu_0.SelectedIndex > _cmbNenGetu_1.SelectedIndex, _hinichi_1, _hinichi_0), sDAY)
         gstrInED = gstrNENGETU(eMONTH + 1)
-        gstrInEDD = CMBGetItemString(_hinichi_1, eDAY)
+        gstrInEDD = CMBGetItemString(If(_cmbNenGetu_0.SelectedIndex > _cmbNenGetu_1.SelectedIndex, _hinichi_0, _hinichi_1), eDAY)
 
         J = 0
         For S = 1 To 12

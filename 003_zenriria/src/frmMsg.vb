@@ -25,7 +25,9 @@ Friend Class frmMsg
             Pict1.Image = objBMP
         End If
 
-        ImageList1.Draw(Graphics.FromImage(Pict1.Image), 0, 0, 5)
+        Using g As Graphics = Graphics.FromImage(Pict1.Image)
+            ImageList1.Draw(g, 0, 0, 5)
+        End Using
         Pict1.Refresh()
 
     End Sub

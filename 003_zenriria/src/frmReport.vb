@@ -29,7 +29,9 @@ Friend Class frmReport
     ''' becomes (3, 10).
     ''' </summary>
     Public Sub frmReport_Paint(ByVal eventSender As System.Object)
+        Dim oldBackgroundImage As Image = BackgroundImage
         BackgroundImage = New Bitmap(Width, Height)
+        If oldBackgroundImage IsNot Nothing Then oldBackgroundImage.Dispose()
 
         CurrentX = 6 / GSngSysFntHRatio : CurrentY = 6 / GSngSysFntHRatio
         ' Str gives positives a leading space and Right keeps the last 3 characters: 5 becomes "

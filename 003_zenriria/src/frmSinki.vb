@@ -8,6 +8,7 @@ Friend Class frmSinki
 	''==============新規時間割の作成
 	''
 	Private endType As Short
+	Private startObiflg As Integer
 
 
     Private Sub Check1_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Check1.CheckStateChanged
@@ -42,12 +43,13 @@ Friend Class frmSinki
 
         frmReport.Visible = False
         txtJikanFile.Text = gstrJikanFile
-        If (gintNENDO > 1901 And gintNENDO < 2100) Then
+        If (gintNENDO >= 1901 And gintNENDO < 2100) Then
             txtNendo.Text = Str(gintNENDO)
         Else
             txtNendo.Text = Format(Today, "yyyy")
         End If
 
+        startObiflg = gintObiflg
         ' Any nonzero stored state, including Indeterminate (2), shows as checked.
         Check1.Checked = gintObiflg > 0
 
@@ -74,6 +76,7 @@ Friend Class frmSinki
 
         ' Cancel closes without changing any stored settings.
         If endType = 2 Or endType = 0 Then
+            gintObiflg = startObiflg
             Exit Sub
         End If
         ';    年度入力チェック

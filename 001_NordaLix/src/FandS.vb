@@ -354,56 +354,74 @@ Partial Public Module FandS
         kmGPC.DrawImage(kmBMP2, x, y, Wid, Hei)
     End Sub
     Public Sub PSTRMaker(ByVal x As Single, ByVal y As Single, ByVal STRFONT As Font, ByVal colorC As Color, ByRef kmGPC As System.Drawing.Graphics, ByVal STRS As String)
-        Dim BRUSH1 As Brush
-        BRUSH1 = New SolidBrush(colorC)
-        kmGPC.DrawString(STRS, STRFONT, BRUSH1, x, y, New StringFormat(StringFormatFlags.NoClip))
+        Using BRUSH1 As Brush = New SolidBrush(colorC), fmt As New StringFormat(StringFormatFlags.NoClip)
+            kmGPC.DrawString(STRS, STRFONT, BRUSH1, x, y, fmt)
+        End Using
     End Sub
     Public Sub PSTRMakerXP(ByRef x As Single, ByRef y As Single, ByVal STRFONT As Font, ByVal colorC As Color, ByRef kmGPC As System.Drawing.Graphics, ByVal STRS As String)
-        Dim BRUSH1 As Brush
-        BRUSH1 = New SolidBrush(colorC)
-        kmGPC.DrawString(STRS, STRFONT, BRUSH1, x, y, New StringFormat(StringFormatFlags.NoClip))
+        Using BRUSH1 As Brush = New SolidBrush(colorC), fmt As New StringFormat(StringFormatFlags.NoClip)
+            kmGPC.DrawString(STRS, STRFONT, BRUSH1, x, y, fmt)
+        End Using
         ' x is ByRef and moves past the drawn text by its measured width times 1.33, so repeated
         ' calls place strings side by side.
         x += kmGPC.MeasureString(STRS, STRFONT).Width * 1.33F
     End Sub
     Public Sub TSTRMaker(ByVal x As Single, ByVal y As Single, ByVal STRFONT As Font, ByVal colorC As Color, ByRef kmGPC As System.Drawing.Graphics, ByVal STRS As String)
-        Dim BRUSH1 As Brush
-        BRUSH1 = New SolidBrush(colorC)
-        kmGPC.DrawString(STRS, STRFONT, BRUSH1, x, y, New StringFormat(StringFormatFlags.NoClip))
+        Using BRUSH1 As Brush = New SolidBrush(colorC), fmt As New StringFormat(StringFormatFlags.NoClip)
+            kmGPC.DrawString(STRS, STRFONT, BRUSH1, x, y, fmt)
+        End Using
     End Sub
     Public Sub PSTRMaker(ByVal x As Single, ByVal y As Single, ByVal STRFONT As Font, ByVal colorC As Color, ByRef kmGPC As System.Drawing.Graphics, ByRef sSize As SizeF, ByVal STRS As String)
-        Dim BRUSH1 As Brush
         sSize = kmGPC.MeasureString(STRS, STRFONT)
-        BRUSH1 = New SolidBrush(colorC)
-        kmGPC.DrawString(STRS, STRFONT, BRUSH1, x, y, New StringFormat(StringFormatFlags.NoClip))
+        Using BRUSH1 As Brush = New SolidBrush(colorC), fmt As New StringFormat(StringFormatFlags.NoClip)
+            kmGPC.DrawString(STRS, STRFONT, BRUSH1, x, y, fmt)
+        End Using
     End Sub
     Public Sub PRLNMaker(ByVal kmGPC As System.Drawing.Graphics, ByVal x As Single, ByVal y As Single, ByVal x2 As Single, ByVal y2 As Single, ByVal colorIN As Integer, ByVal PenSize As Single)
-        kmGPC.DrawRectangle(New Pen(ColorTranslator.FromOle(colorIN), PenSize), x, y, x2 - x, y2 - y)
+        Using pn As New Pen(ColorTranslator.FromOle(colorIN), PenSize)
+            kmGPC.DrawRectangle(pn, x, y, x2 - x, y2 - y)
+        End Using
     End Sub
     Public Sub TRLNMaker(ByVal kmGPC As System.Drawing.Graphics, ByVal x As Single, ByVal y As Single, ByVal x2 As Single, ByVal y2 As Single, ByVal colorIN As Integer, ByVal PenSize As Single)
-        kmGPC.DrawRectangle(New Pen(ColorTranslator.FromOle(colorIN), PenSize), x, y, x2 - x, y2 - y)
+        Using pn As New Pen(ColorTranslator.FromOle(colorIN), PenSize)
+            kmGPC.DrawRectangle(pn, x, y, x2 - x, y2 - y)
+        End Using
     End Sub
     Public Sub PRLNMaker(ByVal kmGPC As System.Drawing.Graphics, ByVal x As Single, ByVal y As Single, ByVal x2 As Single, ByVal y2 As Single, ByVal colorC As Color, ByVal PenSize As Single)
-        kmGPC.DrawRectangle(New Pen(colorC, PenSize), x, y, x2 - x, y2 - y)
+        Using pn As New Pen(colorC, PenSize)
+            kmGPC.DrawRectangle(pn, x, y, x2 - x, y2 - y)
+        End Using
     End Sub
     Public Sub PRFLMaker(ByVal kmGPC As System.Drawing.Graphics, ByVal x As Single, ByVal y As Single, ByVal x2 As Single, ByVal y2 As Single, ByVal colorIN As Integer)
-        kmGPC.FillRectangle(New SolidBrush(ColorTranslator.FromOle(colorIN)), x, y, x2 - x, y2 - y)
+        Using br As New SolidBrush(ColorTranslator.FromOle(colorIN))
+            kmGPC.FillRectangle(br, x, y, x2 - x, y2 - y)
+        End Using
     End Sub
     Public Sub TRFLMaker(ByVal kmGPC As System.Drawing.Graphics, ByVal x As Single, ByVal y As Single, ByVal x2 As Single, ByVal y2 As Single, ByVal colorIN As Integer)
-        kmGPC.FillRectangle(New SolidBrush(ColorTranslator.FromOle(colorIN)), x, y, x2 - x, y2 - y)
+        Using br As New SolidBrush(ColorTranslator.FromOle(colorIN))
+            kmGPC.FillRectangle(br, x, y, x2 - x, y2 - y)
+        End Using
     End Sub
     Public Sub PRFLMaker(ByVal kmGPC As System.Drawing.Graphics, ByVal x As Single, ByVal y As Single, ByVal x2 As Single, ByVal y2 As Single, ByVal colorC As Color)
-        kmGPC.FillRectangle(New SolidBrush(colorC), x, y, x2 - x, y2 - y)
+        Using br As New SolidBrush(colorC)
+            kmGPC.FillRectangle(br, x, y, x2 - x, y2 - y)
+        End Using
     End Sub
     Public Sub PFNLMaker(ByVal kmGPC As System.Drawing.Graphics, ByVal x As Single, ByVal y As Single, ByVal x2 As Single, ByVal y2 As Single, ByVal colorF As Color, ByVal colorL As Color, ByVal PenSize As Single)
-        kmGPC.FillRectangle(New SolidBrush(colorF), x, y, x2 - x, y2 - y)
-        kmGPC.DrawRectangle(New Pen(colorL, PenSize), x, y, x2 - x, y2 - y)
+        Using br As New SolidBrush(colorF), pn As New Pen(colorL, PenSize)
+            kmGPC.FillRectangle(br, x, y, x2 - x, y2 - y)
+            kmGPC.DrawRectangle(pn, x, y, x2 - x, y2 - y)
+        End Using
     End Sub
     Public Sub POLNMaker(ByVal kmGPC As System.Drawing.Graphics, ByVal x As Single, ByVal y As Single, ByVal x2 As Single, ByVal y2 As Single, ByVal colorIN As Integer, ByVal Pensize As Single)
-        kmGPC.DrawLine(New Pen(ColorTranslator.FromOle(colorIN), Pensize), x, y, x2, y2)
+        Using pn As New Pen(ColorTranslator.FromOle(colorIN), Pensize)
+            kmGPC.DrawLine(pn, x, y, x2, y2)
+        End Using
     End Sub
     Public Sub PELLMaker(ByVal kmGPC As System.Drawing.Graphics, ByVal x As Single, ByVal y As Single, ByVal wid As Single, ByVal hei As Single, ByVal colorIN As Integer, ByVal Pensize As Single)
-        kmGPC.DrawEllipse(New Pen(ColorTranslator.FromOle(colorIN), Pensize), x, y, wid, hei)
+        Using pn As New Pen(ColorTranslator.FromOle(colorIN), Pensize)
+            kmGPC.DrawEllipse(pn, x, y, wid, hei)
+        End Using
     End Sub
     Public Function CFontSize(ByVal fnt As Font, ByVal FSize As Single) As Font
         ' The size is scaled by GSngSysFntHRatio. Abs keeps a negative size from reaching Font,

@@ -698,7 +698,7 @@ Partial Friend Class frmClassJS
         ' lblClass, it is brought forward and this one closes. This form's own lblClass still
         ' holds the old number during the search.
         For Each frm In My.Forms.mdi2019.MdiChildren
-            If "frmClassJS" = frm.Name Then '友好名が同じなら
+            If "frmClassJS" = frm.Name AndAlso frm IsNot Me Then '友好名が同じなら
                 If Val(frm.lblClass.Text) = cNO Then
                     frm.Show()
                     frm.WindowState = FormWindowState.Normal
@@ -724,7 +724,7 @@ Partial Friend Class frmClassJS
         Dim frm As Object
         For Each frm In My.Forms.mdi2019.MdiChildren
 
-            If "frmClassJS" = frm.Name Then '友好名が同じなら
+            If "frmClassJS" = frm.Name AndAlso frm IsNot Me Then '友好名が同じなら
                 If Val(frm.lblClass.Text) = cNO Then
                     frm.Show()
                     frm.WindowState = FormWindowState.Normal

@@ -212,7 +212,7 @@ Friend Class frmLessonA
             Case 2
                 ' Zooming in is allowed while the tile stays narrower than the MDI parent, in
                 ' twips.
-                If ViewXpL + gintDay * 20 < 15 * mdi2019.Width Then
+                If ViewXpL + gintDay * 40 < 15 * mdi2019.Width Then
                     If gintLesson > 0 And gintLesson > Pcount Then
                         For Each i In Picture1
                         Next i

@@ -186,7 +186,7 @@ Friend Class frmRoomA
                     Application.DoEvents()
                 End If
             Case 2 '拡大
-                If (ViewXpR + (gintDay * 20)) < (15 * mdi2019.Width) Then
+                If (ViewXpR + (gintDay * 40)) < (15 * mdi2019.Width) Then
                     If (gintRoom > 0 And gintRoom > Pcount) Then
                         For Each FRD As PictureBox In Picture1
                         Next

@@ -208,9 +208,9 @@ Friend Class frmTeachA
                     System.Windows.Forms.Application.DoEvents()
                 End If
             Case 2
-                ' Enlarging by 2 is allowed only while the tile width plus one more unit per day
+                ' Enlarging by 2 is allowed only while the tile width plus two more units per day
                 ' stays narrower than the MDI window in twips.
-                If ViewXpT + gintDay * 20 < 15 * mdi2019.Width Then
+                If ViewXpT + gintDay * 40 < 15 * mdi2019.Width Then
                     If gintTeach > 0 And gintTeach > Pcount Then
                         For Each dd As Object In Picture1
                         Next dd

@@ -580,7 +580,7 @@ Friend Class frmTeachJS
         ' Windows are matched by their hidden lblTeach, which holds each window's teacher number.
         ' ActiveForm is an Object, so the member lookup is late-bound.
         For Each ActiveForm In mdi2019.MdiChildren()
-            If "frmTeachJS" = ActiveForm.Name Then
+            If "frmTeachJS" = ActiveForm.Name AndAlso ActiveForm IsNot Me Then
                 If Val(ActiveForm.LblTeach.Text) = tNO Then
                     ActiveForm.Show()
                     ActiveForm.WindowState = 0
@@ -603,7 +603,7 @@ Friend Class frmTeachJS
         On Error Resume Next
         Dim ActiveForm As [Object]
         For Each ActiveForm In mdi2019.MdiChildren()
-            If "frmTeachJS" = ActiveForm.Name Then
+            If "frmTeachJS" = ActiveForm.Name AndAlso ActiveForm IsNot Me Then
                 If Val(ActiveForm.LblTeach.Text) = tNO Then
                     ActiveForm.Show()
                     ActiveForm.WindowState = 0

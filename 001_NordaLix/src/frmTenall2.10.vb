@@ -241,6 +241,7 @@ Partial Friend Class frmTenall2
 			Call PRLNMaker(GRPICN, 0, 0, SystemInformation.CursorSize.Width, SystemInformation.CursorSize.Width, RGB(0, 0, 255), 2)
 			
 			Call IcnMakeT2(NewIcn, DispIcn, Me)
+			GRPICN.Dispose()
 			DobClick = False
 			' A right click keeps the suggestion made above but skips the repaint.
 			If eventArgs.Button = System.Windows.Forms.MouseButtons.Right Then Exit Sub

@@ -342,7 +342,7 @@ Partial Friend Class frmTenall2
         sAA = Index.ToString()
         pkill = InputBox("四文字以下で「ｸﾗｽ用」や「教師用」など分かり易い表示設定名を入力してください", "表示設定名変更", gstrItiranSettei(Index))
         ' An empty answer, as from Cancel, keeps the old name, which is still written back.
-        If pkill <> "" Then
+        If Trim(pkill) <> "" Then
             Option2(Index).Text = Trim(pkill)
             Option2(Index).Font = CFontSize(Option2(Index).Font, 8 + ((Len(Trim(pkill)) > 4) + (Len(Trim(pkill)) > 6) + (Len(Trim(pkill)) > 7)) * 0)
             gstrItiranSettei(Index) = Option2(Index).Text
@@ -356,7 +356,7 @@ Partial Friend Class frmTenall2
         Dim pkill As String
         sAA = Index.ToString()
         pkill = InputBox("四文字以下で「ｸﾗｽ用」や「教師用」など分かり易い表示設定名を入力してください", "表示設定名変更", gstrItiranSettei(Index))
-        If pkill <> "" Then
+        If Trim(pkill) <> "" Then
             Option2(Index).Text = Trim(pkill)
             Option2(Index).Font = CFontSize(Option2(Index).Font, 8 + ((Len(Trim(pkill)) > 4) + (Len(Trim(pkill)) > 6) + (Len(Trim(pkill)) > 7)) * 0)
             gstrItiranSettei(Index) = Option2(Index).Text

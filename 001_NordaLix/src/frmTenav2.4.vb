@@ -185,7 +185,7 @@ Partial Friend Class frmTenav2
 		
 		Dim sHOZONsstr As String
 		sHOZONsstr = InputBox("四文字以下で「ｸﾗｽ用」や「教師用」など分かり易い表示設定名を入力してください", "表示設定名変更", gstrItiranSetteiv2(Index))
-		If sHOZONsstr <> "" Then
+		If Trim(sHOZONsstr) <> "" Then
 			Option2(Index).Text = Trim(sHOZONsstr)
 			Option2(Index).Font = CFontSize(Option2(Index).Font, 8 + CShort(Len(Trim(sHOZONsstr)) > 3) + CShort(Len(Trim(sHOZONsstr)) > 4) + CShort(Len(Trim(sHOZONsstr)) > 5) * 0)
 			gstrItiranSetteiv2(Index) = Option2(Index).Text

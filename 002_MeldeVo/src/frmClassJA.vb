@@ -183,11 +183,10 @@ Load_Error:
     Public Sub frmClassJA_Paint(ByVal eventSender As System.Object)
         Dim i As Integer
 
-        Me.SuspendLayout()
-
-
         ' XX is 0 before load and after closing, so Resize does nothing then.
         If XX = 0 Or Me.WindowState = System.Windows.Forms.FormWindowState.Minimized Then Exit Sub
+
+        Me.SuspendLayout()
 
         XX = Int((15 * Me.Width - 100 / GSngSysFntHRatio) / (ViewXpC2 * 1.05))
         yy = Int((15 * Me.Height - 920 / GSngSysFntHRatio) / (ViewYpC2 * 1.05))
@@ -438,6 +437,7 @@ Load_Error:
         ' The total sits 1.2 lines down and is indented by fonSZ.
         Y = (fonSZ * 1.333F) * 1.2F
         PSTRMaker(X, Y, Picture1(Index).Font, Picture1(Index).ForeColor, g, "合計: " & CStr(No) & " 時間")
+        g.Dispose()
 
     End Sub
 

@@ -90,7 +90,7 @@ Friend Class frmClassS
         ' one closes, so no class is open twice. Windows are matched by the hidden lblClass
         ' number.
         For Each objFCST In mdi2010.MdiChildren
-            If ("frmClassS" = objFCST.Name) Then
+            If ("frmClassS" = objFCST.Name) AndAlso objFCST IsNot Me Then
                 If (Val(objFCST.lblClass.Text) = cNO) Then
                     objFCST.Show()
 					objFCST.WindowState = 0
@@ -128,7 +128,7 @@ Friend Class frmClassS
         Class_Renamed(cNO).iLock = PP
 
         For Each objFCST In mdi2010.MdiChildren
-            If ("frmClassS" = objFCST.Name) Then
+            If ("frmClassS" = objFCST.Name) AndAlso objFCST IsNot Me Then
                 If (Val(objFCST.lblClass.Text) = cNO) Then
                     objFCST.Show()
                     objFCST.WindowState = 0
@@ -421,6 +421,7 @@ Friend Class frmClassS
                 Command2.Enabled = True
             Else
                 Command2.Enabled = False
+                JyuFLG = 0
             End If
             If JyuFLG = 1 Then
                 Command2.Text = "設定へ"
@@ -716,6 +717,7 @@ Friend Class frmClassS
                 End If
             Next
         Next
+        g.Dispose()
         Picture1.Refresh()
     End Sub
 
@@ -725,6 +727,7 @@ Friend Class frmClassS
         Dim g As Graphics
         g = Graphics.FromImage(eventSender.Image)
         PRcaMaker(ClsO(i), g, 0, 0, 15 * eventSender.ClientRectangle.Width, 15 * eventSender.ClientRectangle.Height)
+        g.Dispose()
 
 
     End Sub

@@ -87,9 +87,9 @@ Friend Class frmLessonA
 				End If
 			Case 2
 
-				' Enlarging by 2 is allowed only while ViewXpL + gintDay * 20 stays under 15 times
+				' Enlarging by 2 is allowed only while ViewXpL + gintDay * 40 stays under 15 times
 				' the MDI width.
-				If ViewXpL + gintDay * 20 < 15 * mdi2010.Width Then
+				If ViewXpL + gintDay * 40 < 15 * mdi2010.Width Then
 					If gintLesson > 0 And gintLesson > Pcount Then
 						For Each tmpPicture In Picture1
 						Next tmpPicture
@@ -147,7 +147,7 @@ Friend Class frmLessonA
 									If d < 32 Then
 										d = d + 1
 									End If
-									gstrColor(d) = Lesson(i).strZoku2
+									gstrColor(d) = Trim(Lesson(i).strZoku2)
 									Lesson(i).lngColor = glngColorTBL(d)
 								End If
 							End If
@@ -271,11 +271,11 @@ ErrorHand:
 		Dim pYs As Single
 
 		Dim g As System.Drawing.Graphics
-		sFin = False
 
 		If XX = 0 Or Me.WindowState = System.Windows.Forms.FormWindowState.Minimized Then
 			Exit Sub
 		End If
+		sFin = False
 
 		Check2.CheckState = gintLColorFlg
 
@@ -608,6 +608,7 @@ NextAction:
 			Picture1(Index).ForeColor = System.Drawing.ColorTranslator.FromOle(-2147483630)
 
 		End If
+		g.Dispose()
 
 NextAction:
 	End Sub

@@ -78,7 +78,7 @@ Friend Class frmRoomA
             Case 2 '拡大
                 ' Enlarging steps by 2. It stops once the cell width would reach the MDI parent's
                 ' width in twips.
-                If (ViewXpR + gintDay * 20 >= 15 * mdi2010.Width) Then Exit Sub
+                If (ViewXpR + gintDay * 40 >= 15 * mdi2010.Width) Then Exit Sub
                 If gintRoom > 0 And gintRoom > Pcount Then
                     For Each i In Picture1
                     Next i
@@ -461,6 +461,7 @@ ERR_Renamed:
             Picture1(Index).ForeColor = System.Drawing.ColorTranslator.FromOle(&H80000012)
 
         End If
+        g1.Dispose()
     End Sub
 
     Private Sub frmRoomA_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown

@@ -88,7 +88,7 @@ Partial Friend Class frmTeachA
                                     If iC < 32 Then
                                         iC = iC + 1
                                     End If
-                                    gstrColor(iC) = Teach(i).strZoku2
+                                    gstrColor(iC) = Trim(Teach(i).strZoku2)
                                     Teach(i).lngColor = glngColorTBL(iC)
                                 End If
                             End If
@@ -177,7 +177,7 @@ Partial Friend Class frmTeachA
                 End If
 
             Case 2 '"拡　大"
-                If ViewXpT + gintDay * 20 < 15 * mdi2010.Width Then
+                If ViewXpT + gintDay * 40 < 15 * mdi2010.Width Then
                     If gintTeach > 0 And gintTeach > Pcount Then
                         For Each ctr In Picture1
                         Next
@@ -624,6 +624,7 @@ errOUT:
             PSTRMaker(nSZ, FH, Picture1(i).Font, Picture1(i).ForeColor, cm, Str(rocnt) & " H")
             Picture1(i).ForeColor = System.Drawing.ColorTranslator.FromOle(-2147483630)
         End If
+        cm.Dispose()
         ffi = False
 
     End Sub

@@ -105,7 +105,7 @@ Partial Friend Class frmTenall2
 
                                 ' J moves to the group's class only when its teacher matches the
                                 ' incoming TT.
-                                If TT = Sentaku(SS).CRLT(K2).intT Then
+                                If wtTT = Sentaku(SS).CRLT(K2).intT Then
                                     J = CC
                                 End If
                             Case 2

@@ -234,7 +234,7 @@ Partial Class frmTenall2
 
         Slider1.Enabled = False
         ' With 30 teachers and YMAX 8, the slider is placed at 23.
-        Slider1.Value = Slider1.Maximum - YMAX + Slider1.Minimum
+        Slider1.Value = Math.Min(Slider1.Maximum, Slider1.Maximum - YMAX + Slider1.Minimum)
         Slider1.Enabled = True
 
         If _Option1_0.Checked = True Then
@@ -324,6 +324,7 @@ Partial Class frmTenall2
                     Call Disp1(X, y, picGraphics)
                 Next y
             Next X
+            picGraphics.Dispose()
 
             Call Disp0(0)
             Call subSDisp(0)
@@ -371,6 +372,7 @@ Partial Class frmTenall2
                             Call Disp1(x, y, picGraphics)
                         Next y
                     Next x
+                    picGraphics.Dispose()
                 End With
                 '////////////////////////////////////////////////
                 If NOKORI(0).intNum < Hbar2.Value Then

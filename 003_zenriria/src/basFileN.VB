@@ -66,9 +66,9 @@ Partial Module basFileN
     Public ClassHoursAverage As Single
 
     Public TeacherLessonRecords() As TeacherLessonEntry  '先生授業数集計
-    Public TeaJyuSUM As Integer
+    Public TeaJyuSUM As Single
     Public TeaJyuNUM As Short
-    Public TeaJyuPER As Short
+    Public TeaJyuPER As Single
     Public ClassLessonMax As Short     '授業クラス数
     Public gintTeajyuKMAX As Short     '授業先生数
     Public workIJigen() As Short   '時限

@@ -38,7 +38,9 @@ Module fileout
 		Static snum As Short = 0
 		snum = snum + 1
 		If (snum > 8) Then snum = 0
-		frmMsg.ImageList1.Draw(System.Drawing.Graphics.FromImage(frmMsg.Pict1.Image), 0, 0, snum)
+		Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(frmMsg.Pict1.Image)
+			frmMsg.ImageList1.Draw(g, 0, 0, snum)
+		End Using
 		frmMsg.Refresh()
 	End Sub
 	''' <summary>

@@ -117,7 +117,7 @@ Friend Class fmdcPrnFrm3
         PageLow = CShort(Int((WidthMax - 1668) * GSngSysFntHRatio / 1500) + 1) '  740/Width
         PagePer = CShort(PageLow * 20)
         PageNow = 1
-        PageMax = CShort(Int(gintTMAX / PagePer))
+        PageMax = CShort(Int((gintTMAX - 1) / PagePer) + 1)
 
         If PageMax > 1 Then
             _comSenPrn1_4.Visible = True
@@ -227,6 +227,9 @@ Friend Class fmdcPrnFrm3
         PagePer = PageLow * 20
         PageNow = 1
         PageMax = Int((gintTMAX - 1) / PagePer) + 1
+        For i As Short = 1 To gintTMAX
+            ChkSen(i).Visible = (Int(((i - 1) / PagePer)) + 1 = PageNow)
+        Next
         If PageMax > 1 Then
             _comSenPrn1_4.Visible = True
             _comSenPrn1_4.Enabled = True

@@ -50,7 +50,7 @@ Friend Class frmJyuDilgTeaA
 
         Dim JyugyoCNUM As Short
         Dim JyugyoTNUM As Short
-        Dim intHDkjyugyo As Short
+        Dim intHDkjyugyo As Single
         grdJyuTea1.RowTemplate.Height = 15 / GSngSysFntHRatio
 
         ' Column 0 holds teacher names, column 1 the total, and columns 2 onward one class each.
@@ -105,10 +105,8 @@ Friend Class frmJyuDilgTeaA
             TeaJyuPER = 0
             For JyugyoTNUM = 1 To ClassCountMax
                 If grdJyuTea1.Item(1 + JyugyoTNUM, JyugyoCNUM).Value <> "" Then
-                    ' intHDkjyugyo is a Short, so "3.5" becomes 4 and "2.5" becomes 2. The average
-                    ' and the shading both use these rounded values.
                     intHDkjyugyo = grdJyuTea1.Item(1 + JyugyoTNUM, JyugyoCNUM).Value
-                    ' Cells that round to 0 are left out of the sum and the count.
+                    ' Cells of 0 are left out of the sum and the count.
                     If intHDkjyugyo > 0 Then
                         TeaJyuSUM = TeaJyuSUM + intHDkjyugyo
                         TeaJyuNUM = TeaJyuNUM + 1
@@ -116,7 +114,7 @@ Friend Class frmJyuDilgTeaA
                 End If
             Next
             If TeaJyuNUM > 0 Then
-                ' TeaJyuNUM > 0 guards the division. Cells of 4, 2 and 3 give an average of 3.
+                ' TeaJyuNUM > 0 guards the division. Cells of 3.5, 2.0 and 3.0 give an average of about 2.83.
                 TeaJyuPER = TeaJyuSUM / TeaJyuNUM
                 For JyugyoTNUM = 1 To ClassCountMax
                     If grdJyuTea1.Item(1 + JyugyoTNUM, JyugyoCNUM).Value <> "" Then
@@ -128,7 +126,7 @@ Friend Class frmJyuDilgTeaA
 
                         ElseIf intHDkjyugyo = TeaJyuPER Then
                         Else
-                            ' &HCCCCFF is light red, and it also goes to cells that rounded to 0.
+                            ' &HCCCCFF is light red.
                             grdJyuTea1.Item(1 + JyugyoTNUM, JyugyoCNUM).Style.BackColor = System.Drawing.ColorTranslator.FromOle(&HCCCCFF)
 
                         End If

@@ -57,4 +57,111 @@ Public Class MendTests
         Assert.Equal(before, File.ReadAllBytes(ide))
         Assert.Equal(1, CInt(定義.gintUpdateFlg))
     End Sub
+
+    <Fact>
+    Sub TeacherSearchFindsTheTeachersFirstLesson()
+        StartBehindCheck(CopyData("small.ide"))
+        Forms.mdi2010.menuJyugyo.PerformClick()
+        Dim f As frmJyugyo = Forms.frmJyugyo
+        f._Command4_0.PerformClick()
+        ' T1, the first name in the picker, teaches lesson 1.
+        Answering(Sub() Raise(f.Picture3, "OnMouseUp", Mouse(8, 2)))
+        Assert.True(f.grdJyu.Item(2, 1).Selected)
+    End Sub
+
+    <Fact>
+    Sub FullWidthOnAShortOverviewKeepsOneRow()
+        StartBehindCheck(CopyData("small.ide"))
+        Forms.mdi2010.menuITIRAN.PerformClick()
+        Dim f As frmTenall2 = Forms.frmTenall2
+        f.WindowState = FormWindowState.Normal
+        f.Height = f.TableLayoutPanel2.Bottom + 40
+        f.Command9.PerformClick()
+        Assert.Equal(1, CInt(f.YMAX))
+    End Sub
+
+    <Fact>
+    Sub BandSlideAsksAgainAfterCancelInTheClosingPrompt()
+        For Each kv In {({"Day", "2"}), ({"Hour", "3"}), ({"FD1", "0"}), ({"Start", "1"})}
+            SaveSetting(TestRegName, "OBI", kv(0), kv(1))
+        Next
+        Dim ide As String = CopyData("small.ide")
+        StartBehindCheck(ide)
+        Forms.mdi2010.menuSASIKAE.PerformClick()
+        Dim f As frmsasikae = Forms.frmsasikae
+        Application.DoEvents()
+        Dim w As Integer = f.PicY.Width \ 2
+        Raise(f.PicY, "OnMouseDown", Mouse(w \ 2, 5))
+        Raise(f.PicY, "OnMouseUp", Mouse(w + w \ 2, 5))
+        Answering(AddressOf f.Close, "Cancel")
+        Answering(AddressOf f.Close, "Yes", Path.Combine(Path.GetDirectoryName(ide), "c.ide"))
+        ' Class 2's lesson moved from Monday to Tuesday.
+        Assert.Equal(2, CInt(定義.JUGYO(2).JYU.intDnum(1)))
+    End Sub
+
+    <Fact>
+    Sub TeachersLessonsHeaderRowDoubleClickOpensNothing()
+        StartBehindCheck(CopyData("small.ide"))
+        定義.gintTNO = 2
+        Forms.mdi2010.menuTJyugyo.PerformClick()
+        Dim g As DataGridView = Forms.frmTeachJS.grdJyu
+        GetType(DataGridView).GetMethod("OnCellMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellMouseEventArgs(1, 0, 1, 1, Mouse(1, 1, 2))})
+        Assert.DoesNotContain(Forms.mdi2010.MdiChildren, Function(c) c.Name = "frmJyugyo" OrElse c.Name = "frmSJyugyo")
+    End Sub
+
+    <Fact>
+    Sub TeachersLessonsKeepTheSavedColumnWidths()
+        StartBehindCheck(CopyData("small.ide"))
+        SaveSetting(TestRegName, "TSIZE", "COLW00", "900")
+        For c As Integer = 1 To 5
+            SaveSetting(TestRegName, "TSIZE", "COLW0" & c, "1200")
+        Next
+        Forms.mdi2010.menuTJyugyo.PerformClick()
+        Dim g As DataGridView = Forms.frmTeachJS.grdJyu
+        Assert.Equal({60, 80, 80, 80, 80, 80}, Enumerable.Range(0, 6).Select(Function(c) g.Columns(c).Width).ToArray())
+    End Sub
+
+    <Fact>
+    Sub SubjectTilesAnswerTheColourBoxAfterMinimising()
+        StartBehindCheck(CopyData("small.ide"))
+        定義.gintLColorFlg = 0
+        Forms.mdi2010.menuLesson.PerformClick()
+        Dim f As frmLessonA = Forms.frmLessonA
+        f.WindowState = FormWindowState.Minimized
+        f.WindowState = FormWindowState.Normal
+        Answering(Sub() f.Check2.CheckState = CheckState.Checked, "No")
+        Assert.Equal(1, CInt(定義.gintLColorFlg))
+    End Sub
+
+    <Fact>
+    Sub ARecentTimetableThatIsGoneOpensNothing()
+        StartBehindCheck("")
+        Dim ide As String = CopyData("small.ide")
+        Answering(AddressOf Forms.mdi2010.menuOpen.PerformClick, ide)
+        File.Delete(ide)
+        Dim seen = Answering(AddressOf Forms.mdi2010.menuFile.DropDownItems(8).PerformClick, "OK")
+        Assert.Contains(seen, Function(s) s.Contains("ファイルが見つかりません"))
+        Assert.EndsWith("(エラー)", Forms.mdi2010.Text)
+        Assert.False(Forms.mdi2010.menuSaveAs.Enabled)
+        ' With its folder gone too, a retry that fails again asks again.
+        Directory.Delete(Path.GetDirectoryName(ide))
+        seen = Answering(AddressOf Forms.mdi2010.menuFile.DropDownItems(8).PerformClick, "Yes", "No", "OK")
+        Assert.Equal(3, seen.Count)
+        Assert.EndsWith("(エラー)", Forms.mdi2010.Text)
+    End Sub
+
+    <Fact>
+    Sub ATimetableSavedInTheAfternoonShowsItsTime()
+        StartBehindCheck("")
+        Dim ide As String = CopyData("small.ide")
+        Dim latin1 As Text.Encoding = Text.Encoding.GetEncoding(28591)
+        File.WriteAllText(ide, File.ReadAllText(ide, latin1).Replace("""11:47:13""", """15:30:00"""), latin1)
+        Answering(AddressOf Forms.mdi2010.menuOpen.PerformClick, ide)
+        Assert.EndsWith("15:30:00", Forms.frmAutoReport.Label1(2).Text)
+        ' An old .idd takes the time its file was written.
+        Dim idd As String = CopyData("small.idd")
+        File.SetLastWriteTime(idd, New DateTime(2026, 12, 14, 15, 30, 0))
+        Answering(AddressOf Forms.mdi2010.menuOpen.PerformClick, idd, "OK")
+        Assert.EndsWith("15:30:00", Forms.frmAutoReport.Label1(2).Text)
+    End Sub
 End Class

@@ -745,4 +745,39 @@ Public Class SettingsMenuTests
         Assert.Contains(main.MdiChildren, Function(f) f.Name = "frmTeachS" AndAlso Val(CObj(f).lblTeach.Text) = 1)
     End Sub
 
+    ' エクセル出力ファイルからの簡単設定 with a blank line in the class file and a space after the
+    ' comma before a subject's room: no nameless class is made, and the subject gets its room.
+    <Fact>
+    Public Sub TextFileWizardSkipsABlankClassLineAndFindsASpacedRoom()
+        gintJyugyo = 0
+        Dim classes As String = IO.Path.Combine(IO.Path.GetTempPath(), "set_class_" & Guid.NewGuid().ToString("N") & ".csv")
+        Dim lessons As String = IO.Path.ChangeExtension(classes, ".lesson.csv")
+        IO.File.WriteAllText(classes, "1年,1年1組" & vbCrLf & vbCrLf & "1年,1年2組" & vbCrLf)
+        IO.File.WriteAllText(lessons, "理科,理科,,,, 理科室" & vbCrLf)
+        Dim wiz As frmSetteiWZ1a = NordaLix.My.Forms.frmSetteiWZ1a
+        Try
+            AnswerBoxes(DialogResult.No,
+                Sub() WhenShown(wiz, Sub()
+                                         wiz.ChkClass.CheckState = CheckState.Checked
+                                         wiz.TextCSVFile(0).Text = classes
+                                         wiz.ChkRoom.CheckState = CheckState.Checked
+                                         wiz.TextCSVFile(3).Text = DataFile("set_room.csv")
+                                         wiz.ChkLesson.CheckState = CheckState.Checked
+                                         wiz.TextCSVFile(1).Text = lessons
+                                         wiz.ComTUGI(2).Select()
+                                         wiz.ComTUGI(2).PerformClick()
+                                     End Sub, Sub() main.menuKantanE.PerformClick()))
+        Finally
+            ' The wizard keeps its choices: the next one starts without these files.
+            wiz.ChkClass.CheckState = CheckState.Unchecked
+            wiz.ChkRoom.CheckState = CheckState.Unchecked
+            wiz.ChkLesson.CheckState = CheckState.Unchecked
+            IO.File.Delete(classes)
+            IO.File.Delete(lessons)
+        End Try
+        Assert.Equal({"1年1組", "1年2組"}, {Class_Renamed(1).strName, Class_Renamed(2).strName})
+        Assert.Equal(2, gintClass)
+        Assert.Equal("理科室", Room(Lesson(1).intRoom).strName)
+    End Sub
+
 End Class

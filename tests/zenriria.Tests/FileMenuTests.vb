@@ -119,4 +119,47 @@ Public Class FileMenuTests
                gintUpdateFlg = 0
            End Sub)
     End Sub
+
+    ''' <summary>開く→名前を付けて保存: 各日の実績が使った時間割ファイル名は、最後の日だけでなくどの日も残る</summary>
+    <Fact>
+    Public Sub SaveAsKeepsEachDaysTimetableFile()
+        OpenYear()
+        Dim target = Work("days.idj")
+        File.Delete(target)
+        Dim p = ClickMenu("ToolStripMenuItem5")
+        PickFile(target)
+        p.Finish()
+        Dim lines = File.ReadAllText(target, Text.Encoding.GetEncoding("shift_jis")).Split(New String() {vbCrLf}, StringSplitOptions.None)
+        Assert.Contains("#2024-04-01#,""tt.ide"",0,2", lines)
+    End Sub
+
+    ''' <summary>上書き保存: 書き込めないときはそう言い、変更ありの印を残す</summary>
+    <Fact>
+    Public Sub SaveFailureKeepsChangeMark()
+        File.Copy(Work("year.idj"), Work("locked.idj"), True)
+        OpenYear("locked.idj")
+        Ui(Sub() gintUpdateFlg = 1)
+        Dim texts As List(Of String)
+        Using other As New FileStream(Work("locked.idj"), FileMode.Open, FileAccess.Read, FileShare.None)
+            texts = FinishAnswering(ClickMenu("ToolStripMenuItem4"))
+        End Using
+        Assert.Equal({strOPerr}, texts)
+        Ui(Sub()
+               Assert.Equal(1, gintUpdateFlg)
+               gintUpdateFlg = 0
+           End Sub)
+    End Sub
+
+    ''' <summary>新規: 帯運用のチェックを変えても中止すれば設定は元のまま</summary>
+    <Fact>
+    Public Sub NewYearCancelKeepsBandSetting()
+        OpenYear()
+        Ui(Sub() gintObiflg = 0)
+        ClickMenu("ToolStripMenuItem2").Finish()
+        Dim sinki = WaitForm("frmSinki")
+        Ui(Sub() Raise(Frm.frmSinki.Check1, "OnClick", EventArgs.Empty))
+        Click(sinki, "_ComOkCan_1").Finish()
+        WaitGone("frmSinki")
+        Ui(Sub() Assert.Equal(0, gintObiflg))
+    End Sub
 End Class

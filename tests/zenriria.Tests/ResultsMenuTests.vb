@@ -145,4 +145,96 @@ Public Class ResultsMenuTests
                Assert.Equal(1, gintUpdateFlg)
            End Sub)
     End Sub
+
+    ''' <summary>カレンダ設定: 日曜の升目の右端をクリックしても、その日 (4月7日) の画面が開く</summary>
+    <Fact>
+    Public Sub CalendarClickAtRightEdge()
+        OpenYear()
+        ClickMenu("ToolStripMenuItem12").Finish()
+        WaitForm("frmCalSet")
+        Dim p = Post(Sub()
+                         Dim pic = Frm.frmCalSet.picCalender
+                         For row = 0 To 5
+                             If CalendarGrid(6, row) = 7 Then
+                                 Raise(pic, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, pic.Width - 1, CInt(pic.Height / 7 * 0.78 + (row + 0.5) * pic.Height / 7), 0))
+                             End If
+                         Next
+                     End Sub)
+        Click(WaitForm("frmCalChilSet"), "_ComOkCancel_1")
+        p.Finish()
+        Click(WaitForm("frmCalSet"), "_ComOkCancel_1").Finish()
+        Assert.Equal(7, Ui(Function() CInt(workNenIndex)))
+    End Sub
+
+    ''' <summary>授業実績入力: 翌日へ移って取込み全削除し、取りやめると、その日の実績は元のまま</summary>
+    <Fact>
+    Public Sub LessonEntryNextDayDiscarded()
+        OpenYear()
+        ClickMenu("ToolStripMenuItem15").Finish()
+        WaitForm("frmCalSet")
+        Dim p = ClickDay(1)
+        Dim child = WaitForm("frmCalChilSet2")
+        Click(child, "_ComCal_1").Finish()
+        Click(child, "_Command1_1").Finish()
+        Click(child, "_ComOkCancel_1")
+        Answer(DialogResult.Yes)
+        p.Finish()
+        Click(WaitForm("frmCalSet"), "_ComOkCancel_1").Finish()
+        Ui(Sub() Assert.Equal(2, ActualRecords(2).ClassSlots(1).LessonNumbers(1)))
+    End Sub
+
+    ''' <summary>休業・行事一括設定: 開始に6月1日、終了に5月31日を選んでも、その2日に行事が付く</summary>
+    <Fact>
+    Public Sub HolidayAndEventReversedRange()
+        OpenYear()
+        Dim p = ClickMenu("ToolStripMenuItem1")
+        Dim child = WaitForm("frmCalChilSet")
+        SetRange(child, 2, 1, 1, 31)
+        Ui(Sub()
+               Raise(Frm.frmCalChilSet._picBOX_3, "OnClick", EventArgs.Empty)
+               Frm.frmCalChilSet._txtGyoji_0.Text = "運動会"
+           End Sub)
+        Click(child, "_ComOkCancel_0")
+        p.Finish()
+        Click(WaitForm("frmCalSet"), "_ComOkCancel_0").Finish()
+        Ui(Sub()
+               Assert.Equal("運動会", Memo(61))
+               Assert.Equal("運動会", Memo(62))
+               Assert.Equal("", Memo(63))
+           End Sub)
+    End Sub
+
+    ''' <summary>休業一括設定: 開始月が終了月より後でも前後を入れ替えて設定する (5月31日と4月30日 → 4/30-5/31)</summary>
+    <Fact>
+    Public Sub HolidayRangeReversed()
+        OpenYear()
+        RunRangeDialog("ToolStripMenuItem13", "frmKikan3", 1, 31, 0, 30)
+        Ui(Sub()
+               Assert.Equal(9, Nenkan(30).intJigen(0))
+               Assert.Equal(9, Nenkan(61).intJigen(0))
+               Assert.Equal(1, Nenkan(26).intJigen(1))
+           End Sub)
+    End Sub
+
+    ''' <summary>授業実績一括入力: 開始月が終了月より後でも前後を入れ替えて入れる (5月31日と4月8日 → 4/8-5/31)</summary>
+    <Fact>
+    Public Sub BulkLessonEntryReversed()
+        NewYear("tt.ide", 2024)
+        RunRangeDialog("ToolStripMenuItem16", "frmKikan2", 1, 31, 0, 8)
+        Ui(Sub()
+               Assert.Equal(1, ActualRecords(8).ClassSlots(1).LessonNumbers(1))
+               Assert.Equal(0, ActualRecords(1).ClassSlots(1).LessonNumbers(1))
+           End Sub)
+    End Sub
+
+    ''' <summary>授業実績一括解除: 開始月が終了月より後でも前後を入れ替えて消す (5月31日と4月2日 → 4/2-5/31)</summary>
+    <Fact>
+    Public Sub BulkLessonClearReversed()
+        OpenYear()
+        RunRangeDialog("ToolStripMenuItem17", "frmKikan5", 1, 31, 0, 2)
+        Ui(Sub()
+               Assert.Equal(0, ActualRecords(2).ClassSlots(1).LessonNumbers(1))
+               Assert.Equal(2, ActualRecords(1).ClassSlots(2).LessonNumbers(1))
+           End Sub)
+    End Sub
 End Class

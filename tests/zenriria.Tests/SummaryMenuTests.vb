@@ -106,4 +106,60 @@ Public Class SummaryMenuTests
                Assert.Equal(0, counts(6, 1))
            End Sub)
     End Sub
+
+    ''' <summary>授業可能時数集計の合計: 4月の授業日 21 日 × 3 時限 = 63.0 時間 (升目と同じ 1/10 単位)</summary>
+    <Fact>
+    Public Sub PossibleHoursTotal()
+        OpenYear()
+        RunRangeDialog("ToolStripMenuItem20", "frmKikan", 0, 1, 0, 30)
+        ClickMenu("ToolStripMenuItem25").Finish()
+        WaitForm("frmJisuSum")
+        Ui(Sub() Assert.Equal("合計時間数     授業可能  63.0時間　　　行事   0.0時間", Frm.frmJisuSum.LGoukei.Text))
+    End Sub
+
+    ''' <summary>計算期間の指定: 開始月が終了月より後なら前後を入れ替える (5月31日と4月5日 → 4/5-5/31)</summary>
+    <Fact>
+    Public Sub SetPeriodReversed()
+        OpenYear()
+        RunRangeDialog("ToolStripMenuItem20", "frmKikan", 1, 31, 0, 5)
+        Ui(Sub()
+               Assert.Equal("2024/4", PeriodStart)
+               Assert.Equal(" 5", PeriodStartDay)
+               Assert.Equal("2024/5", PeriodEnd)
+               Assert.Equal("31", PeriodEndDay)
+           End Sub)
+    End Sub
+
+    ''' <summary>授業実績一覧の色分けは端数のある時数で比べる: 4月1日を 25 分授業にすると国語は 1年1組 1.5・1年2組 0.5、山田は同じく 1.5・0.5 で、平均 1.0 より多い 1年1組が青</summary>
+    <Fact>
+    Public Sub ListsTintFractionalHours()
+        OpenYear()
+        ClickMenu("ToolStripMenuItem15").Finish()
+        WaitForm("frmCalSet")
+        Dim p = ClickDay(1)
+        Dim child = WaitForm("frmCalChilSet2")
+        '通常授業 → 45 → 30 → 25 分授業
+        For i = 1 To 3
+            Click(child, "cmd5").Finish()
+        Next
+        Click(child, "_ComOkCancel_0")
+        p.Finish()
+        Click(WaitForm("frmCalSet"), "_ComOkCancel_0").Finish()
+        ClickMenu("ToolStripMenuItem22").Finish()
+        WaitForm("ClassLessonResultsForm")
+        Ui(Sub()
+               Dim g = Frm.ClassLessonResultsForm.ResultsGrid
+               Assert.Equal("1.5", Cell(g, 2, 1))
+               Assert.Equal("0.5", Cell(g, 2, 2))
+               Assert.Equal(Drawing.ColorTranslator.FromOle(&HFFCCCC), g.Item(2, 1).Style.BackColor)
+           End Sub)
+        ClickMenu("ToolStripMenuItem24").Finish()
+        WaitForm("frmJyuDilgTeaA")
+        Ui(Sub()
+               Dim g = Frm.frmJyuDilgTeaA.grdJyuTea1
+               Assert.Equal("1.5", Cell(g, 2, 1))
+               Assert.Equal("0.5", Cell(g, 3, 1))
+               Assert.Equal(Drawing.ColorTranslator.FromOle(&HFFCCCC), g.Item(2, 1).Style.BackColor)
+           End Sub)
+    End Sub
 End Class

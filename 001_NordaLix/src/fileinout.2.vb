@@ -14,7 +14,7 @@ Partial Module fileinout
         s = Split(strAA, ",", 8)
         Dim h As Integer
         h = UBound(s)
-        If h >= 0 Then
+        If h >= 0 And strAA <> "" Then
             'クラス点数
             gintClass = gintClass + 1
             ReDim Preserve Class_Renamed(gintClass)
@@ -235,13 +235,13 @@ ERR_MAIN_READLESSON03:
                                 '数字の半角=>全角
                                 Lesson(gintLesson).strZoku1 = StrConv(Trim(s(4)), vbWide)
                                 If j >= 5 Then
-                                    ' Rooms must be loaded first. The untrimmed field is compared
+                                    ' Rooms must be loaded first. The trimmed field is compared
                                     ' with trimmed room names and the search runs from last to
                                     ' first, so the highest-numbered match wins. With no match,
                                     ' intRoom stays 0.
-                                    If s(5) <> "" And gintRoom > 0 Then
+                                    If Trim(s(5)) <> "" And gintRoom > 0 Then
                                         For k = gintRoom To 1 Step -1
-                                            If s(5) = Trim(Room(k).strName) Then
+                                            If Trim(s(5)) = Trim(Room(k).strName) Then
                                                 Lesson(gintLesson).intRoom = k
                                                 Exit For
                                             End If

@@ -25,7 +25,7 @@ Partial Module fileinout
         If sReadFLG = "HCLTSJ" Then
             ' The file timestamp is recorded only on a full load.
             gSavedDate = Format(FileDateTime(file), "yyyy/MM/dd")
-            gSavedTime = Format(FileDateTime(file), "hh:mm:ss")
+            gSavedTime = Format(FileDateTime(file), "HH:mm:ss")
         End If
 
         ' Counts before loading become offsets, so indices read from the file point past the

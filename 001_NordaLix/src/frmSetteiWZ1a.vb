@@ -533,11 +533,12 @@ Partial Friend Class frmSetteiWZ1a
         Dim gintItteFLGBAK As Integer
 
         If modeFLG = 1 Then
-            ' The answer replaces modeFLG: Yes = 6, No = 7, Cancel = 2. Cancel keeps the form
-            ' open.
+            ' The answer replaces modeFLG: Yes = 6, No = 7. Cancel keeps the form open and sets
+            ' modeFLG back to 1, so the next close asks again.
             modeFLG = MsgBox("簡単設定の内容を有効にして終了しますか", MsgBoxStyle.YesNoCancel, "簡単設定の終了")
             If (modeFLG = 2) Then
                 eventArgs.Cancel = True
+                modeFLG = 1
                 Exit Sub
             End If
         End If

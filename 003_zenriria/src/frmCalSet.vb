@@ -157,7 +157,6 @@ Friend Class frmCalSet
         Dim dHsp As Single
 
         Dim cg As System.Drawing.Graphics
-        Dim gList As New System.Collections.Generic.List(Of System.Drawing.Graphics)
         Dim oldImage As System.Drawing.Image
 
 
@@ -170,6 +169,7 @@ Friend Class frmCalSet
         picCalender.Image = Nothing
         If oldImage IsNot Nothing Then oldImage.Dispose()
         picCalender.Image = New Bitmap(picCalender.Width, picCalender.Height)
+        cg = System.Drawing.Graphics.FromImage(picCalender.Image)
         picCalender.Font = CFontSize(picCalender.Font, 20)
 
         For iCal = 0 To 6
@@ -186,8 +186,7 @@ Friend Class frmCalSet
             Else
                 picCalender.ForeColor = System.Drawing.Color.Black
             End If
-            Call PFNLMaker(CalGraphics(gList), dWid * iCal + dWsps, 0, dWid * (iCal + 1) - dWsps, dHei - dHsp, RGB(255, 255, 255), RGB(0, 0, 0), 1)
-            cg = CalGraphics(gList)
+            Call PFNLMaker(cg, dWid * iCal + dWsps, 0, dWid * (iCal + 1) - dWsps, dHei - dHsp, RGB(255, 255, 255), RGB(0, 0, 0), 1)
             Call PSTRMaker(dWid * iCal + dWsps, dHsp * 0.3, WeekdayName(intYOBI).Substring(0, 1), picCalender.Font, picCalender.ForeColor, cg)
         Next iCal
         picCalender.ForeColor = System.Drawing.Color.Black
@@ -197,13 +196,13 @@ Friend Class frmCalSet
                     If gintCalender = 0 Then
                         Select Case workNenKan(CalendarGrid(iCal, j)).intJigen(0)
                             Case 2
-                                Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(14))
+                                Call PRFLMaker(cg, iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(14))
                             Case 3
-                                Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(14))
+                                Call PRFLMaker(cg, iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(14))
                             Case 9
-                                Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(12))
+                                Call PRFLMaker(cg, iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(12))
                             Case Else
-                                Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(15))
+                                Call PRFLMaker(cg, iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(15))
                         End Select
                     Else
                         ' In the entry mode, days with CLMAX > 0 get the strong colours and the
@@ -211,58 +210,46 @@ Friend Class frmCalSet
                         If ActualRecords(CalendarGrid(iCal, j)).CLMAX > 0 Then
                             Select Case workNenKan(CalendarGrid(iCal, j)).intJigen(0)
                                 Case 2, 3
-                                    Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(255, 255, 0))
+                                    Call PRFLMaker(cg, iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(255, 255, 0))
                                 Case 9
-                                    Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(255, 0, 0))
+                                    Call PRFLMaker(cg, iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(255, 0, 0))
                                 Case Else
-                                    Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(15))
+                                    Call PRFLMaker(cg, iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, QBColor(15))
                             End Select
                         Else
                             Select Case workNenKan(CalendarGrid(iCal, j)).intJigen(0)
                                 Case 2, 3
-                                    Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(224, 224, 0))
+                                    Call PRFLMaker(cg, iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(224, 224, 0))
                                 Case 9
-                                    Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(224, 0, 0))
+                                    Call PRFLMaker(cg, iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(224, 0, 0))
                                 Case Else
-                                    Call PRFLMaker(CalGraphics(gList), iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(224, 224, 224))
+                                    Call PRFLMaker(cg, iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, (iCal + 1) * dWid - 8, (j + 1) * dHei + dHei - dHsp * 1.5 + dHsp / 2, RGB(224, 224, 224))
                             End Select
                         End If
                     End If
                     System.Windows.Forms.Application.DoEvents()
                     picCalender.Font = CFontSize(picCalender.Font, 9)
-                    cg = CalGraphics(gList)
                     Call PSTRMaker(iCal * dWid, j * dHei + dHei - dHsp + dHsp / 2, workNenKan(CalendarGrid(iCal, j)).intNiti & "日", picCalender.Font, picCalender.ForeColor, cg)
                     If workNenKan(CalendarGrid(iCal, j)).ntype <> 0 And workNenKan(CalendarGrid(iCal, j)).ntype <> 10 Then
                         ' dWsps is reused here to hold the font size so it can be restored; the
                         ' header loop that used it as spacing has already run.
                         dWsps = picCalender.Font.SizeInPoints
                         picCalender.Font = CFontSize(picCalender.Font, picCalender.Font.SizeInPoints * 0.9)
-                        cg = CalGraphics(gList)
                         ' ntype counts five-minute steps, so 3 prints as "15分". Types 0 and 10 are
                         ' not printed.
                         Call PSTRMaker(iCal * dWid + picCalender.Font.SizeInPoints * 3 / GSngSysFntHRatio, j * dHei + dHei - dHsp + dHsp / 2, Format(workNenKan(CalendarGrid(iCal, j)).ntype * 5, "##分"), picCalender.Font, picCalender.ForeColor, cg)
                         picCalender.Font = CFontSize(picCalender.Font, dWsps)
                     End If
-                    cg = CalGraphics(gList)
                     Call PSTRMaker(iCal * dWid, j * dHei + dHei + dHsp / 3 * 2, FitTextToLines(Trim(workNenKan(CalendarGrid(iCal, j)).strMemo), 5, 1), picCalender.Font, picCalender.ForeColor, cg)
-                    cg = CalGraphics(gList)
                     Call PSTRMaker(iCal * dWid, j * dHei + dHei + dHsp * 1.5 + dHsp / 2, FitTextToLines(Trim(workNenKan(CalendarGrid(iCal, j)).strGyoji), 5, 1), picCalender.Font, picCalender.ForeColor, cg)
                 End If
             Next iCal
         Next j
-        For Each cg In gList
-            cg.Dispose()
-        Next cg
+        cg.Dispose()
         picCalender.Refresh()
         System.GC.Collect()
         System.Windows.Forms.Application.DoEvents()
     End Sub
-
-    Private Function CalGraphics(ByVal gList As System.Collections.Generic.List(Of System.Drawing.Graphics)) As System.Drawing.Graphics
-        Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(picCalender.Image)
-        gList.Add(g)
-        Return g
-    End Function
 
     'フォームがクローズするとき
     Private Sub frmCalSet_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed

@@ -345,8 +345,6 @@ Partial Friend Class frmTenall2
         DispIcn = New System.Drawing.Bitmap(Me.Cursor.Size.Width, Me.Cursor.Size.Height)
         GRPICN = Graphics.FromImage(DispIcn)
         GRPICN.TextRenderingHint() = Drawing.Text.TextRenderingHint.AntiAlias
-        Dim fntLes As Font = Pic3.Font.Clone()
-        fntLes.Dispose()
         Dim colLes = Pic3.ForeColor
         Dim iIdx As Integer = curOptLesxN + Nstart
         Dim iDD As Integer = 0

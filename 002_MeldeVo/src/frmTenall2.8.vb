@@ -210,10 +210,6 @@ Partial Friend Class frmTenall2
             Exit Sub
         End If
 
-        Dim g As Graphics
-        g = Graphics.FromImage(Pic1.Image)
-        g.Dispose()
-
         ' The drag state is kept while the left button is held with a class and lesson set. With
         ' no class and no teacher held, sTC is cleared too.
         If TeDDS.sCC <> 0 AndAlso TeDDS.sLL <> 0 AndAlso Button = 1 Then

@@ -1,4 +1,4 @@
-''' <summary>Issue 15 job 5 and issue 9: the AI overview (frmTenall2) draws the grid and opens a row's timetable on a double-click.</summary>
+''' <summary>The AI overview (frmTenall2) draws the grid and opens a row's timetable on a double-click.</summary>
 Public Class AIOverviewTests
     <Fact>
     Sub DoubleClickOnATeachersRowOpensTheTeachersTimetable()

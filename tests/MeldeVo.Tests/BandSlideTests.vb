@@ -1,4 +1,4 @@
-''' <summary>Issue 15, jobs 2 and 4: the band slide and its options.</summary>
+''' <summary>The band slide and its options.</summary>
 Public Class BandSlideTests
     <Fact>
     Sub BandSlideMovesADayKeepsTheFixedEventAndSavesTheResult()

@@ -1,4 +1,4 @@
-''' <summary>Issue 15, jobs 1 and 3: open (menu, old .idd, recent files) and save as; issue 23: an open replaces the timetable; issue 24: 結合出力.</summary>
+''' <summary>Open (menu, old .idd, recent files) and save as; an open replaces the timetable; 結合出力.</summary>
 Public Class FileMenuTests
     <Fact>
     Sub OpenMenuLoadsTheTimetableAndListsItInRecentFiles()

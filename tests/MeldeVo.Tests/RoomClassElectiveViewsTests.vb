@@ -1,4 +1,4 @@
-''' <summary>Issue 15, job 5: the room, class-lesson and elective windows that 002 opens.</summary>
+''' <summary>The room, class-lesson and elective windows that 002 opens.</summary>
 Public Class RoomClassElectiveViewsTests
     ''' <summary>Whether a cell of the room grid (day d, period h) holds drawn text.</summary>
     Private Function CellHasText(ByVal f As frmRoomS, ByVal d As Integer, ByVal h As Integer) As Boolean

@@ -1,9 +1,8 @@
-''' <summary>Issue 10: behind the registration check, the main window opens with a timetable.</summary>
+''' <summary>Behind the registration check, the main window opens with a timetable.</summary>
 Public Class StartTests
     <Fact>
     Sub CommandLineIdeOpensMainWindowWithTheTimetable()
-        Dim ide As String = CopyData("small.ide")
-        StartBehindCheck(ide)
+        StartBehindCheck(CopyData("small.ide"))
         Assert.True(Forms.mdi2010.Visible)
         Assert.EndsWith("small.ide", Forms.mdi2010.Text)
         Assert.Equal(2, 定義.gintClass)

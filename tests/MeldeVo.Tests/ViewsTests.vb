@@ -1,4 +1,4 @@
-''' <summary>Issue 15, job 5: the information, list and detail windows, help, windows and exit.</summary>
+''' <summary>The information, list and detail windows, help, windows and exit.</summary>
 Public Class ViewsTests
     <Fact>
     Sub TimetableInformationMenuClosesAndReopensTheReport()

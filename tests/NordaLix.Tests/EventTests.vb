@@ -1,8 +1,9 @@
 Imports System.Reflection
 
-' Events of issue 9, raised on the open forms with Data/start.ide loaded (1 class, room, subject
-' and teacher; lesson 1 fixed on 月1), behind the trial check (AppHarness); the forms made here
-' put themselves in mdi2019 as they do in the program.
+' Events of frmJyugyo (paste), frmTenall2 (its buttons) and frmTenav2 (double-click), raised on
+' the open forms with Data/start.ide loaded (1 class, room, subject and teacher; lesson 1 fixed
+' on 月1), behind the trial check (AppHarness); the forms made here put themselves in mdi2019 as
+' they do in the program.
 Public Class EventTests
     Implements IDisposable
 

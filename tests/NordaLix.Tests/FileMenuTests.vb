@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports System.Drawing.Printing
 Imports System.Reflection
 
-' The File menu (ファイル) of issue 11, run behind the trial check through AppHarness on
+' The File menu (ファイル), run behind the trial check through AppHarness on
 ' Data/file_small.ide (2 days x 2 periods, classes 1年1組/1年2組, rooms 1組教室/理科室, subjects
 ' 国語/数学, teachers 山田/佐藤; 国語 fixed on 月1 for 1年1組, 数学 on 火2 for 1年2組) and the
 ' old-format Data/file_old.idd (classes 2-1/2-2, English/Science, Tanaka/Suzuki; English fixed on

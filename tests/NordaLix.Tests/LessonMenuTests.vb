@@ -1,4 +1,4 @@
-' The lesson, check, option and undo jobs of mdi2019 (issue 13), run behind the trial check on
+' The lesson, check, option and undo jobs of mdi2019, run behind the trial check on
 ' Data/lesson_base.ide: classes 1年1組 (１年) and 2年1組 (２年), rooms 普通教室 and 理科室, subjects
 ' 国語 and 数学, teachers 山田 and 佐藤, 2 days x 2 periods. Lesson 1 国語 (1年1組, 山田) has two
 ' periods, one on 月1 and one left to place; lesson 2 数学 (2年1組, 佐藤) sits on 月2; the elective

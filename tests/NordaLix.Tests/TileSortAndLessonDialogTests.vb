@@ -1,8 +1,9 @@
 Imports System.Reflection
 
-' The jobs that open the forms of issue 8, run on start.ide loaded as a command-line file is,
-' behind the trial check (AppHarness). Modal dialogs are answered from inside their modal loop.
-Public Class MissingForms8Tests
+' The jobs that open the tile, sort, check-view and lesson dialogs, run on start.ide loaded as a
+' command-line file is, behind the trial check (AppHarness). Modal dialogs are answered from inside
+' their modal loop.
+Public Class TileSortAndLessonDialogTests
     Implements IDisposable
 
     Private ReadOnly putBack As Action = KeepSettings()

@@ -1,7 +1,7 @@
 ' The scheduling log, 残り駒表示, the suggestions, the print preview and the room page of the
 ' print, each through the code that opens it, on Data/start.ide (1 class, room, subject and
 ' teacher; lesson 1 fixed on 月1), behind the trial check (AppHarness).
-Public Class MissingForms7Tests
+Public Class LogSuggestionAndPrintTests
     Implements IDisposable
 
     Private ReadOnly putBack As Action = KeepSettings()

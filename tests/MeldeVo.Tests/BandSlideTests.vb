@@ -47,7 +47,7 @@ Public Class BandSlideTests
         Raise(f.Picture1, "OnMouseUp", Mouse(p.Width * 3 \ 4, p.Height * 5 \ 6))
         Answering(Sub() Raise(f.Picture1, "OnDoubleClick", EventArgs.Empty), "2>変　更", "No")
         Answering(AddressOf f._Command1_0.PerformClick, Path.Combine(Path.GetDirectoryName(ide), "b.ide"))
-        Assert.Equal(2, CInt(定義.JUGYO(2).JYU.numMAX))
+        Assert.Equal(2, 定義.JUGYO(2).JYU.numMAX)
         Assert.Equal(2, CInt(定義.JUGYO(2).JYU.intDnum(2)))
         Assert.Equal(3, CInt(定義.JUGYO(2).JYU.intHnum(2)))
     End Sub

@@ -6,8 +6,8 @@ Public Class MendTests
         Answering(AddressOf Forms.mdi2010.menuOpen.PerformClick, CopyData("electives.idd"), "OK")
         Assert.Equal(2, CInt(定義.gintSJyugyo))
         Assert.Equal("S1", Trim(定義.Sentaku(1).strName))
-        Assert.Equal(2, CInt(定義.Sentaku(1).intCRLTMAX))
-        Assert.Equal(2, CInt(定義.Sentaku(1).CRLT(2).intT))
+        Assert.Equal(2, 定義.Sentaku(1).intCRLTMAX)
+        Assert.Equal(2, 定義.Sentaku(1).CRLT(2).intT)
         Assert.Equal("L2", Trim(定義.Sentaku(2).JName(1)))
         ' Group 1, slot 1 stands on Tuesday, period 3, in class 1's timetable.
         Assert.Equal(2, CInt(定義.Sentaku(1).JYU.intDnum(1)))
@@ -38,13 +38,13 @@ Public Class MendTests
         Raise(f.PicY, "OnMouseUp", Mouse(w + w \ 2, 5))
         Answering(AddressOf f._Command1_0.PerformClick, Path.Combine(Path.GetDirectoryName(ide), "s.ide"))
 
-        Assert.Equal(4, CInt(定義.JUGYO(1).JYU.numMAX))
+        Assert.Equal(4, 定義.JUGYO(1).JYU.numMAX)
         ' Lesson 3's one period was not placed either, and stays.
-        Assert.Equal(1, CInt(定義.JUGYO(3).JYU.numMAX))
+        Assert.Equal(1, 定義.JUGYO(3).JYU.numMAX)
         ' Lesson 1's two unplaced periods are two single remaining pieces.
         Dim pieces = Enumerable.Range(1, AIgogo.NOKORI(0).intNum).Select(Function(n) AIgogo.NOKORI(n)).Where(Function(k) k.Ktype = 0 AndAlso k.intNum = 1).ToList()
         Assert.Equal(2, pieces.Count)
-        Assert.All(pieces, Sub(k) Assert.Equal(1, CInt(k.intLEN)))
+        Assert.All(pieces, Sub(k) Assert.Equal(1, k.intLEN))
     End Sub
 
     <Fact>
@@ -77,7 +77,7 @@ Public Class MendTests
         f.WindowState = FormWindowState.Normal
         f.Height = f.TableLayoutPanel2.Bottom + 40
         f.Command9.PerformClick()
-        Assert.Equal(1, CInt(f.YMAX))
+        Assert.Equal(1, f.YMAX)
     End Sub
 
     <Fact>

@@ -677,15 +677,15 @@ Public Class AIMenuTests
         PlaceAll()
         ShowList()
         CallHandler(NordaLix.My.Forms.frmTenall2, "Command11_Click")
-        Dim teach = NordaLix.My.Forms.frmTenav2
+        Dim view = NordaLix.My.Forms.frmTenav2
         Try
-            teach.Option1(2).Checked = True
-            RightClick(3, 1, 3, teach)
+            view.Option1(2).Checked = True
+            RightClick(3, 1, 3, view)
             Assert.Equal({3, 2}, {TeMigi.sJJ, TeMigi.sRR})
             Main.pop1Hazusi.PerformClick()
             Assert.Equal({0, 0, 10}, Piece(3, 1))
         Finally
-            teach.Option1(1).Checked = True
+            view.Option1(1).Checked = True
         End Try
     End Sub
 

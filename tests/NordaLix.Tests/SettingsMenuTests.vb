@@ -471,7 +471,7 @@ Public Class SettingsMenuTests
         Assert.Equal(1, gintSJyugyo)
         With Sentaku(1)
             Assert.Equal({"職員会議", "会議"}, {Trim(.strName), Trim(.JName(0))})
-            Assert.Equal({1, 2, 2, 2, 1}, {.CRLT(1).intT, .CRLT(1).intL, .CRLT(1).intC, .CRLT(1).intR, CInt(.JYU.numMAX)})
+            Assert.Equal({1, 2, 2, 2, 1}, {.CRLT(1).intT, .CRLT(1).intL, .CRLT(1).intC, .CRLT(1).intR, .JYU.numMAX})
         End With
     End Sub
 

@@ -489,7 +489,7 @@ Public Class AIMenuTests
         Try
             Assert.True(tiles.Visible)
             Assert.Equal(1, gintSPv3)
-            Assert.Equal("1", GetSetting("nordaLixT", "OPTION", "SPv3", "0"))
+            Assert.Equal("1", GetSetting(gconstRegName, "OPTION", "SPv3", "0"))
             RightClick(2, 2, 1)
             Main.pop1Kanren.PerformClick()
             Assert.False(IsShown("frmJohoV"))
@@ -818,7 +818,7 @@ Public Class AIMenuTests
         Finally
             gstrAplPath = before
             IO.Directory.Delete(app, True)
-            If GetSetting("nordaLixT", "USER", "NameOfHelp", "") <> "" Then DeleteSetting("nordaLixT", "USER", "NameOfHelp")
+            If GetSetting(gconstRegName, "USER", "NameOfHelp", "") <> "" Then DeleteSetting(gconstRegName, "USER", "NameOfHelp")
         End Try
     End Sub
 

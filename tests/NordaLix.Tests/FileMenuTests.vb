@@ -123,7 +123,7 @@ Public Class FileMenuTests
             Assert.Equal(2, InTeach(2).DDHH(2, 2).intNum(1))
             Assert.Equal(1, InRoom(1).DDHH(1, 1).intNum(1))
             Assert.EndsWith("file_small.ide", Main.Text)
-            Assert.Equal(ide, GetSetting("nordaLixT", "Recent", "1", ""))
+            Assert.Equal(ide, GetSetting(gconstRegName, "Recent", "1", ""))
             Assert.True(IsOpen("frmAutoReport"))
             Assert.True(IsOpen("frmTenall2"))
             Assert.True(Main.menuSave.Enabled)
@@ -192,7 +192,7 @@ Public Class FileMenuTests
             Assert.Equal(0, gintClass)
             Assert.False(Main.menuSave.Enabled)
             Assert.False(IsOpen("frmAutoReport"))
-            Assert.NotEqual(bad, GetSetting("nordaLixT", "Recent", "1", ""))
+            Assert.NotEqual(bad, GetSetting(gconstRegName, "Recent", "1", ""))
         Finally
             CloseChildren()
         End Try
@@ -202,7 +202,7 @@ Public Class FileMenuTests
     Public Sub RecentFilesOpenNewestFirstCappedAtTwenty()
         OpenIde("start.ide")
         Try
-            DeleteSetting("nordaLixT", "Recent")
+            DeleteSetting(gconstRegName, "Recent")
         Catch ex As ArgumentException
         End Try
         Dim small As String = DataFile("file_small.ide")
@@ -214,7 +214,7 @@ Public Class FileMenuTests
         subPutRecentFiles(gone(20))
         RegSort(0)
         Try
-            Assert.Equal("20", GetSetting("nordaLixT", "Recent", "Num", ""))
+            Assert.Equal("20", GetSetting(gconstRegName, "Recent", "Num", ""))
             Dim items = Main.menuFile.DropDownItems
             Assert.Equal(gone(20), items(11).Text)
             Assert.Equal(small, items(12).Text)
@@ -226,8 +226,8 @@ Public Class FileMenuTests
             Assert.Equal("佐藤", Teach(2).strName)
             Assert.EndsWith("file_small.ide", Main.Text)
             Assert.True(IsOpen("frmAutoReport"))
-            Assert.Equal(small, GetSetting("nordaLixT", "Recent", "1", ""))
-            Assert.Equal(gone(20), GetSetting("nordaLixT", "Recent", "2", ""))
+            Assert.Equal(small, GetSetting(gconstRegName, "Recent", "1", ""))
+            Assert.Equal(gone(20), GetSetting(gconstRegName, "Recent", "2", ""))
             Assert.Equal(small, Main.menuFile.DropDownItems(11).Text)
 
             ' The start form lists the same files in the same order and opens the one picked.
@@ -244,7 +244,7 @@ Public Class FileMenuTests
             Assert.True(IsOpen("frmAutoReport"))
         Finally
             CloseChildren()
-            DeleteSetting("nordaLixT", "Recent")
+            DeleteSetting(gconstRegName, "Recent")
             RegSort(0)
         End Try
     End Sub
@@ -256,7 +256,7 @@ Public Class FileMenuTests
         OpenIde("start.ide")
         gintUpdateFlg = 0
         Try
-            DeleteSetting("nordaLixT", "Recent")
+            DeleteSetting(gconstRegName, "Recent")
         Catch ex As ArgumentException
         End Try
         Dim gone As String = TempPath("gone.ide")
@@ -273,7 +273,7 @@ Public Class FileMenuTests
             Assert.False(IsOpen("frmAutoReport"))
         Finally
             CloseChildren()
-            DeleteSetting("nordaLixT", "Recent")
+            DeleteSetting(gconstRegName, "Recent")
             RegSort(0)
         End Try
     End Sub
@@ -309,7 +309,7 @@ Public Class FileMenuTests
     Public Sub AutoBackupKeepsPathAndIntervalButTrialRefusesBackup()
         OpenIde("file_small.ide")
         Dim target As String = TempPath("自動バックアップ.ide")
-        SaveSetting("nordaLixT", "OPTION", "SAVEPATH", TempPath("none/自動バックアップ.ide"))
+        SaveSetting(gconstRegName, "OPTION", "SAVEPATH", TempPath("none/自動バックアップ.ide"))
         gintSaveAuto = 0
         Try
             Dim boxes = AnswerBoxes(DialogResult.OK, Sub() AnswerInput("5", Sub() WhenOpen(
@@ -320,9 +320,9 @@ Public Class FileMenuTests
                                                                 End Sub),
                 Sub() CallHandler(Main, "menuSaveAuto_Click"))))
             Assert.Equal({"バックアップ先のフォルダが正しく設定されていません。再設定してください。"}, boxes)
-            Assert.Equal(target, GetSetting("nordaLixT", "OPTION", "SAVEPATH", ""))
+            Assert.Equal(target, GetSetting(gconstRegName, "OPTION", "SAVEPATH", ""))
             Assert.Equal(5, gintSaveAuto)
-            Assert.Equal("5", GetSetting("nordaLixT", "OPTION", "SAVEAUTO", ""))
+            Assert.Equal("5", GetSetting(gconstRegName, "OPTION", "SAVEAUTO", ""))
 
             Assert.Equal({TrialRefusal}, AnswerBoxes(DialogResult.OK, AddressOf subSaveAuto))
             Assert.False(IO.File.Exists(target))
@@ -760,8 +760,8 @@ Public Class FileMenuTests
             Assert.NotNull(closing)
             Assert.False(closing.Cancel)
             Assert.False(IO.File.Exists(target))
-            Assert.Equal(CStr(15 * Main.Width), GetSetting("nordaLixT", "Rect", "width", ""))
-            Assert.Equal(CStr(15 * Main.Height), GetSetting("nordaLixT", "Rect", "height", ""))
+            Assert.Equal(CStr(15 * Main.Width), GetSetting(gconstRegName, "Rect", "width", ""))
+            Assert.Equal(CStr(15 * Main.Height), GetSetting(gconstRegName, "Rect", "height", ""))
         Finally
             RemoveHandler Main.FormClosing, keep
             gintUpdateFlg = 0

@@ -357,7 +357,7 @@ Public Class LessonMenuTests
         Dim ids As frmJID = NordaLix.My.Forms.frmJID
         Dim boxes As New List(Of String)
         ' The dialog opens on its first numbering method, as on a first run.
-        SaveSetting("nordaLixT", "JID", "Opt1", "0")
+        SaveSetting(gconstRegName, "JID", "Opt1", "0")
         WhenLoaded(ids, Sub()
                            ' The exchange table, emptied first.
                            ids._Option1_5.Checked = True
@@ -402,8 +402,8 @@ Public Class LessonMenuTests
     <Fact>
     Public Sub LessonIdsAreBuiltFromTheTickedParts()
         ' すべてに上書き, every part unticked, as on a first run.
-        SaveSetting("nordaLixT", "JID", "Opt1", "0")
-        For Each k In {"chkJ0", "chkJ2", "chkJ4", "chkS0", "chkS2", "chkS5"} : SaveSetting("nordaLixT", "JID", k, "0") : Next
+        SaveSetting(gconstRegName, "JID", "Opt1", "0")
+        For Each k In {"chkJ0", "chkJ2", "chkJ4", "chkS0", "chkS2", "chkS5"} : SaveSetting(gconstRegName, "JID", k, "0") : Next
         Dim ids As frmJID = NordaLix.My.Forms.frmJID
         ' 科目名, then クラス名, then the text (the order they are ticked in), then 設定, in the window
         ' that the button opens.
@@ -534,9 +534,9 @@ Public Class LessonMenuTests
     <Fact>
     Public Sub PlacementOptionsAndTheirSetsAreKeptForTheNextStart()
         ' What the start reads: option set 0 with no set named yet, and no afternoon rule.
-        SaveSetting("nordaLixT", "USER", "gstrOptReg", "0")
+        SaveSetting(gconstRegName, "USER", "gstrOptReg", "0")
         Try
-            DeleteSetting("nordaLixT", "OPTION1")
+            DeleteSetting(gconstRegName, "OPTION1")
         Catch ex As ArgumentException
         End Try
         gintOPTGOZEN = 0

@@ -71,7 +71,7 @@ Public Class StartTests
         Assert.Equal("山田", Class_Renamed(1).strZoku3)
         Assert.Equal(1, JUGYO(1).JYU.intDnum(1))
         Assert.Equal(1, InTeach(1).DDHH(1, 1).intNum(1))
-        Assert.Equal(ide, GetSetting("nordaLixT", "Recent", "1", ""))
+        Assert.Equal(ide, GetSetting(gconstRegName, "Recent", "1", ""))
         Assert.True(NordaLix.My.Forms.mdi2019.menuSave.Enabled)
     End Sub
 

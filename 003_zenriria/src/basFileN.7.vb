@@ -66,7 +66,7 @@ Partial Module basFileN
         gstrNComent = c(2)
         PeriodStart = c(3)
         PeriodEnd = c(4)
-        strOBIflg = c(5) ' issue#893
+        strOBIflg = c(5)
         m = c(6)
 
         ' Three leading and two trailing characters, e.g. "04006" gives gintSMAX 40 and gintHMAX
@@ -97,7 +97,6 @@ Partial Module basFileN
                 PeriodStart = Left(PeriodStart, sx - 1)
             End If
         End If
-        'Issue911
         'insert20200524
         If PeriodStartDay = "" Then
             ' Days are kept as two right-aligned characters, hence the leading space.
@@ -164,7 +163,7 @@ Partial Module basFileN
             ' A month index of 0 leaves atDate unset; otherwise e.g. "2016/04" and day 5 give
             ' "2016/04/5".
             If Nenkan(x).intNenGetu > 0 Then
-                ' Date型で暦月と日をセット issue#893
+                ' Date型で暦月と日をセット
                 ActualRecords(x).atDate = gstrNENGETU(Nenkan(x).intNenGetu) + "/" + Trim(Str(Nenkan(x).intNiti))
             End If
             linecnt = linecnt + 1
@@ -221,7 +220,7 @@ Partial Module basFileN
         Do While linecnt < (lines.Length - 1)
 
             'mod20141221
-            AA = lines(linecnt) 'TIKAN ISSUE#234 20070714
+            AA = lines(linecnt) 'TIKAN 20070714
 
             ActualRecords(AA).JikanFile = ""
 

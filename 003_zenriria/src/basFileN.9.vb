@@ -52,24 +52,24 @@ Partial Module basFileN
         Dim ctr As Short
         Dim strDest As String
         Dim strdate As String
-        Dim Novrt As String
-        Dim Nenst As String
+        Dim PeriodStartText As String
+        Dim PeriodEndText As String
 
         strDest = gstrDESTPATH
 
         MMM = FreeFile()
 
         FileOpen(MMM, strDest, OpenMode.Output)
-        Novrt = PeriodStart
-        If PeriodStartDay <> "" Then Novrt = Novrt & "/" & PeriodStartDay
-        Nenst = PeriodEnd
-        If PeriodEndDay <> "" Then Nenst = Nenst & "/" & PeriodEndDay
+        PeriodStartText = PeriodStart
+        If PeriodStartDay <> "" Then PeriodStartText = PeriodStartText & "/" & PeriodStartDay
+        PeriodEndText = PeriodEnd
+        If PeriodEndDay <> "" Then PeriodEndText = PeriodEndText & "/" & PeriodEndDay
 
         ' Packs gintDMAX into 3 digits and gintHMAX into 2, e.g. 6 and 7 give "00607". Right keeps
         ' only the last digits, so 1000 would be written as "000".
         strdate = Right("000" & Trim(Str(gintDMAX)), 3) & Right("00" & Trim(Str(gintHMAX)), 2)
 
-        WriteLine(MMM, gintNENDO, gstrJikanFile, gstrNComent, Novrt, Nenst, strOBIflg, strdate)
+        WriteLine(MMM, gintNENDO, gstrJikanFile, gstrNComent, PeriodStartText, PeriodEndText, strOBIflg, strdate)
         Dim jj As Short
         ' Thirteen month lines, 0 to 12. subCALSET fills only 1 to 12, so entry 0 is written as it
         ' stands.
@@ -142,8 +142,8 @@ Partial Module basFileN
         Dim ctr As Short
         Dim strDest As String
         Dim strdate As String
-        Dim Novrt As String
-        Dim Nenst As String
+        Dim PeriodStartText As String
+        Dim PeriodEndText As String
 
         Try
             strDest = gstrDESTPATH
@@ -151,16 +151,16 @@ Partial Module basFileN
             Using objStreamWriter As New System.IO.StreamWriter(strDest, False, System.Text.Encoding.GetEncoding("shift_jis"))
             objStreamWriter.NewLine = vbCrLf '読み込み側は CRLF で行を分ける
 
-            Novrt = PeriodStart
-            If PeriodStartDay <> "" Then Novrt = Novrt & "/" & PeriodStartDay
-            Nenst = PeriodEnd
-            If PeriodEndDay <> "" Then Nenst = Nenst & "/" & PeriodEndDay
+            PeriodStartText = PeriodStart
+            If PeriodStartDay <> "" Then PeriodStartText = PeriodStartText & "/" & PeriodStartDay
+            PeriodEndText = PeriodEnd
+            If PeriodEndDay <> "" Then PeriodEndText = PeriodEndText & "/" & PeriodEndDay
 
             strdate = Right("000" & Trim(Str(gintDMAX)), 3) & Right("00" & Trim(Str(gintHMAX)), 2)
 
             ' Only the year and numeric fields are written unquoted. Text fields are wrapped in
             ' quotes but embedded quotes are not escaped.
-            objStreamWriter.WriteLine(CStr(gintNENDO) & "," & ControlChars.Quote & gstrJikanFile & ControlChars.Quote & "," & ControlChars.Quote & gstrNComent & ControlChars.Quote & "," & ControlChars.Quote & Novrt & ControlChars.Quote & "," & ControlChars.Quote & Nenst & ControlChars.Quote & "," & ControlChars.Quote & strOBIflg & ControlChars.Quote & "," & ControlChars.Quote & strdate & ControlChars.Quote)
+            objStreamWriter.WriteLine(CStr(gintNENDO) & "," & ControlChars.Quote & gstrJikanFile & ControlChars.Quote & "," & ControlChars.Quote & gstrNComent & ControlChars.Quote & "," & ControlChars.Quote & PeriodStartText & ControlChars.Quote & "," & ControlChars.Quote & PeriodEndText & ControlChars.Quote & "," & ControlChars.Quote & strOBIflg & ControlChars.Quote & "," & ControlChars.Quote & strdate & ControlChars.Quote)
             Dim jj As Short
             For jj = 0 To 12
                 objStreamWriter.WriteLine(CStr(gintNEN(jj)) & "," & CStr(gintGETU(jj)) & "," & ControlChars.Quote & gstrNENGETU(jj) & ControlChars.Quote)
@@ -268,11 +268,11 @@ Partial Module basFileN
     ''' nothing.
     ''' </summary>
     Sub subJikanFile()
-        Static _reservedFlagFour As Boolean
+        Static _jikanFileBusy As Boolean
         Dim strDataFile As String
         Dim funame As Short
-        If _reservedFlagFour = True Then Exit Sub
-        _reservedFlagFour = True
+        If _jikanFileBusy = True Then Exit Sub
+        _jikanFileBusy = True
         strDataFile = gstrDataFileName
         funame = 1
         gstrDESTPATH = NstrGetPathName(funame)
@@ -315,7 +315,7 @@ Partial Module basFileN
             ' load.
             gintUpdateFlg = 99
         End If
-        _reservedFlagFour = False
+        _jikanFileBusy = False
 
     End Sub
 

@@ -1194,7 +1194,7 @@ Friend Class frmCalChilSet2
     ''' </summary>
     Private Sub Grid1_KeyUp(sender As Object, e As KeyEventArgs) Handles _Command1_2.KeyUp, _Label4_1.KeyUp, _Label4_0.KeyUp, _Label2_2.KeyUp, _Label2_1.KeyUp, Frame1.KeyUp, _Command1_1.KeyUp, Combo2.KeyUp, _Command2_1.KeyUp, _Command2_0.KeyUp, Combo1.KeyUp, Combo0.KeyUp, _Command1_0.KeyUp, _ComOkCancel_2.KeyUp, _picBOX_0.KeyUp, _picBOX_1.KeyUp, _picBOX_3.KeyUp, _ComOkCancel_1.KeyUp, _ComOkCancel_0.KeyUp, picDaySet.KeyUp, txtGyoji1.KeyUp, Label3.KeyUp, _Label2_0.KeyUp, _Label1_3.KeyUp, _Label1_0.KeyUp, _Label1_1.KeyUp, Grid1.KeyUp, Grid1.KeyUp, Panel1.KeyUp, Label5.KeyUp, cmd5.KeyUp, _ComCal_0.KeyUp, _ComCal_1.KeyUp
         Dim i, j, k As Integer
-        Dim CL1, CL2, RW1, RW2 As Integer
+        Dim FirstRow, LastRow, FirstCol, LastCol As Integer
         Dim CNUM As Integer
         If e.KeyData = Keys.Delete Then
             If Grid1.SelectedCells.Count > 0 Then
@@ -1205,9 +1205,9 @@ Friend Class frmCalChilSet2
                 For i = 0 To Grid1.RowCount - 1
                     Grid1(0, i).Selected = False
                 Next
-                FandS.SColRowRange(CL1, RW1, CL2, RW2, Grid1) '選択セルの行列位置を取得する
-                For k = CL1 To CL2
-                    For j = RW1 To RW2
+                FandS.SColRowRange(FirstRow, FirstCol, LastRow, LastCol, Grid1) '選択セルの行列位置を取得する
+                For k = FirstRow To LastRow
+                    For j = FirstCol To LastCol
                         If Grid1(j, k).Selected = True Then
                             CNUM = Int((k + 1) / 2)
                             If k Mod 2 = 1 Then

@@ -34,8 +34,8 @@ Friend Class ClassLessonResultsForm
             Me.Left = 0
             Me.Width = CInt(800 / GSngSysFntHRatio)
             Me.Height = CInt(440 / GSngSysFntHRatio)
-            ResultsGrid.Width = CInt(CInt(780.0 / GSngSysFntHRatio))
-            ResultsGrid.Height = CInt(CInt(400 / GSngSysFntHRatio))
+            ResultsGrid.Width = CInt(780.0 / GSngSysFntHRatio)
+            ResultsGrid.Height = CInt(400 / GSngSysFntHRatio)
             ' The grid is shrunk to fit the class rows only when that is under 6000/15 = 400; with
             ' 10 classes it becomes (10*240+300)/15 = 180, divided by GSngSysFntHRatio.
             If ClassCountMax * 240 + 300 < 6000 Then
@@ -244,7 +244,7 @@ Friend Class ClassLessonResultsForm
         If Me.Width < (400 / GSngSysFntHRatio) Then Me.Width = CInt(400 / GSngSysFntHRatio)
         ' This works out to the form width less 20 divided by GSngSysFntHRatio.
         ResultsGrid.Width = 1 / 15 * (15 * Me.Width - (300 / GSngSysFntHRatio))
-        If Me.Height < 138 / GSngSysFntHRatio Then Me.Height = CInt(CInt(138 / GSngSysFntHRatio))
+        If Me.Height < 138 / GSngSysFntHRatio Then Me.Height = CInt(138 / GSngSysFntHRatio)
         ' This works out to the form height less about 66.7 divided by GSngSysFntHRatio.
         ResultsGrid.Height = 1 / 15 * (15 * Me.Height - (1000 / GSngSysFntHRatio))
 

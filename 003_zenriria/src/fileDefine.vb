@@ -44,8 +44,7 @@ Module filedefine
         ''' source, so writing a character into one shows in the other.
         ''' </summary>
         Public Function Clones() As TeacherLessonEntry
-            Dim myClone As TeacherLessonEntry = Me.MemberwiseClone()
-            Return myClone
+            Return Me.MemberwiseClone()
         End Function
 
         Public intType As Short
@@ -70,8 +69,7 @@ Module filedefine
         ''' The clone shares its char arrays with the source, as in TeacherLessonEntry.Clones.
         ''' </summary>
         Public Function Clones() As ClassLessonRecord
-            Dim myClone As ClassLessonRecord = Me.MemberwiseClone()
-            Return myClone
+            Return Me.MemberwiseClone()
         End Function
 
         Public intType As Short

@@ -415,7 +415,7 @@ Friend Class fmdiNenkan
         Dim ret As System.Windows.Forms.DialogResult
 
         ' The menu code is stored first; cases 3 and 11 then overwrite it with their own value.
-        gintCalender = CShort(Index)
+        gintCalender = Index
         ' Case 3 closes windows itself below, and keeps frmCalSet open.
         If (Index <> 3) Then Call MdiUnAll()
 

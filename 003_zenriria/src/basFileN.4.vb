@@ -176,7 +176,7 @@ Partial Module basFileN
         MdiStartForm.cdlgMdiOpen.FileName = "時数集計一覧表.txt"  '初期ファイル名
         MdiStartForm.cdlgMdiSave.FileName = "時数集計一覧表.txt"  '初期ファイル名
 		' ファイル出力先の指定と印刷実行
-        strFileName = fstrGetPathName(19) 'CSVへの出力
+        strFileName = fstrGetPathName(gconstFilePrint) 'CSVへの出力
 		If strFileName = "" Then Exit Function
         SetMousePtr(gintMOUSE_HOURGLASS)
         subJikanSu()                       '52  クラス単位の時数集計処理

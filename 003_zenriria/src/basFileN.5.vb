@@ -21,7 +21,7 @@ Partial Module basFileN
         MdiStartForm.cdlgMdiSave.FileName = "時数集計一覧表(偏差).txt"
 
         ' An empty path means no file was chosen, and nothing is written.
-        CSVPATH = fstrGetPathName(19)
+        CSVPATH = fstrGetPathName(gconstFilePrint)
 
         If CSVPATH = "" Then
             Exit Sub
@@ -200,7 +200,7 @@ Err_prnCALALLCLSF_Open:
         MdiStartForm.cdlgMdiOpen.FileName = "クラスの時数.txt"
         MdiStartForm.cdlgMdiSave.FileName = "クラスの時数.txt"
 
-        CSVPATH = fstrGetPathName(19)
+        CSVPATH = fstrGetPathName(gconstFilePrint)
 
         ' An empty path means no file was chosen. The export returns False without writing
         ' anything.
@@ -314,7 +314,7 @@ Err_prnCALFILE_Open:
         MdiStartForm.cdlgMdiOpen.FileName = "先生の時数.txt"
         MdiStartForm.cdlgMdiSave.FileName = "先生の時数.txt"
 
-        CSVPATH = fstrGetPathName(19)
+        CSVPATH = fstrGetPathName(gconstFilePrint)
 
         If CSVPATH = "" Then
             prnCALTEAF = False

@@ -27,7 +27,7 @@ Partial Module basFileN
         DFILE = gstrDESTPATH
         ' A missing file only warns here; the reader below then fails into ErrorHandler1.
         If (FileExists(DFILE) = 0) Then
-            intRet = MsgBox(ResolveResString(551))
+            intRet = MsgBox(ResolveResString(resFILEFOUND))
         End If
         ReDim Preserve Nenkan(366)
         ReDim Preserve ActualRecords(366)

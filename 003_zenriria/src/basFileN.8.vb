@@ -43,7 +43,7 @@ Partial Module basFileN
 
         exstr = gstrDESTPATH
 		If FileExists(exstr) = 0 Then
-            wans = MsgBox(ResolveResString(551))
+            wans = MsgBox(ResolveResString(resFILEFOUND))
             GoTo ERR_RTN
 		End If
 

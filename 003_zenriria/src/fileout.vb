@@ -51,7 +51,7 @@ Module fileout
 	Public Function fstrGetPathName(ByRef intSEL As Short) As String
 		Dim STRPATHfn As String
 		Select Case intSEL
-			Case 0
+			Case gconstFileoutTypeV3
 				MdiStartForm.cdlgMdiOpen.Title = "Ｖ３形式ファイル(CLASS001)を指定"
 				MdiStartForm.cdlgMdiSave.Title = "Ｖ３形式ファイル(CLASS001)を指定"
 				MdiStartForm.cdlgMdiOpen.FileName = "CLASS001"
@@ -76,7 +76,7 @@ Module fileout
 					STRPATHfn = VB.Left(STRPATHfn, Len(STRPATHfn) - 1)
 				Loop
 				'mainly file input
-			Case 1
+			Case gconstFileoutOpen
 				MdiStartForm.cdlgMdiOpen.Title = "時間割データファイルを指定してください"
 				MdiStartForm.cdlgMdiSave.Title = "時間割データファイルを指定してください"
 				MdiStartForm.cdlgMdiOpen.FileName = ""
@@ -93,7 +93,7 @@ Module fileout
 				MdiStartForm.cdlgMdiSave.FileName = MdiStartForm.cdlgMdiOpen.FileName
 				STRPATHfn = MdiStartForm.cdlgMdiOpen.FileName
 				'
-			Case 11
+			Case gconstFileoutSaveAs
 				MdiStartForm.cdlgMdiOpen.Title = "保存先の時間割データファイル名を指定（入力）"
 				MdiStartForm.cdlgMdiSave.Title = "保存先の時間割データファイル名を指定（入力）"
 				MdiStartForm.cdlgMdiOpen.FileName = ""

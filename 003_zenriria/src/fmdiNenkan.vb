@@ -363,19 +363,19 @@ Friend Class fmdiNenkan
 	End Sub
 	
     Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
-        FileItemClick(0)
+        FileItemClick(constMenuFileNew)
     End Sub
 
     Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
-        FileItemClick(1)
+        FileItemClick(constMenuFileOpen)
     End Sub
 
     Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
-        FileItemClick(2)
+        FileItemClick(constMenuFileSave)
     End Sub
 
     Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
-        FileItemClick(5)
+        FileItemClick(constMenuFilePrint)
     End Sub
 
 
@@ -612,7 +612,7 @@ Friend Class fmdiNenkan
         ' 0 new, 1 open, 2 save, 3 save as, 4 print setup, 5 print, 6 and 99 exit; the toolbar
         ' print button also uses 5.
         Select Case Index
-            Case 0
+            Case constMenuFileNew
                 ' Child windows are closed before the save prompt, so Cancel still leaves them
                 ' closed.
                 Call MdiUnAll()
@@ -629,7 +629,7 @@ Friend Class fmdiNenkan
                     End If
                 End If
                 Call mdiFileNew()
-            Case 1
+            Case constMenuFileOpen
                 ' Unlike the other cases this closes frmReport too, so it is shown again at the
                 ' end.
                 Call UNAll()
@@ -652,12 +652,12 @@ Friend Class fmdiNenkan
                 End If
                 Call RegSort(CShort(0))
                 frmReport.Show()
-            Case 2
+            Case constMenuFileSave
                 Call NboolOpenWriteFile(gstrNDestName)
                 Call subPutRecentFiles(gstrNDestName)
                 Call RegSort(CShort(0))
                 Me.Text = "イデアのAI時間割 年間実績 " & gstrNDestName
-            Case 3
+            Case constMenuFileSaveAs
                 saveNKFName = "" '保存準備
                 ' An empty name is passed instead of gstrNDestName; the recent list and title
                 ' below read gstrNDestName after the write.
@@ -665,14 +665,14 @@ Friend Class fmdiNenkan
                 Call subPutRecentFiles(gstrNDestName)
                 Call RegSort(CShort(0))
                 Me.Text = "イデアのAI時間割 年間実績 " & gstrNDestName
-            Case 4
+            Case constMenuFilePageRayout
                 If CheckPrinterSettings() = False Then
                     MsgBox("プリンターが正しくインストールされていません。プリンターが一つ以上インストールされていることを確認してください。", MsgBoxStyle.OkOnly, "印刷")
                     Exit Sub
                 End If
                 Call MdiUnAll()
                 fmdcPrnSettei.Show()
-            Case 5
+            Case constMenuFilePrint
                 If CheckPrinterSettings() = False Then
                     MsgBox("プリンターが正しくインストールされていません。プリンターが一つ以上インストールされていることを確認してください。", MsgBoxStyle.OkOnly, "印刷")
                     Exit Sub
@@ -680,7 +680,7 @@ Friend Class fmdiNenkan
                 Call MdiUnAll()
                 PrintTargetSelectForm.Show()
             ' Setting the flag to 0 before Me.Close keeps FormClosing from asking a second time.
-            Case 99
+            Case constMenuFileClose
                 Call MdiUnAll()
                 If gintUpdateFlg = 1 Then
                     intAns = MsgBox("現在の内容をファイルに保存しますか？", MsgBoxStyle.YesNoCancel, "保存しますか")
@@ -696,7 +696,7 @@ Friend Class fmdiNenkan
                     End If
                 End If
                 Me.Close()
-            Case 6
+            Case constMenuFileEnd
                 Call MdiUnAll()
                 If gintUpdateFlg = 1 Then
                     intAns = MsgBox("現在の内容をファイルに保存しますか？", MsgBoxStyle.YesNoCancel, "保存しますか")
@@ -715,31 +715,31 @@ Friend Class fmdiNenkan
     End Sub
 
     Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
-        Call FileItemClick(0)
+        Call FileItemClick(constMenuFileNew)
     End Sub
 
     Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
-        Call FileItemClick(1)
+        Call FileItemClick(constMenuFileOpen)
     End Sub
 
     Private Sub ToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click
-        Call FileItemClick(2)
+        Call FileItemClick(constMenuFileSave)
     End Sub
 
     Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click
-        Call FileItemClick(3)
+        Call FileItemClick(constMenuFileSaveAs)
     End Sub
 
     Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
-        Call FileItemClick(4)
+        Call FileItemClick(constMenuFilePageRayout)
     End Sub
 
     Private Sub ToolStripMenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
-        Call FileItemClick(5)
+        Call FileItemClick(constMenuFilePrint)
     End Sub
 
     Private Sub ToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem9.Click
-        Call FileItemClick(6)
+        Call FileItemClick(constMenuFileEnd)
     End Sub
 #End Region
 

@@ -25,11 +25,11 @@ Friend Class frmKidou
 		Timer1.Enabled = False
 		Select Case nIndex
 			Case 0
-                fmdiNenkan.FileItemClick(0)
+                fmdiNenkan.FileItemClick(constMenuFileNew)
 			Case 1
                 fmdiNenkan.RECENTopen(1)
 			Case 2
-                fmdiNenkan.FileItemClick(1)
+                fmdiNenkan.FileItemClick(constMenuFileOpen)
 			Case 3
 				
 		End Select

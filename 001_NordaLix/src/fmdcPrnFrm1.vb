@@ -881,7 +881,7 @@ subJyunPut_Err:
         Dim SaveDir As String
         Dim Str As String
         Dim jun As Integer
-        Dim AOs As String
+        Dim strTeaName As String
         If EXECFLG Then Exit Function
         EXECFLG = True
         subSenseiJyunGet = 0
@@ -901,11 +901,11 @@ subJyunPut_Err:
         ' change how many entries are read.
         For r = 1 To W
             Input(I, jun)
-            Input(I, AOs)
+            Input(I, strTeaName)
             For W = 1 To gintTeach
                 ' Each entry is matched by trimmed name against the first teacher with it. Names
                 ' not on screen are skipped.
-                If Trim(AOs) = Trim(chkSenPrn1(W).Text) Then
+                If Trim(strTeaName) = Trim(chkSenPrn1(W).Text) Then
                     If jun > 0 Then
                         chkSenPrn1(W).CheckState = System.Windows.Forms.CheckState.Checked
                     Else

@@ -359,10 +359,10 @@ prnSET2PageEXIT:
         Dim GokeiYou As Integer     '授業回数
         Dim GokeiJ As Integer       '合計時間
         Dim reesult As Integer
-        Dim xsAda As Integer = -8
+        Dim intSEL As Integer = -8
         Dim strFname As String = "クラスの授業設定.txt"
 
-        PathName = fstrGetPathName(xsAda, strFname)
+        PathName = fstrGetPathName(intSEL, strFname)
 
         ' An empty path ends the routine with nothing written.
         If PathName = "" Then

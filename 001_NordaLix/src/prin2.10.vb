@@ -165,7 +165,7 @@ Partial Module prin2
         Dim fileno As Integer
         Dim i As Integer, j As Integer
         Dim strPuint As String
-        Dim azahyShori As Integer
+        Dim iDay As Integer
         Const OBI As Integer = 29
         Dim k As Integer
         Dim l As Integer
@@ -203,11 +203,11 @@ Partial Module prin2
                     WriteLine(fileno, " ")
 
                     WriteLine(fileno, "科目名", " " & Trim(Lesson(WPnum).strName))
-                    For azahyShori = 1 To gintDay
+                    For iDay = 1 To gintDay
                         If gintCSVDATE = 1 Then
-                            TMP(azahyShori) = gstrCSVDATE(azahyShori)
+                            TMP(iDay) = gstrCSVDATE(iDay)
                         Else
-                            TMP(azahyShori) = gstrDay(azahyShori)
+                            TMP(iDay) = gstrDay(iDay)
                         End If
                     Next
                     WriteLine(fileno, " ", TMP(1), TMP(2), TMP(3), _
@@ -219,26 +219,26 @@ Partial Module prin2
                         Array.Clear(strA, 0, strA.Length)
                         Array.Clear(strB, 0, strB.Length)
 
-                        For azahyShori = 1 To gintDay
-                            i = (azahyShori - 1) * gintHour + j    '１次元であらわすインデックス
+                        For iDay = 1 To gintDay
+                            i = (iDay - 1) * gintHour + j    '１次元であらわすインデックス
                             ' intSU counts the periods with at least one lesson. It becomes the
                             ' subject's total hours and is reset for each subject.
-                            If InLesson(WPnum).DDHH(azahyShori, j).intNum(0) >= 1 Then
+                            If InLesson(WPnum).DDHH(iDay, j).intNum(0) >= 1 Then
                                 intSU = intSU + 1
                             End If
                             ' The value of intHOPT(1) against OBI decides which text builders fill
                             ' the cells. Values of OBI or more use the subject-aware fstrS*
                             ' helpers.
-                            If InLesson2(WPnum).DDHH(azahyShori, j).intHOPT(1) < OBI Then
-                                strD(azahyShori) = fstrJR(InLesson(WPnum).DDHH(azahyShori, j))          '1行目
-                                strB(azahyShori) = fstrJC(InLesson(WPnum).DDHH(azahyShori, j))          'クラス名
-                                strC(azahyShori) = fstrJT(InLesson(WPnum).DDHH(azahyShori, j))          '先生名
-                                strA(azahyShori) = fstrJJ(InLesson(WPnum).DDHH(azahyShori, j))          '時限
+                            If InLesson2(WPnum).DDHH(iDay, j).intHOPT(1) < OBI Then
+                                strD(iDay) = fstrJR(InLesson(WPnum).DDHH(iDay, j))          '1行目
+                                strB(iDay) = fstrJC(InLesson(WPnum).DDHH(iDay, j))          'クラス名
+                                strC(iDay) = fstrJT(InLesson(WPnum).DDHH(iDay, j))          '先生名
+                                strA(iDay) = fstrJJ(InLesson(WPnum).DDHH(iDay, j))          '時限
                             Else
-                                strD(azahyShori) = fstrSR(InLesson(WPnum).DDHH(azahyShori, j), WPnum, 1)              '1行目
-                                strB(azahyShori) = fstrSC(InLesson(WPnum).DDHH(azahyShori, j), WPnum, 1)              'クラス名
-                                strC(azahyShori) = fstrST(InLesson(WPnum).DDHH(azahyShori, j), WPnum, 1)              '先生名
-                                strA(azahyShori) = fstrSS(InLesson(WPnum).DDHH(azahyShori, j), WPnum, 1)              '時限
+                                strD(iDay) = fstrSR(InLesson(WPnum).DDHH(iDay, j), WPnum, 1)              '1行目
+                                strB(iDay) = fstrSC(InLesson(WPnum).DDHH(iDay, j), WPnum, 1)              'クラス名
+                                strC(iDay) = fstrST(InLesson(WPnum).DDHH(iDay, j), WPnum, 1)              '先生名
+                                strA(iDay) = fstrSS(InLesson(WPnum).DDHH(iDay, j), WPnum, 1)              '時限
 
                             End If
                         Next

@@ -29,13 +29,13 @@ Partial Module prin2
         ' 5 class and 4 teacher entries give 8 slots, indices 0 to 7.
         ReDim Preserve WKPrnTable(WKPrnTableC.Length + WKPrnTableT.Length - 1)
         '- 共通行処理
-        Dim intYKLT As prin.tprnTBL
+        Dim savedEntry As prin.tprnTBL
         ' The teacher table is copied in starting at index C.Length-2, which would put its header
         ' entry there. That one slot is saved first and written back afterwards, so teacher entry
         ' 1 lands at C.Length-1. With 5 class entries, teacher entries 1 to 3 land at 4 to 6.
-        intYKLT = WKPrnTable(WKPrnTableC.Length - 2).Clones
+        savedEntry = WKPrnTable(WKPrnTableC.Length - 2).Clones
         WKPrnTableT.CopyTo(WKPrnTable, WKPrnTableC.Length - 2)
-        WKPrnTable(WKPrnTableC.Length - 2) = intYKLT.Clones
+        WKPrnTable(WKPrnTableC.Length - 2) = savedEntry.Clones
 
         gintPrintPage = 1
 

@@ -45,7 +45,7 @@ Partial Module prin2
 		Dim PX, PY As Integer
 		Dim PKI As Integer
 		Dim ACT As Integer
-		Dim ANGEL As Integer
+		Dim intSentaku As Integer
 		Dim LAKT As Integer
 		Dim RACT As Integer
 		Dim GB As Integer
@@ -221,17 +221,16 @@ Partial Module prin2
 					' An intHOPT(1) value above 29 makes the slot take its names from
 					' Sentaku(LAKT) instead of JUGYO(LAKT).
 					If InTeach2(PKI).DDHH(WDD, WHH).intHOPT(1) > 29 Then
-						ANGEL = 1
+						intSentaku = 1
 					Else
-						ANGEL = 0
+						intSentaku = 0
 					End If
 					LAKT = InTeach(PKI).DDHH(WDD, WHH).intNum(1)
 					RACT = InTeach(PKI).DDHH(WDD, WHH).intKnum(1)
 					GB = fintCMPInHnDDHH(InTeach(PKI), HnTeach(PKI), InTeach2(PKI), HnTeach2(PKI), WDD, WHH)
 					If GB <> 0 Then
 						StrValue1 = fstrKakuStar(InTeach2(PKI).DDHH(WDD, WHH).intHOPT(1))
-						wFontSize = sItteModosiTZN(ANGEL + 1, LAKT, 0, WDD, WHH)
-						Call FontBI(wFontSize)
+						Call FontBI(sItteModosiTZN(intSentaku + 1, LAKT, 0, WDD, WHH))
 						
 						' Only slots with intNum(0) >= 1 are counted. fintLjikanT result 1 adds to
 						' gokei, result 2 adds to yokei, and anything else is not counted. Other
@@ -255,10 +254,10 @@ Partial Module prin2
 								PrintXY.X = ((WDD * (gintzahyoX * gintLetters + 2)) + PX + 0.5!)
 								PrintXY.Y = ((WHH * (gintzahyoY * tpitch2 + 2)) + ((gintzahyoY) * j) + PY + 1 + gbahe)
 								subPrnStar(p, StrValue1)
-								If ANGEL = 1 And gintSenflg = 1 Then
+								If intSentaku = 1 And gintSenflg = 1 Then
 									'R9 10/19
 									subSenPRN(PPEV, gintzahyoY + 2, LAKT, 2, RACT, 1, PKI)
-								ElseIf ANGEL = 1 Then
+								ElseIf intSentaku = 1 Then
 									prnSColorSet(p, LAKT)
 									'UPGRADE_WARNING: Select Case ステートメントの値の型を確認してください。ステートメントに必要な型に値を明示的に変換すると、パフォーマンスが向上する場合があります。詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm' をクリックしてください。
 									Select Case gintprnRYAKU
@@ -286,9 +285,9 @@ Partial Module prin2
 								PrintXY.X = ((WDD * (gintzahyoX * gintLetters + 2)) + PX + 0.5!)
 								PrintXY.Y = ((WHH * (gintzahyoY * tpitch2 + 2)) + ((gintzahyoY) * j) + PY + 1 + gbahe)
 								subPrnStar(p, StrValue1)
-								If ANGEL = 1 And gintSenflg = 1 Then
+								If intSentaku = 1 And gintSenflg = 1 Then
 									subSenPRN(PPEV, gintzahyoY + 2, LAKT, 3, RACT, 1, PKI)
-								ElseIf ANGEL = 1 Then
+								ElseIf intSentaku = 1 Then
 									'選択クラス変更　0923
 									For JJJ = 1 To Sentaku(LAKT).intCRLTMAX
 										'選択クラス変更　0603
@@ -321,9 +320,9 @@ Partial Module prin2
 								PrintXY.X = ((WDD * (gintzahyoX * gintLetters + 2)) + PX + 0.5!)
 								PrintXY.Y = ((WHH * (gintzahyoY * tpitch2 + 2)) + ((gintzahyoY) * j) + PY + 1 + gbahe)
 								subPrnStar(p, StrValue1)
-								If ANGEL = 1 And gintSenflg = 1 Then
+								If intSentaku = 1 And gintSenflg = 1 Then
 									subSenPRN(PPEV, gintzahyoY + 2, LAKT, 4, RACT, 1, PKI)
-								ElseIf ANGEL = 1 Then
+								ElseIf intSentaku = 1 Then
 									'選択クラス変更　0923
 									For JJJ = 1 To Sentaku(LAKT).intCRLTMAX
 										'選択クラス変更　0603
@@ -359,7 +358,7 @@ Partial Module prin2
 								subPrnStar(p, StrValue1) '選択項目でも*を表示する
 								' Unlike rows 1, 2 and 4, the course-name row has no subSenPRN
 								' branch, so it is drawn here even when gintSenflg = 1.
-								If ANGEL = 1 Then
+								If intSentaku = 1 Then
 									'選択クラス変更　0923
 									For JJJ = 1 To Sentaku(LAKT).intCRLTMAX
 										'選択クラス変更　0603

@@ -12,9 +12,8 @@ Partial Module prin2
         Dim x1, x2, y1, y2 As Integer
         Dim flg As Integer
         Dim BakFontSize As Single = prin.PFont.Size
-        Dim svnPage As Integer
         Dim intPelFLP, intPelP As Integer
-        Dim strKekkk As String
+        Dim strStar As String
         Dim intPage As Integer
         Dim oldPFont As Font
 
@@ -200,9 +199,8 @@ Partial Module prin2
                     ' cell is left empty.
                     flg = fintCMPInHnDDHH(InClass(gintPrnCC), HnClass(gintPrnCC), InClass2(gintPrnCC), HnClass2(gintPrnCC), x, y)
                     If flg Then
-                        strKekkk = fstrKakuStar(InClass2(gintPrnCC).DDHH(x, y).intHOPT(1))
-                        svnPage = ItteModosi.sItteModosiTZN(xz + 1, intPelFLP, 0, x, y)
-                        FontBI(svnPage)
+                        strStar = fstrKakuStar(InClass2(gintPrnCC).DDHH(x, y).intHOPT(1))
+                        FontBI(ItteModosi.sItteModosiTZN(xz + 1, intPelFLP, 0, x, y))
                         ' The "×" goes on the cell's first row when the cell holds no lesson count
                         ' (intNum(0) of 0 or less).
                         If InClass(gintPrnCC).DDHH(x, y).intNum(0) <= 0 Then
@@ -221,7 +219,7 @@ Partial Module prin2
                                 ' row heights below the cell's top edge. gintPrnMY is added here
                                 ' in both layouts.
                                 prin.PrintXY.Y = y * (prin.gintzahyoY * intWorkC + 2) + prin.gintzahyoY * cb + gintPrnYP + 1 + gintPrnMY
-                                prin.subPrnStar(G, strKekkk)
+                                prin.subPrnStar(G, strStar)
                                 Select Case xz
                                     Case 1
                                         If prin.gintSenflg = 1 Then
@@ -253,7 +251,7 @@ Partial Module prin2
                             If prin.gintCPflg(2) = cb Then
                                 prin.PrintXY.X = x * (prin.gintzahyoX * prin.gintLetters + 2) + gintPrnXP + 0.5F
                                 prin.PrintXY.Y = y * (prin.gintzahyoY * intWorkC + 2) + prin.gintzahyoY * cb + gintPrnYP + 1 + gintPrnMY
-                                prin.subPrnStar(G, strKekkk)
+                                prin.subPrnStar(G, strStar)
                                 Select Case xz
                                     Case 1
                                         If prin.gintSenflg = 1 Then
@@ -292,7 +290,7 @@ Partial Module prin2
                             If prin.gintCPflg(4) = cb Then
                                 prin.PrintXY.X = x * (prin.gintzahyoX * prin.gintLetters + 2) + gintPrnXP + 0.5F
                                 prin.PrintXY.Y = y * (prin.gintzahyoY * intWorkC + 2) + prin.gintzahyoY * cb + gintPrnYP + 1 + gintPrnMY
-                                prin.subPrnStar(G, strKekkk)
+                                prin.subPrnStar(G, strStar)
                                 Select Case xz
                                     Case 1
                                         If prin.gintSenflg = 1 Then
@@ -328,7 +326,7 @@ Partial Module prin2
                             If prin.gintCPflg(3) = cb Then
                                 prin.PrintXY.X = x * (prin.gintzahyoX * prin.gintLetters + 2) + gintPrnXP + 0.5F
                                 prin.PrintXY.Y = y * (prin.gintzahyoY * intWorkC + 2) + prin.gintzahyoY * cb + gintPrnYP + 1 + gintPrnMY
-                                prin.subPrnStar(G, strKekkk)
+                                prin.subPrnStar(G, strStar)
                                 If xz = 1 Then
                                     For i = 1 To Sentaku(intPelFLP).intCRLTMAX
                                         If Sentaku(intPelFLP).CRLT(i).intC = gintPrnCC And Mid(Sentaku(intPelFLP).CRLT(i).jFlg, intPelP, 1) = "○" Then

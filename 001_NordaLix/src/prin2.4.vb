@@ -14,12 +14,11 @@ Partial Module prin2
 		Dim PPG As System.Drawing.Graphics
 		Dim SvFontSize As Single
 		Dim J As Integer
-		Dim L As Integer
 		Dim M As Integer
 		Dim N As String
 		
 		Dim CRLTStar As tblCRLTStar
-        Dim a2intMokVal As Integer
+        Dim intItemRows As Integer
         Dim aintNum As Integer
 		
 		PPG = PPEV.Graphics
@@ -29,16 +28,16 @@ Partial Module prin2
 		' the rows.
 		sPROMJCount(WKintPrnOptRoom)
 		gintPrintPage = 1
-		a2intMokVal = 0
+		intItemRows = 0
 		' Counts the items switched on. Each row is that many text lines tall; for example,
 		' subject and teacher give 2.
 		For J = 1 To 4
-			a2intMokVal = a2intMokVal + IIf(gintRPflg(J) > 0, 1, 0)
+			intItemRows = intItemRows + IIf(gintRPflg(J) > 0, 1, 0)
 		Next J
 		aintNum = WKPrnTable(0).iNum
 		
 		If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then
-			PrnItiranSize(aintNum, a2intMokVal, PPEV)
+			PrnItiranSize(aintNum, intItemRows, PPEV)
 		Else
 			gintIFontSize = gintRFontSize
 		End If
@@ -65,14 +64,14 @@ Partial Module prin2
 			If gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1 Then
 				' Rows per page come from the height, less margins, three header lines and 1,
 				' divided by row height. One is subtracted for the header row.
-				gintPageClsSu = Int((PPEV.PageBounds.Height - gintRPriterTateyo / 0.254 * 2 - gintzahyoY * 3 - 1) / (gintzahyoY * a2intMokVal + 2)) - 1
+				gintPageClsSu = Int((PPEV.PageBounds.Height - gintRPriterTateyo / 0.254 * 2 - gintzahyoY * 3 - 1) / (gintzahyoY * intItemRows + 2)) - 1
 			Else
-				gintPageClsSu = Int((PPEV.PageBounds.Height - gintRPriterTateyo / 0.254 * 2 - gintzahyoY * 3 - 1) / (gintzahyoY * a2intMokVal + 2)) - 1
+				gintPageClsSu = Int((PPEV.PageBounds.Height - gintRPriterTateyo / 0.254 * 2 - gintzahyoY * 3 - 1) / (gintzahyoY * intItemRows + 2)) - 1
 			End If
 			If gintPageClsSu = 0 Then gintPageClsSu = 1
 			
 			Dim YC, NewPFlg, cnt1, IntHajiMax, i, J2, jYOUBI, K2, L2, N1, N2, MAX1 As Integer
-            Dim RorSinA2 As String = ""
+            Dim strRoomName As String = ""
             ' Each block of days prints every room before the next block starts.
             For jYOUBI = 1 To 定義.gintDay Step gintPageYobiSu
                 MAX1 = 0
@@ -125,27 +124,27 @@ Partial Module prin2
                         SvFontSize = PFont.Size
                         Select Case gintprnRYAKUM
                             Case 0
-                                RorSinA2 = Trim(Room(M).strName)
+                                strRoomName = Trim(Room(M).strName)
                             Case 1
-                                RorSinA2 = Trim(Room(M).strName1)
+                                strRoomName = Trim(Room(M).strName1)
                             Case 2
-                                RorSinA2 = Trim(Room(M).strName2)
+                                strRoomName = Trim(Room(M).strName2)
                         End Select
 
                         ' Shrinks the font to fit gintLetters characters. Example: 10pt with 4
                         ' letters and a 5-character name gives 8pt.
-                        If gintLetters < Len(RorSinA2) Then
-                            PFont = New System.Drawing.Font(PFont.FontFamily, (PFont.Size * gintLetters) / (Len(RorSinA2)), PFont.Style)
+                        If gintLetters < Len(strRoomName) Then
+                            PFont = New System.Drawing.Font(PFont.FontFamily, (PFont.Size * gintLetters) / (Len(strRoomName)), PFont.Style)
                         End If
                         ' Subtracting the size change moves a shrunken name down by the same
                         ' amount: 10pt to 8pt shifts it 2 down.
-                        PrintXY.Y = (MAX1) * (gintzahyoY * a2intMokVal + 2) + gintzahyoY * 2 + 1 - (((PFont.Size - SvFontSize))) * 1
+                        PrintXY.Y = (MAX1) * (gintzahyoY * intItemRows + 2) + gintzahyoY * 2 + 1 - (((PFont.Size - SvFontSize))) * 1
                         PrintXY += kaishiSNG
-                        PPG.DrawString(RorSinA2, PFont, PBrush, PrintXY.X, PrintXY.Y)
+                        PPG.DrawString(strRoomName, PFont, PBrush, PrintXY.X, PrintXY.Y)
                         PFont = New System.Drawing.Font(PFont.FontFamily, SvFontSize, PFont.Style)
-                        If a2intMokVal > 1 Then
+                        If intItemRows > 1 Then
                             PrintXY.X = 1
-                            PrintXY.Y = MAX1 * (gintzahyoY * a2intMokVal + 2) + gintzahyoY * 3 + 1 - ((PFont.Size - SvFontSize)) * 1
+                            PrintXY.Y = MAX1 * (gintzahyoY * intItemRows + 2) + gintzahyoY * 3 + 1 - ((PFont.Size - SvFontSize)) * 1
                             PrintXY += kaishiSNG
                             If gintLetters < Len(Trim(Room(M).strZoku3)) Then
                                 PFont = New System.Drawing.Font(PFont.FontFamily, (SvFontSize * gintLetters) / (Len(Trim(Room(M).strZoku3))), PFont.Style)
@@ -165,16 +164,15 @@ Partial Module prin2
 							K2 = (i - 1) * 8 + J2
 							Call sPROMJCRLT(i, J2, WKPrnTable(cnt1), CRLTStar)
 							N = CRLTStar.KakuFLG
-							L = sItteModosiTZN(act + 1, pb, 0, i, J2)
-							Call FontBI(L)
+							Call FontBI(sItteModosiTZN(act + 1, pb, 0, i, J2))
 							' Each item is drawn on the cell line equal to its gintRPflg entry:
 							' (1) Lesson, (2) Teach, (4) Class_Renamed, (3) sName.
-							For L2 = 1 To a2intMokVal
+							For L2 = 1 To intItemRows
                                 If gintRPflg(1) = L2 Then
                                     ' J2 starts at 1, so column 0 stays free for room names. The Y
                                     ' value skips one header line.
                                     PrintXY.X = (N2 - 1) * (gintzahyoX * gintLetters + 2) * gintPrnHmax + (gintzahyoX * gintLetters + 2) * J2
-                                    PrintXY.Y = MAX1 * (gintzahyoY * a2intMokVal + 2) + gintzahyoY + gintzahyoY * L2 + 1
+                                    PrintXY.Y = MAX1 * (gintzahyoY * intItemRows + 2) + gintzahyoY + gintzahyoY * L2 + 1
                                     PrintXY += kaishiSNG
                                     Call subPrnStar(PPG, N)
                                     Call prnLColorSet(PPG, CRLTStar.intL)
@@ -189,7 +187,7 @@ Partial Module prin2
                                 End If
                                 If gintRPflg(2) = L2 Then
                                     PrintXY.X = (N2 - 1) * (gintzahyoX * gintLetters + 2) * gintPrnHmax + (gintzahyoX * gintLetters + 2) * J2
-                                    PrintXY.Y = MAX1 * (gintzahyoY * a2intMokVal + 2) + gintzahyoY + gintzahyoY * L2 + 1
+                                    PrintXY.Y = MAX1 * (gintzahyoY * intItemRows + 2) + gintzahyoY + gintzahyoY * L2 + 1
                                     PrintXY += kaishiSNG
                                     Call subPrnStar(PPG, N)
                                     Call prnTColorSet(PPG, CRLTStar.intT)
@@ -204,7 +202,7 @@ Partial Module prin2
                                 End If
                                 If gintRPflg(4) = L2 Then
                                     PrintXY.X = (N2 - 1) * (gintzahyoX * gintLetters + 2) * gintPrnHmax + (gintzahyoX * gintLetters + 2) * J2
-                                    PrintXY.Y = MAX1 * (gintzahyoY * a2intMokVal + 2) + gintzahyoY + gintzahyoY * L2 + 1
+                                    PrintXY.Y = MAX1 * (gintzahyoY * intItemRows + 2) + gintzahyoY + gintzahyoY * L2 + 1
                                     PrintXY += kaishiSNG
                                     Call subPrnStar(PPG, N)
                                     Call prnCColorSet(PPG, CRLTStar.intC)
@@ -219,7 +217,7 @@ Partial Module prin2
                                 End If
                                 If gintRPflg(3) = L2 Then
                                     PrintXY.X = (N2 - 1) * (gintzahyoX * gintLetters + 2) * gintPrnHmax + (gintzahyoX * gintLetters + 2) * J2
-                                    PrintXY.Y = MAX1 * (gintzahyoY * a2intMokVal + 2) + gintzahyoY + gintzahyoY * L2 + 1
+                                    PrintXY.Y = MAX1 * (gintzahyoY * intItemRows + 2) + gintzahyoY + gintzahyoY * L2 + 1
                                     PrintXY += kaishiSNG
                                     Call subPrnStar(PPG, N)
                                     Call prnJColorSet(PPG, CRLTStar.intC, CRLTStar.intR, CRLTStar.intL, CRLTStar.intT)
@@ -233,7 +231,7 @@ Partial Module prin2
                                 ' A diagonal is drawn across the cell from its top-left to its
                                 ' bottom-right corner.
                                 If Room(M).iOPT.iNM(i, J2) = 0 Or Room(M).iOPT.iNM(i, J2) > 89 Then
-                                    PPG.DrawLine(PPen, (N2 - 1) * (gintzahyoX * gintLetters + 2) * gintPrnHmax + (gintzahyoX * gintLetters + 2) * J2 + kaishiSNG.Width, MAX1 * (gintzahyoY * a2intMokVal + 2) + gintzahyoY * 2 + kaishiSNG.Height, (N2 - 1) * (gintzahyoX * gintLetters + 2) * gintPrnHmax + (gintzahyoX * gintLetters + 2) * (J2 + 1) + kaishiSNG.Width, (MAX1 + 1) * (gintzahyoY * a2intMokVal + 2) + gintzahyoY * 2 + kaishiSNG.Height)
+                                    PPG.DrawLine(PPen, (N2 - 1) * (gintzahyoX * gintLetters + 2) * gintPrnHmax + (gintzahyoX * gintLetters + 2) * J2 + kaishiSNG.Width, MAX1 * (gintzahyoY * intItemRows + 2) + gintzahyoY * 2 + kaishiSNG.Height, (N2 - 1) * (gintzahyoX * gintLetters + 2) * gintPrnHmax + (gintzahyoX * gintLetters + 2) * (J2 + 1) + kaishiSNG.Width, (MAX1 + 1) * (gintzahyoY * intItemRows + 2) + gintzahyoY * 2 + kaishiSNG.Height)
                                 End If
                             End If
                         Next J2

@@ -19,7 +19,7 @@ Partial Module prin2
 		Dim roomCNT As Integer
 		Dim intTable As Integer
 		Dim kinno As tblCRLTStar
-        Dim sKekaRan3px As String
+        Dim strStar As String
         Dim lwkTickCJ As Integer
         Dim lwkJNo As Integer
 
@@ -176,9 +176,8 @@ Partial Module prin2
 					For KeyViewCNT = 1 To gintHour 'コマ数だけ繰り返し (1時間の中のコマ有明
                         intKoma = (line2 - 1) * 8 + KeyViewCNT
                         sPLSNJCRLT(line2, KeyViewCNT, WKPrnTable(ser), kinno) ' 基本データの取り出し
-                        sKekaRan3px = kinno.KakuFLG
-                        line3 = ItteModosi.sItteModosiTZN(lwkTickCJ + 1, lwkJNo, 0, line2, KeyViewCNT)
-                        FontBI(line3)
+                        strStar = kinno.KakuFLG
+                        FontBI(ItteModosi.sItteModosiTZN(lwkTickCJ + 1, lwkJNo, 0, line2, KeyViewCNT))
                         For LP = 1 To roomCNT
                             If prin.gintLPflg(1) = LP Then '科目
                                 prin.PrintXY.X = (line - 1) * (prin.gintzahyoX * prin.gintLetters + 2) * prin.gintPrnHmax + (prin.gintzahyoX * prin.gintLetters + 2) * KeyViewCNT + prin.PPen.Width
@@ -186,7 +185,7 @@ Partial Module prin2
                                 ' picks the row inside the block.
                                 prin.PrintXY.Y = intS * (prin.gintzahyoY * roomCNT + 2) + prin.gintzahyoY * (LP - 1) + ((prin.PPen.Width / 1.333F)) + prin.gintzahyoY * 2
                                 prin.PrintXY = prin.PrintXY + prin.kaishiSNG
-                                prin.subPrnStar(PrnSpace, sKekaRan3px)
+                                prin.subPrnStar(PrnSpace, strStar)
                                 prin.prnTColorSet(PrnSpace, kinno.intT)
                                 Select Case prin.gintprnRYAKU
                                     Case 0
@@ -201,7 +200,7 @@ Partial Module prin2
                                 prin.PrintXY.X = (line - 1) * (prin.gintzahyoX * prin.gintLetters + 2) * prin.gintPrnHmax + (prin.gintzahyoX * prin.gintLetters + 2) * KeyViewCNT + prin.PPen.Width
                                 prin.PrintXY.Y = intS * (prin.gintzahyoY * roomCNT + 2) + prin.gintzahyoY * (LP - 1) + ((prin.PPen.Width / 1.333F)) + prin.gintzahyoY * 2
                                 prin.PrintXY = prin.PrintXY + prin.kaishiSNG
-                                prin.subPrnStar(PrnSpace, sKekaRan3px)
+                                prin.subPrnStar(PrnSpace, strStar)
                                 prin.prnCColorSet(PrnSpace, kinno.intC)
                                 Select Case prin.gintprnRYAKU
                                     Case 0
@@ -216,7 +215,7 @@ Partial Module prin2
                                 prin.PrintXY.X = (line - 1) * (prin.gintzahyoX * prin.gintLetters + 2) * prin.gintPrnHmax + (prin.gintzahyoX * prin.gintLetters + 2) * KeyViewCNT + prin.PPen.Width
                                 prin.PrintXY.Y = intS * (prin.gintzahyoY * roomCNT + 2) + prin.gintzahyoY * (LP - 1) + ((prin.PPen.Width / 1.333F)) + prin.gintzahyoY * 2
                                 prin.PrintXY = prin.PrintXY + prin.kaishiSNG
-                                prin.subPrnStar(PrnSpace, sKekaRan3px)
+                                prin.subPrnStar(PrnSpace, strStar)
                                 prin.prnRColorSet(PrnSpace, JUGYO(lwkJNo).CRLT.intR)
                                 Select Case prin.gintprnRYAKU
                                     Case 0
@@ -232,7 +231,7 @@ Partial Module prin2
                                 prin.PrintXY.X = (line - 1) * (prin.gintzahyoX * prin.gintLetters + 2) * prin.gintPrnHmax + (prin.gintzahyoX * prin.gintLetters + 2) * KeyViewCNT + prin.PPen.Width
                                 prin.PrintXY.Y = intS * (prin.gintzahyoY * roomCNT + 2) + prin.gintzahyoY * (LP - 1) + ((prin.PPen.Width / 1.333F)) + prin.gintzahyoY * 2
                                 prin.PrintXY = prin.PrintXY + prin.kaishiSNG
-                                prin.subPrnStar(PrnSpace, sKekaRan3px)
+                                prin.subPrnStar(PrnSpace, strStar)
                                 prin.prnJColorSet(PrnSpace, kinno.intC, kinno.intR, kinno.intL, kinno.intT)
                                 PrnSpace.DrawString(prin.fstrMoji(kinno.sName, prin.gintLetters, 1), prin.PFont, prin.PBrush, prin.PrintXY.X, prin.PrintXY.Y)
                             End If

@@ -16,9 +16,9 @@ Partial Module prin2
             Dim ii As Integer
             Dim ix As Integer
 
-            Dim ZhaVal2 As Integer
+            Dim intRowTotal As Integer
 
-            Dim blail As Integer
+            Dim iHour As Integer
             Dim ColNum As Integer
             Dim mNum, mNum2 As Integer
 
@@ -42,21 +42,21 @@ Partial Module prin2
                 kk = prin.gintPageYobiSu
             End If
 
-            ZhaVal2 = iNum
+            intRowTotal = iNum
 
             ' This is a ceiling division that adds 1 when a remainder is left. For example, 25
             ' rows at 10 per page gives 3.
-            tcolmax = Int(ZhaVal2 / prin.gintPageClsSu) - (ZhaVal2 Mod prin.gintPageClsSu > 0)
+            tcolmax = Int(intRowTotal / prin.gintPageClsSu) - (intRowTotal Mod prin.gintPageClsSu > 0)
 
-            If prin.gintPageClsSu > ZhaVal2 Then
-                ix = ZhaVal2
+            If prin.gintPageClsSu > intRowTotal Then
+                ix = intRowTotal
             Else
                 ' Only the page that is a multiple of tcolmax gets the remainder rows. With 25
                 ' rows at 10 per page, pages 1 and 2 get 10 rows and page 3 gets 5.
                 If prin.gintPrintPage Mod tcolmax <> 0 Then
                     ix = prin.gintPageClsSu
                 Else
-                    ix = ZhaVal2 Mod prin.gintPageClsSu
+                    ix = intRowTotal Mod prin.gintPageClsSu
                     If ix = 0 Then
                         ix = prin.gintPageClsSu
                     End If
@@ -141,9 +141,9 @@ Partial Module prin2
                 ReplacePFontSize(prin.gBakFontSize)
             End If
             For ColNum = 1 To kk
-                For blail = 1 To prin.gintPrnHmax
+                For iHour = 1 To prin.gintPrnHmax
                     ' In VB, 1 / 2 is 0.5, so the number is centred in the slot's column.
-                    prin.PrintXY.X = CSng((ColNum - 1) * (prin.gintzahyoX * prin.gintLetters + 2.0!) * prin.gintPrnHmax + (prin.gintzahyoX * prin.gintLetters + 2.0!) * (blail + 1 / 2) + 1 - prin.gintzahyoX / 2)
+                    prin.PrintXY.X = CSng((ColNum - 1) * (prin.gintzahyoX * prin.gintLetters + 2.0!) * prin.gintPrnHmax + (prin.gintzahyoX * prin.gintLetters + 2.0!) * (iHour + 1 / 2) + 1 - prin.gintzahyoX / 2)
                     If i > 1 Then
                         prin.PrintXY.Y = prin.gintzahyoY * 3 + prin.PPen.Width * 2
                     Else
@@ -152,15 +152,15 @@ Partial Module prin2
                     prin.PrintXY = prin.PrintXY + prin.kaishiSNG
                     If prin.gintOBIFLG > 0 Then
                         If Youbi + ColNum - 1 <= 定義.gintDay Then
-                            mNum2 = prin.gintobiNum(Youbi + ColNum - 1, blail)
+                            mNum2 = prin.gintobiNum(Youbi + ColNum - 1, iHour)
                             If mNum2 > 0 Then
                                 .DrawString(VB.Trim(Str(mNum2)), prin.PFont, prin.PBrush, prin.PrintXY.X, prin.PrintXY.Y)
                             End If
                         End If
                     Else
-                        .DrawString(VB.Trim(定義.gstrHour(blail)), prin.PFont, prin.PBrush, prin.PrintXY.X, prin.PrintXY.Y)
+                        .DrawString(VB.Trim(定義.gstrHour(iHour)), prin.PFont, prin.PBrush, prin.PrintXY.X, prin.PrintXY.Y)
                     End If
-                Next blail
+                Next iHour
             Next ColNum
 
         End With

@@ -236,11 +236,11 @@ OWariE1:
         Dim iptr As Integer
         Dim jptr As Integer
 
-        Dim KpitT2 As Integer = 0
+        Dim intItemRows As Integer = 0
         For jptr = 1 To 4
-            ' True converts to -1, so subtracting it adds one: KpitT2 ends up as the count of
+            ' True converts to -1, so subtracting it adds one: intItemRows ends up as the count of
             ' gintCPflg(1..4) entries above zero.
-            KpitT2 -= CInt(gintCPflg(jptr) > 0)
+            intItemRows -= CInt(gintCPflg(jptr) > 0)
         Next jptr
         ' This is the number of day blocks per page, capped at the week length.
         If gintPageYobiSu > 定義.gintDay Then
@@ -276,7 +276,7 @@ OWariE1:
 
 
         Dim be As Integer
-        SenDraw3(PPEV, kaishiSNG.Width, kaishiSNG.Height + gintzahyoY * 2, 定義.gintHour, gintzahyoX * gintLetters + 2, gintzahyoY * KpitT2 + 2, iptr, PkiN)
+        SenDraw3(PPEV, kaishiSNG.Width, kaishiSNG.Height + gintzahyoY * 2, 定義.gintHour, gintzahyoX * gintLetters + 2, gintzahyoY * intItemRows + 2, iptr, PkiN)
         ' The base size is saved so it can be restored once the title and page number are drawn.
         gBakFontSize = PFont.Size
         Dim orgFont As Font = PFont
@@ -331,7 +331,7 @@ OWariE1:
         End If
         PrintXY.X = 3
         ' With more than one row kind, the period numbers drop one extra row.
-        If KpitT2 > 1 Then
+        If intItemRows > 1 Then
             PrintXY.Y = gintzahyoY * 3 + PPen.Width * 2
         Else
             PrintXY.Y = gintzahyoY * 2 + PPen.Width * 2
@@ -354,7 +354,7 @@ OWariE1:
                 ' Cell 0 is the class-name column, so period jptr is centred in cell jptr and
                 ' pulled back half a character.
                 PrintXY.X = (iA - 1) * (gintzahyoX * gintLetters + 2) * gintPrnHmax + (gintzahyoX * gintLetters + 2) * (jptr + 0.5) + 1 - gintzahyoX / 2
-                If KpitT2 > 1 Then
+                If intItemRows > 1 Then
                     PrintXY.Y = gintzahyoY * 3 + PPen.Width * 2
                 Else
                     PrintXY.Y = gintzahyoY * 2 + PPen.Width * 2

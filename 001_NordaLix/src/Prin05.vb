@@ -41,7 +41,7 @@ Partial Module prin
         Dim s1 As Integer, k1, k2 As Integer
         Dim h1 As Integer
         Dim sTitle As String
-        Dim s2 As Integer, s3 As Integer, s4 As Integer, s5 As Integer, s6 As Integer, s7 As Integer, s8 As Integer, s9 As Integer, s10 As Integer, s11 As Integer, s12 As Integer
+        Dim s2 As Integer, s3 As Integer, s4 As Integer, s5 As Integer, s6 As Integer, s8 As Integer, s9 As Integer, s10 As Integer, s11 As Integer, s12 As Integer
 
         If WKintPrnOptClass(0).iNum > 0 Then
             For k1 = 1 To WKintPrnOptClass(0).iNum
@@ -209,8 +209,7 @@ Partial Module prin
                         s11 = 定義.InClass(k2).DDHH(s1, h1).intKnum(1) 'No
                         CHstr = fstrKakuStar(定義.InClass2(k2).DDHH(s1, h1).intHOPT(1))
 
-                        s7 = sItteModosiTZN(s5 + 1, s6, 0, s1, h1)     '''テキストへ飛ぶ 1の追加で漢字確定　　''2018/11/16
-                        FontBI(s7)
+                        FontBI(sItteModosiTZN(s5 + 1, s6, 0, s1, h1))     '''テキストへ飛ぶ 1の追加で漢字確定　　''2018/11/16
 
                         ' Each item goes on the cell row equal to its flag: gintCPflg(1) subject
                         ' or lesson, (2) teacher, (4) room, (3) lesson name. A flag of zero or

@@ -36,7 +36,6 @@ Partial Module prin
         Dim TcntY, Lt1, i41, kNow, KNGTP As Integer
         Dim sstr As String
         Dim ICNG As Integer
-        Dim fontBIFlg As Integer
 
         Dim A As Integer
         Dim DayCount, HourMax As Integer
@@ -194,8 +193,7 @@ Partial Module prin
                         KNGTP = InTeach(pnum).DDHH(DayCount, HourMax).intKnum(1)
                         sstr = fstrKakuStar(InTeach2(pnum).DDHH(DayCount, HourMax).intHOPT(1))
 
-                        fontBIFlg = sItteModosiTZN(yy + 1, kNow, 0, DayCount, HourMax)
-                        FontBI(CShort(fontBIFlg))
+                        FontBI(CShort(sItteModosiTZN(yy + 1, kNow, 0, DayCount, HourMax)))
 
                         ' Only slots with intNum(0) of 1 or more are counted. A result of 1 adds
                         ' to Lt1 and 2 adds to t3; any other result is not counted.

@@ -24,7 +24,6 @@ Partial Module prin
         Dim k As Integer    'データ件数
         Dim i As Integer    'データカウンタ
         Dim iGyou As Integer
-        Dim j As Integer
         Dim shoriPage As Integer
         Dim TateGyou As Integer     '1項目の行数
         Dim nitiji As Integer
@@ -260,10 +259,9 @@ Partial Module prin
                             stritem = fstrKakuStar(InTeach2(iNum).DDHH(iDay, iHour).intHOPT(1))
                             ' The first argument is 1 or 2 depending on Nnaname, and the result
                             ' sets bold or italic for this cell through FontBI.
-                            j = sItteModosiTZN(Nnaname + 1, iJnum, 0, iDay, iHour)
 
                             ' 太字と細字設定 Knum M1.0 2014/02/13
-                            Call FontBI(j)
+                            Call FontBI(sItteModosiTZN(Nnaname + 1, iJnum, 0, iDay, iHour))
 
                             ' gintTPflg(n) holds the line (1 to TateGyou) that item n is printed
                             ' on. Item 1 is the lesson, 2 the class, 4 the room and 3 the lesson

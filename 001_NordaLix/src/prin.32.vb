@@ -16,7 +16,7 @@ Partial Module prin
         Dim intKRoom As Integer
         Dim mini_flg As Integer
         Dim i, j, kai, nn, ix, intwirteNUM As Integer
-        Dim iMODT, iMODC, iMODR, iMODL As Integer
+        Dim iMODC, iMODR, iMODL As Integer
         Dim jj As Integer
         Dim ttt As Integer
         Dim ymdo As Integer
@@ -202,8 +202,7 @@ Partial Module prin
                             intKlesson = InClass(ix).DDHH(jj, j).intNum(1) '授業
                             intKRoom = InClass(ix).DDHH(jj, j).intKnum(1) '教室
                             strStar = fstrKakuStar(InClass2(ix).DDHH(jj, j).intHOPT(1))
-                            iMODT = sItteModosiTZN(intwirteNUM + 1, intKlesson, 0, jj, j)
-                            Call FontBI(iMODT)
+                            Call FontBI(sItteModosiTZN(intwirteNUM + 1, intKlesson, 0, jj, j))
                             ' kai is the line slot inside the cell. gintCPflg(n) gives the slot
                             ' for item n (1 lesson, 2 teacher, 3 授業, 4 room), and a value of 0
                             ' never matches, which hides that item.

@@ -13,7 +13,7 @@ Partial Module prin
         Dim w1, w2, w3, w4, h3 As Integer
         Dim GP As Graphics
         Dim i, j, w5, w6, w7 As Integer
-        Dim nen, idx, iwt As Integer
+        Dim nen, iwt As Integer
         Dim intView As Integer
         Dim iix, k, iCJHIX, iKeyIX, iTBLIX, r1, c1, r4, iz5, iz8 As Integer
         Dim strMG As String
@@ -193,8 +193,7 @@ Partial Module prin
                     r4 = InRoom(i).DDHH(j, k).intKnum(1)
 
                     strMG = fstrKakuStar(InRoom2(i).DDHH(j, k).intHOPT(1))
-                    idx = sItteModosiTZN(r1 + 1, c1, 0, j, k)
-                    Call FontBI(idx)
+                    Call FontBI(sItteModosiTZN(r1 + 1, c1, 0, j, k))
 
                     ' iz5 walks the text lines of one cell. gintRPflg(n) holds the line that item
                     ' n goes on: 1 is the lesson or selection name, 2 the teacher, 4 the class and

@@ -35,7 +35,7 @@ Partial Module prin
         Dim G, syo, gg As Integer
         Dim xopt As String
         Dim act As Integer
-        Dim H, H3, renban As Integer
+        Dim H3, renban As Integer
         Dim byou, Jsu As Integer
         Dim jNo, kNo As Integer
 
@@ -238,8 +238,7 @@ Partial Module prin
 
 
                         '   ２０１９．４．３斜線なしパターン
-                        H = ItteModosi.sItteModosiTZN(act + 1, jNo, 0, gg, b)
-                        prin2.FontBI(H)       '    基本フォントの変更（太字・斜体)
+                        prin2.FontBI(ItteModosi.sItteModosiTZN(act + 1, jNo, 0, gg, b))       '    基本フォントの変更（太字・斜体)
                         ' Each item is drawn on the line whose number its gintRPflg entry
                         ' holds: 1 lesson, 2 teacher, 4 class, 3 name.
                         For H3 = 1 To Jsu

@@ -19,7 +19,7 @@ Partial Module prin
 
         Dim aa As Integer, ii As Integer, PP As Integer, IROOM As Integer, oLEs As Integer, oLTs As Integer, R2 As Integer
         Dim wstr As String, PNum As Integer, oPn As Integer, oLEN As Integer
-        Dim KStr As String, JNum As Integer, KNum As Integer, wFont As Integer
+        Dim KStr As String, JNum As Integer, KNum As Integer
         Dim WShoriTBL As Integer
         Dim graphic As Graphics = PPEV.Graphics
 
@@ -206,10 +206,9 @@ Partial Module prin
                         KStr = fstrKakuStar(InRoom2(oLEs).DDHH(oLEN, PNum).intHOPT(1))
 
                         '１行目
-                        wFont = sItteModosiTZN(R2 + 1, JNum, 0, oLEN, PNum)
                         ' Font style is set per cell here and must be restored after the four
                         ' rows.
-                        Call prin2.FontBI(wFont)
+                        Call prin2.FontBI(sItteModosiTZN(R2 + 1, JNum, 0, oLEN, PNum))
                         For oLTs = 1 To 4
                             '行先の表示
                             If gintRPflg(1) = oLTs Then

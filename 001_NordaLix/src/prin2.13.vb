@@ -41,7 +41,6 @@ Partial Module prin2
 		Dim b As Integer
 		Dim a1 As Integer
 
-		Dim Illegal As Integer
 
         wkCPSu = 0
         wkTPSu = 0
@@ -256,8 +255,7 @@ Partial Module prin2
 							
 							' The result of sItteModosiTZN sets bold or italic for this cell only.
 							' The style is reset after the cell's lines are drawn.
-							Illegal = sItteModosiTZN(Hi1 + 1, a, 0, wkD, wkH)
-							FontBI(CShort(Illegal))
+							FontBI(CShort(sItteModosiTZN(Hi1 + 1, a, 0, wkD, wkH)))
 
                             ' gintCPflg(n) holds the sub-line on which item n is printed. The
                             ' order of the checks below does not matter, because each item draws
@@ -598,8 +596,7 @@ Partial Module prin2
 
                             Chr = fstrKakuStar(InTeach2(a1).DDHH(wkD, wkH).intHOPT(1))
 
-                            Illegal = sItteModosiTZN(Hi1 + 1, a, 0, wkD, wkH)
-                            FontBI(CShort(Illegal))
+                            FontBI(CShort(sItteModosiTZN(Hi1 + 1, a, 0, wkD, wkH)))
 
                             For wkCT = 1 To wkTPSu
 

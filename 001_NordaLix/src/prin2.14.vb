@@ -17,7 +17,6 @@ Partial Module prin2
         Dim strC As String
         Dim intRAI As Integer, i2 As Integer
         Dim strKaku As String
-        Dim Kkk As Integer
         Dim gyou As Integer
         On Error GoTo printCheck
 
@@ -225,8 +224,7 @@ NewPrnProcess:
                             strKaku = typeS.KakuFLG
                             ' FontBI applies to this cell only, because the style is reset to the
                             ' configured bold and italic after the cell's lines are drawn.
-                            Kkk = sItteModosiTZN(kkkk, ViewPage, 0, intRAI, intL)
-                            Call FontBI(CShort(Kkk))
+                            Call FontBI(CShort(sItteModosiTZN(kkkk, ViewPage, 0, intRAI, intL)))
 
 
                             ' gintCPflg(k) names the line within the row that shows item k: 1
@@ -432,8 +430,7 @@ NewPrnProcess2:
                             Call sPTEAJCRLT(intRAI, intL, WKPrnTableT(kkk_1), typeS)
                             strKaku = typeS.KakuFLG
 
-                            Kkk = sItteModosiTZN(kkkk, ViewPage, 0, intRAI, intL)
-                            Call FontBI(CShort(Kkk))
+                            Call FontBI(CShort(sItteModosiTZN(kkkk, ViewPage, 0, intRAI, intL)))
 
 
                             For gyou = 1 To chk_T

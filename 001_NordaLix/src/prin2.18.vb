@@ -24,7 +24,6 @@ Partial Module prin2
 		Dim GG As Integer
 		Dim WK As Integer
 		Dim HH As Integer
-		Dim wFontSize As Integer
 		Dim gbahe As Integer
 		Dim StrValue1 As String
 		Dim JJJ As Integer

@@ -14,7 +14,7 @@ Partial Module prin2
         Dim ii As String
         Dim C As Integer
         Dim D As Integer, E As Integer
-        Dim flg As Integer, HOU As Integer, sTZN As Integer
+        Dim flg As Integer, HOU As Integer
         Dim s As Integer, B As Integer
         Dim I As Integer, pr As Single
         Dim KAI As Integer, Kaisen As Integer
@@ -269,8 +269,7 @@ L1000:
                         If HOU <> 0 Then
                             ii = fstrKakuStar(InRoom2(X).DDHH(D, E).intHOPT(1))
                             ' KyouFlg + 1 passes 1 for normal lessons and 2 for selection lessons.
-                            sTZN = sItteModosiTZN(KyouFlg + 1, KAI, 0, D, E)
-                            Call FontBI(sTZN)
+                            Call FontBI(sItteModosiTZN(KyouFlg + 1, KAI, 0, D, E))
                             ' The × mark sits at the top of the cell without the JIKANSAI gap.
                             If InRoom(X).DDHH(D, E).intNum(0) <= 0 Then
                                 prin.PrintXY.X = D * (gintzahyoX * gintLetters + 2) + kaishiSNG.Width + 1

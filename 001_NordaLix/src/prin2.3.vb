@@ -13,7 +13,7 @@ Partial Module prin2
 	Public Sub prnClsKekaRanA(ByRef PPEV As PrintPageEventArgs, ByRef ViewPage As Integer)
 		
 		
-		Dim pb, act, i, j, KJKK, itteYMD, tGyou As Integer
+		Dim pb, act, i, j, KJKK, tGyou As Integer
 		Dim k, L, cntt, NKJ1, Gno As Integer
 		Dim MSG_Renamed As String
 		Dim MyScrGrp As tblCRLTStar
@@ -176,8 +176,7 @@ Partial Module prin2
 
             Call sPCLSJCRLT((Njjj), (NKJ1), WKPrnTable(j), MyScrGrp)
             MSG_Renamed = MyScrGrp.KakuFLG
-            itteYMD = ItteModosi.sItteModosiTZN(act + 1, pb, 0, Njjj, NKJ1)
-            FontBI(itteYMD)
+            FontBI(ItteModosi.sItteModosiTZN(act + 1, pb, 0, Njjj, NKJ1))
             For Gyou = 1 To tGyou
               ' gintCPflg(n) holds the row of each field, and 0 leaves it out. Room is slot 4 and
               ' the group name slot 3, though both are drawn in this order.

@@ -82,7 +82,6 @@ Partial Module prin2
 		Dim KeyPage As Integer
         Dim line2 As Integer
 		Dim ser As Integer
-        Dim line3 As Integer
         Dim intKoma As Integer
 
         LwkintPAGE = 0

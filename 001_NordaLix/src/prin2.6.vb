@@ -25,7 +25,6 @@ Partial Module prin2
         Dim NaNameE As String
         Dim 若干 As Integer
         Dim k As Integer
-        Dim kk As Integer
         Dim k1, k2 As Integer
         Dim S_code As Integer
         Dim j_jcr As Integer
@@ -224,8 +223,7 @@ Partial Module prin2
                                 k = (st_jkn - 1) * 8 + S_code
                                 Call sPTEAJCRLT(st_jkn, S_code, WKPrnTable(Ln), CRLT)
                                 NaNameE = CRLT.KakuFLG
-                                kk = sItteModosiTZN(k1 + 1, k2, 0, st_jkn, S_code)
-                                Call FontBI(kk)
+                                Call FontBI(sItteModosiTZN(k1 + 1, k2, 0, st_jkn, S_code))
 
                                 ' gintTPflg(n) holds the line number (1 to 若干) where item n goes,
                                 ' and 0 hides it. 1 is the lesson, 2 the class, 4 the room and 3

@@ -6,7 +6,7 @@ Partial Module prin2
 
         Dim gr As System.Drawing.Graphics
         Dim fs As Single
-        Dim j, k, i, idx, ypage, xpage, xx, yy, jj, n, cs As Integer
+        Dim j, k, i, idx, ypage, xpage, xx, yy, jj, n As Integer
         Dim starstr, lsnName As String
 
         gr = PPEV.Graphics
@@ -192,8 +192,7 @@ Partial Module prin2
                             starstr = fstrKakuStar(InLesson2(idx).DDHH(yy, j).intHOPT(1))
                             ' The value from sItteModosiTZN picks the style that FontBI applies to
                             ' this period's text.
-                            cs = sItteModosiTZN(act + 1, Num, 0, yy, j)
-                            FontBI(CShort(cs))
+                            FontBI(CShort(sItteModosiTZN(act + 1, Num, 0, yy, j)))
 
                             ' jj is the line within the row. Each of the four blocks below prints
                             ' when its gintLPflg entry equals jj: 1 teacher, 2 class, 4 room, 3

@@ -12,7 +12,7 @@ Partial Module prin2
         Dim A, c, B As Integer, s As String, t As Integer
         Dim GakShu As Integer
         Dim DayCount As Integer, M_JIG1 As Integer
-        Dim DDW As Integer, M_JIG As Integer, iLS As Integer, iJU_KO As Integer, n1 As Integer, strStar As String
+        Dim DDW As Integer, M_JIG As Integer, iLS As Integer, iJU_KO As Integer, strStar As String
         Dim LineNo As Integer
         B = 0
         For c = 1 To 4   'line no
@@ -188,8 +188,7 @@ Partial Module prin2
                                 iJU_KO = InLesson(A).DDHH(DDW, M_JIG1).intKnum(1)
                                 DFG = fstrKakuStar(InLesson2(A).DDHH(DDW, M_JIG1).intHOPT(1))
                                 strStar = DFG
-                                n1 = sItteModosiTZN(Bunkatu + 1, iLS, 0, DDW, M_JIG1)
-                                Call FontBI(n1)
+                                Call FontBI(sItteModosiTZN(Bunkatu + 1, iLS, 0, DDW, M_JIG1))
                                 ' Each gintLPflg entry holds the line (1-4) on which its item
                                 ' prints: 1 teacher, 2 class, 4 room, 3 lesson name. An entry of 0
                                 ' never matches LineNo, so that item is not printed.

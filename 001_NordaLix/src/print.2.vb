@@ -64,7 +64,7 @@ Partial Module prin
                 WriteLine(WfileNum, " ")
                 WriteLine(WfileNum, "教室名", " " & Trim(
                 Room(i).strName))  '2004/05/21
-                For iVbArrayIdx As Integer = 1 To gintDay step 1 '2004/07/14 gintRoomUse⇒gintDay BUG1278
+                For iVbArrayIdx As Integer = 1 To gintDay step 1 '2004/07/14 gintRoomUse⇒gintDay
                     '----< 2008.12.28 Modify(s) >---------------------------------------
                     If gintCSVDATE = 1 Then
                         StrOutputpRoom(iVbArrayIdx) = gstrCSVDATE(iVbArrayIdx)
@@ -83,7 +83,7 @@ Partial Module prin
                     StrLine1 = New String() {"", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", ""}
                     StrLine2 = New String() {"", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", ""}
                     StrLine3 = New String() {"", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", ""}
-                    For iVbArrayIdx As Integer = 1 To gintDay step 1 '2004/07/14 gintRoomUse⇒gintDay BUG1278
+                    For iVbArrayIdx As Integer = 1 To gintDay step 1 '2004/07/14 gintRoomUse⇒gintDay
                         iHH = (iVbArrayIdx - 1) * 8 + iDD  '2004/12/09
                         ' Every day-period cell with at least one entry adds 1 to the total. For
                         ' example, 3 used periods on each of 5 days gives 15.

@@ -83,12 +83,12 @@ Friend Class frmLSort
 	Private Sub chkSenPrn3_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 
 		' Guards against re-entry, because the CheckState reset below raises this event again.
-		Static am As Boolean
+		Static isRunning As Boolean
 
 		Dim Index As Integer = eventSender.Tag
 
-		If am Then Exit Sub
-		am = True
+		If isRunning Then Exit Sub
+		isRunning = True
 
 		If _Option1_0.Checked = True Then
 			txtSenPrin(Index).Text = "1"
@@ -106,20 +106,20 @@ Friend Class frmLSort
 			txtSenPrin_Leave(txtSenPrin(Index), New System.EventArgs())
 		End If
 
-		' Resetting to Indeterminate while am is still set keeps this change from starting another
+		' Resetting to Indeterminate while isRunning is still set keeps this change from starting another
 		' move.
 		chkSenPrn3(Index).CheckState = System.Windows.Forms.CheckState.Indeterminate
 
-		am = False
+		isRunning = False
 
 	End Sub
 
 	Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
 
-        Static en As Boolean
+        Static isRunning As Boolean
 
-		If en Then Exit Sub
-		en = True
+		If isRunning Then Exit Sub
+		isRunning = True
 
 		Err.Clear()
 		On Error Resume Next
@@ -153,7 +153,7 @@ Friend Class frmLSort
 				End If
 			End If
 		End If
-		en = False
+		isRunning = False
 		Err.Clear()
 
 	End Sub

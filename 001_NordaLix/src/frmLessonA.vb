@@ -25,8 +25,8 @@ Friend Class frmLessonA
 
     Dim sFin As Boolean = False
 
-    Dim jb As Boolean
-    Dim jc As Boolean
+    Dim searchRunning As Boolean
+    Dim doubleClickRunning As Boolean
 
     Private Sub Check1_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Check1.CheckStateChanged
         If sFin = False Then Exit Sub
@@ -241,10 +241,10 @@ Friend Class frmLessonA
     End Sub
 
     Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
-        ' jb ignores a second search while InputBox or MsgBox is still open.
-        If jb = True Then
+        ' searchRunning ignores a second search while InputBox or MsgBox is still open.
+        If searchRunning = True Then
         Else
-            jb = True
+            searchRunning = True
             Err.Clear()
             On Error GoTo ErrorHandler
             Dim strFind As String
@@ -268,7 +268,7 @@ Friend Class frmLessonA
                                     If Val(ChildForm.lblLesson.Text) = i Then
                                         ChildForm.Show() : ChildForm.WindowState = 0
                                         ChildForm.BringToFront()
-                                        jb = False
+                                        searchRunning = False
                                         Exit Sub
                                     End If
                                 End If
@@ -283,13 +283,13 @@ Friend Class frmLessonA
                     End If
                 End If
             End If
-            jb = False
+            searchRunning = False
             Err.Clear()
             On Error Resume Next
             Exit Sub
 ErrorHandler:
             Err.Clear()
-            jb = False
+            searchRunning = False
             Resume ResumePoint
 ResumePoint:
             MsgBox("メモリまたはディスク容量が不足してきました", MsgBoxStyle.OkOnly, "システムリソース不足")
@@ -550,9 +550,9 @@ ErrorHandler:
 
         Dim indexLNO As Integer = CInt(eventSender.Tag)
 
-        ' jc blocks a second double-click while a detail window is being opened.
-        If jc = True Then Exit Sub
-        jc = True
+        ' doubleClickRunning blocks a second double-click while a detail window is being opened.
+        If doubleClickRunning = True Then Exit Sub
+        doubleClickRunning = True
         Err.Clear()
         ' gintLNO is assigned before the detail window is created or raised.
         gintLNO = indexLNO
@@ -563,7 +563,7 @@ ErrorHandler:
 
                     ChildForm.Show() : ChildForm.WindowState = 0
                     ChildForm.BringToFront()
-                    jc = False
+                    doubleClickRunning = False
                     Exit Sub
                 End If
             End If
@@ -572,7 +572,7 @@ ErrorHandler:
         Dim frPTR As frmLessonS = New frmLessonS()
         frPTR.Show()
         frPTR.BringToFront()
-        jc = False
+        doubleClickRunning = False
     End Sub
 
     Private Sub Picture1_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)

@@ -60,12 +60,12 @@ Partial Friend Class frmLessonJA
         Call OnResize(New System.EventArgs())
     End Sub
 
-    Private jd As Boolean
+    Private searchRunning As Boolean
 
     Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
-        ' jd blocks a second search while InputBox or a MsgBox is open.
-        If jd Then Exit Sub
-        jd = True
+        ' searchRunning blocks a second search while InputBox or a MsgBox is open.
+        If searchRunning Then Exit Sub
+        searchRunning = True
 
         Err.Clear()
         On Error GoTo ERR_PROC
@@ -94,7 +94,7 @@ Partial Friend Class frmLessonJA
                                     frmX.Show()
                                     frmX.WindowState = 0
                                     frmX.BringToFront()
-                                    jd = False
+                                    searchRunning = False
                                     Exit Sub
                                 End If
                             End If
@@ -109,7 +109,7 @@ Partial Friend Class frmLessonJA
                 End If
             End If
         End If
-        jd = False
+        searchRunning = False
         Err.Clear()
         On Error Resume Next
         Exit Sub
@@ -118,7 +118,7 @@ ERR_PROC:
         Resume ERR_EXIT
 ERR_EXIT:
         MsgBox("メモリまたはディスク容量が不足してきました", 0, "システムリソース不足")
-        jd = False
+        searchRunning = False
     End Sub
 
     Private Sub frmLessonJA_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -348,7 +348,7 @@ ERR_PROCPOINT:
 
     End Sub
 
-    Private je As Boolean
+    Private doubleClickRunning As Boolean
 
     Public Sub Picture1_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 
@@ -359,9 +359,9 @@ ERR_PROCPOINT:
             Exit Sub
         End If
         j = CInt(eventSender.Tag)
-        If je Then Exit Sub
+        If doubleClickRunning Then Exit Sub
 
-        je = True
+        doubleClickRunning = True
         '同一科目コードをもっているウインドウは有るか
         Err.Clear()
         gintLNO = j
@@ -372,7 +372,7 @@ ERR_PROCPOINT:
                     frmX.Show()
                     frmX.WindowState = 0
                     frmX.BringToFront()
-                    je = False
+                    doubleClickRunning = False
                     Exit Sub
                 End If
             End If
@@ -380,7 +380,7 @@ ERR_PROCPOINT:
         Dim frmx1 As New frmLessonJS
         frmx1.Show()
         frmx1.BringToFront()
-        je = False
+        doubleClickRunning = False
 
     End Sub
 

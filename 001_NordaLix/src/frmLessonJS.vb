@@ -160,13 +160,13 @@ Friend Class frmLessonJS
     End Sub
 
     Public Sub frmLessonJS_Paint(ByVal eventSender As System.Object)
-        Static mp As Boolean
-        If mp Then Exit Sub
-        mp = True
+        Static isRunning As Boolean
+        If isRunning Then Exit Sub
+        isRunning = True
         lNO = Val(lblLesson.Text)
         ' A subject number out of range, e.g. after subjects were deleted, closes the window.
         If lNO = 0 Or lNO > gintLesson Then
-            mp = False
+            isRunning = False
             Me.Close()
             Exit Sub
         End If
@@ -182,7 +182,7 @@ Friend Class frmLessonJS
         End If
         Label1.Text = "合計 " & Str(stJHour) & " 時間"
         Call prnLsnJYUGYO()
-        mp = False
+        isRunning = False
     End Sub
 
     Private Sub grdJyu_CellMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grdJyu.CellMouseDoubleClick

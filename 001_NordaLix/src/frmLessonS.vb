@@ -229,14 +229,14 @@ Friend Class frmLessonS
 	Private Sub Command10_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command10.Click
 		
 		' The static flag ignores a second click while the first undo or redo is still running.
-		Static fl As Boolean
-        If fl = True Then Exit Sub
+		Static isRunning As Boolean
+        If isRunning = True Then Exit Sub
 
 		If gintDAME > 0 Then Exit Sub
-		fl = True
+		isRunning = True
 		
 		Call sItteModosiUndo()
-		fl = False
+		isRunning = False
 		
 	End Sub
 
@@ -692,14 +692,14 @@ Friend Class frmLessonS
 
 	Private Sub Command9_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command9.Click
 		
-		Static fl As Boolean
-        If fl = True Then Exit Sub
+		Static isRunning As Boolean
+        If isRunning = True Then Exit Sub
 
         If gintDAME > 0 Then Exit Sub
-		fl = True
+		isRunning = True
 
         Call sItteModosi()
-		fl = False
+		isRunning = False
 	End Sub
 	
 	Private Sub comMODE_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comMODE.Click
@@ -1344,7 +1344,7 @@ Friend Class frmLessonS
         Dim X As Single = eventArgs.X
         Dim y As Single = eventArgs.Y
 
-		Static fl As Boolean
+		Static isRunning As Boolean
 		Dim iYB As Integer
         Dim iXB As Integer
 
@@ -1353,10 +1353,10 @@ Friend Class frmLessonS
 
         ' pXX and pYY stay 0 until Picture1_Paint has run. The static flag stops a second call
         ' from starting while one is already running.
-        If fl = True Or pXX = 0 Or pYY = 0 Or pXX = 0 Or pYY = 0 Then
+        If isRunning = True Or pXX = 0 Or pYY = 0 Or pXX = 0 Or pYY = 0 Then
             Exit Sub
         End If
-		fl = True
+		isRunning = True
 		
         ' Columns are days and rows are hours. With pXX = 46.4, X = 100 gives Int(2.15) + 1, which
         ' is day 3.
@@ -1364,20 +1364,20 @@ Friend Class frmLessonS
         iYB = Int(y / pYY) + 1
 		
 		If iXB > gintDay Or iYB > gintHour Or iXB <= 0 Or iYB <= 0 Then
-			fl = False
+			isRunning = False
 			Exit Sub
         Else
             i0 = lNO
 
             ' Cells beyond 12 days or 16 hours are ignored.
             If iXB > 12 Or iYB > 16 Then
-                fl = False
+                isRunning = False
                 Exit Sub
             End If
 
             If i0 > gintLesson Then
                 ToolTip1.SetToolTip(Picture1, "")
-                fl = False
+                isRunning = False
                 Exit Sub
             End If
 
@@ -1433,7 +1433,7 @@ Friend Class frmLessonS
 
         End If
 
-        fl = False
+        isRunning = False
 
     End Sub
 	

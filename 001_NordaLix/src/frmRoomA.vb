@@ -425,13 +425,13 @@ L0:
         gRoomAFLG = 0
         System.Windows.Forms.Application.DoEvents()
     End Sub
-    Private ka As Boolean
+    Private doubleClickRunning As Boolean
     Public Sub Picture1_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         If IsNumeric(eventSender.Tag) = False Then Exit Sub
         Dim Index As Integer = eventSender.Tag
         ' Blocks re-entry while a detail window is being found or opened.
-        If ka = True Then Exit Sub
-        ka = True
+        If doubleClickRunning = True Then Exit Sub
+        doubleClickRunning = True
         Err.Clear()
         gintRNO = Index
         Dim i As Object
@@ -444,7 +444,7 @@ L0:
                     i.Show()
                     i.WindowState = System.Windows.Forms.FormWindowState.Normal
                     i.BringToFront()
-                    ka = False
+                    doubleClickRunning = False
                     Exit Sub
                 End If
             End If
@@ -452,7 +452,7 @@ L0:
         Dim myOB As New frmRoomS
         myOB.Show()
         myOB.BringToFront()
-        ka = False
+        doubleClickRunning = False
         System.Windows.Forms.Application.DoEvents()
     End Sub
     Public Sub Picture1_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)

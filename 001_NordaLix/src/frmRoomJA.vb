@@ -263,14 +263,14 @@ PictureBox1_ERR:
     End Sub
 
 
-    Private kb As Boolean
+    Private doubleClickRunning As Boolean
     Public Sub Picture1_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         If Not IsNumeric(eventSender.Tag) Then Exit Sub
 
         Dim Index As Integer = eventSender.Tag
         ' Blocks a second double-click while the detail window opens.
-        If kb Then Exit Sub
-        kb = True
+        If doubleClickRunning Then Exit Sub
+        doubleClickRunning = True
 
         Err.Clear()
         gintRNO = Index
@@ -286,7 +286,7 @@ PictureBox1_ERR:
                     obj.Show()
                     obj.WindowState = 0
                     obj.BringToFront()
-                    kb = False
+                    doubleClickRunning = False
                     Exit Sub
                 End If
             End If
@@ -295,7 +295,7 @@ PictureBox1_ERR:
         Dim P As New frmRoomJS
         P.Show()
         P.BringToFront()
-        kb = False
+        doubleClickRunning = False
     End Sub
 
     Private Sub Picture1_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)

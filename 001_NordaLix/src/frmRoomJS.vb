@@ -160,13 +160,13 @@ Friend Class frmRoomJS
     End Sub
 
     Public Sub frmRoomJS_Paint(ByVal eventSender As System.Object)
-        Static mp As Boolean
-        If mp Then Exit Sub
-        mp = True
+        Static isRunning As Boolean
+        If isRunning Then Exit Sub
+        isRunning = True
         rNO = Val(lblRoom.Text)
         ' A room number out of range, e.g. after rooms were deleted, closes the window.
         If rNO = 0 Or rNO > gintRoom Then
-            mp = False
+            isRunning = False
             Me.Close()
             Exit Sub
         End If
@@ -182,7 +182,7 @@ Friend Class frmRoomJS
         End If
         Label1.Text = "合計 " & Str(stJHour) & " 時間"
         Call prnRomJYUGYO()
-        mp = False
+        isRunning = False
     End Sub
 
     Private Sub grdJyu_CellMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grdJyu.CellMouseDoubleClick

@@ -85,14 +85,14 @@ Partial Friend Class frmRoomS
 	End Sub
 
 	Private Sub Command10_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command10.Click
-		Static kg As Boolean
-		If kg = True Then Exit Sub
+		Static isRunning As Boolean
+		If isRunning = True Then Exit Sub
         If gintDAME > 0 Then Exit Sub
-        kg = True
+        isRunning = True
 		' The static flag drops clicks that arrive while this step is still running, and gintDAME
 		' > 0 blocks it entirely.
 		Call ItteModosi.sItteModosiUndo()
-		kg = False
+		isRunning = False
 	End Sub
 
 	Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command2.Click
@@ -564,13 +564,13 @@ Partial Friend Class frmRoomS
 	End Sub
 
 	Private Sub Command9_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command9.Click
-		Static kh As Boolean
-		If kh = True Then Exit Sub
+		Static isRunning As Boolean
+		If isRunning = True Then Exit Sub
         If gintDAME > 0 Then Exit Sub
-        kh = True
+        isRunning = True
 		' The same guard as Command10, here around sItteModosi.
 		Call ItteModosi.sItteModosi()
-		kh = False
+		isRunning = False
 	End Sub
 
 	Private Sub comMODE_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comMODE.Click
@@ -1025,12 +1025,12 @@ Partial Friend Class frmRoomS
         Dim cSENT As Integer
 
 
-        Static kk As Boolean
+        Static isRunning As Boolean
 
         ' pXX and pYY stay zero until the grid has been painted once, and the division below needs
-        ' them. kk drops calls that arrive while one is still running.
-        If kk = True Or pXX = 0 Or pYY = 0 Or pXX = 0 Or pYY = 0 Then Exit Sub
-        kk = True
+        ' them. isRunning drops calls that arrive while one is still running.
+        If isRunning = True Or pXX = 0 Or pYY = 0 Or pXX = 0 Or pYY = 0 Then Exit Sub
+        isRunning = True
 
         ' Converts pixels to a 1-based day and hour: with pXX at 52.2, X = 120 gives Int(2.3) + 1
         ' = day 3.
@@ -1039,7 +1039,7 @@ Partial Friend Class frmRoomS
         iRR = rNO
 
         If iD > gintDay Or iH > gintHour Or iD <= 0 Or iH <= 0 Then
-            kk = False : Exit Sub
+            isRunning = False : Exit Sub
         End If
 
         If iRR <= gintRoom Then
@@ -1096,7 +1096,7 @@ Partial Friend Class frmRoomS
             ToolTip1.SetToolTip(Picture1, "")
         End If
 
-        kk = False
+        isRunning = False
 
     End Sub
 

@@ -932,11 +932,11 @@ Friend Class frmSClassSEL
 		Dim i As Integer
 		' The static flag stops re-entry. Setting CheckState below fires
 		' chkSenPrn3_CheckStateChanged, which calls DoEvents.
-		Static typ As Boolean
+		Static isRunning As Boolean
 		
 		i = eventSender.Tag
-		If typ Then Exit Sub
-		typ = True
+		If isRunning Then Exit Sub
+		isRunning = True
 		If txtSenPrin(i).Text = "" Then
 			chkSenPrn3(i).CheckState = 1
 		End If
@@ -946,7 +946,7 @@ Friend Class frmSClassSEL
 		Me.CancelButton = Nothing
 		
 		Call MainAndSub.Text_Sel(txtSenPrin(i))
-		typ = False
+		isRunning = False
 		System.Windows.Forms.Application.DoEvents()
 	End Sub
 	
@@ -973,11 +973,11 @@ Friend Class frmSClassSEL
 	
 	Private Sub txtSenPrin_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		Dim i As Integer
-		Static typ As Boolean
+		Static isRunning As Boolean
 		
 		i = eventSender.Tag
-		If typ Then Exit Sub
-		typ = True
+		If isRunning Then Exit Sub
+		isRunning = True
 		'順番の入れ替えを行います。
 		txtSenPrin(i).Text = StrConv(txtSenPrin(i).Text, VbStrConv.Narrow)
 		If txtSenPrin(i).Text = "" Then
@@ -990,7 +990,7 @@ Friend Class frmSClassSEL
 		
 		Me.AcceptButton = _comSenPrn1_0
 		Me.CancelButton = _comSenPrn1_1
-		typ = False
+		isRunning = False
 		System.Windows.Forms.Application.DoEvents()
 	End Sub
 	

@@ -14,17 +14,17 @@ Friend Class frmSDelete
 
     Private sFin As Boolean = False
 
-    Private kr As Boolean
+    Private searchRunning As Boolean
 
     Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
         Dim intX As Integer
         Dim intC As Integer
         Dim strS As String
 
-        ' kr blocks a second search from starting while one is still running; the error path
+        ' searchRunning blocks a second search from starting while one is still running; the error path
         ' clears it too.
-        If kr Then Exit Sub
-        kr = True
+        If searchRunning Then Exit Sub
+        searchRunning = True
 
         On Error GoTo ERR_RepC
         Err.Clear()
@@ -47,7 +47,7 @@ Friend Class frmSDelete
             End If
         End If
 
-        kr = False
+        searchRunning = False
 
         On Error GoTo 0
         Err.Clear()
@@ -57,7 +57,7 @@ Friend Class frmSDelete
 
 ERR_RepC:
 
-        kr = False
+        searchRunning = False
 
     End Sub
 

@@ -705,10 +705,10 @@ Friend Class frmSLessonSEL
 	Private Sub txtSenPrin_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		' Static guard. Checking the box below fires CheckStateChanged, which writes back into
 		' these boxes.
-		Static ip As Boolean
+		Static isRunning As Boolean
 		Dim Index As Integer = eventSender.Tag
-		If ip Then Exit Sub
-		ip = True
+		If isRunning Then Exit Sub
+		isRunning = True
 
 		If txtSenPrin(Index).Text = "" Then
 			chkSenPrn3(Index).CheckState = Windows.Forms.CheckState.Checked
@@ -720,7 +720,7 @@ Friend Class frmSLessonSEL
 		Me.CancelButton = Nothing
 
 		Call Text_Sel(txtSenPrin(Index))
-		ip = False
+		isRunning = False
 		System.Windows.Forms.Application.DoEvents()
 	End Sub
 	Private Sub txtSenPrin_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)

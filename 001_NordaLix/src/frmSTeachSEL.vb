@@ -180,11 +180,11 @@ Friend Class frmSTeachSEL
 	End Sub
 	
 	Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
-		Static md As Boolean
+		Static isRunning As Boolean
 		
 		' Static flag stops a second search from starting while the input box is open.
-		If md = True Then Exit Sub
-		md = True
+		If isRunning = True Then Exit Sub
+		isRunning = True
 		
 		Err.Clear()
 		On Error Resume Next
@@ -211,7 +211,7 @@ Friend Class frmSTeachSEL
 			
 		End If
 		
-		md = False
+		isRunning = False
 		
 		Err.Clear()
 		System.Windows.Forms.Application.DoEvents()

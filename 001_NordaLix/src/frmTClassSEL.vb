@@ -395,21 +395,21 @@ Partial Friend Class frmTClassSEL
         MsgBox("試験時間割のデータを登録しました。作成をおこなって時間割を完成させてください", MsgBoxStyle.OkOnly, "登録終了")
     End Sub
 
-    Private mg As Boolean
+    Private enterRunning As Boolean
 
     Private Sub txtSenPrin_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim Index As Integer = eventSender.Tag
-        ' Checking the box and selecting the text raise further events; mg stops Enter from
+        ' Checking the box and selecting the text raise further events; enterRunning stops Enter from
         ' re-entering itself.
-        If mg Then Exit Sub
-        mg = True
+        If enterRunning Then Exit Sub
+        enterRunning = True
         If txtSenPrin(Index).Text = "" Then chkSenPrn3(Index).CheckState = System.Windows.Forms.CheckState.Checked
         ' Cleared while typing so Enter and Escape reach KeyPress instead of pressing Done or
         ' Cancel; Leave restores them.
         Me.AcceptButton = Nothing
         Me.CancelButton = Nothing
         MainAndSub.Text_Sel(txtSenPrin(Index))
-        mg = False
+        enterRunning = False
         System.Windows.Forms.Application.DoEvents()
 
     End Sub
@@ -437,11 +437,11 @@ Partial Friend Class frmTClassSEL
         End If
     End Sub
 
-    Private mh As Boolean
+    Private leaveRunning As Boolean
     Private Sub txtSenPrin_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim Index As Integer = eventSender.Tag
-        If mh Then Exit Sub
-        mh = True
+        If leaveRunning Then Exit Sub
+        leaveRunning = True
         ' Full-width digits are narrowed first so Val can read them.
         txtSenPrin(Index).Text = StrConv(txtSenPrin(Index).Text, Microsoft.VisualBasic.VbStrConv.Narrow)
         ' An emptied box unchecks the class, and the uncheck handler removes its order.
@@ -459,7 +459,7 @@ Partial Friend Class frmTClassSEL
 
         Me.AcceptButton = _comSenPrn1_0
         Me.CancelButton = _comSenPrn1_1
-        mh = False
+        leaveRunning = False
         System.Windows.Forms.Application.DoEvents()
     End Sub
     Private Sub frmTClassSEL_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed

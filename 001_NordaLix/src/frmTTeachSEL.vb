@@ -166,16 +166,16 @@ Friend Class frmTTeachSEL
 		Call MainAndSub.subHELPOpen("html/05051xv4.htm")
 	End Sub
 
-	Private qp As Boolean
+	Private searchRunning As Boolean
 	'先生名称検索
 	Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
 		Dim ssW As String
 		Dim I As Integer
 		Dim Mak As Integer
-		' qp blocks a second search while the input box or message is open. The error path clears
+		' searchRunning blocks a second search while the input box or message is open. The error path clears
 		' it too.
-		If qp = True Then Exit Sub
-		qp = True
+		If searchRunning = True Then Exit Sub
+		searchRunning = True
 		Err.Clear()
 		On Error GoTo Command6_Click_Rte
 		If 定義.gintTeach > 0 Then
@@ -193,7 +193,7 @@ Friend Class frmTTeachSEL
 				End If
 			End If
 		End If
-		qp = False
+		searchRunning = False
 		Err.Clear()
 		System.Windows.Forms.Application.DoEvents()
 		Exit Sub
@@ -201,7 +201,7 @@ Friend Class frmTTeachSEL
 Command6_Click_Rte:
 		MsgBox("先生名称の検索" & vbCrLf & "----エラーが発生しました---" & Err.Description, MsgBoxStyle.OkOnly, "システムエラー")
 		Err.Clear()
-		qp = False
+		searchRunning = False
 	End Sub
 
 	Private Sub comSenPrn1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _comSenPrn1_0.Click, _comSenPrn1_1.Click, _comSenPrn1_2.Click, _comSenPrn1_3.Click, _comSenPrn1_5.Click, _comSenPrn1_4.Click
@@ -574,20 +574,20 @@ SKPTEac:
 	End Sub
 
 	'分類名変更中はAcceptとCancelを無効にする
-	Private qq As Boolean
+	Private enterRunning As Boolean
 	Private Sub txtSenPrin_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		Dim Index As Integer = eventSender.Tag
-		' qq stops re-entry while checking the box raises further events. Entering an empty box
+		' enterRunning stops re-entry while checking the box raises further events. Entering an empty box
 		' checks the teacher, which appends a number.
-		If qq = True Then Exit Sub
-		qq = True
+		If enterRunning = True Then Exit Sub
+		enterRunning = True
 		If txtSenPrin(Index).Text = "" Then chkSenPrn1(Index).CheckState = System.Windows.Forms.CheckState.Checked
 		' Enter and Esc must reach KeyPress rather than Next and Cancel while a number is being
 		' typed. Leave restores both buttons.
 		Me.AcceptButton = Nothing
 		Me.CancelButton = Nothing
 		Call Text_Sel(txtSenPrin(Index))
-		qq = False
+		enterRunning = False
 		System.Windows.Forms.Application.DoEvents()
 	End Sub
 
@@ -611,11 +611,11 @@ SKPTEac:
 		End If
 	End Sub
 
-	Private qr As Boolean
+	Private leaveRunning As Boolean
 	Private Sub txtSenPrin_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		Dim Index As Integer = eventSender.Tag
-		If qr = True Then Exit Sub
-		qr = True
+		If leaveRunning = True Then Exit Sub
+		leaveRunning = True
 		' Full-width digits are narrowed so Val can read them.
 		txtSenPrin(Index).Text = StrConv(txtSenPrin(Index).Text, VbStrConv.Narrow, 0)
 		If txtSenPrin(Index).Text = "" Then
@@ -633,7 +633,7 @@ SKPTEac:
 
 		Me.AcceptButton = _comSenPrn1_0
 		Me.CancelButton = _comSenPrn1_1
-		qr = False
+		leaveRunning = False
 		System.Windows.Forms.Application.DoEvents()
 	End Sub
 

@@ -21,7 +21,7 @@ Partial Friend Class frmTeachJA
 
 	Public Picture1() As PictureBox     '先生別の授業（ﾍﾟｰｼﾞ定数）
 
-	Private ml, mm As Boolean ' for multi invocation protect flag
+	Private searchRunning, doubleClickRunning As Boolean ' for multi invocation protect flag
 	Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
 		'On Error Resume Next
 		Me.Close()
@@ -87,9 +87,9 @@ Partial Friend Class frmTeachJA
 
 
     Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
-        ' ml blocks re-entry and must be cleared on every exit path.
-        If ml = True Then Exit Sub
-        ml = True
+        ' searchRunning blocks re-entry and must be cleared on every exit path.
+        If searchRunning = True Then Exit Sub
+        searchRunning = True
         On Error GoTo ErrorHandler
         Err.Clear()
 
@@ -118,7 +118,7 @@ Partial Friend Class frmTeachJA
                                 jj.Show()
                                 jj.WindowState = 0
                                 jj.BringToFront()
-                                ml = False
+                                searchRunning = False
                                 Exit Sub
                             End If
                         End If
@@ -134,7 +134,7 @@ Partial Friend Class frmTeachJA
             GoTo TERMINATE
         End If
 TERMINATE:
-        ml = False
+        searchRunning = False
         Err.Clear()
         Exit Sub
 
@@ -346,9 +346,9 @@ ErrorHandler: 'エラー処理 ----------------------------------
 
 		If IsNumeric(eventSender.Tag) = False Then GoTo TERMINATE
 		ii = eventSender.Tag
-		' mm blocks a second double-click while the detail window opens.
-		If mm = True Then Exit Sub
-		mm = True
+		' doubleClickRunning blocks a second double-click while the detail window opens.
+		If doubleClickRunning = True Then Exit Sub
+		doubleClickRunning = True
 		On Error GoTo ErrorHandler
 		Err.Clear()
 
@@ -362,7 +362,7 @@ ErrorHandler: 'エラー処理 ----------------------------------
 					jj.Show()
 					jj.WindowState = 0
 					jj.BringToFront()
-					mm = False
+					doubleClickRunning = False
 					Exit Sub
 				End If
 			End If
@@ -371,7 +371,7 @@ ErrorHandler: 'エラー処理 ----------------------------------
 		lf2019.Show()
 		lf2019.BringToFront()
 TERMINATE:
-		mm = False
+		doubleClickRunning = False
 		Err.Clear()
 		Exit Sub
 

@@ -619,22 +619,22 @@ Friend Class frmTeachJS
     Private Sub Command9_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command9.Click
         ' The static flag ignores a second click while sItteModosi is still running. Nothing
         ' happens while gintDAME is above 0.
-        Static mn As Boolean
-        If mn Then Exit Sub
+        Static isRunning As Boolean
+        If isRunning Then Exit Sub
         If gintDAME > 0 Then Exit Sub
-        mn = True
+        isRunning = True
         Call sItteModosi()
-        mn = False
+        isRunning = False
     End Sub
     Private Sub Command10_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command10.Click
         ' The static flag ignores a second click while sItteModosiUndo is still running. Nothing
         ' happens while gintDAME is above 0.
-        Static mo As Boolean
-        If mo Then Exit Sub
+        Static isRunning As Boolean
+        If isRunning Then Exit Sub
         If gintDAME > 0 Then Exit Sub
-        mo = True
+        isRunning = True
         Call sItteModosiUndo()
-        mo = False
+        isRunning = False
     End Sub
     Sub frmTeachJS_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.DoubleClick
         tNO = Val(lblTeach.Text)
@@ -719,9 +719,9 @@ Friend Class frmTeachJS
     Public Sub frmTeachJS_Paint(ByVal eventSender As System.Object)
         ' This static guard exists because setting CheckSS.CheckState below raises
         ' CheckStateChanged, which calls this method again. The guard stops that nested call.
-        Static mp As Boolean
-        If mp Then Exit Sub
-        mp = True
+        Static isRunning As Boolean
+        If isRunning Then Exit Sub
+        isRunning = True
         Dim col, Row As Integer
         If grdJyu.SelectedCells.Count > 0 Then
             col = grdJyu.SelectedCells(0).ColumnIndex
@@ -765,7 +765,7 @@ Friend Class frmTeachJS
         Else
             Command10.Enabled = True
         End If
-        mp = False
+        isRunning = False
     End Sub
     Private Sub frmTeachJS_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
 
@@ -958,14 +958,14 @@ Friend Class frmTeachJS
     End Sub
 
     Private Sub grdJyu_Scroll(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        Static mq As Boolean
-        mq = True
+        Static isRunning As Boolean
+        isRunning = True
         If comboC.Visible = True Then comboC.Visible = False
         If comboR.Visible = True Then comboR.Visible = False
         If comboL.Visible = True Then comboL.Visible = False
         If ComboN.Visible = True Then ComboN.Visible = False
         If TextName.Visible = True Then TextName.Visible = False
-        mq = False
+        isRunning = False
     End Sub
 
     Private Sub sSaveRegT()

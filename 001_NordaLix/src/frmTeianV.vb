@@ -168,27 +168,27 @@ Friend Class frmTeianV
         Dim p As Integer
         If RedPen IsNot Nothing Then RedPen.Dispose()
         RedPen = New Pen(Color.Red, PenWid)
-        ' nm blocks re-entry. Setting Width or Height below raises Resize, which calls this
-        ' procedure again. While nm is True the nested call returns at once, and nm is cleared
+        ' isRunning blocks re-entry. Setting Width or Height below raises Resize, which calls this
+        ' procedure again. While isRunning is True the nested call returns at once, and isRunning is cleared
         ' only at the end of a full pass.
-        Static nm As Boolean
+        Static isRunning As Boolean
 
         Me.SuspendLayout()
 
         ' XX is set to 0 on closing, so calls after FormClosing do nothing; a minimized window is
         ' not laid out either.
-        If XX = 0 Or Me.WindowState = FormWindowState.Minimized Or nm = True Then
+        If XX = 0 Or Me.WindowState = FormWindowState.Minimized Or isRunning = True Then
             Me.ResumeLayout(False)
             Exit Sub
         End If
-        nm = True
+        isRunning = True
         XX = Int((15 * Me.Width - 60 / GSngSysFntHRatio) / (ViewXpT3V * 1.05))
         yy = Int((15 * Me.Height - 820 / GSngSysFntHRatio) / (ViewYpT3V * 1.05))
         'リサイズして２度呼ばれて　Err発生し、Formを閉じる時隠れるのを防ぐ
         If Err.Number > 0 Then
             ' Err is cleared only at the end of a full pass, so a nonzero number here was left by
-            ' an earlier error. nm is reset before Close so the flag is not left set.
-            nm = False
+            ' an earlier error. isRunning is reset before Close so the flag is not left set.
+            isRunning = False
             Me.Close()
             Me.ResumeLayout(False)
             Exit Sub
@@ -360,7 +360,7 @@ ABAND:
         SaveSetting("nordaLixT", "SIZE", "ViewYpT3V", ViewYpT3V)
         SaveSetting("nordaLixT", "SIZE", "ViewXFT3V", ViewXFT3V)
         SaveSetting("nordaLixT", "SIZE", "ViewYFT3V", ViewYFT3V)
-        nm = False
+        isRunning = False
         Me.ResumeLayout(True)  'レイアウトロジックを再開し、保留中のレイアウト要求を実行
         Me.Enabled = True
     End Sub
@@ -389,11 +389,11 @@ ABAND:
     End Sub
     ''' <summary>
     ''' Draws one class tile: the name, then each day-period cell in its state colour, then the red
-    ''' markers of every proposal touching class i. nn blocks re-entry while drawing.
+    ''' markers of every proposal touching class i. isRunning blocks re-entry while drawing.
     ''' </summary>
     Public Sub Picture1_Paint(ByVal eventSender As System.Object)
         Dim m As Integer, W As Integer
-        Static nn As Boolean
+        Static isRunning As Boolean
         Dim i As Integer = eventSender.Tag
         Dim j As Integer
         Dim k As Integer
@@ -403,8 +403,8 @@ ABAND:
         On Error Resume Next
         ' Nothing is drawn on a hidden box or before fonSZ has been computed.
         If eventSender.Visible = False Or fonSZ = 0.0 Then Exit Sub
-        If nn = True Then Exit Sub
-        nn = True
+        If isRunning = True Then Exit Sub
+        isRunning = True
 
         ClsP(eventSender)
         Dim g As Graphics = Graphics.FromImage(eventSender.Image)
@@ -521,12 +521,12 @@ ABAND:
         Next m
 
         g.Dispose()
-        nn = False
+        isRunning = False
     End Sub
 
     Private Sub Picture2_Paint(ByVal eventSender As System.Object)
         Dim m As Integer, W As Integer
-        Static nn As Boolean
+        Static isRunning As Boolean
         Dim i As Integer = eventSender.Tag
         Dim j As Integer
         Dim k As Integer
@@ -634,12 +634,12 @@ ABAND:
             End If
         Next m
         g.Dispose()
-        nn = False
+        isRunning = False
     End Sub
 
     Private Sub Picture3_Paint(ByVal eventSender As System.Object)
         Dim m As Integer, W As Integer
-        Static np As Boolean
+        Static isRunning As Boolean
         Dim i As Integer = eventSender.Tag
         ' A Tag of 0 or beyond gintTeach draws nothing.
         If i > gintTeach Or i = 0 Then Exit Sub
@@ -649,8 +649,8 @@ ABAND:
         Dim oo As Single = 1.0
         On Error Resume Next
         If eventSender.Visible = False Or fonSZ = 0.0 Then Exit Sub
-        If np = True Then Exit Sub
-        np = True
+        If isRunning = True Then Exit Sub
+        isRunning = True
         ClsP(eventSender)
         Dim g As Graphics = Graphics.FromImage(eventSender.Image)
 
@@ -758,12 +758,12 @@ ABAND:
             End If
         Next m
         g.Dispose()
-        np = False
+        isRunning = False
     End Sub
 
     Private Sub Picture4_Paint(ByVal eventSender As System.Object)
         Dim m As Integer, W As Integer
-        Static nq As Boolean
+        Static isRunning As Boolean
         Dim j As Integer
         Dim k As Integer
         Dim x As Integer, y As Integer, X1 As Integer, y1 As Integer, ee As Integer, rr As Integer, ii As Integer
@@ -774,8 +774,8 @@ ABAND:
         Dim oo As Single = 1.0
         On Error Resume Next
         If eventSender.Visible = False Or fonSZ = 0.0 Then Exit Sub
-        If nq = True Then Exit Sub
-        nq = True
+        If isRunning = True Then Exit Sub
+        isRunning = True
         ClsP(eventSender)
         Dim g As Graphics = Graphics.FromImage(eventSender.Image)
 
@@ -882,6 +882,6 @@ ABAND:
             End If
         Next m
         g.Dispose()
-        nq = False
+        isRunning = False
     End Sub
 End Class

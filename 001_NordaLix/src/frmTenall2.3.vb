@@ -4,7 +4,7 @@ Imports VB = Microsoft.VisualBasic
 Partial Friend Class frmTenall2
     Inherits System.Windows.Forms.Form
     ' Blocks a nested frmTenall2_Paint while one is drawing.
-    Private od As Boolean
+    Private paintRunning As Boolean
 
     Private Sub frmTenall2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Array.Resize(Option1, 3)
@@ -397,11 +397,11 @@ Partial Friend Class frmTenall2
         End If
         On Error Resume Next
 
-        ' od blocks re-entry while this routine runs, for example through DoEvents. On Error
+        ' paintRunning blocks re-entry while this routine runs, for example through DoEvents. On Error
         ' Resume Next keeps later errors from skipping the reset to False below.
-        If od = True Then Exit Sub
+        If paintRunning = True Then Exit Sub
 
-        od = True
+        paintRunning = True
 
         ReDim vRoomNo(2, 1)
         Dim i, j, ctr As Integer
@@ -457,7 +457,7 @@ Partial Friend Class frmTenall2
             Command8.Enabled = True
         End If
 
-        od = False
+        paintRunning = False
 
         Err.Clear()
         GC.Collect()

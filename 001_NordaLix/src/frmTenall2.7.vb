@@ -2,13 +2,13 @@ Imports System.Threading
 Partial Friend Class frmTenall2
     Inherits System.Windows.Forms.Form
 
-    Private [of] As Boolean
+    Private mouseMoveRunning As Boolean
     ' True while a MouseMoveContext handles a move; HandleMouseMove clears it on every path.
     Friend IsMoving As Boolean
 
     ''' <summary>
     ''' Runs on MThread for one move over Pic1: the move is handled by a MouseMoveContext on the
-    ''' form's own thread, which owns the grid, scroll bars and tooltip, and [of] is then cleared so
+    ''' form's own thread, which owns the grid, scroll bars and tooltip, and mouseMoveRunning is then cleared so
     ''' that the next move is taken.
     ''' </summary>
     Private Sub NnormalPix1(ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -20,18 +20,18 @@ Partial Friend Class frmTenall2
             ' The form was closed while the move waited.
             IsMoving = False
         Finally
-            [of] = False
+            mouseMoveRunning = False
         End Try
     End Sub
 
     Private Sub Pic1_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Pic1.MouseMove
-        ' Any earlier move that set [of] blocks every later move until it is cleared.
-        If [of] = True Then Exit Sub
-        If TimerP = True Then [of] = False : Exit Sub
-        If Pic1.Image Is Nothing Then [of] = False : Exit Sub
-        If MThread IsNot Nothing AndAlso MThread.ThreadState = ThreadState.Running Then [of] = False : Exit Sub
+        ' Any earlier move that set mouseMoveRunning blocks every later move until it is cleared.
+        If mouseMoveRunning = True Then Exit Sub
+        If TimerP = True Then mouseMoveRunning = False : Exit Sub
+        If Pic1.Image Is Nothing Then mouseMoveRunning = False : Exit Sub
+        If MThread IsNot Nothing AndAlso MThread.ThreadState = ThreadState.Running Then mouseMoveRunning = False : Exit Sub
         Try
-            [of] = True
+            mouseMoveRunning = True
             ' The lambda captures eventArgs, so the thread works with this movement.
             If Me.IsHandleCreated Then MThread = New Thread(Sub() NnormalPix1(eventArgs))
             If MThread IsNot Nothing Then
@@ -39,9 +39,9 @@ Partial Friend Class frmTenall2
                 MThread.Start()
             End If
         Catch ex As Exception
-            ' Only a disposed form clears [of] here, so later moves can still start a thread.
+            ' Only a disposed form clears mouseMoveRunning here, so later moves can still start a thread.
             If TypeOf ex Is ObjectDisposedException Then
-                [of] = False
+                mouseMoveRunning = False
                 Exit Sub
             End If
         End Try

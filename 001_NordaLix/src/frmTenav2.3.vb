@@ -9,7 +9,7 @@ Imports System.Drawing.Imaging
 
 Partial Friend Class frmTenav2
     Inherits System.Windows.Forms.Form
-    Private pa, pc As Boolean
+    Private paintRunning, resizeRunning As Boolean
 #Disable Warning BC42105 ' 関数はすべてのパスで値を返すとは限りません
 #Disable Warning BC42105 ' 関数はすべてのパスで値を返すとは限りません
 #Disable Warning BC42105 ' 関数はすべてのパスで値を返すとは限りません
@@ -304,9 +304,9 @@ Partial Friend Class frmTenav2
     Public Overloads Sub frmTenav2_Paint(ByVal eventSender As System.Object)
 
         On Error Resume Next
-        ' pa blocks a nested call while drawing is in progress.
-        If pa = True Then Exit Sub
-        pa = True
+        ' paintRunning blocks a nested call while drawing is in progress.
+        If paintRunning = True Then Exit Sub
+        paintRunning = True
         ClsP(Pic1)
         Dim t, h As Integer
         Dim g As Graphics
@@ -322,7 +322,7 @@ Partial Friend Class frmTenav2
         Next
 
         g.Dispose()
-        pa = False
+        paintRunning = False
         SaveSetting("nordaLixT", "v2SIZE" & sAA, "YMAX", CStr(YMAX))
         SaveSetting("nordaLixT", "v2SIZE" & sAA, "XMAX", CStr(XMAX))
         SaveSetting("nordaLixT", "v2SIZE" & sAA, "Hiritu", CStr(Hiritu))
@@ -343,12 +343,12 @@ Partial Friend Class frmTenav2
         ' SFin stays False until the Shown handler has finished.
         If SFin = False Then Exit Sub
 
-        ' pc stops re-entry, since setting Height or Width below raises Resize again.
-        If pc Or Me.Enabled = False Or Me.Visible = False Then
+        ' resizeRunning stops re-entry, since setting Height or Width below raises Resize again.
+        If resizeRunning Or Me.Enabled = False Or Me.Visible = False Then
             Exit Sub
         End If
 
-        pc = True
+        resizeRunning = True
 
         Vbar.Enabled = False
         Hbar.Enabled = False
@@ -365,13 +365,13 @@ Partial Friend Class frmTenav2
             Dim i As Integer
 
             iLcnt = (_Check1_0.CheckState + _Check1_1.CheckState + _Check1_2.CheckState + _Check1_3.CheckState)
-            ' With no lines checked there is nothing to lay out, so the bars are re-enabled and pc
+            ' With no lines checked there is nothing to lay out, so the bars are re-enabled and resizeRunning
             ' is released before leaving.
             If iLcnt = 0 Then
                 Vbar.Enabled = True
                 Hbar.Enabled = True
                 Slider1.Enabled = True
-                pc = False
+                resizeRunning = False
                 Exit Sub
             End If
             Err.Clear()
@@ -495,7 +495,7 @@ Partial Friend Class frmTenav2
         End If
 
         Err.Clear()
-        pc = False
+        resizeRunning = False
     End Sub
     Private Sub frmTenav2_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 

@@ -1,9 +1,9 @@
 Partial Friend Class frmTenav2
     Inherits System.Windows.Forms.Form
-    Private pe As Boolean
+    Private dragDropRunning As Boolean
 
     ''' <summary>
-    ''' Drop handler for the timetable grid. pe is a re-entry guard: it is set before any work, and
+    ''' Drop handler for the timetable grid. dragDropRunning is a re-entry guard: it is set before any work, and
     ''' every later Exit Sub clears it and re-enables Pic1. A new exit must do the same, or all
     ''' further drops are ignored. TeDDS holds the dragged lesson; TeDDD holds the target slot and
     ''' any lesson already in it.
@@ -14,16 +14,16 @@ Partial Friend Class frmTenav2
         Dim YY As Integer
         Dim JNO, JYUNO, YYY As Integer
 
-        ' Returns without touching pe or Pic1 while gintDAME is set.
+        ' Returns without touching dragDropRunning or Pic1 while gintDAME is set.
         If gintDAME > 0 Then Exit Sub
-        If pe = True Then Exit Sub
-        pe = True
+        If dragDropRunning = True Then Exit Sub
+        dragDropRunning = True
 
         ' Only drags from _Pic1_0 or Pic3 count. Anything else releases the guard and returns.
         If Source.Name = "_Pic1_0" Or _
          Source.Name = "Pic3" Then
         Else
-            pe = False
+            dragDropRunning = False
             Exit Sub
         End If
         Pic1.Enabled = False
@@ -54,7 +54,7 @@ Partial Friend Class frmTenav2
         ' at the target slot blocks the drop.
         If (gintMASK.iNM((0), (0)) <> 0 And gintMASK.iNM(SS, HH) > 0) Then
             MsgBox("提案マスクされています", MsgBoxStyle.OkOnly + MsgBoxStyle.DefaultButton1, "理由表示")
-            TeDDD.sTT = 0 : sTeTCRTClear(TeDDS) : pe = False : Pic1.Enabled = True : Exit Sub
+            TeDDD.sTT = 0 : sTeTCRTClear(TeDDS) : dragDropRunning = False : Pic1.Enabled = True : Exit Sub
         End If
         ' _Option1_0 is the teacher view and _Option1_2 the room view. Otherwise the row selects a
         ' class.
@@ -64,7 +64,7 @@ Partial Friend Class frmTenav2
             ' fails the range check below, so the heading row never selects a teacher.
             TeDDD.sTT = ((1 - curOptLesyM - Ystart) * CInt(curOptLesyM <> 0))
             If TeDDD.sTT < 1 Or TeDDD.sTT > gintTeach Then
-                TeDDD.sTT = 0 : sTeTCRTClear(TeDDS) : pe = False : Pic1.Enabled = True : Exit Sub
+                TeDDD.sTT = 0 : sTeTCRTClear(TeDDS) : dragDropRunning = False : Pic1.Enabled = True : Exit Sub
             Else
                 ' A non-zero intNum(0) means the target cell holds a lesson. An intHOPT(1) below
                 ' 29 marks a JUGYO lesson (sSJ = 1) with a single CRLT. Anything else is a Sentaku
@@ -120,7 +120,7 @@ Partial Friend Class frmTenav2
             ' always read entry 1.
             TeDDD.sRR = vRoomNo(1, YYYY) : KK = vRoomNo(2, YYYY)
             If TeDDD.sRR < 1 Or TeDDD.sRR > gintRoom Then
-                sTeTCRTClear(TeDDD) : pe = False : Pic1.Enabled = True : Exit Sub
+                sTeTCRTClear(TeDDD) : dragDropRunning = False : Pic1.Enabled = True : Exit Sub
             Else
                 If InRoom(TeDDD.sRR).DDHH((TeDDD.sDD), (TeDDD.sHH)).intNum(0) <> 0 Then
                     If InRoom2(TeDDD.sRR).DDHH((TeDDD.sDD), (TeDDD.sHH)).intHOPT((KK)) < 29 Then
@@ -158,7 +158,7 @@ Partial Friend Class frmTenav2
             TeDDD.sTC = TeDDS.sTC
             TeDDD.sCC = ((1 - curOptLesyM - Ystart) * CInt(curOptLesyM <> 0))
             If TeDDD.sCC < 1 Or TeDDD.sCC > gintClass Then
-                sTeTCRTClear(TeDDD) : pe = False : Pic1.Enabled = True : Exit Sub
+                sTeTCRTClear(TeDDD) : dragDropRunning = False : Pic1.Enabled = True : Exit Sub
             Else
                 If InClass(TeDDD.sCC).DDHH((TeDDD.sDD), (TeDDD.sHH)).intNum(0) <> 0 Then
                     If InClass2(TeDDD.sCC).DDHH((TeDDD.sDD), (TeDDD.sHH)).intHOPT(1) < 29 Then
@@ -199,13 +199,13 @@ Partial Friend Class frmTenav2
             ' target lesson, or from the source when the cell is empty.
             If (fTeachMASKCheck(wC, wK, TeDDS.sKnum) > 0 Or fTeachMASKCheck(wJ, wKK, TeDDD.sKnum) > 0 Or Teach(TeDDD.sTT).optMASK = 1) Then
                 MsgBox("先生マスクされています", MsgBoxStyle.OkOnly + MsgBoxStyle.DefaultButton1, "理由表示")
-                TeDDD.sTT = 0 : sTeTCRTClear(TeDDS) : pe = False : Pic1.Enabled = True : Exit Sub
+                TeDDD.sTT = 0 : sTeTCRTClear(TeDDS) : dragDropRunning = False : Pic1.Enabled = True : Exit Sub
             End If
         End If
         If gintClassMASK = 1 Then
             If (fClassMASKCheck(wC, wK, TeDDS.sKnum) > 0 Or fClassMASKCheck(wJ, wKK, TeDDD.sKnum) > 0 Or Class_Renamed(TeDDD.sCC).optMASK = 1) Then
                 MsgBox("クラスマスクされています", MsgBoxStyle.OkOnly + MsgBoxStyle.DefaultButton1, "理由表示")
-                TeDDD.sCC = 0 : sTeTCRTClear(TeDDS) : pe = False : Pic1.Enabled = True : Exit Sub
+                TeDDD.sCC = 0 : sTeTCRTClear(TeDDS) : dragDropRunning = False : Pic1.Enabled = True : Exit Sub
             End If
         End If
 
@@ -214,7 +214,7 @@ Partial Friend Class frmTenav2
             ' that case.
             If (fLessonMASKCheck(wC, wK, TeDDS.sKnum) > 0 Or fLessonMASKCheck(wJ, wKK, TeDDD.sKnum) > 0 Or Lesson(TeDDD.sLL).optMASK = 1) Then
                 MsgBox("科目マスクされています", MsgBoxStyle.OkOnly + MsgBoxStyle.DefaultButton1, "理由表示")
-                TeDDD.sCC = 0 : sTeTCRTClear(TeDDS) : pe = False : Pic1.Enabled = True : Exit Sub
+                TeDDD.sCC = 0 : sTeTCRTClear(TeDDS) : dragDropRunning = False : Pic1.Enabled = True : Exit Sub
             End If
         End If
 
@@ -240,7 +240,7 @@ Partial Friend Class frmTenav2
         ' Dropping a lesson back onto its own slot only clears the drag state and repaints.
         ' Nothing is recorded for undo.
         If TeDDS.sDD = TeDDD.sDD And TeDDS.sHH = TeDDD.sHH And TeDDS.sJJ = TeDDD.sJJ And TeDDS.sjNUM = TeDDD.sjNUM And TeDDS.sKnum = TeDDD.sKnum Then
-            sTeTCRTClear(TeDDS) : sfrmPaintALL() : pe = False : Pic1.Enabled = True : Exit Sub
+            sTeTCRTClear(TeDDS) : sfrmPaintALL() : dragDropRunning = False : Pic1.Enabled = True : Exit Sub
         End If
 
         '****指示として****
@@ -293,7 +293,7 @@ Partial Friend Class frmTenav2
             '****手直しとして****
 
             If (MsgBox("授業の受け持ち先生や対象クラスまたは使用教室を変更しますか？", MsgBoxStyle.YesNo, "ＡＩ手直し") = MsgBoxResult.No) Then
-                sTeTCRTClear(TeDDS) : sTeTCRTClear(TeDDD) : pe = False : Pic1.Enabled = True : frmTenav2_Paint(Me) : Exit Sub
+                sTeTCRTClear(TeDDS) : sTeTCRTClear(TeDDD) : dragDropRunning = False : Pic1.Enabled = True : frmTenav2_Paint(Me) : Exit Sub
             End If
 
             If (_Option1_0.Checked And TeDDS.sTC = TeDDD.sTC And TeDDS.sTT <> TeDDD.sTT) Then
@@ -412,7 +412,7 @@ Partial Friend Class frmTenav2
                             If Sentaku(TeDDS.sJJ).intCRLTMAX >= 50 Then
                                 MsgBox("これ以上分割できません。処理を中断します", MsgBoxStyle.Exclamation, "分割可能数を超過しました")
                                 Sentaku(TeDDS.sJJ).intCRLTMAX = 50
-                                sTeTCRTClear(TeDDS) : sTeTCRTClear(TeDDD) : sJSSETALL(0) : sfrmPaintALL() : pe = False : Pic1.Enabled = True : Exit Sub
+                                sTeTCRTClear(TeDDS) : sTeTCRTClear(TeDDD) : sJSSETALL(0) : sfrmPaintALL() : dragDropRunning = False : Pic1.Enabled = True : Exit Sub
                             End If
                             Sentaku(TeDDS.sJJ).intCRLTMAX = Sentaku(TeDDS.sJJ).intCRLTMAX + 1
                             Sentaku(TeDDS.sJJ).CRLT((Sentaku(TeDDS.sJJ).intCRLTMAX)) = Sentaku(TeDDS.sJJ).CRLT((JNO))
@@ -465,7 +465,7 @@ Partial Friend Class frmTenav2
                     sTeTCRTClear(TeDDD)
                     sJSSETALL((0))
                     sfrmPaintALL()
-                    pe = False : Pic1.Enabled = True : Exit Sub
+                    dragDropRunning = False : Pic1.Enabled = True : Exit Sub
                 End If
             ElseIf (_Option1_1.Checked And TeDDS.sTC = TeDDD.sTC And TeDDS.sCC <> TeDDD.sCC) Then
                 If TeDDS.sSJ = 1 Then
@@ -554,7 +554,7 @@ Partial Friend Class frmTenav2
                             If Sentaku(TeDDS.sJJ).intCRLTMAX >= 50 Then
                                 MsgBox("これ以上分割できません。処理を中断します", MsgBoxStyle.Exclamation, "分割可能数を超過しました")
                                 Sentaku(TeDDS.sJJ).intCRLTMAX = 50
-                                sTeTCRTClear(TeDDS) : sTeTCRTClear(TeDDD) : sJSSETALL((0)) : sfrmPaintALL() : pe = False : Pic1.Enabled = True : Exit Sub
+                                sTeTCRTClear(TeDDS) : sTeTCRTClear(TeDDD) : sJSSETALL((0)) : sfrmPaintALL() : dragDropRunning = False : Pic1.Enabled = True : Exit Sub
                             End If
                             Sentaku(TeDDS.sJJ).intCRLTMAX = Sentaku(TeDDS.sJJ).intCRLTMAX + 1
                             Sentaku(TeDDS.sJJ).CRLT((Sentaku(TeDDS.sJJ).intCRLTMAX)) = Sentaku(TeDDS.sJJ).CRLT((JNO))
@@ -602,7 +602,7 @@ Partial Friend Class frmTenav2
                     sTeTCRTClear(TeDDD)
                     sJSSETALL((0))
                     sfrmPaintALL()
-                    pe = False : Pic1.Enabled = True : Exit Sub
+                    dragDropRunning = False : Pic1.Enabled = True : Exit Sub
                 End If
             ElseIf (_Option1_2.Checked And TeDDS.sTC = TeDDD.sTC And TeDDS.sRR <> TeDDD.sRR) Then
                 If TeDDS.sSJ = 1 Then
@@ -691,7 +691,7 @@ Partial Friend Class frmTenav2
                             If Sentaku(TeDDS.sJJ).intCRLTMAX >= 50 Then
                                 MsgBox("これ以上分割できません。処理を中断します", MsgBoxStyle.Exclamation, "分割可能数を超過しました")
                                 Sentaku(TeDDS.sJJ).intCRLTMAX = 50
-                                sTeTCRTClear(TeDDS) : sTeTCRTClear(TeDDD) : sJSSETALL((0)) : sfrmPaintALL() : pe = False : Pic1.Enabled = True : Exit Sub
+                                sTeTCRTClear(TeDDS) : sTeTCRTClear(TeDDD) : sJSSETALL((0)) : sfrmPaintALL() : dragDropRunning = False : Pic1.Enabled = True : Exit Sub
                             End If
                             Sentaku(TeDDS.sJJ).intCRLTMAX = Sentaku(TeDDS.sJJ).intCRLTMAX + 1
                             Sentaku(TeDDS.sJJ).CRLT((Sentaku(TeDDS.sJJ).intCRLTMAX)) = Sentaku(TeDDS.sJJ).CRLT((JNO))
@@ -739,7 +739,7 @@ Partial Friend Class frmTenav2
                     sTeTCRTClear(TeDDD)
                     sJSSETALL((0))
                     sfrmPaintALL()
-                    pe = False : Pic1.Enabled = True : Exit Sub
+                    dragDropRunning = False : Pic1.Enabled = True : Exit Sub
                 End If
             End If
         End If
@@ -918,13 +918,13 @@ Partial Friend Class frmTenav2
             Call subSDisp((CShort(TeDDD.sTT)))
         End If
         ' Every path that reaches this point clears both drag records, runs sJSSETALL(0) and
-        ' repaints before releasing pe and re-enabling Pic1.
+        ' repaints before releasing dragDropRunning and re-enabling Pic1.
         sTeTCRTClear(TeDDS)
         sTeTCRTClear(TeDDD)
         sJSSETALL(0)
         sfrmPaintALL()
 
-        pe = False : Pic1.Enabled = True : Exit Sub
+        dragDropRunning = False : Pic1.Enabled = True : Exit Sub
 
     End Sub
 

@@ -5,7 +5,7 @@ Imports VB = Microsoft.VisualBasic
 Partial Friend Class frmTenav2
     Inherits System.Windows.Forms.Form
 
-    Dim pf As Boolean
+    Dim dragOverRunning As Boolean
 
     Private Sub _Pic1_0_DragOver(ByRef Index As Integer, ByRef Source As System.Windows.Forms.Control, ByRef X As Single, ByRef Y As Single, ByRef State As Integer)
 
@@ -17,12 +17,12 @@ Partial Friend Class frmTenav2
 
         If TeDDS.sCC = 0 And TeDDS.sTT = 0 Then Exit Sub
         stRoomCha = 1
-        ' A call arriving while pf is set is dropped and clears the flag, so the next event runs.
-        If pf = True Then
-            pf = False
+        ' A call arriving while dragOverRunning is set is dropped and clears the flag, so the next event runs.
+        If dragOverRunning = True Then
+            dragOverRunning = False
             Exit Sub
         End If
-        pf = True
+        dragOverRunning = True
 
         curOptLesxM = Int(X / Xdiff)
         If curOptLesxM < 0 Then curOptLesxM = 0
@@ -149,7 +149,7 @@ Partial Friend Class frmTenav2
         Else
             System.Windows.Forms.Cursor.Current = PictIcnDrg
         End If
-        pf = False
+        dragOverRunning = False
     End Sub
 
     Private Sub _Pic1_0_KeyPress(ByRef Index As Integer, ByRef KeyAscii As Integer)

@@ -7,7 +7,7 @@ Partial Friend Class frmTenav2
 #Region "Windows フォーム デザイナーで生成されたコード "
 #End Region
 
-    Private pg As Boolean
+    Private mouseMoveRunning As Boolean
 
     Private Sub _Pic1_0_MouseMove(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Pic1.MouseMove
 
@@ -34,11 +34,11 @@ Partial Friend Class frmTenav2
             Pic1.Capture = False
         Else
             If Not Me.Enabled Then Exit Sub
-            ' pg blocks re-entry, because the DoEvents calls below can dispatch another MouseMove
+            ' mouseMoveRunning blocks re-entry, because the DoEvents calls below can dispatch another MouseMove
             ' before this one returns. Every exit path must set it back to False, or the handler
             ' stops responding.
-            If pg Then Exit Sub
-            pg = True
+            If mouseMoveRunning Then Exit Sub
+            mouseMoveRunning = True
             '強制排他
             On Error Resume Next
             TeDDS.Shift = ss
@@ -225,10 +225,10 @@ Partial Friend Class frmTenav2
                     End If
                     Pic1.Refresh()
                     System.Windows.Forms.Application.DoEvents()
-                    ' Leaves early so the tooltip is not updated while dragging; pg must be
+                    ' Leaves early so the tooltip is not updated while dragging; mouseMoveRunning must be
                     ' cleared first.
                     Gra.Dispose()
-                    pg = False
+                    mouseMoveRunning = False
                     Exit Sub
                 End If
             ElseIf TeDDS.sCC = 0 And TeDDS.sTT = 0 Or TeDDS.sTC = 2 Then
@@ -318,11 +318,11 @@ Partial Friend Class frmTenav2
                     ToolTip1.SetToolTip(Pic1, "")
                 End If
             Else
-                ' Rows past the room row count exit and leave the previous tooltip in place; pg is
+                ' Rows past the room row count exit and leave the previous tooltip in place; mouseMoveRunning is
                 ' cleared first.
                 If mtch > vRoomNo(0, 0) Then
                     Gra.Dispose()
-                    pg = False
+                    mouseMoveRunning = False
                     Exit Sub
                 End If
                 ' vRoomNo(2, n) picks which entry of the slot this row shows. It serves as the
@@ -409,7 +409,7 @@ Partial Friend Class frmTenav2
             ' Clears any error suppressed above so it does not remain in Err for later code.
             Gra.Dispose()
             Err.Clear()
-            pg = False
+            mouseMoveRunning = False
         End If
     End Sub
 End Class

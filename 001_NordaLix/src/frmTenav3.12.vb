@@ -4,7 +4,7 @@ Imports VB = Microsoft.VisualBasic
 Partial Friend Class frmTenav3
     Inherits System.Windows.Forms.Form
 
-    Private qa As Boolean
+    Private pic3DoubleClickRunning As Boolean
 
     ''' <summary>
     ''' Keeps the 8 most recent numbers in iCTN(1..8), most recent first, and needs indices 0 to 8.
@@ -34,7 +34,7 @@ Partial Friend Class frmTenav3
 
     ''' <summary>
     ''' Does nothing while a long process is running (gintDAME &gt; 0) or while an earlier
-    ''' double-click is still being handled (qa).
+    ''' double-click is still being handled (pic3DoubleClickRunning).
     ''' </summary>
     Private Sub Pic3_DblClick()
         If gintDAME > 0 Then Exit Sub
@@ -43,9 +43,9 @@ Partial Friend Class frmTenav3
         ' The lesson index is the visible row plus the scroll offset, e.g. row 3 with Nstart = 10
         ' gives NOKORI(13). Only 1 to NOKORI(0).intNum is accepted.
         If curOptLesxN + Nstart < 1 Or curOptLesxN + Nstart > NOKORI(0).intNum Then Exit Sub
-        If qa = True Then Exit Sub
-        ' DoEvents can re-enter this handler, so qa must stay True until the end.
-        qa = True
+        If pic3DoubleClickRunning = True Then Exit Sub
+        ' DoEvents can re-enter this handler, so pic3DoubleClickRunning must stay True until the end.
+        pic3DoubleClickRunning = True
         Dim i, j, k As Integer
         Dim ni As Integer : ni = curOptLesxN + Nstart
         i = 0 : j = 0 : k = 0
@@ -162,7 +162,7 @@ Partial Friend Class frmTenav3
             End If
         Next obj
 
-        qa = False
+        pic3DoubleClickRunning = False
         System.Windows.Forms.Application.DoEvents()
     End Sub
 

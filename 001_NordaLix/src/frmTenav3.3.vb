@@ -3,15 +3,15 @@ Option Explicit On
 
 Partial Friend Class frmTenav3
     Inherits System.Windows.Forms.Form
-    Private po, pp, pq, pr, ps, pt, pu As Boolean
+    Private command2Running, command6Running, command7Running, command8Running, command9Running, paintRunning, resizeRunning As Boolean
 
     Private Sub Command2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _Command2_1.Click, _Command2_0.Click
         Dim Index As Integer = CInt(eventSender.Tag)
 
         Dim i, h, j As Integer
-        ' po blocks re-entry while Resize and DoEvents run.
-        If po Then Exit Sub
-        po = True
+        ' command2Running blocks re-entry while Resize and DoEvents run.
+        If command2Running Then Exit Sub
+        command2Running = True
 
         Err.Clear()
 
@@ -61,8 +61,8 @@ Partial Friend Class frmTenav3
         End Select
         frmTenav3_Resize(Me, New System.EventArgs())
 
-        po = False
-        ' Pending messages are processed only after po is released.
+        command2Running = False
+        ' Pending messages are processed only after command2Running is released.
         System.Windows.Forms.Application.DoEvents()
     End Sub
 
@@ -85,19 +85,19 @@ Partial Friend Class frmTenav3
     End Sub
 
     Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
-        If pp = True Then Exit Sub
-        ' Refused while gintDAME is above 0; pp blocks a second click during the call.
+        If command6Running = True Then Exit Sub
+        ' Refused while gintDAME is above 0; command6Running blocks a second click during the call.
         If gintDAME > 0 Then Exit Sub
-        pp = True
+        command6Running = True
 
         sItteModosi()
 
-        pp = False
+        command6Running = False
     End Sub
 
     Private Sub Command7_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command7.Click
-        If pq = True Then Exit Sub
-        pq = True
+        If command7Running = True Then Exit Sub
+        command7Running = True
 
         Err.Clear()
         Xstart = 1
@@ -122,7 +122,7 @@ Partial Friend Class frmTenav3
 
         frmTenav3_Resize(Me, New System.EventArgs())
 
-        pq = False
+        command7Running = False
         System.Windows.Forms.Application.DoEvents()
     End Sub
 
@@ -137,18 +137,18 @@ Partial Friend Class frmTenav3
     End Sub
 
     Private Sub Command8_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command8.Click
-        If pr = True Then Exit Sub
+        If command8Running = True Then Exit Sub
         If gintDAME > 0 Then Exit Sub
-        pr = True
+        command8Running = True
 
         sItteModosiUndo()
 
-        pr = False
+        command8Running = False
     End Sub
 
     Private Sub Command9_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command9.Click
-        If ps = True Then Exit Sub
-        ps = True
+        If command9Running = True Then Exit Sub
+        command9Running = True
 
         Err.Clear()
         iYOKOFLG = 1
@@ -165,7 +165,7 @@ Partial Friend Class frmTenav3
         Xstart = 1
         frmTenav3_Resize(Me, New System.EventArgs())
 
-        ps = False
+        command9Running = False
         System.Windows.Forms.Application.DoEvents()
     End Sub
 
@@ -391,8 +391,8 @@ Partial Friend Class frmTenav3
         Dim x As Integer
         Dim P1 As System.Drawing.Graphics
         On Error Resume Next
-        If pt Then Exit Sub
-        pt = True
+        If paintRunning Then Exit Sub
+        paintRunning = True
         ' Resize already clears and redraws, and the loop below draws the same cells again over
         ' that image.
         frmTenav3_Resize(Me, New System.EventArgs())
@@ -422,7 +422,7 @@ Partial Friend Class frmTenav3
             Command8.Enabled = True
         End If
 
-        pt = False
+        paintRunning = False
         Err.Clear()
     End Sub
 
@@ -431,10 +431,10 @@ Partial Friend Class frmTenav3
         Dim P1 As System.Drawing.Graphics
 
         ' sFin stays False until Load finishes, so resize events raised while Load sets sizes and
-        ' fonts do nothing; pu blocks re-entry from nested calls.
+        ' fonts do nothing; resizeRunning blocks re-entry from nested calls.
         If sFin = False Then Exit Sub
-        If pu = True Or Me.Enabled = False Or Me.Visible = False Then Exit Sub
-        pu = True
+        If resizeRunning = True Or Me.Enabled = False Or Me.Visible = False Then Exit Sub
+        resizeRunning = True
 
         ' The scroll bars stay disabled while their ranges change and are enabled again at the
         ' end.
@@ -445,7 +445,7 @@ Partial Friend Class frmTenav3
         If Me.WindowState <> System.Windows.Forms.FormWindowState.Minimized Then
 
             iLcnt = Check1(0).CheckState + Check1(1).CheckState + Check1(2).CheckState + Check1(3).CheckState
-            If iLcnt = 0 Then Vbar.Enabled = True : Hbar.Enabled = True : pu = False : Exit Sub
+            If iLcnt = 0 Then Vbar.Enabled = True : Hbar.Enabled = True : resizeRunning = False : Exit Sub
 
             Err.Clear()
 
@@ -534,7 +534,7 @@ Partial Friend Class frmTenav3
         ' Any layout that ends up showing every column is recorded as the whole-width view.
         If XMAX = Narabi Then iYOKOFLG = 1
         Err.Clear()
-        pu = False
+        resizeRunning = False
 
     End Sub
 

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Partial Friend Class frmTenav3
     Inherits System.Windows.Forms.Form
-    Private pv As Boolean
+    Private pic1DoubleClickRunning As Boolean
 
     Private Sub Pic1_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Pic1.DoubleClick
         Dim KK1 As Integer
@@ -20,18 +20,18 @@ Partial Friend Class frmTenav3
 
         On Error GoTo treError
 
-        ' Leaves before pv is set, so this exit cannot leave the guard stuck.
+        ' Leaves before pic1DoubleClickRunning is set, so this exit cannot leave the guard stuck.
         If gintDAME > 0 Then Exit Sub
 
-        ' Runs before the pv guard, so it also runs for a double-click that is then ignored.
+        ' Runs before the pic1DoubleClickRunning guard, so it also runs for a double-click that is then ignored.
         Call sTeTCRTClear(TeDDS) '2011/02/10 ADD
 
         xxc = 1
 
-        ' pv blocks a second double-click while this one runs. The handler below resumes rather
-        ' than exiting, so pv = False at the end is still reached after any error other than 7.
-        If pv = True Then Exit Sub
-        pv = True
+        ' pic1DoubleClickRunning blocks a second double-click while this one runs. The handler below resumes rather
+        ' than exiting, so pic1DoubleClickRunning = False at the end is still reached after any error other than 7.
+        If pic1DoubleClickRunning = True Then Exit Sub
+        pic1DoubleClickRunning = True
 
         Err.Clear()
 
@@ -578,8 +578,8 @@ NextFOR6:
             End Select
         End If
 
-        pv = False
-        ' pv is cleared first, so a double-click processed during this DoEvents runs the handler
+        pic1DoubleClickRunning = False
+        ' pic1DoubleClickRunning is cleared first, so a double-click processed during this DoEvents runs the handler
         ' again in full.
         System.Windows.Forms.Application.DoEvents()
 

@@ -4,7 +4,7 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Partial Friend Class frmTenav3
     Inherits System.Windows.Forms.Form
-    Private pw As Boolean
+    Private dragDropRunning As Boolean
 #Region "Form Events"
 
 #Region "Class Methods"
@@ -14,16 +14,16 @@ Partial Friend Class frmTenav3
     Private Sub Pic1_DragDrop(ByRef Index As Integer, ByRef Source As System.Windows.Forms.Control, ByRef X As Single, ByRef Y As Single)
         If gintDAME > 0 Then Exit Sub
 
-        ' pw is a re-entry guard for the whole drop. Every early exit below clears it first; an
+        ' dragDropRunning is a re-entry guard for the whole drop. Every early exit below clears it first; an
         ' exit that skipped the clear would make every later drop return here and be ignored.
-        If pw Then Exit Sub
-        pw = True
+        If dragDropRunning Then Exit Sub
+        dragDropRunning = True
 
         ' Only drags that started on Pic1 or Pic3 carry lesson data in TeDDS; any other control is
         ' ignored.
         If Source.Name = "Pic1" Or Source.Name = "Pic3" Then
         Else
-            pw = False
+            dragDropRunning = False
             Exit Sub
         End If
         ' Int floors the pixel position to a cell index. A negative column from a drop left of the
@@ -63,7 +63,7 @@ Partial Friend Class frmTenav3
             MsgBox("提案マスクされています", MsgBoxStyle.OkOnly, "理由表示")
             TeDDD.sTT = 0
             Call sTeTCRTClear(TeDDS)
-            pw = False
+            dragDropRunning = False
             Exit Sub
         End If
 
@@ -75,8 +75,8 @@ Partial Friend Class frmTenav3
 
         ' Row 0 (header or outside the grid) and rows past TenatblVICnt have no owner to drop
         ' onto.
-        If curOptLesy <= 0 Then pw = False : Exit Sub
-        If curOptLesy > TenatblVICnt Then pw = False : Exit Sub
+        If curOptLesy <= 0 Then dragDropRunning = False : Exit Sub
+        If curOptLesy > TenatblVICnt Then dragDropRunning = False : Exit Sub
         ' crltV tells what the row under the cursor is: 4 teacher, 3 subject, 2 room, 1 class.
         ' crltNumV is that entity's number, and each branch range-checks it before indexing.
         Select Case TenatblVI(curOptLesy).crltV
@@ -89,7 +89,7 @@ Partial Friend Class frmTenav3
                 If TeDDD.sTT < 1 Or TeDDD.sTT > gintTeach Then
                     TeDDD.sTT = 0
                     Call sTeTCRTClear(TeDDS)
-                    pw = False
+                    dragDropRunning = False
                     Exit Sub
                 End If
                 ' intNum(0) nonzero means the target slot is occupied; only the first occupant, at
@@ -151,7 +151,7 @@ Partial Friend Class frmTenav3
                 ' The subject number must be 1 to gintLesson before InLesson is indexed.
                 If TeDDD.sLL < 1 Or TeDDD.sLL > gintLesson Then
                     Call sTeTCRTClear(TeDDD)
-                    pw = False
+                    dragDropRunning = False
                     Exit Sub
                 End If
                 If InLesson(TeDDD.sLL).DDHH(TeDDD.sDD, TeDDD.sHH).intNum(0) Then
@@ -202,7 +202,7 @@ Partial Friend Class frmTenav3
                 ' The room number must be 1 to gintRoom before InRoom is indexed.
                 If TeDDD.sRR < 1 Or TeDDD.sRR > gintRoom Then
                     Call sTeTCRTClear(TeDDD)
-                    pw = False
+                    dragDropRunning = False
                     Exit Sub
                 End If
                 If InRoom(TeDDD.sRR).DDHH(TeDDD.sDD, TeDDD.sHH).intNum(0) Then
@@ -249,7 +249,7 @@ Partial Friend Class frmTenav3
                 ' The class number must be 1 to gintClass before InClass is indexed.
                 If TeDDD.sCC < 1 Or TeDDD.sCC > gintClass Then
                     Call sTeTCRTClear(TeDDD)
-                    pw = False
+                    dragDropRunning = False
                     Exit Sub
                 End If
                 If InClass(TeDDD.sCC).DDHH(TeDDD.sDD, TeDDD.sHH).intNum(0) Then
@@ -300,7 +300,7 @@ Partial Friend Class frmTenav3
                 MsgBox("先生マスクされています", MsgBoxStyle.OkOnly, "理由表示")
                 TeDDD.sTT = 0
                 Call sTeTCRTClear(TeDDS)
-                pw = False
+                dragDropRunning = False
                 Exit Sub
             End If
         End If
@@ -310,7 +310,7 @@ Partial Friend Class frmTenav3
                 MsgBox("クラスマスクされています", MsgBoxStyle.OkOnly, "理由表示")
                 TeDDD.sCC = 0
                 Call sTeTCRTClear(TeDDS)
-                pw = False
+                dragDropRunning = False
                 Exit Sub
             End If
         End If
@@ -319,7 +319,7 @@ Partial Friend Class frmTenav3
                 MsgBox("科目マスクされています", MsgBoxStyle.OkOnly, "理由表示")
                 TeDDD.sCC = 0
                 Call sTeTCRTClear(TeDDS)
-                pw = False
+                dragDropRunning = False
                 Exit Sub
             End If
         End If
@@ -352,7 +352,7 @@ Partial Friend Class frmTenav3
         If TeDDS.sDD = TeDDD.sDD And TeDDS.sHH = TeDDD.sHH And TeDDS.sJJ = TeDDD.sJJ And TeDDS.sjNUM = TeDDD.sjNUM And TeDDS.sKnum = TeDDD.sKnum Then
             Call sTeTCRTClear(TeDDS)
             Call sfrmPaintALL()
-            pw = False
+            dragDropRunning = False
             Exit Sub
         Else
 
@@ -438,7 +438,7 @@ Partial Friend Class frmTenav3
                 If VB.Interaction.MsgBox("授業の受け持ち先生や対象クラスまたは使用教室を変更しますか？", MsgBoxStyle.YesNo, "ＡＩ手直し") = MsgBoxResult.No Then
                     Call sTeTCRTClear(TeDDS)
                     Call sTeTCRTClear(TeDDD)
-                    pw = False
+                    dragDropRunning = False
                     frmTenav3_Paint(Me)
                     Exit Sub
                 End If
@@ -575,7 +575,7 @@ Partial Friend Class frmTenav3
                                     Call sTeTCRTClear(TeDDD)
                                     Call sJSSETALL(False)
                                     Call sfrmPaintALL()
-                                    pw = False
+                                    dragDropRunning = False
                                     Exit Sub
                                 End If
                                 Sentaku(TeDDS.sJJ).intCRLTMAX = Sentaku(TeDDS.sJJ).intCRLTMAX + 1
@@ -643,7 +643,7 @@ Partial Friend Class frmTenav3
                         Call sTeTCRTClear(TeDDD)
                         Call sJSSETALL(False)
                         Call sfrmPaintALL()
-                        pw = False
+                        dragDropRunning = False
                         Exit Sub
 
                     End If
@@ -755,7 +755,7 @@ Partial Friend Class frmTenav3
                                     Call sTeTCRTClear(TeDDD)
                                     Call sJSSETALL(False)
                                     Call sfrmPaintALL()
-                                    pw = False
+                                    dragDropRunning = False
                                     Exit Sub
                                 End If
                                 Sentaku(TeDDS.sJJ).intCRLTMAX = Sentaku(TeDDS.sJJ).intCRLTMAX + 1
@@ -808,7 +808,7 @@ Partial Friend Class frmTenav3
                         Call sTeTCRTClear(TeDDD)
                         Call sJSSETALL(False)
                         Call sfrmPaintALL()
-                        pw = False
+                        dragDropRunning = False
                         Exit Sub
 
                     End If
@@ -920,7 +920,7 @@ Partial Friend Class frmTenav3
                                     Call sTeTCRTClear(TeDDD)
                                     Call sJSSETALL(False)
                                     Call sfrmPaintALL()
-                                    pw = False
+                                    dragDropRunning = False
                                     Exit Sub
                                 End If
                                 Sentaku(TeDDS.sJJ).intCRLTMAX = Sentaku(TeDDS.sJJ).intCRLTMAX + 1
@@ -973,7 +973,7 @@ Partial Friend Class frmTenav3
                         Call sTeTCRTClear(TeDDD)
                         Call sJSSETALL(False)
                         Call sfrmPaintALL()
-                        pw = False
+                        dragDropRunning = False
                         Exit Sub
 
                     End If
@@ -1084,7 +1084,7 @@ Partial Friend Class frmTenav3
                                     Call sTeTCRTClear(TeDDD)
                                     Call sJSSETALL(False)
                                     Call sfrmPaintALL()
-                                    pw = False
+                                    dragDropRunning = False
                                     Exit Sub
                                 End If
                                 Sentaku(TeDDS.sJJ).intCRLTMAX = Sentaku(TeDDS.sJJ).intCRLTMAX + 1
@@ -1137,7 +1137,7 @@ Partial Friend Class frmTenav3
                         Call sTeTCRTClear(TeDDD)
                         Call sJSSETALL(False)
                         Call sfrmPaintALL()
-                        pw = False
+                        dragDropRunning = False
                         Exit Sub
 
                     End If
@@ -1375,7 +1375,7 @@ Partial Friend Class frmTenav3
 
 
         ' This releases the re-entry guard taken at the top so the next drop can run.
-        pw = False
+        dragDropRunning = False
 
 
     End Sub

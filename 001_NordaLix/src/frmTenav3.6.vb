@@ -6,7 +6,7 @@ Partial Friend Class frmTenav3
 
 	Private Sub Pic1_DragOver(ByRef Index As Integer, ByRef Source As System.Windows.Forms.Control, ByRef X As Single, ByRef Y As Single, ByRef State As Integer)
 		
-		Static px As Boolean
+		Static isRunning As Boolean
 		
 		Dim intKaisu As Integer
 		
@@ -32,13 +32,13 @@ Partial Friend Class frmTenav3
 		intKaisu = 1
 		
 		' Re-entry guard: DoEvents in the scroll code can raise DragOver again before this call
-		' finishes, and that nested call only clears px and returns; every exit path below must
-		' also reset px.
-		If px Then
-			px = False
+		' finishes, and that nested call only clears isRunning and returns; every exit path below must
+		' also reset isRunning.
+		If isRunning Then
+			isRunning = False
 			Exit Sub
 		End If
-		px = True
+		isRunning = True
 		
 		'======マウス座標から表の座標を得る
 		curOptLesxM = Int(X / Xdiff)
@@ -107,7 +107,7 @@ Partial Friend Class frmTenav3
 		'===表1上からの移動の場合
 		cc = (1 - curOptLesyM - Ystart) * (curOptLesyM <> 0)
 		If cc < 1 Then
-			px = False
+			isRunning = False
 			Exit Sub
 		End If
 		v1 = TenatblVI(cc).crltNumV
@@ -195,7 +195,7 @@ Partial Friend Class frmTenav3
 			Pic1DGI = PictIcnDrg
 		End If
 		
-		px = False
+		isRunning = False
 		
 	End Sub
 	Private Sub Button1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button1.Click

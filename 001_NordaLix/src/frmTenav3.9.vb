@@ -1,6 +1,6 @@
 Partial Friend Class frmTenav3
 	Inherits System.Windows.Forms.Form
-	Private pz As Boolean
+	Private mouseUpRunning As Boolean
     Private Sub Pic1_MouseUp(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Pic1.MouseUp
         ' MouseButtons stores each button as a high bit, so the division turns Left (&H100000)
         ' into 1, Right (&H200000) into 2 and Middle (&H400000) into 4. The right-click test below
@@ -60,7 +60,7 @@ Partial Friend Class frmTenav3
         '-------------------------------------
         If Button = 2 Then
             ' Right-click opens the popup at the pointer and drops any pending source. This exit
-            ' comes before pz is set, so pz is left untouched.
+            ' comes before mouseUpRunning is set, so mouseUpRunning is left untouched.
             mdi2019.popITIRANK.Show(eventSender, X, Y)
             Call sTeTCRTClear(TeDDS)
             Exit Sub
@@ -68,7 +68,7 @@ Partial Friend Class frmTenav3
 
 
         ' With neither a source nor a destination held, there is nothing to move. This exit also
-        ' comes before pz is set.
+        ' comes before mouseUpRunning is set.
         If TeDDS.sCC = 0 And TeDDS.sTT = 0 And TeDDS.sRR = 0 And TeDDS.sLL = 0 And TeDDS.sTC = 0 Then
             If TeDDD.sCC = 0 And TeDDD.sTT = 0 And TeDDD.sRR = 0 And TeDDD.sTC = 0 Then
                 Exit Sub
@@ -77,13 +77,13 @@ Partial Friend Class frmTenav3
         If gintDAME > 0 Then
             Exit Sub
         End If
-        If pz = True Then
+        If mouseUpRunning = True Then
             Exit Sub
         End If
-        ' pz blocks nested handling of a second drop. From here on, every exit must set pz back to
+        ' mouseUpRunning blocks nested handling of a second drop. From here on, every exit must set mouseUpRunning back to
         ' False, or later drops on the grid return at the check above and do nothing. The three
-        ' exits above this line run before pz is set, so they leave it alone.
-        pz = True
+        ' exits above this line run before mouseUpRunning is set, so they leave it alone.
+        mouseUpRunning = True
 
         ' Int rounds toward negative infinity, so a release left of the control gives a negative
         ' column. Example: X = -5, Xdiff = 40 gives -1, which is clamped to 0 here.
@@ -122,7 +122,7 @@ Partial Friend Class frmTenav3
             MsgBox("提案マスクされています", MsgBoxStyle.OkOnly, "理由表示")
             TeDDD.sTT = 0
             Call sTeTCRTClear(TeDDS)
-            pz = False
+            mouseUpRunning = False
             Exit Sub
         End If
 
@@ -137,7 +137,7 @@ Partial Friend Class frmTenav3
         '   同時展開変更の場合
         '-------------------------------
         If Not (iii > 0 AndAlso TenatblVICnt >= iii) OrElse TeDDS.IsCleared() AndAlso TeDDD.IsCleared() Then
-            pz = False
+            mouseUpRunning = False
             Call sTeTCRTClear(TeDDS)
             Call frmTenav3_Paint(Me)
             Exit Sub
@@ -163,12 +163,12 @@ Partial Friend Class frmTenav3
                 '------------------------------
                 TeDDD.sTC = TeDDS.sTC
                 TeDDD.sTT = i
-                ' A teacher number outside 1..gintTeach abandons the drop. pz is reset because
+                ' A teacher number outside 1..gintTeach abandons the drop. mouseUpRunning is reset because
                 ' this exit comes after the re-entry guard.
                 If (TeDDD.sTT < 1) Or (TeDDD.sTT > gintTeach) Then
                     TeDDD.sTT = 0
                     Call sTeTCRTClear(TeDDS)
-                    pz = False
+                    mouseUpRunning = False
                     Exit Sub
                 Else
                     ' Slot 0 being nonzero means the target cell holds a lesson. Only slot 1 is
@@ -241,7 +241,7 @@ Partial Friend Class frmTenav3
                 ' branch, the slot-1 entry or the fallback CRLT row fills the other keys.
                 If (TeDDD.sLL < 1) Or (TeDDD.sLL > gintLesson) Then
                     Call sTeTCRTClear(TeDDD)
-                    pz = False
+                    mouseUpRunning = False
                     Exit Sub
                 Else
                     If InLesson(TeDDD.sLL).DDHH(TeDDD.sDD, TeDDD.sHH).intNum(0) <> 0 Then
@@ -297,7 +297,7 @@ Partial Friend Class frmTenav3
                 ' mirrors the teacher branch, keyed on sRR.
                 If (TeDDD.sRR < 1) Or (TeDDD.sRR > gintRoom) Then
                     Call sTeTCRTClear(TeDDD)
-                    pz = False
+                    mouseUpRunning = False
                     Exit Sub
                 Else
                     If InRoom(TeDDD.sRR).DDHH(TeDDD.sDD, TeDDD.sHH).intNum(0) <> 0 Then
@@ -351,7 +351,7 @@ Partial Friend Class frmTenav3
                 ' mirrors the teacher branch, keyed on sCC.
                 If (TeDDD.sCC < 1) Or (TeDDD.sCC > gintClass) Then
                     Call sTeTCRTClear(TeDDD)
-                    pz = False
+                    mouseUpRunning = False
                     Exit Sub
                 Else
                     If InClass(TeDDD.sCC).DDHH(TeDDD.sDD, TeDDD.sHH).intNum(0) <> 0 Then
@@ -404,7 +404,7 @@ Partial Friend Class frmTenav3
                 MsgBox("先生マスクされています", MsgBoxStyle.OkOnly, "理由表示")
                 TeDDD.sTT = 0
                 Call sTeTCRTClear(TeDDS)
-                pz = False
+                mouseUpRunning = False
                 Exit Sub
             End If
         End If
@@ -417,7 +417,7 @@ Partial Friend Class frmTenav3
                 MsgBox("クラスマスクされています", MsgBoxStyle.OkOnly, "理由表示")
                 TeDDD.sCC = 0
                 Call sTeTCRTClear(TeDDS)
-                pz = False
+                mouseUpRunning = False
                 Exit Sub
             End If
         End If
@@ -430,7 +430,7 @@ Partial Friend Class frmTenav3
                 MsgBox("科目マスクされています", MsgBoxStyle.OkOnly, "理由表示")
                 TeDDD.sCC = 0
                 Call sTeTCRTClear(TeDDS)
-                pz = False
+                mouseUpRunning = False
                 Exit Sub
             End If
         End If
@@ -462,7 +462,7 @@ Partial Friend Class frmTenav3
         If (TeDDS.sDD = TeDDD.sDD) And (TeDDS.sHH = TeDDD.sHH) And (TeDDS.sJJ = TeDDD.sJJ) And (TeDDS.sjNUM = TeDDD.sjNUM) And (TeDDS.sKnum = TeDDD.sKnum) Then
             Call sTeTCRTClear(TeDDS)
             Call sfrmPaintALL()
-            pz = False
+            mouseUpRunning = False
             Exit Sub
         End If
 
@@ -545,7 +545,7 @@ Partial Friend Class frmTenav3
                 If MsgBox("授業の受け持ち先生や対象クラスまたは使用教室を変更しますか？", MsgBoxStyle.YesNo, "ＡＩ手直し") = vbNo Then
                     Call sTeTCRTClear(TeDDS)
                     Call sTeTCRTClear(TeDDD)
-                    pz = False
+                    mouseUpRunning = False
                     Call frmTenav3_Paint(Me)
                     Exit Sub
                 End If
@@ -678,7 +678,7 @@ Partial Friend Class frmTenav3
                                     Call sTeTCRTClear(TeDDD)
                                     Call sJSSETALL(0)
                                     Call sfrmPaintALL()
-                                    pz = False
+                                    mouseUpRunning = False
                                     Exit Sub
                                 End If
                                 ' The source row is duplicated into a new last row that keeps its
@@ -739,7 +739,7 @@ Partial Friend Class frmTenav3
                         Call sTeTCRTClear(TeDDD)
                         Call sJSSETALL(0)
                         Call sfrmPaintALL()
-                        pz = False
+                        mouseUpRunning = False
                         Exit Sub
                     End If
 
@@ -848,7 +848,7 @@ Partial Friend Class frmTenav3
                                     Call sTeTCRTClear(TeDDD)
                                     Call sJSSETALL(0)
                                     Call sfrmPaintALL()
-                                    pz = False
+                                    mouseUpRunning = False
                                     Exit Sub
                                 End If
                                 Sentaku(TeDDS.sJJ).intCRLTMAX = Sentaku(TeDDS.sJJ).intCRLTMAX + 1
@@ -901,7 +901,7 @@ Partial Friend Class frmTenav3
                         Call sTeTCRTClear(TeDDD)
                         Call sJSSETALL(0)
                         Call sfrmPaintALL()
-                        pz = False
+                        mouseUpRunning = False
                         Exit Sub
                     End If
                     '-------------------------------------------------------------------------
@@ -1006,7 +1006,7 @@ Partial Friend Class frmTenav3
                                     Call sTeTCRTClear(TeDDD)
                                     Call sJSSETALL(0)
                                     Call sfrmPaintALL()
-                                    pz = False
+                                    mouseUpRunning = False
                                     Exit Sub
                                 End If
                                 Sentaku(TeDDS.sJJ).intCRLTMAX = Sentaku(TeDDS.sJJ).intCRLTMAX + 1
@@ -1059,7 +1059,7 @@ Partial Friend Class frmTenav3
                         Call sTeTCRTClear(TeDDD)
                         Call sJSSETALL(0)
                         Call sfrmPaintALL()
-                        pz = False
+                        mouseUpRunning = False
                         Exit Sub
                     End If
                     '-------------------------------------------------------------------------
@@ -1165,7 +1165,7 @@ Partial Friend Class frmTenav3
                                     Call sTeTCRTClear(TeDDD)
                                     Call sJSSETALL(0)
                                     Call sfrmPaintALL()
-                                    pz = False
+                                    mouseUpRunning = False
                                     Exit Sub
                                 End If
                                 Sentaku(TeDDS.sJJ).intCRLTMAX = Sentaku(TeDDS.sJJ).intCRLTMAX + 1
@@ -1218,7 +1218,7 @@ Partial Friend Class frmTenav3
                         Call sTeTCRTClear(TeDDD)
                         Call sJSSETALL(0)
                         Call sfrmPaintALL()
-                        pz = False
+                        mouseUpRunning = False
                         Exit Sub
                     End If
 
@@ -1427,10 +1427,10 @@ Partial Friend Class frmTenav3
         Call sTeTCRTClear(TeDDS)
         Call sfrmPaintALL()
 
-        ' pz is released only after the final repaint, so a new drop cannot start on a half-drawn
+        ' mouseUpRunning is released only after the final repaint, so a new drop cannot start on a half-drawn
         ' grid.
         Call frmTenav3_Paint(Me)      '20161101
         '-----------2015/01/09
-        pz = False
+        mouseUpRunning = False
     End Sub
 End Class

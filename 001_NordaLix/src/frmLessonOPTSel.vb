@@ -17,7 +17,7 @@ Friend Class frmLessonOPTSel
 				Visible = False
 				' Set before ShowDialog so the chosen option index (0–3) is in place when the
 				' settings dialog opens.
-				gintLesOptsel = CShort(selectOption)
+				gintLesOptsel = selectOption
 				
 				frmLessonOPTSet.ShowDialog(mdi2019)
 				Close()

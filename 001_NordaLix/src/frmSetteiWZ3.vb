@@ -188,7 +188,7 @@ Friend Class frmSetteiWZ3
             定義.Sentaku(定義.gintSJyugyo).JName(0) = "行事"
             定義.Sentaku(定義.gintSJyugyo).JName1(0) = "行事"
             定義.Sentaku(定義.gintSJyugyo).JName2(0) = "行事"
-            定義.Sentaku(定義.gintSJyugyo).JYU.numMAX = CShort(jday)
+            定義.Sentaku(定義.gintSJyugyo).JYU.numMAX = jday
             定義.Sentaku(定義.gintSJyugyo).JName(1) = VB.Trim(Me.Text1.Text)
             定義.Sentaku(定義.gintSJyugyo).JName1(1) = VB.Trim(Me.Text1.Text)
             定義.Sentaku(定義.gintSJyugyo).JName2(1) = VB.Trim(Me.Text1.Text)
@@ -409,7 +409,7 @@ Friend Class frmSetteiWZ3
             frmSJyugyo.Visible = True
             MainAndSub.sfrmPaintALLnMe(Me)
         Else
-            ItteModosi.TesuCNT = CShort(jGYFlg)
+            ItteModosi.TesuCNT = jGYFlg
             ItteModosi.ItteCount = jCRLT
             ItteModosi.ItteCountMAX = jnou
         End If

@@ -17,7 +17,7 @@ Partial Module AIgogo
         Dim L As Integer
         Dim cntS As Integer
         Dim j_1 As Integer
-        Dim yobi As Integer
+        Dim hh As Integer
         Dim s1 As Integer
         Dim h1 As Integer
 
@@ -25,11 +25,11 @@ Partial Module AIgogo
         Dim C0 As Integer = 0
         Dim kkk As Integer
         Dim j_0 As Integer
-        Dim kyobi As Integer
+        Dim hhBack As Integer
         Dim kkg As Integer = 0
         Dim kkk0 As Integer
 
-        Dim fffL0 As Integer
+        Dim yBack As Integer
 
         ' When gintOBIFLG is 0 or less nothing is marked, and the result is just the count of 0
         ' cells already in sTenaARI.
@@ -65,24 +65,24 @@ Partial Module AIgogo
 
                             y = JUGYO(dd).JYU.intDnum(L)
                             s1 = y
-                            yobi = JUGYO(dd).JYU.intHnum(L)
-                            h1 = yobi
+                            hh = JUGYO(dd).JYU.intHnum(L)
+                            h1 = hh
                             ' A slot's own period is always set to 62, even over an earlier 34. A
                             ' 34 never replaces a 62, so the final grid does not depend on the
                             ' order the slots are visited.
-                            sTenaARI.iNM(y, yobi) = 62
+                            sTenaARI.iNM(y, hh) = 62
                             ' kkk0 is how many open periods are blocked on each side of the slot.
                             ' At 0 or less, the loop below runs no times and only the slot itself
                             ' is marked.
                             kkk0 = gintOBIFLG - kkg
                             For j = 1 To kkk0
-                                yobi = yobi + 1
+                                hh = hh + 1
                                 ' Stepping past the last hour moves to hour 1 of the next day, and
                                 ' past the last day back to day 1. A slot at the end of the week
                                 ' therefore blocks periods at the start. With gintHour 6, the
                                 ' period after (day 2, hour 6) is (day 3, hour 1).
-                                If yobi > gintHour Then
-                                    yobi = 1
+                                If hh > gintHour Then
+                                    hh = 1
                                     y = y + 1
                                     If y > gintDay Then y = 1
                                 End If
@@ -90,17 +90,17 @@ Partial Module AIgogo
                                 ' count as a step, so the block reaches the nearest open periods.
                                 ' At least one period of gintKihon must hold another value, or
                                 ' this loop never ends.
-                                Do While (gintKihon.iNM(y, yobi) = 0 Or gintKihon.iNM(y, yobi) = 17 Or gintKihon.iNM(y, yobi) = 57)
-                                    yobi = yobi + 1
-                                    If yobi > gintHour Then
-                                        yobi = 1
+                                Do While (gintKihon.iNM(y, hh) = 0 Or gintKihon.iNM(y, hh) = 17 Or gintKihon.iNM(y, hh) = 57)
+                                    hh = hh + 1
+                                    If hh > gintHour Then
+                                        hh = 1
                                         y = y + 1
                                         If y > gintDay Then y = 1
                                     End If
                                 Loop
                                 ' Only empty cells take 34, so a 62 or any other mark already
                                 ' there is kept.
-                                If sTenaARI.iNM(y, yobi) = 0 Then sTenaARI.iNM(y, yobi) = 34
+                                If sTenaARI.iNM(y, hh) = 0 Then sTenaARI.iNM(y, hh) = 34
 
                                 ' Same walk backwards: before hour 1 comes the last hour of the
                                 ' previous day, and before day 1 comes the last day.
@@ -145,42 +145,42 @@ Partial Module AIgogo
                         Sentaku(dd).JYU.intHnum(L) > 0 Then
 
                             y = Sentaku(dd).JYU.intDnum(L)
-                            fffL0 = y
-                            yobi = Sentaku(dd).JYU.intHnum(L)
-                            kyobi = yobi
-                            sTenaARI.iNM(y, yobi) = 62
+                            yBack = y
+                            hh = Sentaku(dd).JYU.intHnum(L)
+                            hhBack = hh
+                            sTenaARI.iNM(y, hh) = 62
                             kkk0 = gintOBIFLG - kkg
                             For j = 1 To kkk0
-                                yobi = yobi + 1
-                                If yobi > gintHour Then
-                                    yobi = 1
+                                hh = hh + 1
+                                If hh > gintHour Then
+                                    hh = 1
                                     y = y + 1
                                     If y > gintDay Then y = 1
                                 End If
-                                Do While (gintKihon.iNM(y, yobi) = 0 Or gintKihon.iNM(y, yobi) = 17 Or gintKihon.iNM(y, yobi) = 57)
-                                    yobi = yobi + 1
-                                    If yobi > gintHour Then
-                                        yobi = 1
+                                Do While (gintKihon.iNM(y, hh) = 0 Or gintKihon.iNM(y, hh) = 17 Or gintKihon.iNM(y, hh) = 57)
+                                    hh = hh + 1
+                                    If hh > gintHour Then
+                                        hh = 1
                                         y = y + 1
                                         If y > gintDay Then y = 1
                                     End If
                                 Loop
-                                If sTenaARI.iNM(y, yobi) = 0 Then sTenaARI.iNM(y, yobi) = 34
-                                kyobi = kyobi - 1
-                                If kyobi < 1 Then
-                                    kyobi = gintHour
-                                    fffL0 = fffL0 - 1
-                                    If fffL0 < 1 Then fffL0 = gintDay
+                                If sTenaARI.iNM(y, hh) = 0 Then sTenaARI.iNM(y, hh) = 34
+                                hhBack = hhBack - 1
+                                If hhBack < 1 Then
+                                    hhBack = gintHour
+                                    yBack = yBack - 1
+                                    If yBack < 1 Then yBack = gintDay
                                 End If
-                                Do While (gintKihon.iNM(fffL0, kyobi) = 0 Or gintKihon.iNM(fffL0, kyobi) = 17 Or gintKihon.iNM(fffL0, kyobi) = 57)
-                                    kyobi = kyobi - 1
-                                    If kyobi < 1 Then
-                                        kyobi = gintHour
-                                        fffL0 = fffL0 - 1
-                                        If fffL0 < 1 Then fffL0 = gintDay
+                                Do While (gintKihon.iNM(yBack, hhBack) = 0 Or gintKihon.iNM(yBack, hhBack) = 17 Or gintKihon.iNM(yBack, hhBack) = 57)
+                                    hhBack = hhBack - 1
+                                    If hhBack < 1 Then
+                                        hhBack = gintHour
+                                        yBack = yBack - 1
+                                        If yBack < 1 Then yBack = gintDay
                                     End If
                                 Loop
-                                If sTenaARI.iNM(fffL0, kyobi) = 0 Then sTenaARI.iNM(fffL0, kyobi) = 34
+                                If sTenaARI.iNM(yBack, hhBack) = 0 Then sTenaARI.iNM(yBack, hhBack) = 34
                             Next
                         End If
                     Next
@@ -215,43 +215,43 @@ Partial Module AIgogo
                                        (j_0 = TenaTEIAN.intNum And _
                                         JUGYO(j_0).JYU.intJnum(L) <> j_1) Then
                                         y = JUGYO(j_0).JYU.intDnum(L)
-                                        fffL0 = y
-                                        yobi = JUGYO(j_0).JYU.intHnum(L)
-                                        kyobi = yobi
-                                        sTenaARI.iNM(y, yobi) = 62
+                                        yBack = y
+                                        hh = JUGYO(j_0).JYU.intHnum(L)
+                                        hhBack = hh
+                                        sTenaARI.iNM(y, hh) = 62
                                         ' Here the reach is always the full gintOBIFLG, with no
                                         ' reduction for two-per-day lessons.
                                         For j = 1 To gintOBIFLG
-                                            yobi = yobi + 1
-                                            If yobi > gintHour Then
-                                                yobi = 1
+                                            hh = hh + 1
+                                            If hh > gintHour Then
+                                                hh = 1
                                                 y = y + 1
                                                 If y > gintDay Then y = 1
                                             End If
-                                            Do While (gintKihon.iNM(y, yobi) = 0 Or gintKihon.iNM(y, yobi) = 17 Or gintKihon.iNM(y, yobi) = 57)
-                                                yobi = yobi + 1
-                                                If yobi > gintHour Then
-                                                    yobi = 1
+                                            Do While (gintKihon.iNM(y, hh) = 0 Or gintKihon.iNM(y, hh) = 17 Or gintKihon.iNM(y, hh) = 57)
+                                                hh = hh + 1
+                                                If hh > gintHour Then
+                                                    hh = 1
                                                     y = y + 1
                                                     If y > gintDay Then y = 1
                                                 End If
                                             Loop
-                                            If sTenaARI.iNM(y, yobi) = 0 Then sTenaARI.iNM(y, yobi) = 34
-                                            kyobi = kyobi - 1
-                                            If kyobi < 1 Then
-                                                kyobi = gintHour
-                                                fffL0 = fffL0 - 1
-                                                If fffL0 < 1 Then fffL0 = gintDay
+                                            If sTenaARI.iNM(y, hh) = 0 Then sTenaARI.iNM(y, hh) = 34
+                                            hhBack = hhBack - 1
+                                            If hhBack < 1 Then
+                                                hhBack = gintHour
+                                                yBack = yBack - 1
+                                                If yBack < 1 Then yBack = gintDay
                                             End If
-                                            Do While (gintKihon.iNM(fffL0, kyobi) = 0 Or gintKihon.iNM(fffL0, kyobi) = 17 Or gintKihon.iNM(fffL0, kyobi) = 57)
-                                                kyobi = kyobi - 1
-                                                If kyobi < 1 Then
-                                                    kyobi = gintHour
-                                                    fffL0 = fffL0 - 1
-                                                    If fffL0 < 1 Then fffL0 = gintDay
+                                            Do While (gintKihon.iNM(yBack, hhBack) = 0 Or gintKihon.iNM(yBack, hhBack) = 17 Or gintKihon.iNM(yBack, hhBack) = 57)
+                                                hhBack = hhBack - 1
+                                                If hhBack < 1 Then
+                                                    hhBack = gintHour
+                                                    yBack = yBack - 1
+                                                    If yBack < 1 Then yBack = gintDay
                                                 End If
                                             Loop
-                                            If sTenaARI.iNM(fffL0, kyobi) = 0 Then sTenaARI.iNM(fffL0, kyobi) = 34
+                                            If sTenaARI.iNM(yBack, hhBack) = 0 Then sTenaARI.iNM(yBack, hhBack) = 34
                                         Next
                                     End If
                                 End If
@@ -276,41 +276,41 @@ Partial Module AIgogo
                                         Sentaku(dd).JYU.intHnum(L) > 0 Then
 
                                     y = Sentaku(dd).JYU.intDnum(L)
-                                    fffL0 = y
-                                    yobi = Sentaku(dd).JYU.intHnum(L)
-                                    kyobi = yobi
-                                    sTenaARI.iNM(y, yobi) = 62
+                                    yBack = y
+                                    hh = Sentaku(dd).JYU.intHnum(L)
+                                    hhBack = hh
+                                    sTenaARI.iNM(y, hh) = 62
                                     For j = 1 To gintOBIFLG
-                                        yobi = yobi + 1
-                                        If yobi > gintHour Then
-                                            yobi = 1
+                                        hh = hh + 1
+                                        If hh > gintHour Then
+                                            hh = 1
                                             y = y + 1
                                             If y > gintDay Then y = 1
                                         End If
-                                        Do While (gintKihon.iNM(y, yobi) = 0 Or gintKihon.iNM(y, yobi) = 17 Or gintKihon.iNM(y, yobi) = 57)
-                                            yobi = yobi + 1
-                                            If yobi > gintHour Then
-                                                yobi = 1
+                                        Do While (gintKihon.iNM(y, hh) = 0 Or gintKihon.iNM(y, hh) = 17 Or gintKihon.iNM(y, hh) = 57)
+                                            hh = hh + 1
+                                            If hh > gintHour Then
+                                                hh = 1
                                                 y = y + 1
                                                 If y > gintDay Then y = 1
                                             End If
                                         Loop
-                                        If sTenaARI.iNM(y, yobi) = 0 Then sTenaARI.iNM(y, yobi) = 34
-                                        kyobi = kyobi - 1
-                                        If kyobi < 1 Then
-                                            kyobi = gintHour
-                                            fffL0 = fffL0 - 1
-                                            If fffL0 < 1 Then fffL0 = gintDay
+                                        If sTenaARI.iNM(y, hh) = 0 Then sTenaARI.iNM(y, hh) = 34
+                                        hhBack = hhBack - 1
+                                        If hhBack < 1 Then
+                                            hhBack = gintHour
+                                            yBack = yBack - 1
+                                            If yBack < 1 Then yBack = gintDay
                                         End If
-                                        Do While (gintKihon.iNM(fffL0, kyobi) = 0 Or gintKihon.iNM(fffL0, kyobi) = 17 Or gintKihon.iNM(fffL0, kyobi) = 57)
-                                            kyobi = kyobi - 1
-                                            If kyobi < 1 Then
-                                                kyobi = gintHour
-                                                fffL0 = fffL0 - 1
-                                                If fffL0 < 1 Then fffL0 = gintDay
+                                        Do While (gintKihon.iNM(yBack, hhBack) = 0 Or gintKihon.iNM(yBack, hhBack) = 17 Or gintKihon.iNM(yBack, hhBack) = 57)
+                                            hhBack = hhBack - 1
+                                            If hhBack < 1 Then
+                                                hhBack = gintHour
+                                                yBack = yBack - 1
+                                                If yBack < 1 Then yBack = gintDay
                                             End If
                                         Loop
-                                        If sTenaARI.iNM(fffL0, kyobi) = 0 Then sTenaARI.iNM(fffL0, kyobi) = 34
+                                        If sTenaARI.iNM(yBack, hhBack) = 0 Then sTenaARI.iNM(yBack, hhBack) = 34
                                     Next
                                 End If
                             Next
@@ -342,41 +342,41 @@ Partial Module AIgogo
                                        JUGYO(j_0).JYU.intHnum(L) > 0 Then
 
                                         y = JUGYO(j_0).JYU.intDnum(L)
-                                        fffL0 = y
-                                        yobi = JUGYO(j_0).JYU.intHnum(L)
-                                        kyobi = yobi
-                                        sTenaARI.iNM(y, yobi) = 62
+                                        yBack = y
+                                        hh = JUGYO(j_0).JYU.intHnum(L)
+                                        hhBack = hh
+                                        sTenaARI.iNM(y, hh) = 62
                                         For j = 1 To gintOBIFLG
-                                            yobi = yobi + 1
-                                            If yobi > gintHour Then
-                                                yobi = 1
+                                            hh = hh + 1
+                                            If hh > gintHour Then
+                                                hh = 1
                                                 y = y + 1
                                                 If y > gintDay Then y = 1
                                             End If
-                                            Do While (gintKihon.iNM(y, yobi) = 0 Or gintKihon.iNM(y, yobi) = 17 Or gintKihon.iNM(y, yobi) = 57)
-                                                yobi = yobi + 1
-                                                If yobi > gintHour Then
-                                                    yobi = 1
+                                            Do While (gintKihon.iNM(y, hh) = 0 Or gintKihon.iNM(y, hh) = 17 Or gintKihon.iNM(y, hh) = 57)
+                                                hh = hh + 1
+                                                If hh > gintHour Then
+                                                    hh = 1
                                                     y = y + 1
                                                     If y > gintDay Then y = 1
                                                 End If
                                             Loop
-                                            If sTenaARI.iNM(y, yobi) = 0 Then sTenaARI.iNM(y, yobi) = 34
-                                            kyobi = kyobi - 1
-                                            If kyobi < 1 Then
-                                                kyobi = gintHour
-                                                fffL0 = fffL0 - 1
-                                                If fffL0 < 1 Then fffL0 = gintDay
+                                            If sTenaARI.iNM(y, hh) = 0 Then sTenaARI.iNM(y, hh) = 34
+                                            hhBack = hhBack - 1
+                                            If hhBack < 1 Then
+                                                hhBack = gintHour
+                                                yBack = yBack - 1
+                                                If yBack < 1 Then yBack = gintDay
                                             End If
-                                            Do While (gintKihon.iNM(fffL0, kyobi) = 0 Or gintKihon.iNM(fffL0, kyobi) = 17 Or gintKihon.iNM(fffL0, kyobi) = 57)
-                                                kyobi = kyobi - 1
-                                                If kyobi < 1 Then
-                                                    kyobi = gintHour
-                                                    fffL0 = fffL0 - 1
-                                                    If fffL0 < 1 Then fffL0 = gintDay
+                                            Do While (gintKihon.iNM(yBack, hhBack) = 0 Or gintKihon.iNM(yBack, hhBack) = 17 Or gintKihon.iNM(yBack, hhBack) = 57)
+                                                hhBack = hhBack - 1
+                                                If hhBack < 1 Then
+                                                    hhBack = gintHour
+                                                    yBack = yBack - 1
+                                                    If yBack < 1 Then yBack = gintDay
                                                 End If
                                             Loop
-                                            If sTenaARI.iNM(fffL0, kyobi) = 0 Then sTenaARI.iNM(fffL0, kyobi) = 34
+                                            If sTenaARI.iNM(yBack, hhBack) = 0 Then sTenaARI.iNM(yBack, hhBack) = 34
                                         Next
                                     End If
                                 Next
@@ -403,41 +403,41 @@ Partial Module AIgogo
                                                 Sentaku(dd).JYU.intJnum(L) <> j_1) Then
 
                                             y = Sentaku(dd).JYU.intDnum(L)
-                                            fffL0 = y
-                                            yobi = Sentaku(dd).JYU.intHnum(L)
-                                            kyobi = yobi
-                                            sTenaARI.iNM(y, yobi) = 62
+                                            yBack = y
+                                            hh = Sentaku(dd).JYU.intHnum(L)
+                                            hhBack = hh
+                                            sTenaARI.iNM(y, hh) = 62
                                             For j = 1 To gintOBIFLG
-                                                yobi = yobi + 1
-                                                If yobi > gintHour Then
-                                                    yobi = 1
+                                                hh = hh + 1
+                                                If hh > gintHour Then
+                                                    hh = 1
                                                     y = y + 1
                                                     If y > gintDay Then y = 1
                                                 End If
-                                                Do While (gintKihon.iNM(y, yobi) = 0 Or gintKihon.iNM(y, yobi) = 17 Or gintKihon.iNM(y, yobi) = 57)
-                                                    yobi = yobi + 1
-                                                    If yobi > gintHour Then
-                                                        yobi = 1
+                                                Do While (gintKihon.iNM(y, hh) = 0 Or gintKihon.iNM(y, hh) = 17 Or gintKihon.iNM(y, hh) = 57)
+                                                    hh = hh + 1
+                                                    If hh > gintHour Then
+                                                        hh = 1
                                                         y = y + 1
                                                         If y > gintDay Then y = 1
                                                     End If
                                                 Loop
-                                                If sTenaARI.iNM(y, yobi) = 0 Then sTenaARI.iNM(y, yobi) = 34
-                                                kyobi = kyobi - 1
-                                                If kyobi < 1 Then
-                                                    kyobi = gintHour
-                                                    fffL0 = fffL0 - 1
-                                                    If fffL0 < 1 Then fffL0 = gintDay
+                                                If sTenaARI.iNM(y, hh) = 0 Then sTenaARI.iNM(y, hh) = 34
+                                                hhBack = hhBack - 1
+                                                If hhBack < 1 Then
+                                                    hhBack = gintHour
+                                                    yBack = yBack - 1
+                                                    If yBack < 1 Then yBack = gintDay
                                                 End If
-                                                Do While (gintKihon.iNM(fffL0, kyobi) = 0 Or gintKihon.iNM(fffL0, kyobi) = 17 Or gintKihon.iNM(fffL0, kyobi) = 57)
-                                                    kyobi = kyobi - 1
-                                                    If kyobi < 1 Then
-                                                        kyobi = gintHour
-                                                        fffL0 = fffL0 - 1
-                                                        If fffL0 < 1 Then fffL0 = gintDay
+                                                Do While (gintKihon.iNM(yBack, hhBack) = 0 Or gintKihon.iNM(yBack, hhBack) = 17 Or gintKihon.iNM(yBack, hhBack) = 57)
+                                                    hhBack = hhBack - 1
+                                                    If hhBack < 1 Then
+                                                        hhBack = gintHour
+                                                        yBack = yBack - 1
+                                                        If yBack < 1 Then yBack = gintDay
                                                     End If
                                                 Loop
-                                                If sTenaARI.iNM(fffL0, kyobi) = 0 Then sTenaARI.iNM(fffL0, kyobi) = 34
+                                                If sTenaARI.iNM(yBack, hhBack) = 0 Then sTenaARI.iNM(yBack, hhBack) = 34
                                             Next
                                         End If
                                     End If
@@ -452,10 +452,10 @@ Partial Module AIgogo
         ' cntS is reset here because it was used as a loop counter above.
         cntS = 0
         For y = 1 To gintDay
-            For yobi = 1 To gintHour
+            For hh = 1 To gintHour
                 ' Only sTenaARI is checked here, so a period closed in gintKihon still counts if
                 ' its cell in sTenaARI is 0.
-                If sTenaARI.iNM(y, yobi) = 0 Then cntS = cntS + 1
+                If sTenaARI.iNM(y, hh) = 0 Then cntS = cntS + 1
             Next
         Next
 

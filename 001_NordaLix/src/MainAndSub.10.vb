@@ -58,17 +58,17 @@ Partial Module MainAndSub
     Public Sub sComb1Set(ByRef comb1 As System.Windows.Forms.ComboBox, ByVal strA As String)
         Dim frm As Windows.Forms.Form = comb1.FindForm
         Dim ctrl As Windows.Forms.Control
-        Dim bAAA As Boolean, jj As Integer
+        Dim bEnabled As Boolean, jj As Integer
         Dim iTeach As Integer, j As Integer
 
-        bAAA = comb1.Enabled
-        If bAAA = True Then comb1.Enabled = False
+        bEnabled = comb1.Enabled
+        If bEnabled = True Then comb1.Enabled = False
 
         comb1.Items.Clear()
         comb1.Items.Insert(0, "")
 
         jj = 0
-        If Not (gintTeach > 0) Then comb1.Enabled = bAAA : Exit Sub
+        If Not (gintTeach > 0) Then comb1.Enabled = bEnabled : Exit Sub
         For j = 1 To gintTeach
             ' The first teacher's value always takes index 1, even when it is blank. Later blanks
             ' and duplicates are skipped.
@@ -99,7 +99,7 @@ Partial Module MainAndSub
         ' jj is the index of the last item added, so the last distinct value is selected.
         comb1.SelectedIndex = jj
 
-        If bAAA = True Then comb1.Enabled = bAAA
+        If bEnabled = True Then comb1.Enabled = bEnabled
     End Sub
 
     ''' <summary>
@@ -108,17 +108,17 @@ Partial Module MainAndSub
     Public Sub sComb1LSNSet(ByRef comb1 As System.Windows.Forms.ComboBox, ByVal strA As String)
         Dim frm As Windows.Forms.Form = comb1.FindForm
         Dim ctrl As Windows.Forms.Control
-        Dim bAAA As Boolean, jj As Integer
+        Dim bEnabled As Boolean, jj As Integer
         Dim iTeach As Integer, j As Integer
 
-        bAAA = comb1.Enabled
-        If bAAA = True Then comb1.Enabled = False
+        bEnabled = comb1.Enabled
+        If bEnabled = True Then comb1.Enabled = False
 
         comb1.Items.Clear()
         comb1.Items.Insert(0, "")
 
         jj = 0
-        If Not (gintLesson > 0) Then comb1.Enabled = bAAA : Exit Sub
+        If Not (gintLesson > 0) Then comb1.Enabled = bEnabled : Exit Sub
         For j = 1 To gintLesson
             If j = 1 Then
                 comb1.Items.Insert(1, Trim(Lesson(j).strZoku2))
@@ -145,17 +145,17 @@ Partial Module MainAndSub
         Next ctrl
         comb1.SelectedIndex = jj
 
-        If bAAA = True Then comb1.Enabled = bAAA
+        If bEnabled = True Then comb1.Enabled = bEnabled
     End Sub
     ''' <summary>
     ''' The item positions are fixed and match the values given to k. "ほか" is at 16, and grades 7 to
     ''' 9 follow it. A strA that is not in the list selects the blank entry.
     ''' </summary>
     Public Sub sComb2Set(ByRef comb2 As System.Windows.Forms.ComboBox, ByVal strA As String)
-        Dim bAAA As Boolean, k As Integer
+        Dim bEnabled As Boolean, k As Integer
 
-        bAAA = comb2.Enabled
-        If bAAA = True Then comb2.Enabled = False
+        bEnabled = comb2.Enabled
+        If bEnabled = True Then comb2.Enabled = False
 
         comb2.Items.Clear()
         comb2.Items.Insert(0, "")
@@ -205,7 +205,7 @@ Partial Module MainAndSub
 
         comb2.SelectedIndex = k
 
-        If bAAA = True Then comb2.Enabled = bAAA
+        If bEnabled = True Then comb2.Enabled = bEnabled
     End Sub
 
     Public Sub sComb2Set(ByRef comb2 As System.Windows.Forms.DataGridViewComboBoxColumn, ByVal strA As String)
@@ -267,17 +267,17 @@ Partial Module MainAndSub
     Public Sub sComb3Set(ByRef comb3 As System.Windows.Forms.ComboBox, ByVal strA As String)
         Dim frm As Windows.Forms.Form = comb3.FindForm
         Dim ctrl As Windows.Forms.Control
-        Dim bAAA As Boolean, jj As Integer
+        Dim bEnabled As Boolean, jj As Integer
         Dim iTeach As Integer, j As Integer
 
-        bAAA = comb3.Enabled
-        If bAAA = True Then comb3.Enabled = False
+        bEnabled = comb3.Enabled
+        If bEnabled = True Then comb3.Enabled = False
 
         comb3.Items.Clear()
         comb3.Items.Insert(0, "")
 
         jj = 0
-        If Not (gintTeach > 0) Then comb3.Enabled = bAAA : Exit Sub
+        If Not (gintTeach > 0) Then comb3.Enabled = bEnabled : Exit Sub
         For j = 1 To gintTeach
             If j = 1 Then
                 comb3.Items.Insert(1, Trim(Teach(j).strZoku4))
@@ -304,7 +304,7 @@ Partial Module MainAndSub
         Next ctrl
         comb3.SelectedIndex = jj
 
-        If bAAA = True Then comb3.Enabled = bAAA
+        If bEnabled = True Then comb3.Enabled = bEnabled
     End Sub
     Public Function fSTRNW(ByVal strAA As String, ByVal iNN As Integer) As String
         Dim strB As String

@@ -271,18 +271,18 @@ Partial Module MainAndSub
     ''' </summary>
     Public Function fstriNMComp(ByRef InTBL As tbl1416) As String
         Dim strFilelist As String = ""
-        Dim myiA As Integer = 0
-        Dim myiB As Integer
-        For myiA = 0 To gintDay
-            myiB = 0
-            For myiB = 0 To gintHour
-                strFilelist = strFilelist & Format(InTBL.iNM(myiA, myiB), "00")
+        Dim iDD As Integer = 0
+        Dim iHH As Integer
+        For iDD = 0 To gintDay
+            iHH = 0
+            For iHH = 0 To gintHour
+                strFilelist = strFilelist & Format(InTBL.iNM(iDD, iHH), "00")
             Next
             strFilelist = strFilelist & "-"
         Next
         strFilelist = strFilelist & "CJ"
-        For myiB = 0 To 16
-            strFilelist = strFilelist & Format(InTBL.iNM(0, myiB), "00")
+        For iHH = 0 To 16
+            strFilelist = strFilelist & Format(InTBL.iNM(0, iHH), "00")
         Next
         Return strFilelist
     End Function

@@ -2697,7 +2697,7 @@ Module TENAOSI
         TesuCNT += 1 : ItteCount += 1
         gintUpdateFlg = 1
         Dim K As Integer, i As Integer, j As Integer
-        Dim eeaa As Integer
+        Dim jj As Integer
         If JisyuSJ = 0 Then 'Class クラス
             sItteJ(0)
             K = 0
@@ -2752,14 +2752,14 @@ Module TENAOSI
         ElseIf JisyuSJ = 1 Then '授業を対象とした分割
             sItteJ(0)
             K = JisyuJJ
-            eeaa = JisyuJJ : j = JisyuJnum : i = 0
+            jj = JisyuJJ : j = JisyuJnum : i = 0
             ' Takes the chosen piece out of JisyuDD and JisyuHH before any split.
-            AIgogo.sJOutTujyo(eeaa, j, i, JisyuDD, JisyuHH)
+            AIgogo.sJOutTujyo(jj, j, i, JisyuDD, JisyuHH)
             ' A lesson with more than one piece is split, and the teacher change below goes to
             ' lesson gintJyugyo. A one-piece lesson is changed in place.
             If JUGYO(JisyuJJ).JYU.numMAX > 1 Then
-                eeaa = JisyuJJ
-                MainAndSub.fJSplit(eeaa, JisyuJnum)
+                jj = JisyuJJ
+                MainAndSub.fJSplit(jj, JisyuJnum)
                 K = gintJyugyo
             End If
 

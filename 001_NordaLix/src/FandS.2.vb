@@ -7,7 +7,7 @@ Partial Module FandS
         NIcn = Icon.FromHandle(DIcn.Clone(New Rectangle(0, 0, SystemInformation.CursorSize.Width, SystemInformation.CursorSize.Height), Imaging.PixelFormat.DontCare).GetHicon)
 
         Dim g As Graphics
-        g = Graphics.FromImage(CType(DIcn, Image))
+        g = Graphics.FromImage(DIcn)
         ' CInt(True) is -1 in VB, so Abs(...) * 2 adds 2 only when a tenth of the cursor width is
         ' zero or less. A 32-pixel cursor gives a 3.2 pen with nothing added.
         Dim p As Pen = New Pen(Brushes.Red, SystemInformation.CursorSize.Width / 10 + Math.Abs(CInt(SystemInformation.CursorSize.Width / 10 <= 0)) * 2)

@@ -557,13 +557,13 @@ Module 定義
         ''' and gives an empty array.
         ''' </summary>
         Public Function ConvertToJyugyo(ByRef FromIndex As Short, ByVal ToIndex As Short) As tblJYUGYO()
-            If CType(ToIndex - FromIndex, Short) < 0 Then
+            If ToIndex - FromIndex < 0 Then
                 Return Nothing
             Else
                 If FromIndex = 0 Then FromIndex = 1
                 ' New tblJYUGYO(n) {} has n + 1 slots, so the size is ToIndex - FromIndex + 1,
                 ' taken after FromIndex was raised.
-                Dim retJYUGYO() As tblJYUGYO = Array.ConvertAll(Of tblJYUGYO, tblJYUGYO)(New tblJYUGYO(CType(ToIndex - FromIndex, Short)) {}, Function() New tblJYUGYO(True))
+                Dim retJYUGYO() As tblJYUGYO = Array.ConvertAll(Of tblJYUGYO, tblJYUGYO)(New tblJYUGYO(ToIndex - FromIndex) {}, Function() New tblJYUGYO(True))
                 Dim nowIndex As Short
                 For n = FromIndex To ToIndex
                     retJYUGYO(nowIndex).CRLT = Me.CRLT(n).Clones

@@ -249,7 +249,7 @@ Module AINext
         Dim teachjyu As Boolean = True
 
         Dim JPT, i, LL1, LL2, LL3, kb, jpt2, LL0, iHH3, ka, Lc, Cc2, sJPT, iMaxKoma, LL5, jpt3, iHH2, iHH4 As Integer
-        Dim ktt As Boolean
+        Dim isSourceSlot As Boolean
         Dim BOOL As Boolean
 
         For iHH2 = 1 To 定義.gintHour
@@ -265,7 +265,7 @@ Module AINext
                 End If
                 ' IsThis62 is evaluated once per slot. Its result switches off the neighbour
                 ' checks below unless TenaLEVEL is above 1.
-                ktt = TenaTeian.IsThis62(jLen, iHH2, iDD)
+                isSourceSlot = TenaTeian.IsThis62(jLen, iHH2, iDD)
 
                 '20160315
                 If 定義.gintKihon.iNM(iDD, iHH3) = 0 OrElse 定義.gintKihon.iNM(iDD, iHH3) = 17 _
@@ -287,7 +287,7 @@ Module AINext
                 If 定義.gintTCLSRen > 0 Then
                     '20160222
                     If iHH2 > 1 AndAlso iHH2 - 1 <> 定義.gintHiruyasumi Then
-                        If 定義.InTeach(TT).DDHH(iDD, iHH2 - 1).intNum(0) > 0 AndAlso (Not ktt OrElse TENAOSI.TenaLEVEL > 1) Then
+                        If 定義.InTeach(TT).DDHH(iDD, iHH2 - 1).intNum(0) > 0 AndAlso (Not isSourceSlot OrElse TENAOSI.TenaLEVEL > 1) Then
                             ' For a regular lesson of the same class in the previous period,
                             ' 38 is set unless that entry is this same lesson JJ with piece
                             ' jnum. For an elective, 38 is set when any member has this
@@ -320,7 +320,7 @@ Module AINext
 
                     '20160222
                     If iHH2 + jLen - 1 < 定義.gintHour AndAlso Not iHH2 + jLen + jnum - knum = 定義.gintHiruyasumi + 1 Then
-                        If 定義.InTeach(TT).DDHH(iDD, iHH2 + jLen + jnum - knum).intNum(0) > 0 AndAlso (Not ktt OrElse TENAOSI.TenaLEVEL > 1) Then
+                        If 定義.InTeach(TT).DDHH(iDD, iHH2 + jLen + jnum - knum).intNum(0) > 0 AndAlso (Not isSourceSlot OrElse TENAOSI.TenaLEVEL > 1) Then
                             Select Case 定義.InTeach2(TT).DDHH(iDD, iHH2 + jLen + jnum - knum).intHOPT(1)
                                 Case 10 To 13, 20 To 23
                                     '自習室又は学生が一緒になる
@@ -381,14 +381,14 @@ Module AINext
                             Select Case 定義.InClass2(CC).DDHH(iDD, iHH2 - 1).intHOPT(1)
                                 Case 10 To 13, 20 To 23
                                     '文系・理系が一緒になる
-                                    If 定義.Lesson(定義.JUGYO(定義.InClass(CC).DDHH(iDD, iHH2 - 1).intNum(1)).CRLT.intL).strZoku2 = 定義.Lesson(LL).strZoku2 AndAlso (Not ktt OrElse TENAOSI.TenaLEVEL > 1) Then
+                                    If 定義.Lesson(定義.JUGYO(定義.InClass(CC).DDHH(iDD, iHH2 - 1).intNum(1)).CRLT.intL).strZoku2 = 定義.Lesson(LL).strZoku2 AndAlso (Not isSourceSlot OrElse TENAOSI.TenaLEVEL > 1) Then
                                         If INM(iDD, iHH2) <> 62 Then INM(iDD, iHH2) = 42
                                     End If
                                 Case 30 To 33, 40 To 43
                                     jpt3 = 定義.InClass(CC).DDHH(iDD, iHH2 - 1).intNum(1)
                                     For JPT = 1 To 定義.Sentaku(jpt3).intCRLTMAX
                                         If 定義.Sentaku(jpt3).CRLT(JPT).intC = CC Then
-                                            If 定義.Lesson(定義.Sentaku(jpt3).CRLT(JPT).intL).strZoku2 = 定義.Lesson(LL).strZoku2 AndAlso (Not ktt OrElse TENAOSI.TenaLEVEL > 1) Then
+                                            If 定義.Lesson(定義.Sentaku(jpt3).CRLT(JPT).intL).strZoku2 = 定義.Lesson(LL).strZoku2 AndAlso (Not isSourceSlot OrElse TENAOSI.TenaLEVEL > 1) Then
                                                 If INM(iDD, iHH2) <> 62 Then
                                                     INM(iDD, iHH2) = 42
                                                     Exit For

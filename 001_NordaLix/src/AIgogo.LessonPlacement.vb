@@ -6,7 +6,7 @@ Partial Module AIgogo
         ' A Static local is set from gintNOKORI only on the first call. After that it holds the
         ' remaining count seen at the end of the previous pass, so sJSSETALL runs only when that
         ' count has changed.
-        Static et As Integer = 定義.gintNOKORI
+        Static previousNokori As Integer = 定義.gintNOKORI
 
         '1,2,3に上げられる場合の時だけ1限目から上げにいくので
         '2日目からは指定数<曜日日数となって通常の上げが行われている
@@ -446,12 +446,12 @@ Partial Module AIgogo
                     End If
                 End If
             Next
-            ' et is updated after each pass, so sJSSETALL(False) runs here and again at the end
+            ' previousNokori is updated after each pass, so sJSSETALL(False) runs here and again at the end
             ' only for passes that changed gintNOKORI.
-            If et <> 定義.gintNOKORI Then
+            If previousNokori <> 定義.gintNOKORI Then
                 sJSSETALL(False)
             End If
-            et = 定義.gintNOKORI
+            previousNokori = 定義.gintNOKORI
         End If
 
         ' The final pass runs for every sGoFlg, in mode 5, with no day-11 pairing, no moving of
@@ -619,10 +619,10 @@ Partial Module AIgogo
         TeachTeNaMode = w
         定義.gintSIKO = saveSIKO
 
-        If et <> 定義.gintNOKORI Then
+        If previousNokori <> 定義.gintNOKORI Then
             sJSSETALL(False)
         End If
-        et = 定義.gintNOKORI
+        previousNokori = 定義.gintNOKORI
         Return e
 
     End Function

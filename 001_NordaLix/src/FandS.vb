@@ -4,15 +4,15 @@ Partial Public Module FandS
     Public CurBring As Cursor
 
     Public Function ClsP(ByVal PicBox As PictureBox) As Boolean
-        Dim br As Boolean
+        Dim imageMade As Boolean
         ' A Bitmap cannot have a zero dimension, so a collapsed box keeps its old image and the
         ' function returns False.
         If PicBox.Width > 0 AndAlso PicBox.Height > 0 Then
             PicBox.Image = New Bitmap(PicBox.Width, PicBox.Height)
-            br = True
+            imageMade = True
         End If
 
-        Return br
+        Return imageMade
 
     End Function
     ''' <summary>

@@ -573,9 +573,9 @@ Module ItteModosi
 ' failing statement. The counter is Static, so it carries across calls until one of the reset
 ' paths below runs.
 ErrItteK:
-        Static qs As Integer
-        qs = qs + 1
-        If qs < 5 Then
+        Static retryCount As Integer
+        retryCount = retryCount + 1
+        If retryCount < 5 Then
             Err.Clear()
             Resume
         End If
@@ -585,13 +585,13 @@ ErrItteK:
         If mMflg = 0 Then
             Select Case MsgBox("メモリ不足で一手戻しの記憶領域が確保できません。古い手順を無効にしますか？　「いいえ」で再実行します。", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "作業領域が不足しました")
                 Case MsgBoxResult.Yes
-                    qs = 0
+                    retryCount = 0
                     Err.Clear()
                     i = 1
                     mMflg = 1
                     Resume Next
                 Case MsgBoxResult.No
-                    qs = 0
+                    retryCount = 0
                     Err.Clear()
                     Resume
                 Case Else
@@ -601,7 +601,7 @@ ErrItteK:
         ' mMflg is already 1 here, so no question is asked. Resume Next continues after the
         ' failing statement; if that statement was inside the retry loop, the loop sees i = 1,
         ' trims the oldest step and allocates again.
-        qs = 0
+        retryCount = 0
         Err.Clear()
         i = 1
         Resume Next
@@ -753,29 +753,29 @@ ErrItteK:
         ItteJNUMAX = ItteJNUM
         Exit Sub
 ErrItteO:
-        Static qt As Integer
-        qt = qt + 1
-        If qt < 5 Then
+        Static retryCount As Integer
+        retryCount = retryCount + 1
+        If retryCount < 5 Then
             Err.Clear()
             Resume
         End If
         If mMflg = 0 Then
             Select Case MsgBox("メモリ不足で一手戻しの記憶領域が確保できません。古い手順を無効にしますか？　「いいえ」で再実行します。", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "作業領域が不足しました")
                 Case MsgBoxResult.Yes
-                    qt = 0
+                    retryCount = 0
                     Err.Clear()
                     i = 1
                     mMflg = 1
                     Resume Next
                 Case MsgBoxResult.No
-                    qt = 0
+                    retryCount = 0
                     Err.Clear()
                     Resume
                 Case Else
                     Exit Sub
             End Select
         End If
-        qt = 0
+        retryCount = 0
         Err.Clear()
         i = 1
         Resume Next
@@ -893,29 +893,29 @@ ErrItteO:
         ItteJNUMAX = ItteJNUM
         Exit Sub
 ErrItteC:
-        Static qu As Integer
-        qu = qu + 1
-        If qu < 5 Then
+        Static retryCount As Integer
+        retryCount = retryCount + 1
+        If retryCount < 5 Then
             Err.Clear()
             Resume
         End If
         If mMflg = 0 Then
             Select Case MsgBox("メモリ不足で一手戻しの記憶領域が確保できません。古い手順を無効にしますか？　「いいえ」で再実行します。", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "作業領域が不足しました")
                 Case MsgBoxResult.Yes
-                    qu = 0
+                    retryCount = 0
                     Err.Clear()
                     i = 1
                     mMflg = 1
                     Resume Next
                 Case MsgBoxResult.No
-                    qu = 0
+                    retryCount = 0
                     Err.Clear()
                     Resume
                 Case Else
                     Exit Sub
             End Select
         End If
-        qu = 0
+        retryCount = 0
         Err.Clear()
         i = 1
         Resume Next
@@ -1031,29 +1031,29 @@ ErrItteC:
         ItteJNUMAX = ItteJNUM
         Exit Sub
 ErrItteR:
-        Static qv As Integer
-        qv = qv + 1
-        If qv < 5 Then
+        Static retryCount As Integer
+        retryCount = retryCount + 1
+        If retryCount < 5 Then
             Err.Clear()
             Resume
         End If
         If mMflg = 0 Then
             Select Case MsgBox("メモリ不足で一手戻しの記憶領域が確保できません。古い手順を無効にしますか？　「いいえ」で再実行します。", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "作業領域が不足しました")
                 Case MsgBoxResult.Yes
-                    qv = 0
+                    retryCount = 0
                     Err.Clear()
                     i = 1
                     mMflg = 1
                     Resume Next
                 Case MsgBoxResult.No
-                    qv = 0
+                    retryCount = 0
                     Err.Clear()
                     Resume
                 Case Else
                     Exit Sub
             End Select
         End If
-        qv = 0
+        retryCount = 0
         Err.Clear()
         i = 1
         Resume Next
@@ -1166,29 +1166,29 @@ ErrItteR:
         ItteJNUMAX = ItteJNUM
         Exit Sub
 ErrItteL:
-        Static qw As Integer
-        qw = qw + 1
-        If qw < 5 Then
+        Static retryCount As Integer
+        retryCount = retryCount + 1
+        If retryCount < 5 Then
             Err.Clear()
             Resume
         End If
         If mMflg = 0 Then
             Select Case MsgBox("メモリ不足で一手戻しの記憶領域が確保できません。古い手順を無効にしますか？　「いいえ」で再実行します。", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "作業領域が不足しました")
                 Case MsgBoxResult.Yes
-                    qw = 0
+                    retryCount = 0
                     Err.Clear()
                     i = 1
                     mMflg = 1
                     Resume Next
                 Case MsgBoxResult.No
-                    qw = 0
+                    retryCount = 0
                     Err.Clear()
                     Resume
                 Case Else
                     Exit Sub
             End Select
         End If
-        qw = 0
+        retryCount = 0
         Err.Clear()
         i = 1
         Resume Next
@@ -1301,29 +1301,29 @@ ErrItteL:
         ItteJNUMAX = ItteJNUM
         Exit Sub
 ErrItteT:
-        Static qx As Integer
-        qx = qx + 1
-        If qx < 5 Then
+        Static retryCount As Integer
+        retryCount = retryCount + 1
+        If retryCount < 5 Then
             Err.Clear()
             Resume
         End If
         If mMflg = 0 Then
             Select Case MsgBox("メモリ不足で一手戻しの記憶領域が確保できません。古い手順を無効にしますか？　「いいえ」で再実行します。", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "作業領域が不足しました")
                 Case MsgBoxResult.Yes
-                    qx = 0
+                    retryCount = 0
                     Err.Clear()
                     i = 1
                     mMflg = 1
                     Resume Next
                 Case MsgBoxResult.No
-                    qx = 0
+                    retryCount = 0
                     Err.Clear()
                     Resume
                 Case Else
                     Exit Sub
             End Select
         End If
-        qx = 0
+        retryCount = 0
         Err.Clear()
         i = 1
         Resume Next
@@ -1417,29 +1417,29 @@ ErrItteT:
         ItteJNUMAX = ItteJNUM
         Exit Sub
 ErrItteS:
-        Static qy As Integer
-        qy = qy + 1
-        If qy < 5 Then
+        Static retryCount As Integer
+        retryCount = retryCount + 1
+        If retryCount < 5 Then
             Err.Clear()
             Resume
         End If
         If mMflg = 0 Then
             Select Case MsgBox("メモリ不足で一手戻しの記憶領域が確保できません。古い手順を無効にしますか？　「いいえ」で再実行します。", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "作業領域が不足しました")
                 Case MsgBoxResult.Yes
-                    qy = 0
+                    retryCount = 0
                     Err.Clear()
                     i = 1
                     mMflg = 1
                     Resume Next
                 Case MsgBoxResult.No
-                    qy = 0
+                    retryCount = 0
                     Err.Clear()
                     Resume
                 Case Else
                     Exit Sub
             End Select
         End If
-        qy = 0
+        retryCount = 0
         Err.Clear()
         i = 1
         Resume Next
@@ -1533,29 +1533,29 @@ ErrItteS:
         ItteJNUMAX = ItteJNUM
         Exit Sub
 ErrItteJ:
-        Static qz As Integer
-        qz = qz + 1
-        If qz < 5 Then
+        Static retryCount As Integer
+        retryCount = retryCount + 1
+        If retryCount < 5 Then
             Err.Clear()
             Resume
         End If
         If mMflg = 0 Then
             Select Case MsgBox("メモリ不足で一手戻しの記憶領域が確保できません。古い手順を無効にしますか？　「いいえ」で再実行します。", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "作業領域が不足しました")
                 Case MsgBoxResult.Yes
-                    qz = 0
+                    retryCount = 0
                     Err.Clear()
                     i = 1
                     mMflg = 1
                     Resume Next
                 Case MsgBoxResult.No
-                    qz = 0
+                    retryCount = 0
                     Err.Clear()
                     Resume
                 Case Else
                     Exit Sub
             End Select
         End If
-        qz = 0
+        retryCount = 0
         Err.Clear()
         i = 1
         Resume Next

@@ -111,14 +111,14 @@ Partial Module MainAndSub
     End Sub
 
     '再描画
-    Dim rb As Boolean
+    Dim paintAllRunning As Boolean
     Public Sub sfrmPaintALLnMe(ByRef Meform As Form)
-        ' rb blocks re-entry: a repaint routine below may call back into this Sub, and without the
+        ' paintAllRunning blocks re-entry: a repaint routine below may call back into this Sub, and without the
         ' flag the windows would redraw each other endlessly.
-        If rb = True Then Exit Sub
+        If paintAllRunning = True Then Exit Sub
         On Error GoTo 0
 
-        rb = True
+        paintAllRunning = True
         Dim fo
         For Each fo In My.Forms.mdi2019.MdiChildren
 
@@ -131,17 +131,17 @@ Partial Module MainAndSub
 
             End If
         Next
-        rb = False
+        paintAllRunning = False
         ' Keep the calling window on top after the others redraw.
         Meform.BringToFront()
     End Sub
-    Dim rc As Boolean
+    Dim enableAllRunning As Boolean
     Public Sub sfrmEnableALLnMe(ByRef Meform As Form, ByRef BTorF As Boolean)
 
-        ' rc stops nested enable or disable passes.
-        If rc = True Then Exit Sub
+        ' enableAllRunning stops nested enable or disable passes.
+        If enableAllRunning = True Then Exit Sub
 
-        rc = True
+        enableAllRunning = True
         Dim fo
         For Each fo In My.Forms.mdi2019.MdiChildren
 
@@ -153,7 +153,7 @@ Partial Module MainAndSub
         Next
 
         Meform.BringToFront()
-        rc = False
+        enableAllRunning = False
     End Sub
 
 

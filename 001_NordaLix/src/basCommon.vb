@@ -22,7 +22,7 @@ Module basCommon
         End If
     End Function
 
-    Private ez As Integer
+    Private waitCount As Integer
     ''' <summary>
     ''' Calls nest: WaitCursor adds one and Default removes one, floored at zero. Two waits then one
     ''' default keep the wait cursor.
@@ -30,17 +30,17 @@ Module basCommon
     Public Sub SetMousePtr(ByRef intMousePtr As Cursor)
         Select Case intMousePtr
             Case Cursors.WaitCursor
-                ez += 1
+                waitCount += 1
             Case Cursors.Default
-                ez -= 1
-                If ez < 0 Then ez = 0
+                waitCount -= 1
+                If waitCount < 0 Then waitCount = 0
             Case Else
                 ' Other cursors show at once without touching the count.
                 Cursor.Current = intMousePtr
                 Exit Sub
         End Select
 
-        If ez > 0 Then
+        If waitCount > 0 Then
             Cursor.Current = Cursors.WaitCursor
         Else
             Cursor.Current = Cursors.Default

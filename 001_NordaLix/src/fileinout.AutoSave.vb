@@ -2,31 +2,31 @@ Imports System.IO
 Imports System.Text
 
 Module fileinout
-    Private fj As Boolean
-    Private fk As Boolean
+    Private autoSaveRunning As Boolean
+    Private tempWriteRunning As Boolean
     Public Sub subSaveAuto()
         Dim strPath As String
         If gintDAME > 0 Then Exit Sub
         strPath = GetSetting("nordaLixT", "OPTION", "SAVEPATH", System.Environment.GetFolderPath(System.Environment.SpecialFolder.Desktop) & "\自動バックアップ.ide")
-        If fj = True Then Exit Sub
-        fj = True
+        If autoSaveRunning = True Then Exit Sub
+        autoSaveRunning = True
         If Directory.Exists(Path.GetDirectoryName(strPath)) = False Then
             MsgBox("自動バックアップ先のフォルダを参照できません。自動バックアップ先を指定しなおしてください。")
-            fj = False
+            autoSaveRunning = False
             Exit Sub
         End If
         mdi2019.menuFile.Text = "自動バックアップ中"
         DefinitionOfL.funPutIdeFile(strPath)
-        fj = False
+        autoSaveRunning = False
         mdi2019.menuFile.Text = "ファイル(&F)"
 
     End Sub
     Public Function FunTempWrite() As String
         Dim Body As String
-        If fk = True Then
+        If tempWriteRunning = True Then
             Return ""
         End If
-        fk = True
+        tempWriteRunning = True
         Try
             GBolTextFile = False
             gintPrinter = True
@@ -35,11 +35,11 @@ Module fileinout
             GObjTextReader = New StreamReader(TempFileN, Encoding.Default, False)
             Body = GObjTextReader.ReadToEnd()
             GObjTextReader.Close()
-            fk = False
+            tempWriteRunning = False
             FunTempWrite = Body
         Catch ex As Exception
             If GObjTextReader Is Nothing = False Then GObjTextReader.Close()
-            fk = False
+            tempWriteRunning = False
             FunTempWrite = ""
         End Try
     End Function

@@ -25,8 +25,8 @@ Partial Module fileinout
         funGetIdeFile2 = 1
         ' This is a reentry guard. A call made while another load is running returns 1 without
         ' touching the file.
-        If fn Then Exit Function
-        fn = True
+        If getIdeFile2Running Then Exit Function
+        getIdeFile2Running = True
         On Error GoTo sub_err
         '2002/10/15
         sChkClass = gintClass
@@ -803,9 +803,9 @@ Partial Module fileinout
         ReDim Preserve gintSELLesson(gintLesson + 1)
         ReDim Preserve gintSELTeach(gintTeach + 1)
 
-        ' fn must be cleared here and on the error exit. Otherwise every later call would stop
+        ' getIdeFile2Running must be cleared here and on the error exit. Otherwise every later call would stop
         ' at the guard and return 1.
-        fn = False
+        getIdeFile2Running = False
         Exit Function
 sub_err:
         funGetIdeFile2 = Err.Number
@@ -867,7 +867,7 @@ sub_err:
         End Select
 
         If sFN <> 0 Then FileClose(sFN)
-        fn = False
+        getIdeFile2Running = False
     End Function
 
     ' 件数はファイルの長さを超えることはない

@@ -29,10 +29,10 @@ Partial Module fileinout
 		'完了フラグをたてる
 		funGetIdeFile3 = 1
 		' Calls made while a load is in progress return 1 without touching the file or the tables.
-		If fm = True Then
+		If getIdeFile3Running = True Then
 			Exit Function
 		End If
-		fm = True
+		getIdeFile3Running = True
 		
 		subSetOptReg()
 		wkOptRegFormat = gstrOptReg
@@ -886,11 +886,11 @@ Partial Module fileinout
         End If
 
 
-        fm = False
+        getIdeFile3Running = False
         Exit Function
 fHndErrorHandler:
-        ' fm is cleared so that the next call is not blocked by the guard.
-        fm = False
+        ' getIdeFile3Running is cleared so that the next call is not blocked by the guard.
+        getIdeFile3Running = False
         funGetIdeFile3 = Err.Number
         Select Case Err.Number
             Case 53 'ファイルが見つかりません。
@@ -959,7 +959,7 @@ fHndErrorHandler:
             FileClose(wkIntHead)
         End If
 
-        fm = False
+        getIdeFile3Running = False
         Exit Function
     End Function
 

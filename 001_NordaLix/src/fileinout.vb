@@ -203,8 +203,8 @@ file_lineinput_error:
 	End Sub
 
     Private fl As Boolean
-	Private fm As Boolean
-    Private fn As Boolean
+	Private getIdeFile3Running As Boolean
+    Private getIdeFile2Running As Boolean
 
 	Public Sub subClassGet(ByVal sFilename As String, ByVal iR As Integer)
 		Dim lngFT As Integer

@@ -149,11 +149,11 @@ Partial Friend Class fmdcPrnFrm12
 	End Sub
 
     ''' <summary>
-    ''' rv and rw are one-shot warning flags. rx, ry, rz and sa stop the enter and leave handlers
+    ''' teacherMsgShown and classMsgShown are one-shot warning flags. txtSenPrin1EnterRunning, txtSenPrin1LeaveRunning, txtSenPrin2EnterRunning and txtSenPrin2LeaveRunning stop the enter and leave handlers
     ''' from re-entering themselves.
     ''' </summary>
-    Private rv, rw As Integer
-    Private rx, ry, rz, sa As Boolean
+    Private teacherMsgShown, classMsgShown As Integer
+    Private txtSenPrin1EnterRunning, txtSenPrin1LeaveRunning, txtSenPrin2EnterRunning, txtSenPrin2LeaveRunning As Boolean
     Private Sub chkSenPrn1_CheckStateChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
 
         Dim Index As Integer = eventSender.Tag
@@ -166,14 +166,14 @@ Partial Friend Class fmdcPrnFrm12
                 ' A new entry needs a free number. When the highest number already equals the
                 ' total, no number is assigned.
                 If prin.gintPrnTjunMax >= 定義.gintTeach + prin.gintPrnCjunMax Then
-                    ' rv shows the warning once per run of failed ticks, so ticking many boxes at
+                    ' teacherMsgShown shows the warning once per run of failed ticks, so ticking many boxes at
                     ' once gives one message. The next successful tick rearms it.
-                    If rv = 0 Then
+                    If teacherMsgShown = 0 Then
                         MsgBox("印刷の番号指定に欠番があります。一度全解除をおこなってから指定してください。", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "印刷順のエラー")
-                        rv = 1
+                        teacherMsgShown = 1
                     End If
                 Else
-                    rv = 0
+                    teacherMsgShown = 0
                     ' A newly ticked entry goes to the end of the order.
                     prin.gintPrnTjunMax = prin.gintPrnTjunMax + 1
                     prin.gintPrnOptTeach2(Index).iJUN = prin.gintPrnTjunMax
@@ -196,12 +196,12 @@ Partial Friend Class fmdcPrnFrm12
                 txtSenPrin2(Index).Text = Trim(Str(prin.gintPrnOptClass2(Index).iJUN))
             Else
                 If prin.gintPrnCjunMax >= 定義.gintClass Then
-                    If rw = 0 Then
+                    If classMsgShown = 0 Then
                         MsgBox("印刷の番号指定に欠番があります。一度全解除をおこなってから指定してください。", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "印刷順のエラー")
-                        rw = 1
+                        classMsgShown = 1
                     End If
                 Else
-                    rw = 0
+                    classMsgShown = 0
                     prin.gintPrnCjunMax = prin.gintPrnCjunMax + 1
                     prin.gintPrnOptClass2(Index).iJUN = prin.gintPrnCjunMax
                     txtSenPrin2(Index).Text = Trim(Str(prin.gintPrnOptClass2(Index).iJUN))
@@ -828,8 +828,8 @@ Partial Friend Class fmdcPrnFrm12
     Private Sub txtSenPrin1_Enter(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
 
         Dim Index As Integer = eventSender.Tag
-        If rx = True Then Exit Sub
-        rx = True
+        If txtSenPrin1EnterRunning = True Then Exit Sub
+        txtSenPrin1EnterRunning = True
         ' Entering an empty box ticks it, so it gets the next number first.
         If txtSenPrin1(Index).Text = "" Then chkSenPrn1(Index).CheckState = CheckState.Checked
         ' The accept and cancel buttons are cleared while editing, so Enter and Esc reach KeyPress
@@ -837,7 +837,7 @@ Partial Friend Class fmdcPrnFrm12
         Me.AcceptButton = Nothing
         Me.CancelButton = Nothing
         Text_Sel(txtSenPrin1(Index))
-        rx = False
+        txtSenPrin1EnterRunning = False
         System.Windows.Forms.Application.DoEvents()
 
     End Sub
@@ -868,8 +868,8 @@ Partial Friend Class fmdcPrnFrm12
     Private Sub txtSenPrin1_Leave(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
 
         Dim Index As Integer = eventSender.Tag
-        If ry = True Then Exit Sub
-        ry = True
+        If txtSenPrin1LeaveRunning = True Then Exit Sub
+        txtSenPrin1LeaveRunning = True
         ' vbNarrow turns full-width digits into ASCII so Val can read them.
         txtSenPrin1(Index).Text = StrConv(txtSenPrin1(Index).Text, vbNarrow)
         ' Clearing the number unticks the entry, which removes it and closes the gap.
@@ -888,7 +888,7 @@ Partial Friend Class fmdcPrnFrm12
         End If
         Me.AcceptButton = comSenPrn1(0)
         Me.CancelButton = comSenPrn1(1)
-        ry = False
+        txtSenPrin1LeaveRunning = False
         System.Windows.Forms.Application.DoEvents()
 
     End Sub
@@ -896,13 +896,13 @@ Partial Friend Class fmdcPrnFrm12
     Private Sub txtSenPrin2_Enter(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
 
         Dim Index As Integer = eventSender.Tag
-        If rz = True Then Exit Sub
-        rz = True
+        If txtSenPrin2EnterRunning = True Then Exit Sub
+        txtSenPrin2EnterRunning = True
         If txtSenPrin2(Index).Text = "" Then chkSenPrn2(Index).CheckState = CheckState.Checked
         Me.AcceptButton = Nothing
         Me.CancelButton = Nothing
         Text_Sel(txtSenPrin2(Index))
-        rz = False
+        txtSenPrin2EnterRunning = False
         System.Windows.Forms.Application.DoEvents()
 
     End Sub
@@ -931,8 +931,8 @@ Partial Friend Class fmdcPrnFrm12
 	Private Sub txtSenPrin2_Leave(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
 
 		Dim Index As Integer = eventSender.Tag
-		If sa = True Then Exit Sub
-		sa = True
+		If txtSenPrin2LeaveRunning = True Then Exit Sub
+		txtSenPrin2LeaveRunning = True
 		txtSenPrin2(Index).Text = StrConv(txtSenPrin2(Index).Text, vbNarrow)
 			If txtSenPrin2(Index).Text = "" Then
 				chkSenPrn2(Index).CheckState = CheckState.Unchecked
@@ -949,7 +949,7 @@ Partial Friend Class fmdcPrnFrm12
 			End If
         Me.AcceptButton = comSenPrn1(0)
         Me.CancelButton = comSenPrn1(1)
-		sa = False
+		txtSenPrin2LeaveRunning = False
 		System.Windows.Forms.Application.DoEvents()
 
 	End Sub

@@ -471,16 +471,16 @@ Friend Class fmdcPrnFrm2
     End Sub
 
 
-    Private sc As Boolean
+    Private enterRunning As Boolean
     Private Sub txtSenPrin_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 
         Dim Index As Integer = eventSender.Tag
 
-        ' sc stops re-entry while this handler changes the check state and selection.
-        If sc = True Then
+        ' enterRunning stops re-entry while this handler changes the check state and selection.
+        If enterRunning = True Then
             Return
         End If
-        sc = True
+        enterRunning = True
 
         ' An empty box on entry checks the class so it gets the next free number.
         If txtSenPrin(Index).Text = "" Then chkSenPrn2(Index).CheckState = 1
@@ -489,7 +489,7 @@ Friend Class fmdcPrnFrm2
         Me.AcceptButton = Nothing
         Me.CancelButton = Nothing
         Call Text_Sel(txtSenPrin(Index))
-        sc = False
+        enterRunning = False
     End Sub
 
     Private Sub txtSenPrin_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
@@ -521,15 +521,15 @@ Friend Class fmdcPrnFrm2
 
     End Sub
 
-    Private sd As Boolean
+    Private leaveRunning As Boolean
     Private Sub txtSenPrin_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 
         Dim Index As Integer = eventSender.Tag
 
-        If sd = True Then
+        If leaveRunning = True Then
             Return
         End If
-        sd = True
+        leaveRunning = True
 
         '========半角に============
         txtSenPrin(Index).Text = StrConv(txtSenPrin(Index).Text, vbNarrow)
@@ -550,7 +550,7 @@ Friend Class fmdcPrnFrm2
 
         Me.AcceptButton = comSenPrn2(0)
         Me.CancelButton = comSenPrn2(1)
-        sd = False
+        leaveRunning = False
     End Sub
 
     Private Sub fmdcPrnFrm2_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed

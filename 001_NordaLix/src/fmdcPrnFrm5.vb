@@ -328,18 +328,18 @@ Friend Class fmdcPrnFrm5
 		End If
 	End Sub
 
-	Private sc As Boolean
+	Private enterRunning As Boolean
 	Private Sub txtSenPrin_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		Dim Index As Integer = eventSender.Tag
-		If sc = True Then Return
-		sc = True
+		If enterRunning = True Then Return
+		enterRunning = True
 		' An empty box ticks its room, so the room gets the next free number.
 		If txtSenPrin(Index).Text = "" Then chkSenPrn5(Index).CheckState = 1
 		' Enter and Esc go to the box while it has the focus; txtSenPrin_Leave gives them back.
 		Me.AcceptButton = Nothing
 		Me.CancelButton = Nothing
 		Call Text_Sel(txtSenPrin(Index))
-		sc = False
+		enterRunning = False
 	End Sub
 
 	Private Sub txtSenPrin_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
@@ -360,11 +360,11 @@ Friend Class fmdcPrnFrm5
 		If KeyAscii = 0 Then eventArgs.Handled = True
 	End Sub
 
-	Private sd As Boolean
+	Private leaveRunning As Boolean
 	Private Sub txtSenPrin_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		Dim Index As Integer = eventSender.Tag
-		If sd = True Then Return
-		sd = True
+		If leaveRunning = True Then Return
+		leaveRunning = True
 		txtSenPrin(Index).Text = StrConv(txtSenPrin(Index).Text, vbNarrow)
 		If txtSenPrin(Index).Text = "" Then
 			chkSenPrn5(Index).CheckState = 0
@@ -379,7 +379,7 @@ Friend Class fmdcPrnFrm5
 		End If
 		Me.AcceptButton = comSenPrn5(0)
 		Me.CancelButton = comSenPrn5(1)
-		sd = False
+		leaveRunning = False
 	End Sub
 
 	Private Sub fmdcPrnFrm5_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed

@@ -5,7 +5,7 @@ Imports VB = Microsoft.VisualBasic
 Imports System.Drawing.Printing
 Partial Module prin
     ' The chosen printer's name in upper case.
-    Private rj As String
+    Private printerNameUpper As String
 
     ''' <summary>
     ''' Loads the export and print settings from the registry, then picks a printer and applies the
@@ -230,7 +230,7 @@ Partial Module prin
                     ' replaces gstrRDevName, but the dialog keeps the printer chosen above.
                     gstrRDevName = GetSetting("nordaLixT", "Print" & gstrPrtReg, "DevName", objPS.PrinterName)
                 End If
-                rj = UCase(gstrRDevName)
+                printerNameUpper = UCase(gstrRDevName)
                 Dim haveDefault As Boolean = False
                 Dim defaultBin As PaperSource = Nothing
                 ' defaultBin holds the last tray examined before a match. Without a match it ends

@@ -39,8 +39,8 @@ Module prin
     Public gintzahyoY As Single                '基本座標　縦　セル１行分
     Public gintPageYobiSu As Integer           '一ページ当たりの曜日数　（時数表示の場合、複数ページになる可能性があるので）
     Public gintPageTeaSu As Integer            '一ページあたりの教師数
-    Private rl As Integer
-    Private rm As Integer
+    Private teacherVerticalMsgShown As Integer
+    Private changedMark As Integer
     Public PMRacio As Single                   'ファイルからの文字大きさと印刷倍率との比率
 
 #End Region
@@ -97,10 +97,10 @@ Module prin
             End If
 
             If gintPageTeaSu = 0 Then gintPageTeaSu = 1                 '１行以下は１とする
-            ' rl is set here and never cleared in this module, so the warning is shown at most
+            ' teacherVerticalMsgShown is set here and never cleared in this module, so the warning is shown at most
             ' once.
-            If rl = 0 And xcs > gintPageTeaSu And (gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1) Then
-                rl = 1
+            If teacherVerticalMsgShown = 0 And xcs > gintPageTeaSu And (gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1) Then
+                teacherVerticalMsgShown = 1
                 If gintWidthSizeFlg = 0 Then MsgBox("文字サイズが小さくなりすぎるために、１ページに収めることができません。", vbExclamation)
             End If
             Dim p3, tprnflg As Integer
@@ -230,8 +230,8 @@ Module prin
                                 n3 = InTeach(p2).DDHH(k2, l).intNum(1)
                                 n4 = InTeach(p2).DDHH(k2, l).intKnum(1)
                                 strStar = fstrKakuStar(InTeach2(p2).DDHH(k2, l).intHOPT(1))
-                                rm = sItteModosiTZN(n2 + 1, n3, 0, k2, l)
-                                prin2.FontBI(rm)
+                                changedMark = sItteModosiTZN(n2 + 1, n3, 0, k2, l)
+                                prin2.FontBI(changedMark)
                                 For j = 1 To 4
                                     If gintTPflg(1) = j Then                                                                                    '科目クラスprnTBL=1
                                         PrintXY.X = (gintzahyoX * gintLetters + 2) * p1 + 1

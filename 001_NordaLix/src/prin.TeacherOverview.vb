@@ -7,9 +7,9 @@ Partial Module prin
         Dim stritemM, stritemT As String
         Dim ii As Integer
         Dim gr As System.Drawing.Graphics
-        ' Static keeps rk for the life of the process, and nothing here resets it. So the
+        ' Static keeps msgShown for the life of the process, and nothing here resets it. So the
         ' does-not-fit warning appears at most once, even over later print runs.
-        Static rk As Integer
+        Static msgShown As Integer
         gr = PPEV.Graphics
 
         ' The handler covers every draw call and page break below.
@@ -97,8 +97,8 @@ Partial Module prin
         If gintPageTeaSu = 0 Then gintPageTeaSu = 1
         ' Only sizing modes trigger this check, and the message box is suppressed when only the
         ' width is fixed.
-        If rk = 0 And k > gintPageTeaSu And (gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1) Then
-            rk = 1
+        If msgShown = 0 And k > gintPageTeaSu And (gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1) Then
+            msgShown = 1
             If gintWidthSizeFlg = 0 Then MsgBox("文字サイズが小さくなりすぎるために、１ページに収めることができません。", MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly)
         End If
 

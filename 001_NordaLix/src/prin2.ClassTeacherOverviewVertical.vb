@@ -1,9 +1,9 @@
 Imports System.Drawing.Printing
 
 Partial Module prin2
-    ' ro: the too-small-font warning was shown; rp: the undo mark that FontBI styles the cell by.
-    Private ro As Integer
-    Private rp As Integer
+    ' classTeacherVerticalMsgShown: the too-small-font warning was shown; changedMark: the undo mark that FontBI styles the cell by.
+    Private classTeacherVerticalMsgShown As Integer
+    Private changedMark As Integer
     ''' <summary>
     ''' Prints the timetable grid. For each block of days it draws one column per selected class,
     ''' then one column per selected teacher. Each cell shows up to four items on the rows set in
@@ -110,10 +110,10 @@ Partial Module prin2
         End If
         gintPageClsSu = gintPageTeaSu        'クラス単位・先生単位　とも同じ
 
-        ' ro makes this check run once: it is tested only while 0 and set to 1 here. The message
+        ' classTeacherVerticalMsgShown makes this check run once: it is tested only while 0 and set to 1 here. The message
         ' is shown only when gintPageSizeFlg is set and gintWidthSizeFlg is not.
-        If ro = 0 And maxCNum + tnum > gintPageTeaSu And (gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1) Then
-            ro = 1
+        If classTeacherVerticalMsgShown = 0 And maxCNum + tnum > gintPageTeaSu And (gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1) Then
+            classTeacherVerticalMsgShown = 1
             If gintWidthSizeFlg = 0 Then
                 MsgBox("文字サイズが小さくなりすぎるために、１ページに収めることができません。", MsgBoxStyle.Exclamation)
             End If
@@ -252,10 +252,10 @@ Partial Module prin2
                             Dim CPC As Byte = 定義.InClass2(i).DDHH(yy, k).intHOPT(1)
                             cc = prin.fstrKakuStar(CPC)
                             InClass2(i).DDHH(yy, k).intHOPT(1) = CPC
-                            ' rp drives FontBI, which sets the style for this cell; the style is
+                            ' changedMark drives FontBI, which sets the style for this cell; the style is
                             ' reset after the four rows are drawn.
-                            rp = ItteModosi.sItteModosiTZN(wi + 1, cFlg, 0, yy, k) '連続したらtrue LNEWFLG更新のみ
-                            Call FontBI(rp)
+                            changedMark = ItteModosi.sItteModosiTZN(wi + 1, cFlg, 0, yy, k) '連続したらtrue LNEWFLG更新のみ
+                            Call FontBI(changedMark)
 
                             ' ii is the row inside the cell, 1 to 4. Each gintCPflg entry holds
                             ' the row for one item: 1 the Lesson name, 2 the teacher, 3 the JUGYO
@@ -549,9 +549,9 @@ Partial Module prin2
                             Dim TPC As Byte = 定義.InTeach2(thcnt).DDHH(yy, k).intHOPT(1)
                             cc = prin.fstrKakuStar(TPC)
                             InTeach2(thcnt).DDHH(yy, k).intHOPT(1) = TPC
-                            rp = ItteModosi.sItteModosiTZN(wi + 1, cFlg, 0, yy, k) '連続したらtrue LNEWFLG更新のみ
+                            changedMark = ItteModosi.sItteModosiTZN(wi + 1, cFlg, 0, yy, k) '連続したらtrue LNEWFLG更新のみ
 
-                            Call FontBI(rp)
+                            Call FontBI(changedMark)
                             'SHOWFORMにプリントするのは初めからの方がいい
                             For ii = 1 To 4
 

@@ -8,7 +8,7 @@ Partial Module prin2
     ''' Module-level and never reset in this method, so the too-small warning shows once while the
     ''' module stays loaded.
     ''' </summary>
-    Private rn As Integer
+    Private teacherAllItemsMsgShown As Integer
 #Region "先生別（列表示）"
     ''' <summary>
     ''' Draws one page of the per-teacher timetable: a row per teacher, with days across in blocks
@@ -74,9 +74,9 @@ Partial Module prin2
             End If
             ' At least one teacher row per page, even when one row does not fit.
             If gintPageTeaSu = 0 Then gintPageTeaSu = 1
-            If rn = 0 And iNum > gintPageTeaSu Then
+            If teacherAllItemsMsgShown = 0 And iNum > gintPageTeaSu Then
                 If (gintPageSizeFlg = 1 Or gintWidthSizeFlg = 1) Then
-                    rn = 1
+                    teacherAllItemsMsgShown = 1
                     If gintWidthSizeFlg = 0 Then
                         MsgBox("文字サイズが小さくなりすぎるために、１ページに収めることができません。", MsgBoxStyle.Exclamation)
                     End If

@@ -1,9 +1,9 @@
 Partial Friend Class frmSJyugyo
     Inherits System.Windows.Forms.Form
 
-    Private lh As Boolean
-    Private li As Boolean
-    Private lj As Boolean
+    Private groupStepRunning As Boolean
+    Private undoRunning As Boolean
+    Private redoRunning As Boolean
 
     Private Sub Command4_Click( _
     ByVal eventSender As System.Object, _
@@ -19,11 +19,11 @@ Partial Friend Class frmSJyugyo
             Exit Sub
         End If
 
-        ' lh blocks re-entry while a step is in progress. Every path that leaves after this point
-        ' clears lh again.
-        If lh = True Then Exit Sub
+        ' groupStepRunning blocks re-entry while a step is in progress. Every path that leaves after this point
+        ' clears groupStepRunning again.
+        If groupStepRunning = True Then Exit Sub
         sFin = False
-        lh = True
+        groupStepRunning = True
 
         ' Each open in-place editor is hidden and its Leave handler is run now, while SNo still
         ' names the group being left.
@@ -66,10 +66,10 @@ Partial Friend Class frmSJyugyo
                         Case MsgBoxResult.Ok
                             ' Going past the last group offers to create a new one instead.
                             Call Command3_Click(_Command3_1, New System.EventArgs())
-                            lh = False
+                            groupStepRunning = False
                             Exit Sub
                         Case MsgBoxResult.Cancel
-                            lh = False
+                            groupStepRunning = False
                             Exit Sub
                     End Select
                 End If
@@ -88,7 +88,7 @@ Partial Friend Class frmSJyugyo
                             ComboS.SelectedIndex = SNo
                             ComboN.SelectedIndex = Sentaku(SNo).JYU.numMAX
                         Case MsgBoxResult.Cancel
-                            lh = False
+                            groupStepRunning = False
                             Exit Sub
                     End Select
                 End If
@@ -109,7 +109,7 @@ Partial Friend Class frmSJyugyo
         End If
 
         sFin = True
-        lh = False
+        groupStepRunning = False
 
     End Sub
 
@@ -125,13 +125,13 @@ Partial Friend Class frmSJyugyo
     ByVal eventArgs As System.EventArgs) _
     Handles Command6.Click
 
-        ' li blocks re-entry, and nothing is undone while gintDAME > 0.
-        If li = True Then Exit Sub
+        ' undoRunning blocks re-entry, and nothing is undone while gintDAME > 0.
+        If undoRunning = True Then Exit Sub
 
         If gintDAME > 0 Then Exit Sub
-        li = True
+        undoRunning = True
         Call sItteModosi()
-        li = False
+        undoRunning = False
 
     End Sub
 
@@ -140,13 +140,13 @@ Partial Friend Class frmSJyugyo
     ByVal eventArgs As System.EventArgs) _
     Handles Command7.Click
 
-        ' lj blocks re-entry, and nothing is redone while gintDAME > 0.
-        If lj = True Then Exit Sub
+        ' redoRunning blocks re-entry, and nothing is redone while gintDAME > 0.
+        If redoRunning = True Then Exit Sub
 
         If gintDAME > 0 Then Exit Sub
-        lj = True
+        redoRunning = True
         sItteModosiUndo()
-        lj = False
+        redoRunning = False
 
     End Sub
 

@@ -32,7 +32,7 @@ Partial Friend Class fmdcPrnSettei
         If prin.gintRFontSize Mod 1 = 0 Then
             lblFontSET(3).Text = CInt(prin.gintRFontSize).ToString & " ポイント"
         Else
-            lblFontSET(3).Text = CStr(prin.gintRFontSize).ToString & " ポイント"
+            lblFontSET(3).Text = CStr(prin.gintRFontSize) & " ポイント"
         End If
         mdi2019.CmnDialogFont.Font = New System.Drawing.Font((prin.gstrRFontName), prin.gintRFontSize)
         ' In VB, And binds tighter than Or. Each stored value therefore masks its own style flag
@@ -264,29 +264,29 @@ Partial Friend Class fmdcPrnSettei
         ''''クリックのみ
         System.Windows.Forms.Application.DoEvents()
         ' Static locals keep their value between calls, one per handler. A click that arrives
-        ' while the DoEvents below is pumping messages finds si True and is treated as a double
+        ' while the DoEvents below is pumping messages finds clicked True and is treated as a double
         ' click, as is any event whose Clicks is 2.
-        Static si As Boolean = False
-        If si Or e.Clicks = 2 Then
+        Static clicked As Boolean = False
+        If clicked Or e.Clicks = 2 Then
             Option2_MouseDoubleClick(sender, e)
-            si = False
+            clicked = False
         Else
-            si = True
+            clicked = True
             System.Windows.Forms.Application.DoEvents()
-            si = False
+            clicked = False
         End If
     End Sub
     Private Sub Option2_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles _Option2_5.MouseDown, _Option2_4.MouseDown, _Option2_3.MouseDown, _Option2_2.MouseDown, _Option2_1.MouseDown, _Option2_0.MouseDown
         ''''クリックのみ
         System.Windows.Forms.Application.DoEvents()
-        Static su As Boolean = False
-        If su Or e.Clicks = 2 Then
+        Static selected As Boolean = False
+        If selected Or e.Clicks = 2 Then
             Option2_MouseDoubleClick(sender, e)
-            su = False
+            selected = False
         Else
-            su = True
+            selected = True
             System.Windows.Forms.Application.DoEvents()
-            su = False
+            selected = False
         End If
 
 
@@ -294,14 +294,14 @@ Partial Friend Class fmdcPrnSettei
     Private Sub Option2_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles _Option2_5.MouseUp, _Option2_4.MouseUp, _Option2_3.MouseUp, _Option2_2.MouseUp, _Option2_1.MouseUp, _Option2_0.MouseUp
         ''''クリックのみ
         System.Windows.Forms.Application.DoEvents()
-        Static si As Boolean = False
-        If si Or e.Clicks = 2 Then
+        Static Released As Boolean = False
+        If Released Or e.Clicks = 2 Then
             Option2_MouseDoubleClick(sender, e)
-            si = False
+            Released = False
         Else
-            si = True
+            Released = True
             System.Windows.Forms.Application.DoEvents()
-            si = False
+            Released = False
         End If
 
 

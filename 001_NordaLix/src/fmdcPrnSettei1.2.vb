@@ -17,42 +17,42 @@ Partial Friend Class fmdcPrnSettei1
 		' while the static flag is True, it is treated as a double click. e.Clicks = 2 catches a
 		' real double click.
 		System.Windows.Forms.Application.DoEvents()
-		Static sp As Boolean = False
-        If sp Or e.Clicks = 2 Then
+		Static clicked As Boolean = False
+        If clicked Or e.Clicks = 2 Then
 			Option2_MouseDoubleClick(sender, e)
-			sp = False
+			clicked = False
 		Else
-			sp = True
+			clicked = True
 			System.Windows.Forms.Application.DoEvents()
-			sp = False
+			clicked = False
 		End If
 	End Sub
 	
 	Private Sub Option2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles _Option2_5.MouseDown, _Option2_4.MouseDown, _Option2_3.MouseDown, _Option2_2.MouseDown, _Option2_1.MouseDown, _Option2_0.MouseDown
 		
 		System.Windows.Forms.Application.DoEvents()
-		Static sr As Boolean = False
-        If sr Or e.Clicks = 2 Then
+		Static selected As Boolean = False
+        If selected Or e.Clicks = 2 Then
 			Option2_MouseDoubleClick(sender, e)
-			sr = False
+			selected = False
 		Else
-			sr = True
+			selected = True
 			System.Windows.Forms.Application.DoEvents()
-			sr = False
+			selected = False
 		End If
 	End Sub
 	
 	Private Sub Option2_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles _Option2_5.MouseUp, _Option2_4.MouseUp, _Option2_3.MouseUp, _Option2_2.MouseUp, _Option2_1.MouseUp, _Option2_0.MouseUp
 		
 		System.Windows.Forms.Application.DoEvents()
-		Static st As Boolean = False
-        If st Or e.Clicks = 2 Then
+		Static Released As Boolean = False
+        If Released Or e.Clicks = 2 Then
 			Option2_MouseDoubleClick(sender, e)
-			st = False
+			Released = False
 		Else
-			st = True
+			Released = True
 			System.Windows.Forms.Application.DoEvents()
-			st = False
+			Released = False
 		End If
 	End Sub
 	

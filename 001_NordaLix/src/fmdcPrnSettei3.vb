@@ -280,17 +280,17 @@ Friend Class fmdcPrnSettei3
     End Sub
 
     Private Sub txtSenPrin_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _txtSenPrin_21.Enter, _txtSenPrin_20.Enter, _txtSenPrin_19.Enter, _txtSenPrin_18.Enter, _txtSenPrin_17.Enter, _txtSenPrin_16.Enter, _txtSenPrin_15.Enter, _txtSenPrin_14.Enter, _txtSenPrin_13.Enter, _txtSenPrin_12.Enter, _txtSenPrin_11.Enter, _txtSenPrin_10.Enter, _txtSenPrin_1.Enter, _txtSenPrin_9.Enter, _txtSenPrin_8.Enter, _txtSenPrin_7.Enter, _txtSenPrin_6.Enter, _txtSenPrin_5.Enter, _txtSenPrin_4.Enter, _txtSenPrin_3.Enter, _txtSenPrin_2.Enter, _txtSenPrin_0.Enter
-        Static sw As Boolean
+        Static isRunning As Boolean
         Dim i As Integer
         If Not sFin Then Exit Sub
         i = CInt(eventSender.Tag)
-        ' sw blocks re-entry while ticking the box raises its own events.
-        If sw Then Exit Sub
-        sw = True
+        ' isRunning blocks re-entry while ticking the box raises its own events.
+        If isRunning Then Exit Sub
+        isRunning = True
         ' Entering an empty box ticks its field, which appends it at the end.
         If txtSenPrin(i).Text = "" Then chkSenPrn2(i).CheckState = System.Windows.Forms.CheckState.Checked
         Text_Sel(txtSenPrin(i))
-        sw = False
+        isRunning = False
 
         System.Windows.Forms.Application.DoEvents()
     End Sub
@@ -323,12 +323,12 @@ Friend Class fmdcPrnSettei3
     End Sub
 
     Private Sub txtSenPrin_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _txtSenPrin_21.Leave, _txtSenPrin_20.Leave, _txtSenPrin_19.Leave, _txtSenPrin_18.Leave, _txtSenPrin_17.Leave, _txtSenPrin_16.Leave, _txtSenPrin_15.Leave, _txtSenPrin_14.Leave, _txtSenPrin_13.Leave, _txtSenPrin_12.Leave, _txtSenPrin_11.Leave, _txtSenPrin_10.Leave, _txtSenPrin_1.Leave, _txtSenPrin_9.Leave, _txtSenPrin_8.Leave, _txtSenPrin_7.Leave, _txtSenPrin_6.Leave, _txtSenPrin_5.Leave, _txtSenPrin_4.Leave, _txtSenPrin_3.Leave, _txtSenPrin_2.Leave, _txtSenPrin_0.Leave
-        Static sx As Boolean
+        Static isRunning As Boolean
         Dim i As Integer
         If Not sFin Then Exit Sub
         i = CInt(eventSender.Tag)
-        If sx Then Exit Sub
-        sx = True
+        If isRunning Then Exit Sub
+        isRunning = True
         ' Full-width digits are narrowed first so that Val can read them.
         txtSenPrin(i).Text = StrConv(txtSenPrin(i).Text, VbStrConv.Narrow)
 
@@ -346,7 +346,7 @@ Friend Class fmdcPrnSettei3
         End If
 
 
-        sx = False
+        isRunning = False
 
         System.Windows.Forms.Application.DoEvents()
     End Sub

@@ -307,15 +307,15 @@ Friend Class frmClassA
         P1DblClick(CInt(eventSender.Tag))
     End Sub
 
-    Private ka As Boolean
+    Private detailOpening As Boolean
     ''' <summary>
     ''' Opens the detail window of class Index, or brings forward the one that already shows it.
     ''' frmClassS takes its class from gintCNO.
     ''' </summary>
     Public Sub P1DblClick(ByVal Index As Integer)
         If Index <= 0 Or Index > gintClass Then Exit Sub
-        If ka = True Then Exit Sub
-        ka = True
+        If detailOpening = True Then Exit Sub
+        detailOpening = True
         gintCNO = Index
         Me.WindowState = FormWindowState.Normal
         For Each i As Object In mdi2019.MdiChildren
@@ -324,7 +324,7 @@ Friend Class frmClassA
                     i.Show()
                     i.WindowState = System.Windows.Forms.FormWindowState.Normal
                     i.BringToFront()
-                    ka = False
+                    detailOpening = False
                     Exit Sub
                 End If
             End If
@@ -332,7 +332,7 @@ Friend Class frmClassA
         Dim myOB As New frmClassS
         myOB.Show()
         myOB.BringToFront()
-        ka = False
+        detailOpening = False
     End Sub
 
     Public Sub Picture1_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)

@@ -295,14 +295,14 @@ LoadIMG1_Err:
         Dim index As Short = eventSender.Tag
         If Not IsNumeric(eventSender.Tag) Then Exit Sub
 
-        ' fs ignores further double-clicks while one is still opening a window.
-        Static fs As Boolean '20130517
+        ' isRunning ignores further double-clicks while one is still opening a window.
+        Static isRunning As Boolean '20130517
 
         Dim xfrm As Object
         Dim ftext As Object
 
-        If fs = True Then Exit Sub
-        fs = True
+        If isRunning = True Then Exit Sub
+        isRunning = True
         Err.Clear()
 
         gintCNO = index
@@ -322,7 +322,7 @@ LoadIMG1_Err:
                     xfrm.Show()
                     xfrm.WindowState = System.Windows.Forms.FormWindowState.Normal
                     xfrm.BringToFront()
-                    fs = False
+                    isRunning = False
                     Exit Sub
                 End If
             End If
@@ -333,7 +333,7 @@ LoadIMG1_Err:
 
         ftext.BringToFront()
 
-        fs = False
+        isRunning = False
         System.Windows.Forms.Application.DoEvents()
     End Sub
 

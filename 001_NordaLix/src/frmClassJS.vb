@@ -31,12 +31,12 @@ Partial Friend Class frmClassJS
     ''' </summary>
     Dim sFin As Boolean = False
     ''' <summary>
-    ''' fu, fv and fw keep Command10_Click, Command9_Click and frmClassJS_Paint from running twice
+    ''' redoRunning, undoRunning and paintRunning keep Command10_Click, Command9_Click and frmClassJS_Paint from running twice
     ''' at once.
     ''' </summary>
-    Dim fu As Boolean
-    Dim fv As Boolean
-    Dim fw, fx As Boolean
+    Dim redoRunning As Boolean
+    Dim undoRunning As Boolean
+    Dim paintRunning, fx As Boolean
 
     ''' <summary>
     ''' Rebuilds the grid for class cNO, elective rows first and then regular lessons. In the
@@ -264,7 +264,7 @@ Partial Friend Class frmClassJS
 
     ''' <summary>
     ''' sFin blocks this handler until Load has finished. frmClassJS_Paint also sets CheckState;
-    ''' that nested call into frmClassJS_Paint returns at once because fw is set.
+    ''' that nested call into frmClassJS_Paint returns at once because paintRunning is set.
     ''' </summary>
     Private Sub CheckSS_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CheckSS.CheckStateChanged
         If sFin = False Then
@@ -659,15 +659,15 @@ Partial Friend Class frmClassJS
 
     Private Sub Command10_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command10.Click
         '一手戻しUndo
-        If fu = True Then Exit Sub
-        ' Nothing happens while gintDAME is positive. fu stops a second click from re-entering
+        If redoRunning = True Then Exit Sub
+        ' Nothing happens while gintDAME is positive. redoRunning stops a second click from re-entering
         ' while the first runs.
         If gintDAME > 0 Then Exit Sub
-        fu = True
+        redoRunning = True
 
         Call ItteModosi.sItteModosiUndo()
 
-        fu = False
+        redoRunning = False
     End Sub
 
     Private Sub Command12_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command12.Click
@@ -743,14 +743,14 @@ Partial Friend Class frmClassJS
     Private Sub Command9_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command9.Click
         '一手戻し
         '1つ前の操作前に戻す一手戻し
-        If fv = True Then Exit Sub
-        ' Nothing happens while gintDAME is positive. fv stops a second click from re-entering
+        If undoRunning = True Then Exit Sub
+        ' Nothing happens while gintDAME is positive. undoRunning stops a second click from re-entering
         ' while the first runs.
         If gintDAME > 0 Then Exit Sub
-        fv = True
+        undoRunning = True
 
         Call ItteModosi.sItteModosi()
-        fv = False
+        undoRunning = False
     End Sub
 
     ''' <summary>
@@ -849,10 +849,10 @@ Partial Friend Class frmClassJS
     Public Sub frmClassJS_Paint(ByVal eventSender As System.Object)
         Dim i, x, y, xx, xy As Integer
         Dim ret As Integer
-        ' fw blocks re-entry, for example from CheckSS_CheckStateChanged while CheckState is set
+        ' paintRunning blocks re-entry, for example from CheckSS_CheckStateChanged while CheckState is set
         ' below.
-        If fw = True Then Exit Sub
-        fw = True
+        If paintRunning = True Then Exit Sub
+        paintRunning = True
 
         cNO = Val(lblClass.Text)
         ' lblClass holds the class number. A value of 0 or above gintClass closes the window.
@@ -863,7 +863,7 @@ Partial Friend Class frmClassJS
         Me.Text = "クラスの詳細（" & Trim(定義.Class_Renamed(cNO).strName) & ")"
 
         ' Disabling CheckSS does not suppress CheckStateChanged. The handler's call back into this
-        ' method is stopped by fw.
+        ' method is stopped by paintRunning.
         CheckSS.Enabled = False
         CheckSS.CheckState = 定義.SViewFLG
         CheckSS.Enabled = True
@@ -892,9 +892,9 @@ Partial Friend Class frmClassJS
             Command10.Enabled = True
         End If
 
-        ' fw is cleared before OnResize, which raises Resize so the grid is resized and the window
+        ' paintRunning is cleared before OnResize, which raises Resize so the grid is resized and the window
         ' size saved.
-        fw = False
+        paintRunning = False
         OnResize(New System.EventArgs())
         Call FandS.DGVHead(grdJyu)
         Call FandS.DGVRowH(grdJyu, 16)

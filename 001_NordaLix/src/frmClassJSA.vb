@@ -266,11 +266,11 @@ NEXTIB:
 	
     Public Sub frmClassJSA_Paint(ByVal eventSender As Object)
 
-        ' fy is a per-instance Static flag that drops any call made while a rebuild is running. On
+        ' isRunning is a per-instance Static flag that drops any call made while a rebuild is running. On
         ' Error Resume Next lets execution reach the reset to False even after an error.
-        Static fy As Boolean
-        If fy Then Exit Sub
-        fy = True
+        Static isRunning As Boolean
+        If isRunning Then Exit Sub
+        isRunning = True
 
         Me.SuspendLayout()
 
@@ -347,7 +347,7 @@ NEXTIB:
             i = 0 : j = 1
         End If
 
-        fy = False
+        isRunning = False
 
         Me.ResumeLayout(True)
 

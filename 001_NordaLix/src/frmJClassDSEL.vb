@@ -152,26 +152,26 @@ Friend Class frmJClassDSEL
         Dim i As Integer
         ' Stays 2 unless OK is pressed, so the not-found message appears only after OK with no
         ' matching class.
-        Dim mh As Integer = 2
+        Dim matchResult As Integer = 2
         ' Load disables Combo2 while filling it, so setting SelectedIndex there does not prompt.
         If Not Combo2.Enabled Then Exit Sub
         ' Indexes 0 and 1 are not school years; 1 is the inserted 学年指定 item.
         If Combo2.SelectedIndex > 1 And Combo2.Enabled = True Then
             Select Case MsgBox(CMBGetItemString(Combo2, Combo2.SelectedIndex) & "のクラスを追加します", MsgBoxStyle.OkCancel, "学年指定")
                 Case MsgBoxResult.Ok
-                    mh = 0
+                    matchResult = 0
                     For i = 1 To gintClass
                         If Trim(Class_Renamed(i).strZoku1) = Trim(CMBGetItemString(Combo2, Combo2.SelectedIndex)) Then
                             ' Setting CheckState raises chkSenPrn1_CheckStateChanged, which gives
                             ' the class its order number.
                             chkSenPrn1(i).CheckState = System.Windows.Forms.CheckState.Checked
-                            mh = 1
+                            matchResult = 1
                         End If
                     Next i
                 Case MsgBoxResult.Cancel
             End Select
         End If
-        If mh = 0 Then
+        If matchResult = 0 Then
             MsgBox("指定された学年の属性を持つクラスが見つかりませんでした。クラスの詳細設定で学年の指定を確認してください", MsgBoxStyle.Information, "学年指定")
         End If
 
@@ -183,18 +183,18 @@ Friend Class frmJClassDSEL
 
     Private Sub comSenPrn1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _comSenPrn1_0.Click, _comSenPrn1_1.Click, _comSenPrn1_2.Click, _comSenPrn1_3.Click, _comSenPrn1_4.Click, _comSenPrn1_5.Click
         Dim Index As Integer
-        Dim ig As Integer
+        Dim checkedCount As Integer
         Dim iJ As Integer
         Index = eventSender.Tag
         Select Case Index
             Case 0
-                ig = 0
+                checkedCount = 0
                 For iJ = 1 To gintClass
                     If chkSenPrn1(iJ).CheckState = System.Windows.Forms.CheckState.Checked Then
-                        ig = ig + 1
+                        checkedCount = checkedCount + 1
                     End If
                 Next iJ
-                If ig = 0 Then
+                If checkedCount = 0 Then
                     MsgBox("何も選択されていません。対象のチェックボックスをクリックして選択してください。", MsgBoxStyle.OkOnly, "対象を選択してください")
                     Exit Sub
                 End If

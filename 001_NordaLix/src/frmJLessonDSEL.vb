@@ -114,13 +114,13 @@ Friend Class frmJLessonDSEL
 
     Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
         ' Blocks reentry while the InputBox or DoEvents is running.
-        Static fl As Boolean
+        Static isRunning As Boolean
         Dim i As Integer
         Dim strSRC As String
         Dim fla As Integer
 
-        If fl Then Exit Sub
-        fl = True
+        If isRunning Then Exit Sub
+        isRunning = True
         Err.Clear()
         On Error Resume Next
         If gintLesson > 0 Then
@@ -142,7 +142,7 @@ Friend Class frmJLessonDSEL
                 End If
             End If
         End If
-        fl = False
+        isRunning = False
 ERRSYORI: 
         On Error GoTo 0
         Application.DoEvents()
@@ -584,11 +584,11 @@ ERRSYORI:
     Private Sub txtSenPrin_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 
         Dim Index As Integer = eventSender.Tag
-        Static fl As Boolean
+        Static isRunning As Boolean
 
-        If fl Then Exit Sub
+        If isRunning Then Exit Sub
 
-        fl = True
+        isRunning = True
         If txtSenPrin(Index).Text = "" Then
             chkSenPrn1(Index).CheckState = System.Windows.Forms.CheckState.Checked
         End If
@@ -598,7 +598,7 @@ ERRSYORI:
         Me.AcceptButton = Nothing : Me.CancelButton = Nothing
         Call Text_Sel(txtSenPrin(Index))
 
-        fl = False
+        isRunning = False
 
         Application.DoEvents()
     End Sub
@@ -631,12 +631,12 @@ ERRSYORI:
 
         Dim Index As Integer = eventSender.Tag
 
-        Static fl As Boolean
+        Static isRunning As Boolean
 
-        If fl Then
+        If isRunning Then
             Exit Sub
         End If
-        fl = True
+        isRunning = True
 
         ' Full-width digits become half-width so Val can read them.
         txtSenPrin(Index).Text = StrConv(txtSenPrin(Index).Text, vbNarrow)
@@ -656,7 +656,7 @@ ERRSYORI:
         End If
         Me.AcceptButton = comSenPrn1(0)
         Me.CancelButton = comSenPrn1(1)
-        fl = False
+        isRunning = False
 
         Application.DoEvents()
     End Sub

@@ -129,15 +129,15 @@ Partial Friend Class frmJLessonSEL
         Next i
     End Sub
     Private Sub chkSenPrn1_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        ' go stops the handler from running again when it changes CheckState itself.
-        Static go As Boolean
+        ' isRunning stops the handler from running again when it changes CheckState itself.
+        Static isRunning As Boolean
         Dim index As Integer = eventSender.Tag
         ' Tag 0 is the template control, not a lesson.
         If index = 0 Then Exit Sub
-        If go Then
+        If isRunning Then
             Exit Sub
         End If
-        go = True
+        isRunning = True
         Dim i As Integer
         Dim tmp As String
         If chkSenPrn1(index).CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -163,8 +163,8 @@ Partial Friend Class frmJLessonSEL
             Else
                 gintSenLesson(index).FLG = 0
                 chkSenPrn1(index).CheckState = System.Windows.Forms.CheckState.Unchecked
-                ' go must be reset before leaving, or every later tick would be ignored.
-                go = False
+                ' isRunning must be reset before leaving, or every later tick would be ignored.
+                isRunning = False
                 Exit Sub
             End If
 
@@ -187,7 +187,7 @@ Partial Friend Class frmJLessonSEL
         End If
         sworkSet()
         lblPaint()
-        go = False
+        isRunning = False
         System.Windows.Forms.Application.DoEvents()
     End Sub
     Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
@@ -196,12 +196,12 @@ Partial Friend Class frmJLessonSEL
     End Sub
     Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
         Dim res As String = "", i As Integer, j As Integer
-        ' gp blocks a second search while the InputBox or the hours prompts it triggers are open.
-        Static gp As Boolean
-        If gp Then
+        ' isRunning blocks a second search while the InputBox or the hours prompts it triggers are open.
+        Static isRunning As Boolean
+        If isRunning Then
             Exit Sub
         End If
-        gp = True
+        isRunning = True
         Err.Clear()
         On Error Resume Next
         If gintLesson > 0 Then
@@ -219,7 +219,7 @@ Partial Friend Class frmJLessonSEL
                 If j = 0 Then MsgBox("[" & res & "]を含む科目が見つかりませんでした", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "科目名称の検索")
             End If
         End If
-        gp = False
+        isRunning = False
         Err.Clear()
     End Sub
     Private Sub comSenPrn1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _comSenPrn1_0.Click, _comSenPrn1_1.Click, _comSenPrn1_2.Click, _comSenPrn1_3.Click, _comSenPrn1_4.Click, _comSenPrn1_5.Click

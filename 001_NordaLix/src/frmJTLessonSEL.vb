@@ -64,10 +64,10 @@ Friend Class frmJTLessonSEL
     End Sub
 
     Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
-        Static gp As Boolean
+        Static isRunning As Boolean
         Dim res As String, i, j As Integer
-        If gp Then Exit Sub
-        gp = True
+        If isRunning Then Exit Sub
+        isRunning = True
         res = InputBox("検索する科目名称を入力してください" & vbCr & vbCr & "名称に検索文字列が含まれる科目にチェックをつけます", "科目名称の検索", "")
         If res <> "" Then
             j = 0
@@ -78,7 +78,7 @@ Friend Class frmJTLessonSEL
             Next
             If j = 0 Then MsgBox("[" & res & "]を含む科目が見つかりませんでした", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "科目名称の検索")
         End If
-        gp = False
+        isRunning = False
     End Sub
 
     Private Sub comSenPrn1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _comSenPrn1_0.Click, _comSenPrn1_1.Click, _comSenPrn1_2.Click, _comSenPrn1_3.Click, _comSenPrn1_4.Click

@@ -175,9 +175,9 @@ Friend Class frmJTeachSEL
 		Dim i, intHit As Integer
         ' Static flag; a call arriving while one runs returns immediately. Because of On Error
         ' Resume Next, the flag is still reset after a failure.
-        Static hw As Boolean '2012/02/09
-        If hw = True Then Exit Sub
-        hw = True
+        Static isRunning As Boolean '2012/02/09
+        If isRunning = True Then Exit Sub
+        isRunning = True
 
         On Error Resume Next
         If gintTeach > 0 Then
@@ -201,7 +201,7 @@ Friend Class frmJTeachSEL
             End If
 
         End If
-        hw = False
+        isRunning = False
         On Error GoTo 0
         System.Windows.Forms.Application.DoEvents()
     End Sub
@@ -615,9 +615,9 @@ Friend Class frmJTeachSEL
 
     Private Sub txtSenPrin_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim Index As Integer = CInt(eventSender.Tag)
-        Static hx As Boolean
-        If hx = True Then Exit Sub
-        hx = True
+        Static isRunning As Boolean
+        If isRunning = True Then Exit Sub
+        isRunning = True
         ' Entering an empty box checks the teacher, which appends the next order number.
         If txtSenPrin(Index).Text = "" Then
             chkSenPrn1(Index).CheckState = 1
@@ -627,7 +627,7 @@ Friend Class frmJTeachSEL
         AcceptButton = Nothing
         CancelButton = Nothing
         Text_Sel(txtSenPrin(Index))
-        hx = False
+        isRunning = False
         System.Windows.Forms.Application.DoEvents()
     End Sub
     Private Sub txtSenPrin_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
@@ -652,9 +652,9 @@ Friend Class frmJTeachSEL
     End Sub
     Private Sub txtSenPrin_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim Index As Integer = CInt(eventSender.Tag)
-        Static hy As Boolean
-        If hy = True Then Exit Sub
-        hy = True
+        Static isRunning As Boolean
+        If isRunning = True Then Exit Sub
+        isRunning = True
         ' Full-width digits typed through the IME are narrowed so Val can read them.
         txtSenPrin(Index).Text = StrConv(txtSenPrin(Index).Text, VbStrConv.Narrow, 0)
         ' An emptied box unchecks the teacher, which removes it from the order.
@@ -673,7 +673,7 @@ Friend Class frmJTeachSEL
         End If
         AcceptButton = comSenPrn1(0)
         CancelButton = comSenPrn1(1)
-        hy = False
+        isRunning = False
         System.Windows.Forms.Application.DoEvents()
     End Sub
 

@@ -10,7 +10,7 @@ Partial Friend Class frmJiTeachSEL
     ''' by any route other than the Setting button builds nothing.
     ''' </summary>
     Dim closetype As Integer = 2
-    Dim gk As Boolean
+    Dim searchRunning As Boolean
     Dim WidthMax As Integer
     Dim PagePer As Integer
     Dim PageMax As Integer
@@ -68,9 +68,9 @@ Partial Friend Class frmJiTeachSEL
     End Sub
     Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
 
-        ' DoEvents lets another click re-enter this handler; gk blocks that.
-        If gk = True Then Exit Sub
-        gk = True
+        ' DoEvents lets another click re-enter this handler; searchRunning blocks that.
+        If searchRunning = True Then Exit Sub
+        searchRunning = True
         Err.Clear()
         On Error Resume Next
         If gintTeach <= 0 Then GoTo Err_Exit
@@ -97,7 +97,7 @@ Partial Friend Class frmJiTeachSEL
         End If
 Err_Exit:
 
-        gk = False
+        searchRunning = False
         Err.Clear()
         System.Windows.Forms.Application.DoEvents()
     End Sub

@@ -11,14 +11,14 @@ Partial Friend Class frmSJyugyo
         Dim X As Single = eventArgs.X
         Dim Y As Single = eventArgs.Y
 
-        ' lk stays True while a check runs, so a MouseMove raised during the DoEvents call below
+        ' isRunning stays True while a check runs, so a MouseMove raised during the DoEvents call below
         ' returns at once instead of running the checks again.
-        Static lk As Boolean
+        Static isRunning As Boolean
         Dim n As Integer
         Dim I As Integer
         Dim MSG As String = ""
 
-        If lk Or SNo < 0 Then Exit Sub
+        If isRunning Or SNo < 0 Then Exit Sub
         If Not Picture1.ClientRectangle.Contains(eventArgs.Location) Then Exit Sub
         ' From here a runtime error moves on to the next statement instead of raising.
         On Error Resume Next
@@ -40,7 +40,7 @@ Partial Friend Class frmSJyugyo
             End If
             ' A zero cell size would make the division below fail.
             If pXX = 0 Or pYY = 0 Then Exit Sub
-            lk = True
+            isRunning = True
             ' Maps pixels to a 1-based day and period, for example X = 130 with pXX = 60 gives
             ' Int(2.16) + 1 = 3. Both must lie in 1..gintDay and 1..gintHour before indexing the
             ' arrays.
@@ -48,11 +48,11 @@ Partial Friend Class frmSJyugyo
             Dim H As Integer = Int(Y / pYY) + 1
             If D <= gintDay AndAlso H <= gintHour AndAlso D > 0 Then
                 If H <= 0 Then
-                    lk = False
+                    isRunning = False
                     Exit Sub
                 End If
             Else
-                lk = False
+                isRunning = False
                 Exit Sub
             End If
             ' n is a status code; with no matching Case it keeps the raw slot value. Later checks
@@ -202,9 +202,9 @@ Partial Friend Class frmSJyugyo
             Next
             Me.ToolTip1.SetToolTip(Me.Picture1, MSG)
             ' Pending window messages run here, including further MouseMove events, which are
-            ' turned away by lk until it is cleared on the next line.
+            ' turned away by isRunning until it is cleared on the next line.
             System.Windows.Forms.Application.DoEvents()
-            lk = False
+            isRunning = False
         End If
 
     End Sub

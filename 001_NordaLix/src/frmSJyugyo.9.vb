@@ -6,7 +6,7 @@ Partial Friend Class frmSJyugyo
 
     '-------------------------------------------------
     '授業入力データグリッドビュー用変数定義
-    Dim ll As Integer
+    Dim lastJNO As Integer
 
     Private Sub frmSJyugyo_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         'フォーム描画
@@ -46,10 +46,10 @@ Partial Friend Class frmSJyugyo
                     End If                     '教諭列
                 End If
             End If
-            If ll <> JNO Then        ' 縦移動なら
+            If lastJNO <> JNO Then        ' 縦移動なら
                 JCNO = 7
             End If
-            ll = JNO
+            lastJNO = JNO
             ' Repaints only after loading has finished and only for rows below 51.
             If sFin Then If JNO < 51 Then Call frmSJyugyo_Paint(Me)
         End With

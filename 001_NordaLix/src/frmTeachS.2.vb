@@ -97,11 +97,11 @@ Partial Friend Class frmTeachS
         Next
         tNOKORI(0).intNum = jj
     End Sub
-    Private mu As Boolean
+    Private nokoriGridFilling As Boolean
     Private Sub grdNOKORISET()
-        ' This returns at once while mu is True. The fill below sets mu to True until the widths
+        ' This returns at once while nokoriGridFilling is True. The fill below sets nokoriGridFilling to True until the widths
         ' are restored.
-        If mu = True Then
+        If nokoriGridFilling = True Then
             Exit Sub
         End If
         Dim ii, jj, s As Integer
@@ -113,7 +113,7 @@ Partial Friend Class frmTeachS
         If tNOKORI(0).intNum = 0 Then
             grdNokori.RowCount = 1
         Else
-            mu = True
+            nokoriGridFilling = True
             ' Row 0 is kept apart, so lesson ii appears in row ii.
             grdNokori.RowCount = 1 + tNOKORI(0).intNum
             s = grdNokori.FirstDisplayedScrollingRowIndex
@@ -158,7 +158,7 @@ Partial Friend Class frmTeachS
             grdNokori.Columns(5).Width = CDbl(GetSetting("nordaLixT", "TSSIZE", "COLW05", CStr(660))) / 15
             grdNokori.Columns(6).Width = CDbl(GetSetting("nordaLixT", "TSSIZE", "COLW06", CStr(780))) / 15
 
-            mu = False
+            nokoriGridFilling = False
         End If
     End Sub
 

@@ -532,12 +532,12 @@ Partial Friend Class frmTeachS
             Handles Command6.Click
         ' The Static flag keeps a second click from starting sItteModosi while the first is still
         ' running. Nothing runs while gintDAME > 0.
-        Static mv As Boolean
-        If mv = True Then Exit Sub
+        Static isRunning As Boolean
+        If isRunning = True Then Exit Sub
         If gintDAME > 0 Then Exit Sub
-        mv = True
+        isRunning = True
         sItteModosi()
-        mv = False
+        isRunning = False
     End Sub
 
     Private Sub Command7_Click(eventSender As System.Object, _
@@ -575,12 +575,12 @@ Partial Friend Class frmTeachS
                                eventArgs As System.EventArgs) _
             Handles Command8.Click
         ' Same re-entry guard, here for sItteModosiUndo.
-        Static mw As Boolean
-        If mw = True Then Exit Sub
+        Static isRunning As Boolean
+        If isRunning = True Then Exit Sub
         If gintDAME > 0 Then Exit Sub
-        mw = True
+        isRunning = True
         sItteModosiUndo()
-        mw = False
+        isRunning = False
     End Sub
 
     Private Sub comMODE_Click(eventSender As System.Object, _

@@ -271,7 +271,7 @@ Partial Friend Class frmTeachS
         Call frmTeachS_Paint(Me)
     End Sub
 
-    Private mx As Boolean
+    Private suggestionOpening As Boolean
     Private myBusy As Boolean
     Private Sub grdNokori_CellMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grdNokori.CellMouseDoubleClick
         Dim i As Integer
@@ -283,9 +283,9 @@ Partial Friend Class frmTeachS
         Else
             ' This guards against a second double-click while the suggestion window is being
             ' opened.
-            If mx Then Exit Sub
+            If suggestionOpening Then Exit Sub
             If e.RowIndex < 0 Then Exit Sub
-            mx = True
+            suggestionOpening = True
             TeachTeNaMode = 5
             i = e.RowIndex
             TenaSJ = tNOKORI(i).Ktype + 1
@@ -295,18 +295,18 @@ Partial Friend Class frmTeachS
             tenaLen = tNOKORI(i).intLEN
             TenaDD = 0
             TenaHH = 0
-            ' A masked teacher cannot get a suggestion. mx is reset before leaving, or later
+            ' A masked teacher cannot get a suggestion. suggestionOpening is reset before leaving, or later
             ' double-clicks would be ignored.
             If fTeachMASKCheck(tenaNUM, TenaSJ * 20, 0) Then
                 i = MsgBox("先生マスクが有効なため、提案できません", MsgBoxStyle.OkOnly, "マスクされています")
-                mx = False
+                suggestionOpening = False
                 Exit Sub
             End If
             ' The window is brought back to Normal before the suggestion window is shown.
             Me.WindowState = System.Windows.Forms.FormWindowState.Normal
             frmTEIAN.Show()
             Err.Clear()
-            mx = False
+            suggestionOpening = False
         End If
     End Sub
     Private Sub grdNokori_Scroll(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)

@@ -22,12 +22,12 @@ Partial Friend Class frmTeachS
         If Lockflg = 1 Or DwnFlg = 0 Or X < 0 Or Y < 0 Then Exit Sub
         DwnFlg = 0
 
-        Static nc As Boolean
+        Static isRunning As Boolean
 
         ' pXX and pYY are zero until Paint has run once, and they are divisors below.
-        If nc = True Or pXX = 0 Or pYY = 0 Then Exit Sub
-        nc = True
-        ' Errors are swallowed, so execution always reaches the reset of nc at the end.
+        If isRunning = True Or pXX = 0 Or pYY = 0 Then Exit Sub
+        isRunning = True
+        ' Errors are swallowed, so execution always reaches the reset of isRunning at the end.
         On Error Resume Next
         Dim IX As Integer
         Dim IY As Integer
@@ -41,8 +41,8 @@ Partial Friend Class frmTeachS
         ' Cells are 1-based: with pXX = 140, X = 300 gives IX = 3.
         IX = Int(X / pXX) + 1
         IY = Int(Y / pYY) + 1
-        If (IX > 定義.gintDay Or IY > 定義.gintHour Or IX <= 0) Then nc = False : Exit Sub
-        If (IY <= 0) Then nc = False : Exit Sub
+        If (IX > 定義.gintDay Or IY > 定義.gintHour Or IX <= 0) Then isRunning = False : Exit Sub
+        If (IY <= 0) Then isRunning = False : Exit Sub
         ' JyuFLG = 0 is the blocking mode: every click toggles the period between blocked (90) and
         ' the base value in gintKihon.
         If JyuFLG = 0 Then
@@ -233,7 +233,7 @@ Partial Friend Class frmTeachS
         End If
         Call Err.Clear()
         Call Me.BringToFront()
-        nc = False
+        isRunning = False
 
     End Sub
     Public Sub Picture1_Paint(eventSender As System.Object)

@@ -280,16 +280,16 @@ Partial Friend Class mdi2019
 #Region "10分に１度自動保存"
         ' A setting of 0 or less turns auto-save off and restarts the count.
         If gintSaveAuto > 0 Then
-            rh = rh + 1
+            autoSaveTicks = autoSaveTicks + 1
         Else
-            rh = 0
+            autoSaveTicks = 0
             Exit Sub
         End If
         ' Saves after gintSaveAuto×10 ticks. For example, a setting of 3 saves on the 30th tick.
         ' While gintDAME is nonzero the count keeps rising, and the save happens on the first tick
         ' after gintDAME returns to 0.
-        If gintSaveAuto * 10 <= rh And gintDAME = 0 Then
-            rh = 0
+        If gintSaveAuto * 10 <= autoSaveTicks And gintDAME = 0 Then
+            autoSaveTicks = 0
             Call subSaveAuto()
         End If
 #End Region
@@ -384,17 +384,17 @@ Partial Friend Class mdi2019
     Private Sub _windowitem_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _windowitem_2.Click
         LayoutMdi(MdiLayout.ArrangeIcons)
     End Sub
-    Dim rh As Integer
-    Dim ri As Boolean
+    Dim autoSaveTicks As Integer
+    Dim recentOpenRunning As Boolean
     Public Sub RecentOpen(ByVal index As Short)
         '最近使用したファイルを開く
 
         Dim strF As String
         Dim intJ, intK As Short
         ' Guards against reentry while a file is opening. Every exit path that loads a file or
-        ' reports an ide error resets ri.
-        If ri = True Then Exit Sub
-        ri = True
+        ' reports an ide error resets recentOpenRunning.
+        If recentOpenRunning = True Then Exit Sub
+        recentOpenRunning = True
         On Error Resume Next
 
         '作業を中止
@@ -430,7 +430,7 @@ Partial Friend Class mdi2019
                 Me.Text = "イデアのＡＩ時間割 2019 Pro 体験版" & vbTab & vbTab & gstrDataFileName
             Else
                 Me.Text = "イデアのＡＩ時間割 2019 Pro 体験版" & vbTab & vbTab & "(エラー)"
-                ri = False
+                recentOpenRunning = False
                 gintModeFLG = 0
                 subMenuSET()
                 Exit Sub
@@ -468,7 +468,7 @@ Partial Friend Class mdi2019
             frmTenall2.WindowState = FormWindowState.Normal
             frmTenall2.Enabled = True
         End If
-        ri = False
+        recentOpenRunning = False
 
     End Sub
 

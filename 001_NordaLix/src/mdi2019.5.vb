@@ -6,12 +6,12 @@ Partial Friend Class mdi2019
 	Inherits System.Windows.Forms.Form
 
 	''' <summary>
-	''' re, rf and rg block re-entry into Open, Save and Save As. Each is set on entry and cleared
+	''' openRunning, saveRunning and saveAsRunning block re-entry into Open, Save and Save As. Each is set on entry and cleared
 	''' on every exit path after it is set.
 	''' </summary>
-	Dim re As Boolean
-	Dim rf As Boolean
-	Dim rg As Boolean
+	Dim openRunning As Boolean
+	Dim saveRunning As Boolean
+	Dim saveAsRunning As Boolean
 
 #Region "イベントプロシージャ"
 
@@ -217,10 +217,10 @@ Partial Friend Class mdi2019
     End Sub
 
     Public Sub menuOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menuOpen.Click
-        ' Re-entry guard for Open. Every path that leaves after this point must clear re, or later
+        ' Re-entry guard for Open. Every path that leaves after this point must clear openRunning, or later
         ' Open clicks do nothing.
-        If re Then Exit Sub
-        re = True
+        If openRunning Then Exit Sub
+        openRunning = True
         Dim wCHR As String
         Dim wRET As Integer
 
@@ -237,7 +237,7 @@ Partial Friend Class mdi2019
         If gintUpdateFlg Then
             If VB.MsgBox("現在の編集内容をファイルに保存しますか", MsgBoxStyle.YesNo, "保存の確認") _
                  = MsgBoxResult.Yes Then
-                ' Runs the Save As handler directly. If rg is already set, this call returns
+                ' Runs the Save As handler directly. If saveAsRunning is already set, this call returns
                 ' without saving.
                 menuSaveAs_Click(menuSaveAs, New System.EventArgs())
             End If
@@ -245,7 +245,7 @@ Partial Friend Class mdi2019
         wRET = subUNLoadAll()
         wCHR = fstrGetPathName(3, "")
         If wCHR = "" Then
-            re = False
+            openRunning = False
         Else
             gstrDataFileName = gstrGetFile : gstrDataPathName = gstrGetPath
             subInitTBL()
@@ -262,7 +262,7 @@ Partial Friend Class mdi2019
                     Me.Text = "イデアのＡＩ時間割 2019 Pro 体験版　(エラー)"
                     ' A failed .ide read resets the mode and menus and leaves before frmAutoReport
                     ' is shown.
-                    re = False : gintModeFLG = 0 : subMenuSET() : Exit Sub
+                    openRunning = False : gintModeFLG = 0 : subMenuSET() : Exit Sub
                 End If
             Else
                 'iddに対する処理
@@ -284,7 +284,7 @@ Partial Friend Class mdi2019
                 Else
                     gstrDataFileName = ""
                     Me.Text = "イデアのＡＩ時間割 2019 Pro 体験版　(エラー)"
-                    re = False : gintModeFLG = 0 : subMenuSET() : Exit Sub
+                    openRunning = False : gintModeFLG = 0 : subMenuSET() : Exit Sub
                 End If
                 ' After a successful idd load the data always counts as unsaved.
                 gintUpdateFlg = 1
@@ -303,7 +303,7 @@ Partial Friend Class mdi2019
                 frmTenall2.Show()
                 frmTenall2.WindowState = System.Windows.Forms.FormWindowState.Normal : frmTenall2.Enabled = True
             End If
-            re = False
+            openRunning = False
             RegSort(0)
         End If
     End Sub
@@ -351,19 +351,19 @@ Partial Friend Class mdi2019
     End Sub
     Public Sub menuSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menuSave.Click
         If gintDAME > 0 Then Exit Sub
-        If rf Then Exit Sub
-        rf = True
+        If saveRunning Then Exit Sub
+        saveRunning = True
         ' Nothing is written when class, room, subject and teacher counts are all zero.
         If gintClass = 0 And gintRoom = 0 And gintLesson = 0 And gintTeach = 0 Then
             VB.MsgBox("保存すべきデータがありません。クラス、教室、科目、先生などの設定を行ってください。", 10, Nothing)
-            rf = False
+            saveRunning = False
             Exit Sub
         End If
-        ' With no file name yet, Save becomes Save As. rf is cleared here because Save As uses its
-        ' own guard, rg.
+        ' With no file name yet, Save becomes Save As. saveRunning is cleared here because Save As uses its
+        ' own guard, saveAsRunning.
         If gstrDataFileName = "" Then
             menuSaveAs_Click(menuSaveAs, New System.EventArgs())
-            rf = False
+            saveRunning = False
         Else
             Dim intRETUN As Integer
             ' On a nonzero result gintUpdateFlg stays set and the title still shows the current
@@ -384,25 +384,25 @@ Partial Friend Class mdi2019
             sWindowSave()
             frmAutoReport.Show()
             sWindowLoad()
-            rf = False
+            saveRunning = False
         End If
     End Sub
 
     Public Sub menuSaveAs_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menuSaveAs.Click
-        If rg Then Exit Sub
-        rg = True
+        If saveAsRunning Then Exit Sub
+        saveAsRunning = True
         Dim wOLD, wNEW As String
         Dim wOLDPATH As String
         wOLD = gstrDataFileName : wOLDPATH = gstrDataPathName
         If gintClass = 0 And gintRoom = 0 And gintLesson = 0 And gintTeach = 0 Then
             VB.MsgBox("保存すべきデータがありません。クラス、教室、科目、先生などの設定を行ってください。", 10, Nothing)
             ' gintCHUDAN is cleared on every early exit of Save As.
-            rg = False : gintCHUDAN = 0
+            saveAsRunning = False : gintCHUDAN = 0
             Exit Sub
         End If
         wNEW = fstrGetPathName(-2, gstrDataPathName & gstrDataFileName) '-2:SAVE DIALOG
         If wNEW = "" Then
-            rg = False : gintCHUDAN = 0
+            saveAsRunning = False : gintCHUDAN = 0
             Exit Sub
         Else
             ' The new name is made current before writing. If funPutIdeFile returns nonzero, the
@@ -423,7 +423,7 @@ Partial Friend Class mdi2019
             sWindowSave()
             frmAutoReport.Show()
             sWindowLoad()
-            rg = False
+            saveAsRunning = False
         End If
     End Sub
 

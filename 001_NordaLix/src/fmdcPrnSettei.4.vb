@@ -93,7 +93,7 @@ Partial Friend Class fmdcPrnSettei
 			lblFontSET(3).Text = CInt(gintRFontSize).ToString & " ポイント"
 		Else
 			'UPGRADE_WARNING: オブジェクト gintRFontSize の既定のプロパティを解決できません。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"' をクリックしてください。
-			lblFontSET(3).Text = CStr(gintRFontSize).ToString & " ポイント"
+			lblFontSET(3).Text = CStr(gintRFontSize) & " ポイント"
 		End If
 		
 		subSetPrinterReg()

@@ -44,8 +44,8 @@ Partial Friend Class frmJLessonSEL
         Dim k, i, j As Integer
 
         If gintSenLesson(iTD).iJUN > Val(txtSenPrin(iTD).Text) Then
-            i = CInt(Val(txtSenPrin(iTD).Text)) : j = gintSenLesson(iTD).iJUN : Dim mj As Integer = gintLesson
-            For k = 1 To mj
+            i = CInt(Val(txtSenPrin(iTD).Text)) : j = gintSenLesson(iTD).iJUN
+            For k = 1 To gintLesson
                 If gintSenLesson(k).FLG = 1 Then
                     ' iTD itself sits at j, outside this range, so it is not shifted here and
                     ' takes i afterwards.
@@ -58,8 +58,8 @@ Partial Friend Class frmJLessonSEL
             gintSenLesson(iTD).iJUN = i
 
         ElseIf gintSenLesson(iTD).iJUN < Val(txtSenPrin(iTD).Text) Then
-            i = gintSenLesson(iTD).iJUN : j = CInt(Val(txtSenPrin(iTD).Text)) : Dim mj As Integer = gintLesson
-            For k = 1 To mj
+            i = gintSenLesson(iTD).iJUN : j = CInt(Val(txtSenPrin(iTD).Text))
+            For k = 1 To gintLesson
                 If gintSenLesson(k).FLG = 1 Then
                     If gintSenLesson(k).iJUN > i And gintSenLesson(k).iJUN <= j Then
                         gintSenLesson(k).iJUN = gintSenLesson(k).iJUN - 1
@@ -79,8 +79,8 @@ Partial Friend Class frmJLessonSEL
         itd1 = gintSenLesson(iTD).iJUN
         gintSenLesson(iTD).iJUN = 0 : gintSenLesson(iTD).FLG = 0
         txtSenPrin(iTD).Text = ""
-        iTD2 = 0 : Dim mj As Integer = gintLesson
-        For k As Integer = 1 To mj
+        iTD2 = 0
+        For k As Integer = 1 To gintLesson
             If itd1 <= gintSenLesson(k).iJUN Then gintSenLesson(k).iJUN = gintSenLesson(k).iJUN - 1
             If gintSenLesson(k).iJUN > iTD2 Then iTD2 = gintSenLesson(k).iJUN
             If gintSenLesson(k).iJUN > 0 Then
@@ -209,8 +209,7 @@ Partial Friend Class frmJLessonSEL
             res = InputBox("検索する科目名称を入力してください" & vbCr & vbCr & "名称に検索文字列が含まれる科目にチェックをつけます",
                            "科目名称の検索", "")
             If res <> "" Then
-                Dim mj As Integer = gintLesson
-                For i = 1 To mj
+                For i = 1 To gintLesson
                     If InStr(Trim(Lesson(i).strName), Trim(res)) Then
                         ' Each tick raises the hours prompt for that subject.
                         j = 1 : chkSenPrn1(i).CheckState = System.Windows.Forms.CheckState.Checked
@@ -229,8 +228,7 @@ Partial Friend Class frmJLessonSEL
         Select Case Index
             Case 0 '次へボタン
                 i = 0
-                Dim mj As Integer = gintLesson
-                For j = 1 To mj
+                For j = 1 To gintLesson
                     If chkSenPrn1(j).CheckState = System.Windows.Forms.CheckState.Checked Then i = i + 1
                 Next
 
@@ -264,13 +262,11 @@ Partial Friend Class frmJLessonSEL
 
                 End Select
             Case 2 '全選択ボタン
-                Dim mj As Integer = gintLesson
-                For j = 1 To mj
+                For j = 1 To gintLesson
                     chkSenPrn1(j).CheckState = System.Windows.Forms.CheckState.Checked
                 Next
             Case 3 '全解除ボタン
-                Dim mj As Integer = gintLesson
-                For j = 1 To mj
+                For j = 1 To gintLesson
                     chkSenPrn1(j).CheckState = System.Windows.Forms.CheckState.Unchecked
                 Next
 
@@ -286,8 +282,7 @@ Partial Friend Class frmJLessonSEL
                 Next
                 PageNow = PageNow + 1
                 If PageMax < PageNow Then PageNow = 1
-                Dim mi As Integer = PageNow * PagePer
-                For i = (PageNow - 1) * PagePer + 1 To mi
+                For i = (PageNow - 1) * PagePer + 1 To PageNow * PagePer
                     If i > gintLesson Then
                         Exit For
                     End If
@@ -538,10 +533,9 @@ Partial Friend Class frmJLessonSEL
     Private Sub frmJLessonSEL_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim i As Integer
         Dim j As Integer = 0
-        Dim mi As Integer = gintLesson
         ' FLG is synced from the ticks before any branch, so it matches the screen however the
         ' form closes.
-        For i = 1 To mi
+        For i = 1 To gintLesson
             If chkSenPrn1(i).CheckState = System.Windows.Forms.CheckState.Checked Then
                 gintSenLesson(i).FLG = 1
                 j = j + 1

@@ -46,9 +46,8 @@ Friend Class frmJRoomSEL
 			iH = Val(txtSenPrin(iTD).Text)
 			iT = gintSenRoom(iTD).iJUN
 
-			Dim ToEnd As Integer = gintRoom
 			Dim I As Integer = 1 '教室数
-			For I = 1 To ToEnd
+			For I = 1 To gintRoom
 				If gintSenRoom(I).FLG = 1 Then
 					If gintSenRoom(I).iJUN >= iH And gintSenRoom(I).iJUN < iT Then
 						gintSenRoom(I).iJUN = gintSenRoom(I).iJUN + 1
@@ -63,9 +62,8 @@ Friend Class frmJRoomSEL
 			iH = gintSenRoom(iTD).iJUN
 			iT = Val(txtSenPrin(iTD).Text)
 
-			Dim ToEnd As Integer = gintRoom
 			Dim I As Integer = 1 '教室数
-			For I = 1 To ToEnd
+			For I = 1 To gintRoom
 				If gintSenRoom(I).FLG = 1 Then
 					If gintSenRoom(I).iJUN > iH And gintSenRoom(I).iJUN <= iT Then
 						gintSenRoom(I).iJUN = gintSenRoom(I).iJUN - 1
@@ -92,9 +90,8 @@ Friend Class frmJRoomSEL
 
 		iTjunMax = 0
 
-		Dim ToEnd As Integer = gintRoom
 		Dim I As Integer = 1 '教室数
-		For I = 1 To ToEnd
+		For I = 1 To gintRoom
 			If iT <= gintSenRoom(I).iJUN Then
 				gintSenRoom(I).iJUN = gintSenRoom(I).iJUN - 1
 			End If
@@ -241,8 +238,7 @@ Friend Class frmJRoomSEL
 
 				'入力チエック
 				j = 0
-				Dim ToEnd As Integer = gintRoom
-				For i = 1 To ToEnd
+				For i = 1 To gintRoom
 					If chkSenPrn1(i).CheckState = System.Windows.Forms.CheckState.Checked Then
 						j = j + 1
 					End If
@@ -273,24 +269,21 @@ Friend Class frmJRoomSEL
 
 			Case 2
 				'全て選択
-				Dim ToEnd As Integer = gintRoom
 				' Each change fires chkSenPrn1_CheckStateChanged, so rooms that had no order are
 				' numbered by index.
-				For i = 1 To ToEnd
+				For i = 1 To gintRoom
 					chkSenPrn1(i).CheckState = System.Windows.Forms.CheckState.Checked
 				Next
 
 			Case 3
 				'全て解除
-				Dim ToEnd As Integer = gintRoom
-				For i = 1 To ToEnd
+				For i = 1 To gintRoom
 					chkSenPrn1(i).CheckState = System.Windows.Forms.CheckState.Unchecked
 				Next
 
 			Case 4
 				'次　ページ
-				Dim ToEnd As Integer = PageNow * PagePer
-				For i = ((PageNow - 1) * PagePer) + 1 To ToEnd
+				For i = ((PageNow - 1) * PagePer) + 1 To PageNow * PagePer
 					If i > gintRoom Then Exit For
 					chkSenPrn1(i).Visible = False
 					txtSenPrin(i).Visible = False
@@ -300,8 +293,7 @@ Friend Class frmJRoomSEL
 				' Wraps from the last page back to the first.
 				If PageMax < PageNow Then PageNow = 1
 
-				Dim ToEnd2 As Integer = (PageNow * PagePer)
-				For i = ((PageNow - 1) * PagePer) + 1 To ToEnd2
+				For i = ((PageNow - 1) * PagePer) + 1 To (PageNow * PagePer)
 					If i > gintRoom Then Exit For
 					chkSenPrn1(i).Visible = True
 					txtSenPrin(i).Visible = True
@@ -399,8 +391,7 @@ Friend Class frmJRoomSEL
 		On Error GoTo 0
 
 		With My.Forms.frmJClassSEL
-			Dim ToEnd As Integer = gintRoom
-			For i = 1 To ToEnd
+			For i = 1 To gintRoom
 				If gintLColorFlg = 0 Then
 					chkSenPrn1(i).ForeColor = System.Drawing.ColorTranslator.FromOle(&H80000012)
 				Else
@@ -458,11 +449,10 @@ Friend Class frmJRoomSEL
 	''' Check states are copied to FLG on every close, including a cancel.
 	''' </summary>
 	Private Sub frmJRoomSEL_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-		Dim I, ToEnd, j As Integer
+		Dim I, j As Integer
 
 		j = 0
-		ToEnd = gintRoom
-		For I = 1 To ToEnd
+		For I = 1 To gintRoom
 			If chkSenPrn1(I).CheckState = System.Windows.Forms.CheckState.Checked Then
 				gintSenRoom(I).FLG = 1
 				j = j + 1

@@ -433,7 +433,6 @@ Partial Friend Class frmSJyugyo
         Dim x, W1 As Integer
         Dim strPASTE As String
         Dim addC, addL, addR, addT, addTanni, max50 As Boolean
-        Dim ClXxx As Integer
         addC = False : addL = False : addR = False : addT = False
         addTanni = False : max50 = False
         strPASTE = ""
@@ -474,9 +473,7 @@ Partial Friend Class frmSJyugyo
             End If
             ' Cells in rows beyond the CRLT array are skipped.
             If Sentaku(SNo).CRLT.Length > JNO Then
-                ClXxx = W1
-
-                Select Case ClXxx
+                Select Case W1
                     Case 1
                         ' Names are stored padded or cut to 16 characters.
                         Sentaku(SNo).JName(JNO) = LSet(Trim(grdSJyu.Item(W1, JNO).Value), 16)

@@ -289,11 +289,9 @@ Partial Friend Class mdi2019
     End Sub
 
     Public Sub menuDMake_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menuDMake.Click
-        Dim deno As Integer
         ' The menu's Tag chooses which job BGWork runs through BGIndex, so it is set before the
         ' call.
-        deno = eventSender.Tag
-        BGIndex = deno
+        BGIndex = eventSender.Tag
         frmTenall2.TimerP = True
         Call BGWork()
 

@@ -29,7 +29,7 @@ Partial Module fileinout
 			If strbuf <> "" Then
 				' Tabs and double quotes each become a space and the ends are trimmed, so "A","B"
 				' turns into A , B and splits into "A " and " B". Inner spaces stay in the fields.
-				varbuf = Split(CStr(strbuf), vbTab)
+				varbuf = Split(strbuf, vbTab)
 				varbuf = Trim(Join(varbuf))
 				varbuf = Split(CStr(varbuf), Chr(34))
 				varbuf = Trim(Join(varbuf))
@@ -191,7 +191,7 @@ L_FILE_CLOSE:
 			strbuf = LineInput(intfileno)
 			If strbuf = "" Then GoTo CONTINUE_LOOP
 			
-			varbuf = Split(CStr(strbuf), vbTab)
+			varbuf = Split(strbuf, vbTab)
 			varbuf = Trim(Join(varbuf))
 			varbuf = Split(CStr(varbuf), Chr(34))
 			varbuf = Trim(Join(varbuf))

@@ -102,7 +102,7 @@ Partial Module fileinout
 				Class_Renamed(gintClass).intLEN = 1 'クラスの人数
 				Class_Renamed(gintClass).intRoom = 0 '選択用　データファイル上で不使用
 				Class_Renamed(gintClass).strsCHOOL = gstrGakkoFLG 'どの部に属するクラスなのか
-				Class_Renamed(gintClass).iOPT.iNM = CType(gintKihon.iNM.Clone, Object) 'OPTION
+				Class_Renamed(gintClass).iOPT.iNM = gintKihon.iNM.Clone 'OPTION
 				
 				If Trim(Class_Renamed(gintClass).strName1) = "" Then Class_Renamed(gintClass).strName1 = VB.Trim(Class_Renamed(gintClass).strName) 'クラスの略称
 				' vbNarrow turns full-width characters into half-width, so the second short name
@@ -113,7 +113,7 @@ Partial Module fileinout
 					Room(gintRoom).intLEN = 1 'クラスの人数
 					Room(gintRoom).intRoom = 0 '選択用　データファイル上で不使用
 					Room(gintRoom).strsCHOOL = gstrGakkoFLG 'どの部に属するクラスなのか
-					Room(gintRoom).iOPT.iNM = CType(gintKihon.iNM.Clone, Object) 'OPTION
+					Room(gintRoom).iOPT.iNM = gintKihon.iNM.Clone 'OPTION
 					
 					If Trim(Room(gintRoom).strName1) = "" Then Room(gintRoom).strName1 = VB.Trim(Room(gintRoom).strName) 'クラスの略称
 					If Trim(Room(gintRoom).strName2) = "" Then Room(gintRoom).strName2 = StrConv(VB.Trim(Room(gintRoom).strName), vbNarrow) 'クラスの略称
@@ -242,7 +242,7 @@ STOP_Renamed:
 					
 					Lesson(gintLesson).intLEN = 1 'クラスの人数
 					Lesson(gintLesson).strsCHOOL = gstrGakkoFLG 'どの部に属するクラスなのか
-					Lesson(gintLesson).iOPT.iNM = CType(gintKihon.iNM.Clone, Object) 'OPTION
+					Lesson(gintLesson).iOPT.iNM = gintKihon.iNM.Clone 'OPTION
 					If Trim(Lesson(gintLesson).strName1) = "" Then Lesson(gintLesson).strName1 = VB.Trim(Lesson(gintLesson).strName) 'クラスの略称
 					If Trim(Lesson(gintLesson).strName2) = "" Then Lesson(gintLesson).strName2 = StrConv(VB.Trim(Lesson(gintLesson).strName), vbNarrow) 'クラスの略称
 				End If

@@ -552,7 +552,7 @@ Friend Class frmTeachS
     Picture1.Font = FandS.CFontSize(Picture1.Font, fonSZ)
 
     For i = 1 To gintDay
-      For ii = 1 To CShort(gintHour)
+      For ii = 1 To gintHour
         J = CShort(Teach(tNO).iOPT.iNM(i, ii))
         ' The stored codes 90 and 99 are not ClsO indexes, so they are mapped to the colour slots
         ' 41 and 49.
@@ -590,7 +590,7 @@ Friend Class frmTeachS
               J = 49
           End Select
         End If
-        Call FandS.PRcaMaker(ClsO(J), pic, pXX * (i - 1), pYY * (CShort(ii) - 1), pX, pY)
+        Call FandS.PRcaMaker(ClsO(J), pic, pXX * (i - 1), pYY * (ii - 1), pX, pY)
         If Me.JyuFLG = 1 Then
           ' Codes 30 and up, including 90 and 99, are drawn as a Sentaku entry. Lower codes are
           ' drawn as a JUGYO lesson with its subject and class names.
@@ -616,7 +616,7 @@ Friend Class frmTeachS
             Call FandS.PSTRMaker(P, PP, Picture1.Font, Picture1.ForeColor, pic, Oji)
 
             P = pXX * (i - 1)
-            PP = pYY * (CShort(ii) - 1) + (fonSZW)
+            PP = pYY * (ii - 1) + (fonSZW)
             Oji = Trim(Class_Renamed(JUGYO(OP).CRLT.intC).strName)
             If gintCColorFlg = 0 Then
               Picture1.ForeColor = System.Drawing.ColorTranslator.FromOle(0)

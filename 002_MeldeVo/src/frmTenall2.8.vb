@@ -232,11 +232,11 @@ Partial Friend Class frmTenall2
         Jigen = Nstart + X座標
         Dim sTT2, sCC2, sLL2, sRR2 As Integer
 
-        sTT = CInt(NOKORI(Jigen).intT)   ' teach
-        sCC = CInt(NOKORI(Jigen).intC)   ' class
-        sLL = CInt(NOKORI(Jigen).intL)   ' lesson
-        sRR = CInt(NOKORI(Jigen).intR)   '　room
-        sKCUR = CInt(NOKORI(Jigen).intNum)
+        sTT = NOKORI(Jigen).intT   ' teach
+        sCC = NOKORI(Jigen).intC   ' class
+        sLL = NOKORI(Jigen).intL   ' lesson
+        sRR = NOKORI(Jigen).intR   '　room
+        sKCUR = NOKORI(Jigen).intNum
 
         ' For Ktype 1 the subject is the Sentaku entry, indexed by the entry's own intNum, with
         ' the lesson name in brackets.
@@ -328,7 +328,7 @@ Partial Friend Class frmTenall2
         End If
         ' HFLGP is updated even while the slider is disabled, so the next move compares against
         ' the current position.
-        HFLGP = CInt(Slider1.Value)
+        HFLGP = Slider1.Value
     End Sub
     Private Sub Vbar_Change(ByVal newScrollValue As Integer)
         subYDisp()
@@ -354,7 +354,7 @@ Partial Friend Class frmTenall2
     End Sub
     Private Sub Hbar_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Hbar.ValueChanged
         If Not sFin Then Exit Sub ' Done Flag
-        Hbar_Change(CInt(Hbar.Value))
+        Hbar_Change(Hbar.Value)
         ' Repainting here keeps the strip in step while the bar is dragged.
         Pic1.Refresh()
         My.Application.DoEvents()
@@ -365,7 +365,7 @@ Partial Friend Class frmTenall2
     End Sub
     Private Sub Vbar_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Vbar.ValueChanged
         If Not sFin Then Exit Sub ' Done Flag
-        Vbar_Change(CInt(Vbar.Value))
+        Vbar_Change(Vbar.Value)
         My.Application.DoEvents()
     End Sub
 
@@ -384,7 +384,7 @@ Partial Friend Class frmTenall2
             Exit Sub
         End If
         ' Vbar_Change is called here as well as from ValueChanged.
-        Vbar_Change(CInt(Vbar.Value))
+        Vbar_Change(Vbar.Value)
         Pic1.Refresh()
         My.Application.DoEvents()
     End Sub
@@ -405,7 +405,7 @@ Partial Friend Class frmTenall2
         TimerP = False
     End Sub
     Private Sub Hbar2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Hbar2.ValueChanged
-        Hbar2_Change(CInt(Hbar2.Value))
+        Hbar2_Change(Hbar2.Value)
     End Sub
     Private Sub Option2_Mousedown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles _Option2_4.MouseDown, _Option2_3.MouseDown, _Option2_2.MouseDown, _Option2_1.MouseDown
         My.Application.DoEvents()

@@ -45,7 +45,7 @@ Module komaCHK
                     If Bflg <> 9 Then '10の位
                         ' Runs after the ones step and keeps its digit, but digits above tens are
                         ' not kept, so 111 with tens 0 becomes 1.
-                        Class_Renamed(i).iLock = CInt(Bflg + Class_Renamed(i).iLock Mod 10)
+                        Class_Renamed(i).iLock = Bflg + Class_Renamed(i).iLock Mod 10
                     End If
                 Next i
             End If
@@ -60,7 +60,7 @@ Module komaCHK
                     End If
 
                     If Bflg <> 9 Then '10の位
-                        Room(i).iLock = CInt(Bflg + Room(i).iLock Mod 10)
+                        Room(i).iLock = Bflg + Room(i).iLock Mod 10
                     End If
                 Next i
             End If
@@ -76,7 +76,7 @@ Module komaCHK
                     End If
 
                     If Bflg <> 9 Then '10の位
-                        Lesson(i).iLock = CInt(Bflg + Lesson(i).iLock Mod 10)
+                        Lesson(i).iLock = Bflg + Lesson(i).iLock Mod 10
                     End If
 
                 Next i
@@ -93,7 +93,7 @@ Module komaCHK
                     End If
 
                     If Bflg <> 9 Then '10の位
-                        Teach(i).iLock = CInt(Bflg + Teach(i).iLock Mod 10)
+                        Teach(i).iLock = Bflg + Teach(i).iLock Mod 10
                     End If
 
                 Next i

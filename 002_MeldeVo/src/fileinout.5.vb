@@ -11,7 +11,7 @@ Partial Module fileinout
 
     '機能：データ処理
 
-    Private af As Boolean
+    Private putIdeFile2Running As Boolean
     Public Function funPutIdeFile2(ByVal FileName As String) As Short
         Dim DayCount As Short
         Dim HourCount As Short
@@ -21,14 +21,14 @@ Partial Module fileinout
 
         'すでに書き出し処理中であれば、処理を停止する
         'データの注文はShift+フォーカス遷移ができるため
-        If af = True Then
+        If putIdeFile2Running = True Then
             funPutIdeFile2 = 1
             Exit Function
         End If
-        af = True
+        putIdeFile2Running = True
 
 
-        ' From here on, any failure jumps to the handler, which resets af. Without it af would
+        ' From here on, any failure jumps to the handler, which resets putIdeFile2Running. Without it putIdeFile2Running would
         ' stay True.
         On Error GoTo ErrorPutIdeFile2
 
@@ -230,7 +230,7 @@ Partial Module fileinout
 
         gintUpdateFlg = 0
 
-        af = False
+        putIdeFile2Running = False
         Exit Function
 
 
@@ -279,7 +279,7 @@ ErrorPutIdeFile2:
                 If MsgBox("ディスクに書き込みできません。", MsgBoxStyle.Exclamation + MsgBoxStyle.RetryCancel, "エラー") = MsgBoxResult.Retry Then
                     funPutIdeFile2 = 0
                     Err().Clear()
-                    ' Resume runs the failed statement again with af still True. The return value
+                    ' Resume runs the failed statement again with putIdeFile2Running still True. The return value
                     ' is reset first so a retry that succeeds returns 0.
                     Resume
                 End If
@@ -315,7 +315,7 @@ ErrorPutIdeFile2:
         ' Every exit from the handler, Retry aside, reaches this line, so an error never leaves
         ' the guard set or the file open and blocks later saves.
         If FileNo <> 0 Then FileClose(FileNo)
-        af = False
+        putIdeFile2Running = False
     End Function
 
 End Module

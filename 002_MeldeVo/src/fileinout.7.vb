@@ -4,7 +4,7 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.Win32
 Partial Module fileinout
-	Private ah As Boolean
+	Private getIdeFile3Running As Boolean
 	Private Const SUCCESS As Short = 0
 	Private gintBackVersion As Integer
 	
@@ -25,10 +25,10 @@ Partial Module fileinout
 		Dim work2 As String
 		Dim work1 As String
 		
-		' If ah is already True, this returns SUCCESS at once without opening the file.
+		' If getIdeFile3Running is already True, this returns SUCCESS at once without opening the file.
 		funGetIdeFile3 = SUCCESS
-		If ah Then Exit Function
-		ah = True
+		If getIdeFile3Running Then Exit Function
+		getIdeFile3Running = True
 		' Every runtime failure goes to ERR_Renamed. Format problems are raised as 1099 so they
 		' land there too.
 		On Error GoTo ERR_Renamed
@@ -575,8 +575,8 @@ Partial Module fileinout
 		ReDim Preserve gintSELRoom(gintRoom + 1)
 		ReDim Preserve gintSELLesson(gintLesson + 1)
 		ReDim Preserve gintSELTeach(gintTeach + 1)
-		' ah is cleared here on success and at the end of the handler on failure.
-		ah = False
+		' getIdeFile3Running is cleared here on success and at the end of the handler on failure.
+		getIdeFile3Running = False
 		
 		GC.Collect()
 		
@@ -656,7 +656,7 @@ ERR_Renamed:
 				Err.Clear()
 		End Select
 		If intFileNo > 0 Then FileClose(intFileNo)
-		ah = False
+		getIdeFile3Running = False
 	End Function
 	
 End Module

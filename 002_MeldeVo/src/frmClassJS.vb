@@ -11,7 +11,7 @@ Friend Class frmClassJS
     Dim cNO As Integer
     Dim sFin As Boolean = False
     ''' <summary>Blocks a second rebuild while CheckSS is set from SViewFLG.</summary>
-    Dim fw As Boolean
+    Dim paintRunning As Boolean
 
     ''' <summary>
     ''' Rebuilds the grid for class cNO. Row 0 is the header. Column 5 is the periods of the row: a
@@ -95,7 +95,7 @@ Friend Class frmClassJS
 
     ''' <summary>The choice is kept under OPTION\SVIEWFLG and the grid rebuilt in the new view.</summary>
     Private Sub CheckSS_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CheckSS.CheckStateChanged
-        If sFin = False Or fw Then Exit Sub
+        If sFin = False Or paintRunning Then Exit Sub
         If CheckSS.CheckState = System.Windows.Forms.CheckState.Unchecked Then
             SViewFLG = 0
         Else
@@ -137,13 +137,13 @@ Friend Class frmClassJS
     Public Sub frmClassJS_Paint(ByVal eventSender As System.Object)
         Dim ret, x, y, i As Short
 
-        If fw = True Then Exit Sub
+        If paintRunning = True Then Exit Sub
         cNO = Val(lblClass.Text)
         If cNO = 0 Or cNO > gintClass Then
             Me.Close()
             Exit Sub
         End If
-        fw = True
+        paintRunning = True
         Me.Text = "クラスの詳細（" & Trim(Class_Renamed(cNO).strName) & ")"
         CheckSS.CheckState = SViewFLG
 
@@ -160,7 +160,7 @@ Friend Class frmClassJS
         Call prnClsJYUGYO()
         Call DGVHead(grdJyu)
         Call DGVRowH(grdJyu, 16)
-        fw = False
+        paintRunning = False
     End Sub
 
     Private Sub frmClassJS_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize

@@ -453,7 +453,7 @@ Friend Class frmJyugyo
 #Region "配置の確定"
 
     Private Sub Picture1_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Picture1.MouseMove
-        Static at As Boolean
+        Static isRunning As Boolean
         ' This converts MouseButtons and Keys values to small integers. Left (&H100000) gives 1
         ' and Shift (&H10000) gives 1.
         Dim Button As Integer = eventArgs.Button \ &H100000
@@ -467,13 +467,13 @@ Friend Class frmJyugyo
         If X < 0 Or Y < 0 Or pXX = 0 Or pYY = 0 Then Exit Sub
         ' The static flag stops a second MouseMove, delivered by the DoEvents below, from entering
         ' while this one runs.
-        If at = True Then Exit Sub
-        at = True
+        If isRunning = True Then Exit Sub
+        isRunning = True
         With grdJyu
             If grdJyu.SelectedCells.Count > 0 Then
                 C = grdJyu.SelectedCells(0).RowIndex
             Else
-                at = False
+                isRunning = False
                 Exit Sub
             End If
             R = C
@@ -482,7 +482,7 @@ Friend Class frmJyugyo
             i = CInt(Int(X / pXX) + 1)
             j = CInt(Int(Y / pYY) + 1)
             If i > gintDay OrElse j > gintHour Then
-                at = False
+                isRunning = False
                 Exit Sub
             End If
             ' k starts as the raw option code, and each later check can replace it. Class blocked
@@ -624,7 +624,7 @@ Friend Class frmJyugyo
                 Next ii
             End If
             My.Application.DoEvents()
-            at = False
+            isRunning = False
         End With
     End Sub
 

@@ -330,10 +330,10 @@ ERR_Renamed:
         Dim Index As Integer = eventSender.Tag
         ' The static flag blocks a second double-click while a detail window is opening. It is
         ' cleared on both exit paths.
-        Static aw As Boolean
+        Static isRunning As Boolean
 
-        If aw = True Then Exit Sub
-        aw = True
+        If isRunning = True Then Exit Sub
+        isRunning = True
 
         Err.Clear()
         gintRNO = Index
@@ -344,7 +344,7 @@ ERR_Renamed:
                 ' An open detail window showing this room is reused instead of opening a
                 ' duplicate.
                 If Val(ffff.lblRoom.Text) = Index Then ffff.Show() : ffff.WindowState = System.Windows.Forms.FormWindowState.Normal _
-   : ffff.BringToFront() : aw = False : Exit Sub
+   : ffff.BringToFront() : isRunning = False : Exit Sub
             End If
         Next
         Dim newfrm As New frmRoomS
@@ -353,7 +353,7 @@ ERR_Renamed:
 
         newfrm.BringToFront()
 
-        aw = False
+        isRunning = False
         System.Windows.Forms.Application.DoEvents()
 
     End Sub

@@ -494,7 +494,7 @@ errOUT:
         Dim FH As Single
         Dim nSZ As Single
         Dim fImg As Bitmap
-        Static ffi As Boolean
+        Static isRunning As Boolean
 
 
         If IsNumeric(eventSender.Tag) = False Then Exit Sub
@@ -507,8 +507,8 @@ errOUT:
         If Picture1(i).Visible = False Then Exit Sub
         If fonSZ = 0 Then Exit Sub
         'SetImage()メソッドによる再帰呼び出しを止めるため
-        If ffi = True Then Exit Sub
-        ffi = True
+        If isRunning = True Then Exit Sub
+        isRunning = True
 
         Call ClsP(Picture1(i))
         'ﾄﾞｯﾄマトリクスの作成
@@ -625,7 +625,7 @@ errOUT:
             Picture1(i).ForeColor = System.Drawing.ColorTranslator.FromOle(-2147483630)
         End If
         cm.Dispose()
-        ffi = False
+        isRunning = False
 
     End Sub
 

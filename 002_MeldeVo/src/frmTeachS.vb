@@ -918,11 +918,11 @@ Friend Class frmTeachS
   End Sub
 
   Private Sub grdNOKORISET()
-    ' bh blocks re-entry while rows and widths are being set, because width changes raise
+    ' isRunning blocks re-entry while rows and widths are being set, because width changes raise
     ' ColumnWidthChanged, which saves widths. It is set only after the empty case returns, so an
     ' empty list never leaves it stuck.
-    Static bh As Boolean
-    If bh = True Then Exit Sub
+    Static isRunning As Boolean
+    If isRunning = True Then Exit Sub
 
     Call tNOKORISET()
 
@@ -941,7 +941,7 @@ Friend Class frmTeachS
       Exit Sub
     End If
 
-    bh = True
+    isRunning = True
 
     Me.grdNokori.RowCount = 1 + tNOKORI(0).intNum
 
@@ -983,7 +983,7 @@ Friend Class frmTeachS
     Me.grdNokori.Columns(5).Width = GetSetting(gconstRegName, "TSSIZE", "COLW05", CStr(660)) / 15
     Me.grdNokori.Columns(6).Width = GetSetting(gconstRegName, "TSSIZE", "COLW06", CStr(780)) / 15
 
-    bh = False
+    isRunning = False
 
   End Sub
 

@@ -1,6 +1,6 @@
 Partial Class frmTenall2
     Inherits System.Windows.Forms.Form
-    Private bp As Boolean
+    Private paintRunning As Boolean
 #Region "Windows Form デザイナで生成されたコード "
     Private Sub frmTenall2_Load(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Load
         ReDim Preserve Option1(2)
@@ -291,9 +291,9 @@ Partial Class frmTenall2
             Exit Sub
         End If
 
-        ' The DoEvents below can let another paint run. bp makes that nested call return at once.
-        If bp = True Then Exit Sub
-        bp = True
+        ' The DoEvents below can let another paint run. paintRunning makes that nested call return at once.
+        If paintRunning = True Then Exit Sub
+        paintRunning = True
 
         ReDim vRoomNo(2, 1)
 
@@ -337,7 +337,7 @@ Partial Class frmTenall2
             End If
         End With
 
-        bp = False
+        paintRunning = False
         Err.Clear()
         GC.Collect()
 

@@ -18,13 +18,13 @@ Partial Friend Class frmTenall2
 		Dim gnum, ip, nIp As Short
 		Dim curOptLed, curOptLed2 As Single
 		
-		' DoEvents below can raise MouseMove again before this call ends. br blocks that re-entry,
+		' DoEvents below can raise MouseMove again before this call ends. isRunning blocks that re-entry,
 		' so every exit path must set it back to False.
-		Static br As Boolean
+		Static isRunning As Boolean
 		
 		If Me.Enabled = False Then Exit Sub
-		If br = True Then Exit Sub
-		br = True
+		If isRunning = True Then Exit Sub
+		isRunning = True
 		
 		TENAOSI.TeDDS.Shift = Shift
 		curOptLed = curOptLesxM
@@ -101,8 +101,8 @@ Partial Friend Class frmTenall2
 			End If
 		Else
 			If sHSet > gintRoom Then
-				' br must be reset here, or all later moves would be ignored.
-				br = False
+				' isRunning must be reset here, or all later moves would be ignored.
+				isRunning = False
 				Exit Sub
 			End If
 			
@@ -185,7 +185,7 @@ Partial Friend Class frmTenall2
 		My.Application.DoEvents()
 		Err.Clear()
 		
-		br = False
+		isRunning = False
 	End Sub
 	
 	

@@ -8,8 +8,8 @@ Partial Friend Class mdi2010
     Inherits System.Windows.Forms.Form
 
     ' Re-entry guards for Open and Save As.
-    Dim re As Boolean
-    Dim rg As Boolean
+    Dim openRunning As Boolean
+    Dim saveAsRunning As Boolean
 
     Private Sub mdi2010_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         subGetRecentFiles()
@@ -29,8 +29,8 @@ Partial Friend Class mdi2010
     End Sub
 
     Public Sub menuOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menuOpen.Click
-        If re Then Exit Sub
-        re = True
+        If openRunning Then Exit Sub
+        openRunning = True
         Dim wCHR As String
         Dim wRET As Integer
         If gintUpdateFlg Then
@@ -43,7 +43,7 @@ Partial Friend Class mdi2010
             wRET = subUNLoadAll()
             OpenFile(wCHR)
         End If
-        re = False
+        openRunning = False
     End Sub
 
     ''' <summary>
@@ -88,8 +88,8 @@ Partial Friend Class mdi2010
     End Sub
 
     Public Sub menuSaveAs_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menuSaveAs.Click
-        If rg Then Exit Sub
-        rg = True
+        If saveAsRunning Then Exit Sub
+        saveAsRunning = True
         Dim wNEW As String
         wNEW = fstrGetPathName(-2, gstrDataPathName & gstrDataFileName)
         If wNEW <> "" Then
@@ -102,7 +102,7 @@ Partial Friend Class mdi2010
                 Call subMenuSET()
             End If
         End If
-        rg = False
+        saveAsRunning = False
     End Sub
 
     Sub MRecent_Click(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -750,14 +750,14 @@ Friend Class frmJClassSEL
 
     End Sub
 
-    Dim gi, gj As Boolean
+    Dim enterRunning, leaveRunning As Boolean
 
     Private Sub txtSenPrin_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim Index As Integer = eventSender.Tag
-        ' gi and gj block re-entry, because changing CheckState here runs the check handler, which
+        ' enterRunning and leaveRunning block re-entry, because changing CheckState here runs the check handler, which
         ' writes the rank boxes again.
-        If gi = True Then Exit Sub
-        gi = True
+        If enterRunning = True Then Exit Sub
+        enterRunning = True
         If txtSenPrin(Index).Text = "" Then
             chkSenPrn1(Index).CheckState = 1
         End If
@@ -768,7 +768,7 @@ Friend Class frmJClassSEL
         Me.CancelButton = Nothing
 
         Call Text_Sel(txtSenPrin(Index))
-        gi = False
+        enterRunning = False
         System.Windows.Forms.Application.DoEvents()
 
     End Sub
@@ -798,8 +798,8 @@ Friend Class frmJClassSEL
 
     Private Sub txtSenPrin_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim Index As Integer = eventSender.Tag
-        If gj = True Then Exit Sub
-        gj = True
+        If leaveRunning = True Then Exit Sub
+        leaveRunning = True
 
         txtSenPrin(Index).Text = StrConv(txtSenPrin(Index).Text, vbNarrow)
         ' Emptying the box unchecks the class, which removes it from the order. Ranks above
@@ -821,7 +821,7 @@ Friend Class frmJClassSEL
 
         sworkSet()
         Call subLblTeach()
-        gj = False
+        leaveRunning = False
 
         System.Windows.Forms.Application.DoEvents()
 

@@ -44,9 +44,9 @@ Module fileout
 		frmMsg.Refresh()
 	End Sub
 	''' <summary>
-	''' Returns the chosen path, or "" when the dialog raises an error. intSEL values other than
-	''' 0, 1, 11 and 19 return Nothing. The open and save dialogs are kept on the same file
-	''' name.
+	''' Returns the chosen path, or "" when the dialog is cancelled or raises an error. intSEL
+	''' values other than 0, 1, 11 and 19 return Nothing. The open and save dialogs are kept on the
+	''' same file name.
 	''' </summary>
 	Public Function fstrGetPathName(ByRef intSEL As Short) As String
 		Dim STRPATHfn As String
@@ -65,7 +65,9 @@ Module fileout
 				MdiStartForm.cdlgMdiOpen.ShowReadOnly = False
 
 				On Error GoTo VBTAOFLBL
-				MdiStartForm.cdlgMdiOpen.ShowDialog()
+				If MdiStartForm.cdlgMdiOpen.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
+					GoTo VBTAOFLBL
+				End If
 				MdiStartForm.cdlgMdiSave.FileName = MdiStartForm.cdlgMdiOpen.FileName
 				'
 				STRPATHfn = MdiStartForm.cdlgMdiOpen.FileName
@@ -177,8 +179,8 @@ VBTAOFLBL:
 			obi2 = gstrDESTPATH
 			intFreF = FreeFile()
 			'
-			FileOpen(intFreF, obi2, OpenMode.Input)
 			On Error GoTo NewFileErr
+			FileOpen(intFreF, obi2, OpenMode.Input)
 			'
 			Input(intFreF, gintJIKAN)
 			Input(intFreF, gintKEKKA)

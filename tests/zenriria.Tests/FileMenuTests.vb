@@ -37,6 +37,40 @@ Public Class FileMenuTests
            End Sub)
     End Sub
 
+    ''' <summary>新規: 旧形式の時間割 (.idd) が他で開かれていて読めないときはそう言い、そのパスを消す</summary>
+    <Fact>
+    Public Sub NewYearFromLockedIddSaysItCannotRead()
+        File.Copy(Work("old.idd"), Work("locked.idd"), True)
+        ClickMenu("ToolStripMenuItem2").Finish()
+        Dim sinki = WaitForm("frmSinki")
+        Ui(Sub()
+               Frm.frmSinki.txtNendo.Text = "2024"
+               Frm.frmSinki.txtJikanFile.Text = Work("locked.idd")
+           End Sub)
+        Dim texts As List(Of String)
+        Using other As New FileStream(Work("locked.idd"), FileMode.Open, FileAccess.Read, FileShare.None)
+            texts = FinishAnswering(Click(sinki, "_ComOkCan_0"))
+        End Using
+        WaitGone("frmSinki")
+        Assert.Contains("データファイルが読み込めません．時間割データ以外のファイルを指定したか、ファイルの内容が壊れています", texts)
+        Ui(Sub() Assert.Equal("", gstrDESTPATH))
+    End Sub
+
+    ''' <summary>Ｖ３形式ファイルの指定を取り消すと、パスは空</summary>
+    <Fact>
+    Public Sub CancelledV3FileDialogGivesNoPath()
+        Dim got As String = Nothing
+        Dim p = Post(Sub() got = fstrGetPathName(gconstFileoutTypeV3))
+        Dim dlg = WaitForm("DialogForm")
+        Ui(Sub()
+               For Each c As Control In dlg.Controls
+                   If TypeOf c Is Button AndAlso c.Text = "Cancel" Then CType(c, Button).PerformClick() : Exit For
+               Next
+           End Sub)
+        p.Finish()
+        Assert.Equal("", got)
+    End Sub
+
     ''' <summary>開く: 年間実績ファイル (.idj) と、その時間割を読み込み、最近のファイルに載せる</summary>
     <Fact>
     Public Sub OpenYearFile()

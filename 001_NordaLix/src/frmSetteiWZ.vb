@@ -877,11 +877,13 @@ Friend Class frmSetteiWZ
 		
 		' modeFLG is 1 only when the form closes by some route other than the wizard buttons. The
 		' user is then asked, and the answer code goes back into modeFLG (Yes 6, No 7, Cancel 2).
-		' Cancel keeps the form open.
+		' Cancel keeps the form open and shown, and sets modeFLG back to 1 so the next close asks.
 		If modeFLG = 1 Then
 			modeFLG = MsgBox("簡単設定の内容を有効にして終了しますか", MsgBoxStyle.YesNoCancel, "簡単設定の終了")
 			If modeFLG = 2 Then
                 eventArgs.Cancel = True
+                Me.Visible = True
+                modeFLG = 1
 				Exit Sub
 			End If
 		End If

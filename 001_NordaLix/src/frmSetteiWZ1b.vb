@@ -275,6 +275,8 @@ Friend Class frmSetteiWZ1b
             modeFLG = MsgBox("簡単設定の内容を有効にして終了しますか", MsgBoxStyle.YesNoCancel, "簡単設定の終了")
             If modeFLG = System.Windows.Forms.DialogResult.Cancel Then
                 eventArgs.Cancel = True
+                Me.Visible = True
+                modeFLG = 1
                 Exit Sub
             End If
         End If

@@ -244,12 +244,13 @@ Friend Class frmTeachJS
     Private Sub ComboL_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles comboL.KeyPress
         Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
         ' Enter commits through the Leave handler. Escape first selects the value stored in
-        ' JUGYO(JNO).CRLT.intL and then commits, so an unchanged value records no step.
+        ' JUGYO(JNO).CRLT.intL, or in Sentaku(SNo).CRLT(JNO).intL for an elective row, and then
+        ' commits, so an unchanged value records no step.
         If KeyAscii = 13 Then
             KeyAscii = 0
             ComboL_Leave(comboL, New System.EventArgs())
         ElseIf KeyAscii = 27 Then
-            comboL.SelectedIndex = JUGYO(JNO).CRLT.intL
+            comboL.SelectedIndex = If(SNo = 0, JUGYO(JNO).CRLT.intL, Sentaku(SNo).CRLT(JNO).intL)
             KeyAscii = 0
             ComboL_Leave(comboL, New System.EventArgs())
         End If
@@ -428,7 +429,7 @@ Friend Class frmTeachJS
             KeyAscii = 0
             comboR_Leave(comboR, New System.EventArgs())
         ElseIf KeyAscii = 27 Then
-            comboR.SelectedIndex = JUGYO(JNO).CRLT.intR
+            comboR.SelectedIndex = If(SNo = 0, JUGYO(JNO).CRLT.intR, Sentaku(SNo).CRLT(JNO).intR)
             KeyAscii = 0
             comboR_Leave(comboR, New System.EventArgs())
         End If
@@ -492,7 +493,7 @@ Friend Class frmTeachJS
             KeyAscii = 0
             comboC_Leave(comboC, New System.EventArgs())
         ElseIf KeyAscii = 27 Then
-            comboC.SelectedIndex = JUGYO(JNO).CRLT.intC
+            comboC.SelectedIndex = If(SNo = 0, JUGYO(JNO).CRLT.intC, Sentaku(SNo).CRLT(JNO).intC)
             KeyAscii = 0
             comboC_Leave(comboC, New System.EventArgs())
         End If

@@ -303,6 +303,31 @@ Public Class LessonMenuTests
         Assert.False(cls.comboR.Visible)
     End Sub
 
+    ' 先生の詳細 of 佐藤: row 1 is 選択A's entry 2 (数学, 2年1組, 理科室), row 2 lesson 2, moved here
+    ' to 国語 and 1年1組. Esc in the lesson, class and room editors of row 1 keeps the entry and
+    ' records no step. A double-click focuses the grid first.
+    <Fact>
+    Public Sub EscInTheEditorsOfATeachersElectiveRowKeepsTheEntry()
+        Main.menuTJyugyo_Click(Nothing, EventArgs.Empty)
+        RightClick(NordaLix.My.Forms.frmTeachJA, NordaLix.My.Forms.frmTeachJA.Picture1(2))
+        Main._menuClassJM_10.PerformClick()
+        Dim tea = Child(Of frmTeachJS)("佐藤")
+        Dim editors = {(2, tea.comboL, "ComboL_KeyPress"), (3, tea.comboC, "comboC_KeyPress"), (4, tea.comboR, "comboR_KeyPress")}
+        For Each e In editors.Take(2)
+            tea.grdJyu.Focus() : Invoke(tea, "grdJyu_DblClick", e.Item1, 2)
+            e.Item2.SelectedIndex = 1
+            Invoke(tea, e.Item3, e.Item2, New KeyPressEventArgs(ChrW(13)))
+        Next
+        Assert.Equal({1, 1, 1}, {JUGYO(2).CRLT.intL, JUGYO(2).CRLT.intC, JUGYO(2).CRLT.intR})
+        Dim steps As Integer = TesuCNT
+        For Each e In editors
+            tea.grdJyu.Focus() : Invoke(tea, "grdJyu_DblClick", e.Item1, 1)
+            Invoke(tea, e.Item3, e.Item2, New KeyPressEventArgs(ChrW(27)))
+        Next
+        Assert.Equal({2, 2, 2}, {Sentaku(1).CRLT(2).intL, Sentaku(1).CRLT(2).intC, Sentaku(1).CRLT(2).intR})
+        Assert.Equal(steps, TesuCNT)
+    End Sub
+
     <Fact>
     Public Sub LessonListAddsChangesAndRemovesLessons()
         Main.menuJyugyo_Click(Nothing, EventArgs.Empty)

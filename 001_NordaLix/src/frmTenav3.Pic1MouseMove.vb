@@ -77,6 +77,7 @@ Partial Friend Class frmTenav3
         If Pic1.Image Is Nothing Then
             ClsP(Pic1)
             My.Application.DoEvents()
+            bMYfl = False
         Else
             Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(Pic1.Image)
             If TeDDS.sCC <> 0 And TeDDS.sLL <> 0 And Button = 1 Then

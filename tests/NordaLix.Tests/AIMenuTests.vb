@@ -668,6 +668,30 @@ Public Class AIMenuTests
         End Try
     End Sub
 
+    ' A move over frmTenav3's grid while it has no picture yet, then a move over 鈴木's 水1 piece:
+    ' its tooltip names the piece.
+    <Fact>
+    Public Sub TileWindowTooltipFollowsTheMouseAfterAMoveBeforeItsPicture()
+        PlaceAll()
+        ShowList()
+        gintSPv3 = 1
+        Try
+            RightClick(2, 2, 1)
+            Main.pop1Kanren.PerformClick()
+            Dim tiles = NordaLix.My.Forms.frmTenav3
+            Assert.True(tiles.Visible)
+            Dim wnd = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Dim move = Sub(x As Integer, y As Integer) wnd.Invoke(tiles.Pic1, New Object() {Message.Create(tiles.Pic1.Handle, &H200, IntPtr.Zero, New IntPtr((y << 16) Or x))})
+            tiles.Pic1.Image = Nothing
+            move(1, 1)
+            Dim row = Enumerable.Range(1, TenatblVCnt).First(Function(i) TenatblV(i).crltV = 4 And TenatblV(i).crltNumV = 3)
+            move(CInt(tiles.Xdiff * (2 * gintHour + 1 - tiles.Xstart + 1.5)), CInt(tiles.Ydiff * (row - tiles.Ystart + 1.5)))
+            Assert.StartsWith("先生:鈴木", tiles.ToolTip1.GetToolTip(tiles.Pic1))
+        Finally
+            gintSPv3 = 0
+        End Try
+    End Sub
+
     <Fact>
     Public Sub RoomRowsPastTheRoomCountActOnTheirPiece()
         ' 1年1組's room takes two lessons at a time, so the room rows of frmTenav2 are 1年1組's room

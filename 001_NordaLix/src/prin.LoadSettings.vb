@@ -197,14 +197,14 @@ Partial Module prin
                         isAvailabal_orig = True
                         Exit For
                     Else
-                        ' Only when no device name is stored. The first non-empty name is kept.
-                        If (gstrRDevName = Nothing OrElse gstrRDevName = "") AndAlso printername <> "" AndAlso firstName_orig = "" Then
+                        ' The first non-empty name is kept, for a blank stored device or one
+                        ' that is no longer installed.
+                        If printername <> "" AndAlso firstName_orig = "" Then
                             firstName_orig = printername
                         End If
                     End If
                 Next printername
-                ' Only reached when the stored name was empty, because firstName_orig is filled
-                ' only in that case.
+                ' Falls back to the first listed printer when the stored one is not found.
                 If Not isAvailabal_orig AndAlso firstName_orig <> Nothing AndAlso firstName_orig <> "" Then
                     mdi2019.CmnDialogPrint.PrinterSettings.PrinterName = firstName_orig
                     gstrRDevName = firstName_orig

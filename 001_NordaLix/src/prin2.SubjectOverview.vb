@@ -306,7 +306,7 @@ Partial Module prin2
                                     PrintXY = PrintXY + kaishiSNG
                                     subPrnStar(gr, starstr)
                                     If act = 1 And gintSenflg = 1 Then
-                                        subSenPRN(PPEV, gintzahyoY + 2, Num, 3, Knum, 2, idx)
+                                        subSenPRN(PPEV, gintzahyoY + 2, Num, 4, Knum, 2, idx)
                                     ElseIf act = 1 Then
                                         For n = 1 To Sentaku(Num).intCRLTMAX
                                             If Sentaku(Num).CRLT(n).intL = idx And Mid(Sentaku(Num).CRLT(n).jFlg, Knum, 1) = "○" Then

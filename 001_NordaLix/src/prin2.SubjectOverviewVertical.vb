@@ -274,7 +274,7 @@ Partial Module prin2
                                         PrintXY = PrintXY + kaishiSNG
                                         Call subPrnStar(G, strStar)
                                         If Bunkatu = 1 And gintSenflg = 1 Then
-                                            Call subSenPRN(PPEV, CInt(gintzahyoY + 2), iLS, 3, iJU_KO, 2, A)
+                                            Call subSenPRN(PPEV, CInt(gintzahyoY + 2), iLS, 4, iJU_KO, 2, A)
                                         Else
                                             If Bunkatu = 1 Then
                                                 For t = 1 To Sentaku(iLS).intCRLTMAX

@@ -533,6 +533,76 @@ Public Class FileMenuTests
         End Try
     End Sub
 
+    ' The print settings opened while the printer the settings name is no longer installed (the
+    ' start takes that name from them): the stored paper (Letter, landscape) is read and applied on
+    ' the printer there is.
+    <Fact>
+    Public Sub PrintSettingsReadTheStoredPaperWhenTheirPrinterIsGone()
+        OpenIde("file_small.ide")
+        Dim kept = {gstrRDevName, gintRPaperSize, gintROrientation, gintRPaperBin}
+        SaveSetting("nordaLixT", "Print" & gstrPrtReg, "PaperSize", CStr(PaperKind.Letter))
+        SaveSetting("nordaLixT", "Print" & gstrPrtReg, "Orientation", "True")
+        gstrRDevName = "Gone"
+        Try
+            AnswerBoxes(DialogResult.OK, Sub() CallHandler(Main, "menuInsatuS_Click"))
+            Assert.True(NordaLix.My.Forms.fmdcPrnSettei.Visible)
+            Assert.Equal(PaperKind.Letter, gintRPaperSize)
+            Assert.True(Main.CmnDialogPrint.Document.DefaultPageSettings.Landscape)
+        Finally
+            CloseChildren()
+            gstrRDevName = kept(0) : gintRPaperSize = kept(1) : gintROrientation = kept(2) : gintRPaperBin = kept(3)
+            Main.CmnDialogPrint.Document.DefaultPageSettings.Landscape = gintROrientation
+        End Try
+    End Sub
+
+    ' 科目一覧 printed across and down the days (縦) with 選択 on, on Data/ai_small.ide (see
+    ' AIMenuTests) with its elective (数学 of both classes, each in its own room) placed on 月2: the
+    ' room line names the two rooms.
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub SubjectListPrintsAnElectivesRoomsOnTheRoomLine(ByVal down As Boolean)
+        OpenIde("ai_small.ide")
+        Sentaku(1).JYU.intDnum(1) = 1 : Sentaku(1).JYU.intHnum(1) = 2 : Sentaku(1).JYU.intHOPT(1) = 30
+        sJSSETALL(True)
+        Try
+            AnswerBoxes(DialogResult.OK, Sub() CallHandler(Main, "menuInsatuS_Click"))
+            Dim settei = NordaLix.My.Forms.fmdcPrnSettei
+            settei._optSenakuPrn1_12.Checked = True
+            settei.ChkTate.CheckState = If(down, CheckState.Checked, CheckState.Unchecked)
+            settei.CheckPrnALL.CheckState = CheckState.Unchecked
+            settei._OptSen_1.Checked = True
+            AnswerBoxes(DialogResult.OK, Sub() settei._comPrnSetOK_1.PerformClick())
+            Dim pick = NordaLix.My.Forms.fmdcPrnFrm6
+            pick._comSenPrn2_2.PerformClick()
+            AnswerBoxes(DialogResult.OK, Sub() pick._comSenPrn2_0.PerformClick())
+            Dim preview = NordaLix.My.Forms.frmPreView
+            Assert.True(preview.Visible)
+            Dim pdfs As String = "/root/PDF"
+            Dim known = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs), New String() {})
+            Dim ok As FieldInfo = GetType(PrintDialog).GetField("accept_button", BindingFlags.NonPublic Or BindingFlags.Instance)
+            AnswerBoxes(DialogResult.OK, Sub() WhenOpen(Function() CType(ok.GetValue(Main.CmnDialogPrint), Button)?.FindForm(), Sub(dialog) dialog.AcceptButton.PerformClick(), Sub() preview._Command2_0.PerformClick()))
+            ' Other jobs may print to the same folder meanwhile: this job's file is the new list of
+            ' subjects of ＡＩテスト.
+            Dim pdfText = Function(file As String) As String
+                              Using p = System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo("pdftotext", """" & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                                  Return p.StandardOutput.ReadToEnd()
+                              End Using
+                          End Function
+            Dim text As String = ""
+            For i = 1 To 60
+                If Directory.Exists(pdfs) Then text = If(Directory.GetFiles(pdfs).Except(known).Select(pdfText).FirstOrDefault(Function(t) t.Contains("科目の授業一覧") And t.Contains("ＡＩテスト")), "")
+                If text <> "" Then Exit For
+                Threading.Thread.Sleep(500)
+            Next
+            Assert.Contains("2組教室", text.Replace(vbLf, ""))
+        Finally
+            gintSenflg = 0
+            gintPrinter = False
+            CloseChildren()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub TextOutputWritesClassTimetableAndNameList()
         OpenIde("file_small.ide")

@@ -902,14 +902,15 @@ Friend Class frmLessonS
 		Check4.Enabled = True
 		
 		' strsCHOOL marks the level by its character position: position n holds the mark for
-		' option n - 1. Anything unrecognised falls back to "他".
+		' option n - 1. Anything unrecognised falls back to "他". 高専 is 高 at position 4, as the base
+		' settings write it (one character) and this form ("高専").
 		If Mid(Lesson(lNO).strsCHOOL, 1, 1) = "小" Then
 			_OptGaku_0.Checked = True
 		ElseIf Mid(Lesson(lNO).strsCHOOL, 2, 1) = "中" Then 
 			_OptGaku_1.Checked = True
 		ElseIf Mid(Lesson(lNO).strsCHOOL, 3, 1) = "高" Then 
 			_OptGaku_2.Checked = True
-		ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 2) = "高専" Then 
+		ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 1) = "高" Then 
 			_OptGaku_3.Checked = True
 		ElseIf Mid(Lesson(lNO).strsCHOOL, 5, 1) = "大" Then 
 			_OptGaku_4.Checked = True
@@ -1136,7 +1137,7 @@ Friend Class frmLessonS
             _OptGaku_1.Checked = True
         ElseIf Mid(Lesson(lNO).strsCHOOL, 3, 1) = "高" Then
             _OptGaku_2.Checked = True
-        ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 2) = "高専" Then
+        ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 1) = "高" Then
             _OptGaku_3.Checked = True
         ElseIf Mid(Lesson(lNO).strsCHOOL, 5, 1) = "大" Then
             _OptGaku_4.Checked = True

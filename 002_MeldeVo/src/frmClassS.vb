@@ -276,14 +276,15 @@ Friend Class frmClassS
         Me.Text = "クラスの詳細（" & Trim(Class_Renamed(cNO).strName) & ")"
         _Text1_0.Text = Trim(Class_Renamed(cNO).strZoku3)
         _Text1_2.Text = Trim(Class_Renamed(cNO).strZoku2)
-        ' Any school value that does not match falls through to 他.
+        ' Any school value that does not match falls through to 他. 高専 is 高 at position 4, written
+        ' "高" or "高専".
         If Mid(Class_Renamed(cNO).strsCHOOL, 1, 1) = "小" Then
             _OptGaku_0.Checked = True
         ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 2, 1) = "中" Then
             _OptGaku_1.Checked = True
         ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 3, 1) = "高" Then
             _OptGaku_2.Checked = True
-        ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 4, 2) = "高専" Then
+        ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 4, 1) = "高" Then
             _OptGaku_3.Checked = True
         ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 5, 1) = "大" Then
             _OptGaku_4.Checked = True
@@ -406,7 +407,7 @@ Friend Class frmClassS
                 _OptGaku_1.Checked = True
             ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 3, 1) = "高" Then
                 _OptGaku_2.Checked = True
-            ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 4, 2) = "高専" Then
+            ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 4, 1) = "高" Then
                 _OptGaku_3.Checked = True
             ElseIf Mid(Class_Renamed(cNO).strsCHOOL, 5, 1) = "大" Then
                 _OptGaku_4.Checked = True

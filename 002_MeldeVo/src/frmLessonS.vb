@@ -219,14 +219,14 @@ Partial Friend Class frmLessonS
 		Check4.CheckState = Lesson(lNO).int2NoAFTN
 		
 		' strsCHOOL is checked position by position in order. The first match sets the level, and
-		' anything unmatched falls to 他.
+		' anything unmatched falls to 他. 高専 is 高 at position 4, written "高" or "高専".
 		If Mid(Lesson(lNO).strsCHOOL, 1, 1) = "小" Then
 			_OptGaku_0.Checked = True
 		ElseIf Mid(Lesson(lNO).strsCHOOL, 2, 1) = "中" Then 
 			_OptGaku_1.Checked = True
 		ElseIf Mid(Lesson(lNO).strsCHOOL, 3, 1) = "高" Then 
 			_OptGaku_2.Checked = True
-		ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 2) = "高専" Then 
+		ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 1) = "高" Then 
 			_OptGaku_3.Checked = True
 		ElseIf Mid(Lesson(lNO).strsCHOOL, 5, 1) = "大" Then 
 			_OptGaku_4.Checked = True
@@ -392,7 +392,7 @@ Partial Friend Class frmLessonS
 				_OptGaku_1.Checked = True
 			ElseIf Mid(Lesson(lNO).strsCHOOL, 3, 1) = "高" Then 
 				_OptGaku_2.Checked = True
-			ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 2) = "高専" Then 
+			ElseIf Mid(Lesson(lNO).strsCHOOL, 4, 1) = "高" Then 
 				_OptGaku_3.Checked = True
 			ElseIf Mid(Lesson(lNO).strsCHOOL, 5, 1) = "大" Then 
 				_OptGaku_4.Checked = True

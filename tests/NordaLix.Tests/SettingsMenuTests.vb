@@ -179,6 +179,26 @@ Public Class SettingsMenuTests
         Assert.True(main.Enabled)
     End Sub
 
+    ' 詳細な簡単設定 and 既存の時間割ファイルからの簡単設定 closed from the title bar, the question
+    ' answered Cancel: the wizard stays shown and asks again at the next close; its Cancel button
+    ' then ends it and frees the main window.
+    <Fact>
+    Public Sub NameWizardsStayShownWhenTheirCloseIsCancelled()
+        gintJyugyo = 0
+        For Each pick In {(CType(NordaLix.My.Forms.frmSetteiWZ, Form), main.menuKantan), (NordaLix.My.Forms.frmSetteiWZ1b, main.menuKantanJK)}
+            Dim w As Form = pick.Item1
+            Dim shown As New List(Of Boolean)
+            Dim boxes = AnswerBoxes(DialogResult.Cancel,
+                Sub() WhenShown(w, Sub()
+                                       For i = 1 To 2 : w.Close() : shown.Add(w.Visible) : Next
+                                       CObj(w).ComMae(0).PerformClick()
+                                   End Sub, Sub() pick.Item2.PerformClick()))
+            Assert.Equal({True, True}, shown)
+            Assert.Equal({"簡単設定の内容を有効にして終了しますか", "簡単設定の内容を有効にして終了しますか"}, boxes)
+            Assert.True(main.Enabled)
+        Next
+    End Sub
+
     ' 直接入力して設定: a class typed into a new row of the class grid is applied with the other grids.
     <Fact>
     Public Sub DirectEntryAppliesTheNamesTypedInTheGrids()
@@ -339,6 +359,25 @@ Public Class SettingsMenuTests
         Assert.Equal({1, 0}, {gintKihon.iNM(2, 2), gintKihon.iNM(3, 1)})
         Assert.Equal({1, 0}, {Class_Renamed(1).iOPT.iNM(2, 2), Class_Renamed(1).iOPT.iNM(3, 1)})
         Assert.Equal({1, 1}, {CInt(JUGYO(1).JYU.intDnum(1)), CInt(JUGYO(1).JYU.intHnum(1))})
+    End Sub
+
+    ' 基本設定変更 with only 高専 ticked: a subject added next shows the level 高専 in its details.
+    <Fact>
+    Public Sub TechnicalCollegeLevelOfTheBaseSettingsShowsOnANewSubject()
+        AnswerBoxes(DialogResult.OK, Sub()
+                                         main.menuJName_Click(Nothing, EventArgs.Empty)
+                                         Dim f As frmsinki = NordaLix.My.Forms.frmsinki
+                                         For Each c In {f._Check1_0, f._Check1_1, f._Check1_2, f._Check1_3, f._Check1_4}
+                                             c.CheckState = If(c Is f._Check1_3, CheckState.Checked, CheckState.Unchecked)
+                                         Next
+                                         f._Command1_0.PerformClick()
+                                         Application.DoEvents()
+                                     End Sub)
+        main.menuLesson_Click(Nothing, EventArgs.Empty)
+        Dim tiles As frmLessonA = NordaLix.My.Forms.frmLessonA
+        tiles.Command2_Click(Nothing, EventArgs.Empty)
+        tiles.Picture1_DoubleClick(tiles.Picture1(2), EventArgs.Empty)
+        Assert.True(main.MdiChildren.OfType(Of frmLessonS).Single()._OptGaku_3.Checked)
     End Sub
 
     ' 時間割名変更

@@ -66,10 +66,9 @@ Partial Module MainAndSub
                 ' vbNarrow turns full-width characters into half-width. strName2 is the same name
                 ' without strH.
                 Class_Renamed(gintClass).strName1 = StrConv(Class_Renamed(gintClass).strName, vbNarrow) : Class_Renamed(gintClass).strName2 = StrConv(o & s, vbNarrow)
-                ' A class's intRoom is its own class number, so it names the room made with it
-                ' only when gintClass and gintRoom were equal on entry. gstrNEN indexes 7 to 9
-                ' mark junior-high grades 1 to 3.
-                Class_Renamed(gintClass).intRoom = gintClass : Class_Renamed(gintClass).intLEN = 1 : Class_Renamed(gintClass).strZoku1 = gstrNEN(6 + i) : Class_Renamed(gintClass).strZoku2 = "" : Class_Renamed(gintClass).strZoku3 = ""
+                ' A class's intRoom names the room made with it, the next one after gintRoom.
+                ' gstrNEN indexes 7 to 9 mark junior-high grades 1 to 3.
+                Class_Renamed(gintClass).intRoom = gintRoom + 1 : Class_Renamed(gintClass).intLEN = 1 : Class_Renamed(gintClass).strZoku1 = gstrNEN(6 + i) : Class_Renamed(gintClass).strZoku2 = "" : Class_Renamed(gintClass).strZoku3 = ""
 
                 gintRoom = gintRoom + 1
                 ReDim Preserve Room(gintRoom)
@@ -123,7 +122,7 @@ Partial Module MainAndSub
                 Class_Renamed(gintClass).intNum = gintClass : Class_Renamed(gintClass).strName = o & strH & s
                 Class_Renamed(gintClass).strName1 = StrConv(Class_Renamed(gintClass).strName, vbNarrow) : Class_Renamed(gintClass).strName2 = StrConv(o & s, vbNarrow)
                 ' gstrNEN indexes 10 to 12 mark high-school grades 1 to 3.
-                Class_Renamed(gintClass).intRoom = gintClass : Class_Renamed(gintClass).intLEN = 1 : Class_Renamed(gintClass).strZoku1 = gstrNEN(9 + i) : Class_Renamed(gintClass).strZoku2 = "" : Class_Renamed(gintClass).strZoku3 = ""
+                Class_Renamed(gintClass).intRoom = gintRoom + 1 : Class_Renamed(gintClass).intLEN = 1 : Class_Renamed(gintClass).strZoku1 = gstrNEN(9 + i) : Class_Renamed(gintClass).strZoku2 = "" : Class_Renamed(gintClass).strZoku3 = ""
 
                 gintRoom = gintRoom + 1
                 ReDim Preserve Room(gintRoom)

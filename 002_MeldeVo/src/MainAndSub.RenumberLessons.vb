@@ -301,9 +301,8 @@ Partial Module MainAndSub
                 Class_Renamed(gintClass).strName = strN & strH & strC
                 Class_Renamed(gintClass).strName1 = StrConv(Class_Renamed(gintClass).strName, vbNarrow)
                 Class_Renamed(gintClass).strName2 = StrConv(strN & strC, vbNarrow)
-                ' intRoom takes the class index, which matches the room created alongside only
-                ' while gintClass and gintRoom are equal.
-                Class_Renamed(gintClass).intRoom = gintClass
+                ' intRoom names the room created alongside, the next one after gintRoom.
+                Class_Renamed(gintClass).intRoom = gintRoom + 1
                 Class_Renamed(gintClass).intLEN = 1
                 ' Grades from 16 upward all take the label gstrNEN(16).
                 If i < 16 Then Class_Renamed(gintClass).strZoku1 = gstrNEN(i) Else Class_Renamed(gintClass).strZoku1 = gstrNEN(16)

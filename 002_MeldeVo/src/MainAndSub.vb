@@ -105,7 +105,8 @@ Partial Module MainAndSub
                     If funGetIdeFile(gstrDESTPATH) = 0 Then
                         mdi2010.Text = "イデアのＡＩ時間割  帯スライドツール " & gstrDataFileName
                     Else
-                        mdi2010.Text = "イデアのＡＩ時間割  帯スライドツール " & gstrDataFileName
+                        mdi2010.Text = "イデアのＡＩ時間割  帯スライドツール " & gstrDataFileName & "（エラー）"
+                        gstrDESTPATH = ""
                     End If
                 Else
                     If subGetiddFILE(gstrDESTPATH, "HCLTSJ") = 0 Then

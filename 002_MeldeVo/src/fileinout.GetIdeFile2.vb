@@ -1013,6 +1013,7 @@ TGetFileErr:
 
         End Select
 
+        If wfile <> 0 Then FileClose(wfile)
         ' The guard is released after any handled error that did not resume.
         fileinoutProc = False
 

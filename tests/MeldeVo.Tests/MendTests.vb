@@ -164,4 +164,55 @@ Public Class MendTests
         Answering(AddressOf Forms.mdi2010.menuOpen.PerformClick, idd, "OK")
         Assert.EndsWith("15:30:00", Forms.frmAutoReport.Label1(2).Text)
     End Sub
+
+    <Fact>
+    Sub TechnicalCollegeLevelShowsInTheSubjectAndClassDetails()
+        ' Every school field as NordaLix's base settings write it with 高専 ticked: 高 at position 4.
+        Dim ide As String = CopyData("small.ide")
+        Dim sjis As Text.Encoding = Text.Encoding.GetEncoding("shift_jis")
+        File.WriteAllText(ide, File.ReadAllText(ide, sjis).Replace("""　　　　　　""", """　　　高　　"""), sjis)
+        StartBehindCheck(ide)
+        Forms.mdi2010.menuLesson.PerformClick()
+        Raise(Forms.frmLessonA.Picture1(1), "OnDoubleClick", EventArgs.Empty)
+        Assert.True(Forms.mdi2010.MdiChildren.OfType(Of frmLessonS).Single()._OptGaku_3.Checked)
+        Forms.mdi2010.menuClass.PerformClick()
+        Raise(Forms.frmClassJA.Picture1(1), "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 2, 2, 0))
+        Forms.mdi2010._menuClassJM_1.PerformClick()
+        Assert.True(Forms.mdi2010.MdiChildren.OfType(Of frmClassS).Single()._OptGaku_3.Checked)
+    End Sub
+
+    <Fact>
+    Sub ACombineThatFailsLeavesNoFileOpen()
+        Dim ide As String = CopyData("a.ide")
+        StartBehindCheck(ide)
+        ' A file of another format: its first line is no timetable header.
+        Dim other As String = Path.Combine(Path.GetDirectoryName(ide), "other.ide")
+        Dim mark As String = Guid.NewGuid().ToString("N")
+        File.WriteAllText(other, "1,0,0,""" & mark & """,""x"",0" & vbCrLf)
+        Answering(AddressOf Forms.mdi2010.menuketuO.PerformClick, other, "OK")
+        ' The copy of it that the combine read is closed again: it opens for writing.
+        Dim copy As String = Directory.GetFiles(Path.GetTempPath(), "tmp*.tmp").Single(Function(f) File.Exists(f) AndAlso New FileInfo(f).Length < 100 AndAlso File.ReadAllText(f).Contains(mark))
+        File.Open(copy, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
+    End Sub
+
+    <Fact>
+    Sub ClassesAddedAfterASpecialRoomNameTheirOwnRooms()
+        StartBehindCheck(CopyData("small.ide"))
+        subAddRoom("理科室")
+        ' Two classes of year 1, then the junior-high and high-school years with one class each.
+        subMakeClassRoom(1, 2, "年", 1, 1)
+        subMakeClassRoomTK(1, 1, "-", 1, 1)
+        Assert.Equal(10, CInt(定義.gintClass))
+        Assert.All(Enumerable.Range(3, 8), Sub(c) Assert.Equal(Trim(定義.Class_Renamed(c).strName), Trim(定義.Room(定義.Class_Renamed(c).intRoom).strName)))
+    End Sub
+
+    <Fact>
+    Sub ADamagedIdeOnTheCommandLineOpensNothing()
+        Dim bad As String = Path.Combine(Path.GetDirectoryName(CopyData("small.ide")), "bad.ide")
+        File.WriteAllText(bad, "not a timetable" & vbCrLf)
+        StartBehindCheck(bad, "OK")
+        Assert.DoesNotContain(Forms.mdi2010.MdiChildren, Function(f) f.Name = "frmAutoReport")
+        Assert.Equal(0, CInt(定義.gintModeFLG))
+        Assert.EndsWith("（エラー）", Forms.mdi2010.Text)
+    End Sub
 End Class

@@ -37,6 +37,31 @@ Public Class FileMenuTests
         If Directory.Exists(temp) Then Directory.Delete(temp, True)
     End Sub
 
+    ' Prints the preview on the PDF printer, answering its print dialog with OK, and returns the
+    ' message boxes shown and the text of the new PDF that isThisJob accepts ("" if none comes).
+    ' Other jobs may print to the same folder meanwhile. cups-pdf writes to ~/PDF of the job's
+    ' user, root here and in CI.
+    Private Shared Function PrintToPdfText(ByVal preview As frmPreView, ByVal isThisJob As Func(Of String, Boolean)) As (boxes As List(Of String), text As String)
+        Dim pdfs As String = "/root/PDF"
+        Dim known = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs), New String() {})
+        Dim ok As FieldInfo = GetType(PrintDialog).GetField("accept_button", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim boxes = AnswerBoxes(DialogResult.OK, Sub() WhenOpen(Function() CType(ok.GetValue(Main.CmnDialogPrint), Button)?.FindForm(), Sub(dialog) dialog.AcceptButton.PerformClick(), Sub() preview._Command2_0.PerformClick()))
+        Dim pdfText = Function(file As String) As String
+                          Using p = System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo("pdftotext", """" & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                              Dim read As String = p.StandardOutput.ReadToEnd()
+                              p.WaitForExit()
+                              Return read
+                          End Using
+                      End Function
+        Dim text As String = ""
+        For i = 1 To 60
+            If Directory.Exists(pdfs) Then text = If(Directory.GetFiles(pdfs).Except(known).Select(pdfText).FirstOrDefault(isThisJob), "")
+            If text <> "" Then Exit For
+            Threading.Thread.Sleep(500)
+        Next
+        Return (boxes, text)
+    End Function
+
     ' Runs job while a timer answers the form that find returns once it is visible; a failing
     ' answer closes the form, so the job goes on, and is thrown again once the job returns.
     Private Shared Sub WhenOpen(ByVal find As Func(Of Form), ByVal answer As Action(Of Form), ByVal job As Action)
@@ -415,26 +440,11 @@ Public Class FileMenuTests
             Dim preview = NordaLix.My.Forms.frmPreView
             Assert.True(preview.Visible)
 
-            Dim pdfs As String = "/root/PDF"
-            Dim known = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs), New String() {})
-            Dim ok As FieldInfo = GetType(PrintDialog).GetField("accept_button", BindingFlags.NonPublic Or BindingFlags.Instance)
-            Dim boxes = AnswerBoxes(DialogResult.OK, Sub() WhenOpen(Function() CType(ok.GetValue(Main.CmnDialogPrint), Button)?.FindForm(), Sub(dialog) dialog.AcceptButton.PerformClick(), Sub() preview._Command2_0.PerformClick()))
-            Assert.Contains("印刷が終了しました", boxes)
-            ' Other jobs may print to the same folder meanwhile; this job's file is the new one that
-            ' holds ＋他, as no other job marks a lesson not counted.
-            Dim pdfText = Function(file As String) As String
-                              Using p = System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo("pdftotext", """" & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                                  Dim read As String = p.StandardOutput.ReadToEnd()
-                                  p.WaitForExit()
-                                  Return read
-                              End Using
-                          End Function
-            Dim text As String = ""
-            For i = 1 To 60
-                If Directory.Exists(pdfs) Then text = If(Directory.GetFiles(pdfs).Except(known).Select(pdfText).FirstOrDefault(Function(t) t.Contains("＋他") And t.Contains("佐藤")), "")
-                If text <> "" Then Exit For
-                Threading.Thread.Sleep(500)
-            Next
+            ' This job's file is the new one that holds ＋他, as no other job marks a lesson not
+            ' counted.
+            Dim printed = PrintToPdfText(preview, Function(t) t.Contains("＋他") And t.Contains("佐藤"))
+            Assert.Contains("印刷が終了しました", printed.boxes)
+            Dim text As String = printed.text
             ' 山田's page first, then 佐藤's: ＋他 only once, on 山田's total.
             Dim sato As Integer = text.IndexOf("佐藤")
             Assert.True(text.IndexOf("山田") >= 0 And sato > text.IndexOf("山田"), text)
@@ -540,8 +550,8 @@ Public Class FileMenuTests
     Public Sub PrintSettingsReadTheStoredPaperWhenTheirPrinterIsGone()
         OpenIde("file_small.ide")
         Dim kept = {gstrRDevName, gintRPaperSize, gintROrientation, gintRPaperBin}
-        SaveSetting("nordaLixT", "Print" & gstrPrtReg, "PaperSize", CStr(PaperKind.Letter))
-        SaveSetting("nordaLixT", "Print" & gstrPrtReg, "Orientation", "True")
+        SaveSetting(gconstRegName, "Print" & gstrPrtReg, "PaperSize", CStr(PaperKind.Letter))
+        SaveSetting(gconstRegName, "Print" & gstrPrtReg, "Orientation", "True")
         gstrRDevName = "Gone"
         Try
             AnswerBoxes(DialogResult.OK, Sub() CallHandler(Main, "menuInsatuS_Click"))
@@ -578,23 +588,8 @@ Public Class FileMenuTests
             AnswerBoxes(DialogResult.OK, Sub() pick._comSenPrn2_0.PerformClick())
             Dim preview = NordaLix.My.Forms.frmPreView
             Assert.True(preview.Visible)
-            Dim pdfs As String = "/root/PDF"
-            Dim known = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs), New String() {})
-            Dim ok As FieldInfo = GetType(PrintDialog).GetField("accept_button", BindingFlags.NonPublic Or BindingFlags.Instance)
-            AnswerBoxes(DialogResult.OK, Sub() WhenOpen(Function() CType(ok.GetValue(Main.CmnDialogPrint), Button)?.FindForm(), Sub(dialog) dialog.AcceptButton.PerformClick(), Sub() preview._Command2_0.PerformClick()))
-            ' Other jobs may print to the same folder meanwhile: this job's file is the new list of
-            ' subjects of ＡＩテスト.
-            Dim pdfText = Function(file As String) As String
-                              Using p = System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo("pdftotext", """" & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                                  Return p.StandardOutput.ReadToEnd()
-                              End Using
-                          End Function
-            Dim text As String = ""
-            For i = 1 To 60
-                If Directory.Exists(pdfs) Then text = If(Directory.GetFiles(pdfs).Except(known).Select(pdfText).FirstOrDefault(Function(t) t.Contains("科目の授業一覧") And t.Contains("ＡＩテスト")), "")
-                If text <> "" Then Exit For
-                Threading.Thread.Sleep(500)
-            Next
+            ' This job's file is the new list of subjects of ＡＩテスト.
+            Dim text As String = PrintToPdfText(preview, Function(t) t.Contains("科目の授業一覧") And t.Contains("ＡＩテスト")).text
             Assert.Contains("2組教室", text.Replace(vbLf, ""))
         Finally
             gintSenflg = 0
